@@ -1,0 +1,4 @@
+Partial Class frm_Cumulatieven
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_WerkNemer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmd_StamKaart As System.Windows.Forms.Button
+    Friend WithEvents cmd_MsvPrint As System.Windows.Forms.Button
+    Friend WithEvents lgs_BsnNummer As SelnoDor.LogiSalBsnBox
+    Friend WithEvents lgs_DatumInDienst As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_HistorischInDienst As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_DatumEindContract As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_DatumUitDienst As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_LoonHeffingTijdvak1 As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_LoonHeffingTijdvak2 As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_LoonHeffingTijdvak3 As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_LoonLHVorigJaar As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_BijzonderTariefPercentage As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_ArtiestGage As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_SporterBuitenlandGage As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_ReserveringPB As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_ReserveringBegin As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_SchaalSalarisVoltijd As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_LoonDagenWeek As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_UrenWeek As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_AfwijkendBrutoUurLoon As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_AfwijkendNettoUurLoon As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_VastJaarLoon As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_LoonCodeBedrag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_GeboorteDatum As SelnoDor.LogiSalDateBox
+    Friend WithEvents sfd_EdmExport As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents cbo_Woonland As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_Nationaliteit As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pcb_Logo As System.Windows.Forms.PictureBox
+    Friend WithEvents lbl_FormTitle As System.Windows.Forms.Label
+    Friend WithEvents chk_Aannemer As System.Windows.Forms.CheckBox
+    Friend WithEvents cmd_Edm As System.Windows.Forms.Button
+    Friend WithEvents cms_SubMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents WijzigenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerwijderenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToevoegenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnnuleerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chk_GeenWerkBonus As System.Windows.Forms.CheckBox
+    Friend WithEvents cmd_Bestand As System.Windows.Forms.Button
+    Friend WithEvents lbl_ToevoegenInfo As System.Windows.Forms.Label
+    Friend WithEvents lbl_GeenReservering As System.Windows.Forms.Label
+    Friend WithEvents Cmd_Vorige As System.Windows.Forms.Button
+    Friend WithEvents Cmd_Volgende As System.Windows.Forms.Button
+    Friend WithEvents txt_Postcode As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents tpg_BankenBankSpaar As System.Windows.Forms.TabPage
+    Friend WithEvents txt_BankSpaarWoonplaats As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,63 @@
+Partial Class frm_WerkNemer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents rdbGP60 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbGP70 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbGP80 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbGPnvt As System.Windows.Forms.RadioButton
+    Friend WithEvents chkEmailInUpa As System.Windows.Forms.CheckBox
+    Friend WithEvents tpg_CAO As System.Windows.Forms.TabPage
+    Friend WithEvents grpDetail As System.Windows.Forms.GroupBox
+    Friend WithEvents grpColland As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_AgrarischCodeColland As System.Windows.Forms.Label
+    Friend WithEvents cbo_AgrarischCodeColland As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_AgrarischCaoCode As System.Windows.Forms.Label
+    Friend WithEvents cbo_AgrarischCaoCode As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_CodeBroepZorg As System.Windows.Forms.Label
+    Friend WithEvents txt_CodeBeroepZorg As System.Windows.Forms.TextBox
+    Friend WithEvents grpSchoonmaak As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_SchoonmaakOlpCode As System.Windows.Forms.Label
+    Friend WithEvents cbo_SchoonmaakOlpCode As System.Windows.Forms.ComboBox
+    Friend WithEvents lgs_SchoonmaakBeroepsCode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lbl_SchoonmaakBeroepsCode As System.Windows.Forms.Label
+    Friend WithEvents lbl_SchoonmaakCao As System.Windows.Forms.Label
+    Friend WithEvents cbo_SchoonmaakCao As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_RenlavioNrSchoonmaak As System.Windows.Forms.Label
+    Friend WithEvents txt_RenlavioNrSchoonmaak As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_DetailHandelRelatieNummerPensioen As System.Windows.Forms.Label
+    Friend WithEvents txt_DetailHandelRelatieNummerPensioen As System.Windows.Forms.TextBox
+    Friend WithEvents grpBouw As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_RenlavioRelatieNr As System.Windows.Forms.Label
+    Friend WithEvents txt_RenlavioRelatienr As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_BouwSoortLoon As System.Windows.Forms.Label
+    Friend WithEvents cbo_BouwSoortLoon As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_BouwIndividueleVrijstelling As System.Windows.Forms.Label
+    Friend WithEvents cbo_BouwIndividueleVrijstelling As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_BouwGemoedsbezwaarde As System.Windows.Forms.Label
+    Friend WithEvents cbo_BouwGemoedsBezwaarde As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_BouwBeroepsCode As System.Windows.Forms.Label
+    Friend WithEvents lgs_BouwBeroepsCode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lbl_BouwCaoCode As System.Windows.Forms.Label
+    Friend WithEvents cbo_BouwCao As System.Windows.Forms.ComboBox
+    Friend WithEvents lgs_DetailHandelBeroepsCode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lbl_DetailHandelBeroepsCode As System.Windows.Forms.Label
+    Friend WithEvents grpAWf As System.Windows.Forms.GroupBox
+    Friend WithEvents btnHelp As System.Windows.Forms.Button
+    Friend WithEvents chkJongereHoog As System.Windows.Forms.CheckBox
+    Friend WithEvents lblAwfFVH As System.Windows.Forms.Label
+    Friend WithEvents lbl_InvloedVerzPlicht As System.Windows.Forms.Label
+    Friend WithEvents cbo_InvloedVerzekeringsPlicht As System.Windows.Forms.ComboBox
+    Friend WithEvents cboAoSchr As System.Windows.Forms.ComboBox
+    Friend WithEvents lblAoSchr As System.Windows.Forms.Label
+    Friend WithEvents lblContractDuur As System.Windows.Forms.Label
+    Friend WithEvents cboContractDuur As System.Windows.Forms.ComboBox
+    Friend WithEvents chkWgBetaling As System.Windows.Forms.CheckBox
+    Friend WithEvents chkUrenGrensAwf As System.Windows.Forms.CheckBox
+    Friend WithEvents chkJaarurennorm As System.Windows.Forms.CheckBox
+    Friend WithEvents cbo_AardArbVerh As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_CodeLagerLoon As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_AardArbeidsVerhouding As System.Windows.Forms.Label
+    Friend WithEvents lbl_CodeLagerLoon As System.Windows.Forms.Label
+    Friend WithEvents lbl_BouwVerbijzonderingIkvCode As System.Windows.Forms.Label
+
+End Class

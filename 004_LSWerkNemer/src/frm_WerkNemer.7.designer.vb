@@ -1,0 +1,57 @@
+Partial Class frm_WerkNemer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tbc_WerkNemer As System.Windows.Forms.TabControl
+    Friend WithEvents tpg_Algemeen As System.Windows.Forms.TabPage
+    Friend WithEvents tpg_Banken As System.Windows.Forms.TabPage
+    Friend WithEvents tpg_Sociaal As System.Windows.Forms.TabPage
+    Friend WithEvents txt_VoorVoegsel As System.Windows.Forms.TextBox
+    Friend WithEvents txt_VoorLetters As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_HuisNummer As System.Windows.Forms.Label
+    Friend WithEvents lbl_Straat As System.Windows.Forms.Label
+    Friend WithEvents lbl_VoorLetters As System.Windows.Forms.Label
+    Friend WithEvents txt_HuisNummer As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Straat As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_BSNNummer As System.Windows.Forms.Label
+    Friend WithEvents txt_TelefoonNummer As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_TelefoonNummer As System.Windows.Forms.Label
+    Friend WithEvents txt_Email As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Email As System.Windows.Forms.Label
+    Friend WithEvents lbl_WoonLand As System.Windows.Forms.Label
+    Friend WithEvents txt_PlaatsNaam As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_PlaatsNaam As System.Windows.Forms.Label
+    Friend WithEvents lbl_PostCode As System.Windows.Forms.Label
+    Friend WithEvents lbl_Nationaliteit As System.Windows.Forms.Label
+    Friend WithEvents lbl_GeboorteDatum As System.Windows.Forms.Label
+    Friend WithEvents cbo_MV As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_BurgerlijkeStaat As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_BurgerlijkeStaat As System.Windows.Forms.Label
+    Friend WithEvents txt_IdentiteitsBewijs As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_IdentiteitsBewijs As System.Windows.Forms.Label
+    Friend WithEvents lbl_WerkNemerNummer As System.Windows.Forms.Label
+    Friend WithEvents lbl_AchterNaam As System.Windows.Forms.Label
+    Friend WithEvents txt_AchterNaam As System.Windows.Forms.TextBox
+    Friend WithEvents cmd_Einde As System.Windows.Forms.Button
+    Friend WithEvents cmd_Terug As System.Windows.Forms.Button
+    Friend WithEvents txt_VoorNaam As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_VoorNaam As System.Windows.Forms.Label
+    Friend WithEvents lbl_EindeContract As System.Windows.Forms.Label
+    Friend WithEvents lbl_HistorischInDienst As System.Windows.Forms.Label
+    Friend WithEvents lbl_DatumInDienst As System.Windows.Forms.Label
+    Friend WithEvents txt_Beroep As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Beroep As System.Windows.Forms.Label
+    Friend WithEvents cbo_Afdeling As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Afdeling As System.Windows.Forms.Label
+    Friend WithEvents txt_GeboorteNaamVoorVoegsel As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_GeboorteNaam As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_GeboorteNaam As System.Windows.Forms.Label
+    Friend WithEvents lbl_Melding As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Ontslagen As System.Windows.Forms.Label
+    Friend WithEvents lst_Ontslag As System.Windows.Forms.ListBox
+    Friend WithEvents tpg_Fiscaal As System.Windows.Forms.TabPage
+    Friend WithEvents tpg_Instelling As System.Windows.Forms.TabPage
+    Friend WithEvents tpg_Resver As System.Windows.Forms.TabPage
+    Friend WithEvents tpg_Extra As System.Windows.Forms.TabPage
+End Class

@@ -1,0 +1,853 @@
+Option Strict On
+Option Explicit On
+
+Imports System.IO
+Imports LogiSalDataClasses
+Imports System.Text
+Imports Microsoft.VisualBasic.FileIO
+Imports System.Windows.Forms
+
+Partial Public Class GeneralFunctions
+
+    Public Shared Sub LeesEmployeeLoonCodes()
+        Const Range As Integer = 30
+        Try
+            Dim strRecord As String
+            Dim strKode1 As String
+            Dim teller As Integer = 1
+            Dim loonCount As Integer
+
+            Fase = 0
+            ErrorContext = ""
+            loonCount = 0
+
+            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "LK" & EmployeeNumber & ".DAT"
+            ' Array.Clear counts elements across the flattened two-dimensional array, so only the
+            ' first 155 are cleared.
+            Array.Clear(EmployeeLoonCodes, 0, 155)
+
+
+            Fase = 6
+            If System.IO.File.Exists(ErrorContext) Then
+                Using objStream As New StreamReader(ErrorContext)
+                    ' Each loop step reads one code line and, if it is not empty, also reads its
+                    ' value line. teller counts loop steps, not lines, so at most 30 pairs are
+                    ' read. A blank code line leaves that slot empty.
+                    Do
+                        strRecord = objStream.ReadLine()
+                        If Not strRecord Is Nothing Then
+                            strKode1 = strRecord.Replace("""", "")
+                            If Not strKode1.Length = 0 Then
+                                EmployeeLoonCodes(1, teller) = strKode1
+                                EmployeeLoonCodes(2, teller) = objStream.ReadLine().Replace("""", "")
+                                loonCount += 1
+                            End If
+                        End If
+                        teller += 1
+                    Loop Until teller = Range + 1 ' reads the first x lines
+                End Using
+
+                ' WlkLaatste counts the filled pairs, not the highest slot used.
+                WlkLaatste = loonCount
+            Else
+                WlkLaatste = 0
+            End If
+
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesEmployeeLoonCodes"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesEmpStam()
+        Try
+            Fase = 0
+            ErrorContext = ""
+            Dim bi As Integer
+
+            Fase = 1
+            ' Clearing all 211 fields first means a shorter file cannot leave fields from the
+            ' previously loaded employee.
+            For bi = 1 To 211 ' leidt de oude file in 
+                EmployeeFields(bi) = ""
+            Next
+            bi = 0
+
+            Fase = 3
+            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "EM" & EmployeeNumber & ".dat"
+            Using strFileReader As New StreamReader(ErrorContext)
+                Do While Not strFileReader.EndOfStream
+                    bi += 1
+                    EmployeeFields(bi) = strFileReader.ReadLine().Replace("""", "")
+                Loop
+            End Using
+            sociaalInformatie = LeesSociaalInfo(EmployeeFields(41))
+            olpInformatie = LeesOlpInfo(EmployeeFields(43))
+
+            ' Field 58 is padded with "0" to at least 30 characters; for example "101" becomes
+            ' "101" followed by 27 zeros.
+            Do While EmployeeFields(58).Length < 30
+                EmployeeFields(58) &= "0"
+            Loop
+
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesEmpStam"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesFondsen2006(Optional ByVal forImport As Boolean = False,
+                                       Optional ByVal fileName As String = "")
+        Try
+            Dim teller As Integer = 0
+            Dim bi As Integer
+            Dim strReg As String
+            Dim strVelden() As String
+            Dim b As Integer
+
+            Fase = 5
+            If forImport Then ErrorContext = fileName Else ErrorContext = DataPath & "fondsen.fix"
+
+            ' Row 0 is filled with "0", and file lines start at row 1.
+            For bi = 0 To 24
+                FondsTable(0, bi) = "0"
+            Next
+
+            Using strFileReader As New StreamReader(ErrorContext)
+                Do While Not strFileReader.EndOfStream
+                    strReg = strFileReader.ReadLine().Replace("""", "")
+                    strVelden = strReg.Split(CChar(";"))
+                    teller = teller + 1
+                    For b = 0 To 15
+                        ' Fields 0..23 of each line go to columns 1..24, so column n holds field
+                        ' n-1. A line with fewer than 24 fields throws.
+                        FondsTable(teller, b + 1) = strVelden(b)
+                    Next
+                    For b = 16 To 23
+                        FondsTable(teller, b + 1) = strVelden(b)
+                    Next
+                Loop
+            End Using
+            ' LvpLaatste is one less than the number of lines read; with 10 lines it is 9.
+            LvpLaatste = teller - 1
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesFondsen2006"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesLHpercFix()
+        Try
+            Fase = 0
+            ErrorContext = ""
+            Dim teller As Integer
+
+            Fase = 3
+            ErrorContext = DataPath & "LHPERC.FIX"
+            Using strFileReader As New StreamReader(ErrorContext)
+                Do While Not strFileReader.EndOfStream
+                    Fase = 5
+                    teller = teller + 1
+                    ' At most 100 values are read. Val reads up to the first character that is not
+                    ' part of a number, so "1.5" gives 1.5, "1,5" gives 1 and text gives 0.
+                    If teller > 100 Then Exit Do
+                    Oude = strFileReader.ReadLine()
+                    lpA(teller) = Val(Oude)
+                    LP(teller) = lpA(teller)
+                    lpB(teller) = lpA(teller)
+                    ' lpB and lpC start as copies of the base values. The optional files below
+                    ' overwrite only as many entries as they have lines; the rest keep the base
+                    ' value.
+                    lpC(teller) = lpA(teller)
+                Loop
+            End Using
+
+            Fase = 75
+            ErrorContext = DataPath & "lhpercap.fix"
+            If File.Exists(ErrorContext) Then
+                teller = 0
+                Using strFileReader As New StreamReader(ErrorContext)
+                    Do While Not strFileReader.EndOfStream
+                        teller += 1
+                        If teller > 100 Then Exit Do
+                        Oude = strFileReader.ReadLine()
+                        lpB(teller) = Val(Oude)
+                    Loop
+                End Using
+            End If
+
+            Fase = 123
+            ErrorContext = DataPath & "lhpercju.fix"
+            If File.Exists(ErrorContext) Then
+                teller = 0
+                Using strFileReader As New StreamReader(ErrorContext)
+                    Do While Not strFileReader.EndOfStream
+                        teller += 1
+                        If teller > 100 Then Exit Do
+                        Oude = strFileReader.ReadLine()
+                        lpC(teller) = Val(Oude)
+                    Loop
+                End Using
+            End If
+
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesLHPercFix"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesLicentieGegevens()
+        Try
+            Dim teller As Integer = 1
+
+            Fase = 0
+            ErrorContext = DataPath & "licgeg.kop"
+
+            Fase = 17
+            Using strFileReader As New StreamReader(ErrorContext)
+                Do While Not strFileReader.EndOfStream
+                    LicGeg(teller) = strFileReader.ReadLine().Replace("""", "")
+                    teller = teller + 1
+                Loop
+            End Using
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesLicentieGegevens"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesLoonKode(ByVal strLocWgNr As String)
+        Try
+            Dim strRecord As String
+            Dim strReg() As String
+            Dim teller As Integer
+            Dim delimiter As String = ""
+
+            Fase = 0
+            ErrorContext = ""
+
+            Fase = 3
+            If strLocWgNr = "MAS" Then
+                ErrorContext = DataPath & "MASLK.FIX" 'masterloonkodes
+            Else
+                ErrorContext = DataPath & strLocWgNr & "\" & strLocWgNr & "LK.dat"
+            End If
+
+
+            Using prueba As New StreamReader(ErrorContext)
+                strRecord = prueba.ReadLine().Replace("""", "")
+
+                ' The delimiter is taken from the first line only: a comma at index 1 or 2 means
+                ' comma, otherwise semicolon. Because Or evaluates both sides, the first line
+                ' needs at least 3 characters or Substring throws.
+                If strRecord.Substring(2, 1) = "," Or strRecord.Substring(1, 1) = "," Then
+                    delimiter = ","
+                Else
+                    delimiter = ";"
+                End If
+
+            End Using
+
+            Fase = 5
+            ' The file is opened again so the first line, already read for the delimiter test, is
+            ' also read as record 0.
+            Using strFileReader As New StreamReader(ErrorContext)
+                'Omschrijving Type Nummer Tarief     Max Naam  Vrije?   Decimalen  Vrijstelling
+                'Type= 1 loon/vergoeding
+                'Type= 2 Commissie
+                'Type= 3 Vrijstelling
+
+                'Tarief = 0 Vrije stelling
+                'Tarief > 0 Normale tarief
+                'Tarief < 0 lastensheet tarief
+
+                For teller = 0 To 99
+                    ' ErrorContext is set before and after each read, so a failure reports the
+                    ' record index and, once read, its text. Exactly 100 records of at least 8
+                    ' fields are required. A shorter file makes ReadLine return Nothing, and the
+                    ' Replace call then throws.
+                    ErrorContext = teller.ToString
+                    strRecord = strFileReader.ReadLine.Replace("""", "")
+                    ErrorContext = teller.ToString() & " " & strRecord
+                    strReg = strRecord.Split(CType(delimiter, Char)) ' verdeel de regel in de velden
+                    LoonKodeTable(1, teller) = strReg(0)       'naam
+                    LoonKodeTable(2, teller) = strReg(1)       'type
+                    LoonKodeTable(3, teller) = strReg(2)       'nummer
+                    LoonKodeTable(4, teller) = strReg(3)       'Tarief
+                    LoonKodeTable(5, teller) = strReg(4)       'Maximum  lastensheet tarief x.xxxx
+                    LoonKodeTable(6, teller) = strReg(5)       'Naam
+                    LoonKodeTable(7, teller) = strReg(6)       'vrijstelling
+                    LoonKodeTable(8, teller) = strReg(7)       'aantal decimalen
+                Next
+            End Using
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesLoonkode"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesMinLoonFix()
+        Try
+            Dim bi As Integer
+
+            Fase = 0
+            ErrorContext = ""
+
+            ErrorContext = DataPath & "MINLOON.FIX"
+            Fase = 61
+            Using strFileReader As New StreamReader(ErrorContext)
+                Do While Not strFileReader.EndOfStream
+                    bi += 1
+                    Oude = strFileReader.ReadLine()
+                    MinLoon(bi) = Val(Oude)
+                Loop
+            End Using
+
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesMinLoonFix"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesNatioosFix()
+        Try
+            Dim bi As Integer
+            Dim strDeze As String
+
+            Fase = 0
+            ErrorContext = DataPath & "natioos.fix"
+
+            Fase = 6
+            Using strFileReader As New StreamReader(ErrorContext, Encoding.UTF7)
+                Do While Not strFileReader.EndOfStream
+
+                    bi += 1
+                    strDeze = strFileReader.ReadLine().Replace("""", "")
+                    ' The first 4 characters are the code and the 5th is skipped, so "ABCD Name"
+                    ' is stored as "Name ABCD". A line under 5 characters throws.
+                    Natn(bi) = strDeze.Substring(5, strDeze.Length - 5) + " " + strDeze.Substring(0, 4)
+
+                Loop
+            End Using
+            NatnLaatste = bi
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesNatioosFix"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesReserveringen(ByVal strLocWgNr As String)
+        Try
+            Fase = 0
+            ErrorContext = ""
+
+            Fase = 300
+            If strLocWgNr = "MAS" Then
+                ErrorContext = DataPath & "MASRESER.FIX"
+            Else
+                ErrorContext = DataPath & strLocWgNr & "\" & strLocWgNr & "RESER.DAT"
+            End If
+
+            Fase = 6
+            Using strFileReader As New StreamReader(ErrorContext)
+                ' The file is read as 9 blocks of 30 lines, 270 lines in order, and a shorter file
+                ' throws.
+                For bi As Integer = 1 To 9
+                    For b As Integer = 1 To 30
+                        ResStam(bi, b) = strFileReader.ReadLine().Replace("""", "")
+                    Next
+                Next
+            End Using
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesReserveringen"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesWebImport(ByVal bestand As String)
+        Try
+            Dim bi As Integer
+
+            ErrorContext = bestand
+
+            Fase = 0
+            bi = 1
+
+
+            Fase = 5
+            Using strFileReader As New StreamReader(bestand)
+                Do While Not strFileReader.EndOfStream
+                    Ber(bi) = strFileReader.ReadLine().Trim
+                    bi = bi + 1
+                Loop
+                ' bi is one past the last filled index here; 3 lines give BerLaatste 4.
+                BerLaatste = bi
+            End Using
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesWebImport"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesWgAfd()
+        Try
+            Fase = 0
+            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "Afd.dat"
+
+            Using strFileReader As New StreamReader(ErrorContext)
+                ' The file must hold 100 department lines followed by 50 BHP lines.
+                For bi As Integer = 1 To 100
+                    Afd(bi) = strFileReader.ReadLine().Replace("""", "")
+                Next
+                For bi As Integer = 1 To 50
+                    BHP(bi) = strFileReader.ReadLine().Replace("""", "")
+                Next
+            End Using
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesWgAfd"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub LeesWgDex()
+        Try
+            Dim teller As Integer
+
+            Fase = 0
+            ErrorContext = ""
+
+            Fase = 3
+            ' This clears indexes 0..1000. The file fills from index 1, so index 0 is not filled
+            ' by the file.
+            Array.Clear(WGdex, 0, 1001)
+            teller = 0
+            Fase = 9
+            Using strFileReader As New StreamReader(DataPath & "DEXWG.KOP")
+                Do While Not strFileReader.EndOfStream
+                    teller += 1
+                    WGdex(teller) = strFileReader.ReadLine().Replace("""", "").Trim()
+                Loop
+            End Using
+
+            Fase = 13
+            WGDexlaatste = teller
+
+            Dim parsedNumber As Integer
+            If instellingen.multiUser = "199959" AndAlso (Not gebruiker.alleenToegangTot.Length = 3 _
+            And Integer.TryParse(WGdex(0), parsedNumber)) Then
+                WGdex(0) = gebruiker.alleenToegangTot
+                WGDexlaatste = 1
+            End If
+
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesWgDex"
+            ErPres()
+        End Try
+    End Sub
+
+    Private Shared Sub SendSlipMethodToDefaultIfNone()
+        If Not EmployerData(44).StartsWith("SendSlipMethod=") Then
+            EmployerData(44) = "SendSlipMethod=EmailWithPdf"
+            SchrijfWgStam()
+        End If
+    End Sub
+
+    Public Shared Sub LeesWgStam()
+        Try
+            Dim bi As Integer
+            Dim whkcnt As Integer
+
+            Fase = 0
+            ErrorContext = ""
+            bi = 0
+
+            'leidt de file WG STAM IN
+            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "wg.dat"
+            Fase = 14
+
+            Using strFileReader As New StreamReader(ErrorContext)
+                Do While Not strFileReader.EndOfStream
+                    bi = bi + 1
+                    EmployerData(bi) = strFileReader.ReadLine().Replace("""", "")
+                Loop
+            End Using
+
+            ' This must run after the file has been read so a stored method wins. When field 44
+            ' has no method, loading also writes the employer file back to disk.
+            SendSlipMethodToDefaultIfNone()
+
+            whkcnt = 352
+
+            Fase = 16
+            ' Controleer of whkcnt > 352 to 622 step 30
+            Do Until whkcnt > 622
+
+                ' The ten spaces of padding let Substring(0, 7) run on short or empty fields
+                ' without throwing.
+                If (EmployerData(whkcnt) & "          ").Substring(0, 7) = "WNSWHK*" And EmployerData(whkcnt - 1) = "J" Then
+
+                    If EmployerData(whkcnt + 21).Trim = "" Then
+                        SectorWhk = ""
+                    Else
+                        Try
+                            ' A non-numeric sector makes CInt throw, and the inner Catch then sets
+                            ' SectorWhk to "" without reporting an error.
+                            Dim SectorI As Integer = CInt(EmployerData(whkcnt + 21))
+                            ' The range check depends on LvpLaatste, so LeesFondsen2006 must have
+                            ' run before this. Column Slipvelden (15) of FondsTable holds field 14
+                            ' of the fondsen line, because that reader shifts fields by one.
+                            If SectorI > 0 And SectorI <= LvpLaatste AndAlso FondsTable(SectorI, Slipvelden).Length >= 6 _
+                            AndAlso FondsTable(SectorI, Slipvelden).Substring(0, 3) = "HK=" _
+                            Then
+                                ' For example "HK=123..." gives "123". If no block matches,
+                                ' SectorWhk keeps whatever value it had before this call.
+                                SectorWhk = FondsTable(SectorI, Slipvelden).Substring(3, 3)
+                                Exit Do
+                            End If
+                        Catch ex As Exception
+                            Err.Clear()
+                            SectorWhk = ""
+                        End Try
+                    End If
+                End If
+
+                whkcnt = whkcnt + 30
+            Loop
+
+            Fase = 18
+
+            ' SectorID is the first 3 characters of field 14, or "000" when the field is shorter.
+            If EmployerData(14).Length >= 3 Then SectorID = EmployerData(14).Substring(0, 3) Else SectorID = "000"
+
+            ' Field 40 is padded with "0" to at least 60 characters.
+            If EmployerData(40).Length < 60 Then
+                Do While EmployerData(40).Length < 60
+                    EmployerData(40) &= "0"
+                Loop
+            End If
+
+
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesWgStam"
+            ErPres()
+        End Try
+    End Sub
+    'Sectoren
+    Public Shared Sub LeesSectoren()
+        Try
+            ' This sets the shared BookingFileName, so after this call SchrijfOpenBestandenFix
+            ' writes or removes "sectoren.fix" unless BookingFileName is set again.
+            BookingFileName = "sectoren.fix"
+            ErrorContext = BookingFileName
+
+            Using objStream As New StreamReader(DataPath & BookingFileName)
+                Do While Not objStream.EndOfStream
+                    ' Sectlaatste is never reset here, so a second call appends after the entries
+                    ' of the first.
+                    Sectlaatste = Sectlaatste + 1
+                    Sectoren(Sectlaatste) = objStream.ReadLine()
+                Loop
+            End Using
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesSectoren"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub Pause(ByVal dblSecs As Double)
+        Try 'dblSecs is in seconden, dus 1.5= 1,5 sec
+            Fase = 0
+            ErrorContext = ""
+
+            ' CInt rounds, so 1.5 seconds becomes 1500 ms. A negative value other than -1 makes
+            ' Sleep throw.
+            System.Threading.Thread.Sleep(CInt(dblSecs * 1000)) 'Sleep is in milliseconden
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - Pause"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub QuitApplication()
+        Try
+            ' The flag is set before Exit so it is already true while the open forms receive their
+            ' closing events.
+            quitingApplication = True
+            Application.Exit()
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - QuitApplication"
+            ErPres()
+        End Try
+
+    End Sub
+
+    Public Shared Sub SchrijfEmpDex()
+        Try
+            Dim bi As Integer
+
+            Fase = 0
+            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "emdex.dat"
+
+            Fase = 4
+            Using strFileWriter As New StreamWriter(ErrorContext)
+                For bi = 1 To EmpLaatste
+                    strFileWriter.Write(""""c & EmployeeIndex(bi) & """" + Environment.NewLine)
+                Next
+                strFileWriter.Flush()
+            End Using
+
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - SchrijfEmpDex"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub SchrijfEmpStam()
+        Try
+            Fase = 0
+            ErrorContext = ""
+            Dim bi As Integer
+            'combineer de umc 2003 informatie
+            With sociaalInformatie
+                ' Field 41 is rebuilt from sociaalInformatie before writing. The order of the
+                ' parts is the stored layout of that field, so reordering changes what every
+                ' position means.
+                EmployeeFields(41) = .invloedVerzekeringsPlicht & ";" &
+                          .contractDuur & ";" &
+                          .codeLagerLoon & ";" &
+                          .arbeidsPatroon & ";" &
+                          .codeCollandAgrarisch & ";" &
+                          .gehandicaptenKorting & ";" &
+                          .nietMeenemenInSepa & ";" &
+                          .nietMeenemenOlp & ";" &
+                          .CodeRedenEindeFlexwerker & ";" &
+                          .Less & ";" &
+                          .SchriftelijkeAO & ";" &
+                          .Jaarurennorm
+
+
+            End With
+            'combineer de olp gegevens
+            With olpInformatie
+                ' Field 43 is rebuilt from olpInformatie in the same way, and its part order is
+                ' its stored layout.
+                EmployeeFields(43) = .caoCode & ";" &
+                          .beroepenCode & ";" &
+                          .aanleveringsCode & ";" &
+                          .olpCode & ";" &
+                          .verbijzonderingIkvCode & ";" &
+                          .redenEindeIkvCode & ";" &
+                          .aardIkvCode & ";" &
+                          .meetellen & ";" &
+                          .gemoedsBezwaard & ";" &
+                          .individueleVrijstelling & ";" &
+                          .soortLoonCode
+
+            End With
+            Fase = 3
+            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "EM" & EmployeeNumber & ".dat"
+            Using strFileWriter As New StreamWriter(ErrorContext)
+                ' Always exactly 211 lines are written, the same range LeesEmpStam clears.
+                For bi = 1 To 211
+                    strFileWriter.Write(""""c & EmployeeFields(bi) & """" + Environment.NewLine)
+                Next
+                strFileWriter.Flush()
+
+            End Using
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - SchrijfEmpStam"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub SchrijfLicentieGegevens()
+        Try
+            Dim bi As Integer
+
+            Fase = 0
+            ErrorContext = DataPath & "licgeg.kop"
+
+            Fase = 9
+            Using strFileWriter As New StreamWriter(ErrorContext)
+                ' Always 100 lines are written, while LeesLicentieGegevens reads as many lines as
+                ' the file has.
+                For bi = 1 To 100
+                    strFileWriter.Write(""""c & LicGeg(bi) & """" + Environment.NewLine)
+                Next
+                strFileWriter.Flush()
+            End Using
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - SchrijfLicentieGegevens"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Shared Sub SchrijfOpenBestandenFix(ByVal writeFile As Boolean, Optional ByVal ClearAll As Boolean = False)
+        ' geen schrijven indien de BookingFileName niet is gevuld.
+        Try
+            Fase = 0
+            ErrorContext = ""
+            Dim boekstukFile As List(Of String)
+            boekstukFile = New List(Of String)
+
+            Fase = 3
+            If BookingFileName Is Nothing And Not ClearAll Then Exit Sub
+            ErrorContext = DataPath & "openbest.fix"
+
+            If writeFile Then
+                Fase = 14
+                ' schrijf de boekstuknaam om
+                Using strFileWriter As New StreamWriter(ErrorContext)
+                    ' StreamWriter overwrites, so afterwards the file holds only the current
+                    ' booking name.
+                    strFileWriter.WriteLine(BookingFileName)
+                End Using
+            Else
+                Fase = 18
+                ' verwijder de boekstuknaam, ga eerst de fil inlezen begin nieuwe lijst
+                If Not ClearAll Then
+                    Using strFileReader As New StreamReader(ErrorContext)
+                        Do While Not strFileReader.EndOfStream
+                            boekstukFile.Add(strFileReader.ReadLine())
+                        Loop
+                    End Using
+                    ' maak de nieuwe lijst met boekstuknummers zonder de laatst afgehandelde
+                    Fase = 31
+                    For Each wisBestand As String In boekstukFile
+                        ' Only the first list entry that contains BookingFileName anywhere in it
+                        ' is removed. The Exit For is required, because removing from the list and
+                        ' then letting For Each move on throws an InvalidOperationException.
+                        If wisBestand.Contains(BookingFileName) Then
+                            boekstukFile.Remove(wisBestand)
+                            Exit For
+                        End If
+                    Next
+                    Fase = 37
+                    ' overschrijf het openbest.fix file met de nieuwe lijst
+                    Using strFileWriter As New StreamWriter(ErrorContext)
+                        For Each bestand As String In boekstukFile
+                            strFileWriter.WriteLine(bestand)
+                        Next
+                    End Using
+                Else
+                    'Alle boekstukken moeten afgesloten worden.
+                    System.IO.File.Create(ErrorContext).Dispose()
+                    'verzeker je ervan dat het bestand leeg is en bewaar het bestand.
+
+                End If
+
+            End If
+        Catch ex As Exception
+            If Err.Number = 57 Then
+                Err.Clear()
+            Else
+                ErModule = "GeneralFunctions - SchrijfOpenBestandenFix"
+                ErPres()
+            End If
+        End Try
+    End Sub
+
+    Public Shared Function LeesSlipFile(ByVal strLocWgNr As String, ByVal strLocEmpnr As String) As Boolean
+        Try
+            Dim bi, br As Integer
+            Fase = 0
+            ErrorContext = strLocWgNr
+            BoeknEind = False
+
+            Fase = 3
+            'clear the lsf file
+            For row As Integer = 0 To 10000
+                For col As Integer = 0 To Slipvelden
+                    SlipFields(row, col) = ""
+                Next
+            Next
+
+            Fase = 5
+            ErrorContext = DataPath & strLocWgNr & "\" & strLocWgNr & "SL" & strLocEmpnr & ".dat"
+
+            ' A missing file is marked with "LEEG" in row 1, sets lsfLaatste to 1 and returns
+            ' False.
+            If Not File.Exists(ErrorContext) Then
+                SlipFields(1, 1) = "LEEG"
+                lsfLaatste = 1
+                Return False
+            Else
+                Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(ErrorContext)
+                    Fase = 6
+                    With MyReader
+                        .TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
+                        .Delimiters = New String() {";"}
+                        Dim strCurrentField As String()
+                        Try
+                            Do While Not .EndOfData
+
+                                strCurrentField = .ReadFields()
+                                br = br + 1
+                                ' Rows and columns are 1-based, so field k of a line goes to
+                                ' column k+1. A line with more than Slipvelden fields throws and
+                                ' is reported by the inner Catch.
+                                For bii As Integer = 0 To strCurrentField.Length - 1
+                                    bi = bi + 1
+                                    ErrorContext = bi.ToString() & "= " & br.ToString()
+                                    'get rid of apostrophes
+                                    SlipFields(br, bi) = strCurrentField(bii).Replace("""", "")
+                                Next
+                                bi = 0
+                            Loop
+                            lsfLaatste = br
+                        Catch ex As MalformedLineException
+                            ErrorContext = ErrorContext & " malformed"
+                            ErModule = "GeneralFunctions - LeesSlipFile"
+                            ErPres()
+                            Return False
+                        Catch ex As Exception
+                            ErModule = "GeneralFunctions - LeesSlipFile"
+                            ErPres()
+                            Return False
+                        End Try
+                    End With
+                End Using
+            End If
+            ' If() turns Nothing into "" before the test. A non-numeric column 9 in row 1 triggers
+            ' the serial repair. SlipFields still holds the values read before that repair.
+            If Not IsNumeric(If(SlipFields(1, 9), "")) Then
+                FixSlipsSerials(strLocWgNr, strLocEmpnr)
+            End If
+            Return True
+
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - LeesSlipFile"
+            ErPres()
+            Return False
+        End Try
+    End Function
+
+    Private Shared Sub FixSlipsSerials(wgNr As String, wnNr As String)
+        SaveSlips(GetFixedSerialSlips(GetSlips(wgNr, wnNr)), wgNr, wnNr)
+    End Sub
+
+    Private Shared Function GetFixedSerialSlips(slipsArray As String(,)) As String(,)
+        Dim maxrow As Integer = UBound(slipsArray, 1)
+        Dim maxcolumn As Integer = UBound(slipsArray, 2)
+        ' Column 8 must exist and there must be at least two rows; otherwise the array is returned
+        ' unchanged.
+        If maxrow < 1 OrElse maxcolumn < 8 Then Return slipsArray
+
+        Dim currentEmployeeId As Integer = 0
+
+        ' The array is changed in place, and the same reference is returned.
+        For row2 As Integer = 0 To maxrow
+            Dim key As String = slipsArray(row2, 0)
+            ' Equals is used so a Nothing key does not throw.
+            If Equals(key, "STARTSLIP") Then
+                ' The "0" prefix turns an empty id into 0; "12" becomes "012", which is 12. A
+                ' non-numeric id throws, and the exception reaches the caller's Catch.
+                currentEmployeeId = Convert.ToInt32("0" & slipsArray(row2, 1))
+                slipsArray(row2, 8) = GetNextSlipSerial(slipsArray, currentEmployeeId)
+            End If
+        Next
+
+        Return slipsArray
+    End Function
+
+End Class

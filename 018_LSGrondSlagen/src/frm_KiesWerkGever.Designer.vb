@@ -1,0 +1,142 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frm_KiesWerkGever
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_KiesWerkGever))
+        Me.grp_Werkgevers = New System.Windows.Forms.GroupBox()
+        Me.rdb_WerkgeverNaam = New System.Windows.Forms.RadioButton()
+        Me.rdb_WerkGeverNummer = New System.Windows.Forms.RadioButton()
+        Me.lst_WerkGevers = New System.Windows.Forms.ListBox()
+        Me.cmd_Open = New System.Windows.Forms.Button()
+        Me.cmd_Einde = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.txt_Zoek = New System.Windows.Forms.TextBox()
+        Me.grp_Werkgevers.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'grp_Werkgevers
+        '
+        Me.grp_Werkgevers.Controls.Add(Me.rdb_WerkgeverNaam)
+        Me.grp_Werkgevers.Controls.Add(Me.rdb_WerkGeverNummer)
+        Me.grp_Werkgevers.Location = New System.Drawing.Point(33, 222)
+        Me.grp_Werkgevers.Name = "grp_Werkgevers"
+        Me.grp_Werkgevers.Size = New System.Drawing.Size(180, 68)
+        Me.grp_Werkgevers.TabIndex = 2
+        Me.grp_Werkgevers.TabStop = False
+        Me.grp_Werkgevers.Text = "Werkgevers weergeven"
+        '
+        'rdb_WerkgeverNaam
+        '
+        Me.rdb_WerkgeverNaam.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.rdb_WerkgeverNaam.Location = New System.Drawing.Point(18, 37)
+        Me.rdb_WerkgeverNaam.Name = "rdb_WerkgeverNaam"
+        Me.rdb_WerkgeverNaam.Size = New System.Drawing.Size(132, 17)
+        Me.rdb_WerkgeverNaam.TabIndex = 2
+        Me.rdb_WerkgeverNaam.TabStop = True
+        Me.rdb_WerkgeverNaam.Text = "Op naam"
+        Me.rdb_WerkgeverNaam.UseVisualStyleBackColor = True
+        '
+        'rdb_WerkGeverNummer
+        '
+        Me.rdb_WerkGeverNummer.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.rdb_WerkGeverNummer.Location = New System.Drawing.Point(18, 19)
+        Me.rdb_WerkGeverNummer.Name = "rdb_WerkGeverNummer"
+        Me.rdb_WerkGeverNummer.Size = New System.Drawing.Size(132, 17)
+        Me.rdb_WerkGeverNummer.TabIndex = 0
+        Me.rdb_WerkGeverNummer.TabStop = True
+        Me.rdb_WerkGeverNummer.Text = "Op nummer"
+        Me.rdb_WerkGeverNummer.UseVisualStyleBackColor = True
+        '
+        'lst_WerkGevers
+        '
+        Me.lst_WerkGevers.FormattingEnabled = True
+        Me.lst_WerkGevers.Location = New System.Drawing.Point(33, 65)
+        Me.lst_WerkGevers.Name = "lst_WerkGevers"
+        Me.lst_WerkGevers.Size = New System.Drawing.Size(180, 147)
+        Me.lst_WerkGevers.TabIndex = 0
+        '
+        'cmd_Open
+        '
+        Me.cmd_Open.Location = New System.Drawing.Point(235, 39)
+        Me.cmd_Open.Name = "cmd_Open"
+        Me.cmd_Open.Size = New System.Drawing.Size(95, 23)
+        Me.cmd_Open.TabIndex = 1
+        Me.cmd_Open.Text = "&Open"
+        Me.cmd_Open.UseVisualStyleBackColor = True
+        '
+        'cmd_Einde
+        '
+        Me.cmd_Einde.Location = New System.Drawing.Point(235, 68)
+        Me.cmd_Einde.Name = "cmd_Einde"
+        Me.cmd_Einde.Size = New System.Drawing.Size(95, 23)
+        Me.cmd_Einde.TabIndex = 3
+        Me.cmd_Einde.Text = "&Einde"
+        Me.cmd_Einde.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(30, 18)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(101, 13)
+        Me.Label1.TabIndex = 50
+        Me.Label1.Text = "Kies een werkgever"
+        '
+        'txt_Zoek
+        '
+        Me.txt_Zoek.Location = New System.Drawing.Point(33, 39)
+        Me.txt_Zoek.Name = "txt_Zoek"
+        Me.txt_Zoek.Size = New System.Drawing.Size(180, 20)
+        Me.txt_Zoek.TabIndex = 61
+        '
+        'frm_KiesWerkGever
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(353, 312)
+        Me.Controls.Add(Me.txt_Zoek)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.cmd_Einde)
+        Me.Controls.Add(Me.cmd_Open)
+        Me.Controls.Add(Me.grp_Werkgevers)
+        Me.Controls.Add(Me.lst_WerkGevers)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "frm_KiesWerkGever"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.grp_Werkgevers.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents grp_Werkgevers As GroupBox
+    Friend WithEvents rdb_WerkgeverNaam As RadioButton
+    Friend WithEvents rdb_WerkGeverNummer As RadioButton
+    Friend WithEvents lst_WerkGevers As ListBox
+    Friend WithEvents cmd_Open As Button
+    Friend WithEvents cmd_Einde As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txt_Zoek As TextBox
+End Class

@@ -1,0 +1,6 @@
+Imports SelnoDor
+
+Partial Class frm_LayoutOptions
+    Inherits System.Windows.Forms.Form
+
+End Class

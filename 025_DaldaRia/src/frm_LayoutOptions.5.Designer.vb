@@ -1,0 +1,4 @@
+Partial Class frm_LayoutOptions
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,142 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frm_KiesWerkGever
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_KiesWerkGever))
+        Me.lbl_WerkGever = New System.Windows.Forms.Label()
+        Me.lst_WerkGevers = New System.Windows.Forms.ListBox()
+        Me.grp_Werkgevers = New System.Windows.Forms.GroupBox()
+        Me.rdb_WerkgeverNaam = New System.Windows.Forms.RadioButton()
+        Me.rdb_WerkGeverNummer = New System.Windows.Forms.RadioButton()
+        Me.cmd_Print = New System.Windows.Forms.Button()
+        Me.cmd_Einde = New System.Windows.Forms.Button()
+        Me.txt_Zoek = New System.Windows.Forms.TextBox()
+        Me.grp_Werkgevers.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'lbl_WerkGever
+        '
+        Me.lbl_WerkGever.AutoSize = True
+        Me.lbl_WerkGever.Location = New System.Drawing.Point(30, 18)
+        Me.lbl_WerkGever.Name = "lbl_WerkGever"
+        Me.lbl_WerkGever.Size = New System.Drawing.Size(147, 13)
+        Me.lbl_WerkGever.TabIndex = 57
+        Me.lbl_WerkGever.Text = "Kies een werkgever uit de lijst"
+        '
+        'lst_WerkGevers
+        '
+        Me.lst_WerkGevers.FormattingEnabled = True
+        Me.lst_WerkGevers.Location = New System.Drawing.Point(33, 65)
+        Me.lst_WerkGevers.Name = "lst_WerkGevers"
+        Me.lst_WerkGevers.Size = New System.Drawing.Size(180, 147)
+        Me.lst_WerkGevers.TabIndex = 0
+        '
+        'grp_Werkgevers
+        '
+        Me.grp_Werkgevers.Controls.Add(Me.rdb_WerkgeverNaam)
+        Me.grp_Werkgevers.Controls.Add(Me.rdb_WerkGeverNummer)
+        Me.grp_Werkgevers.Location = New System.Drawing.Point(33, 226)
+        Me.grp_Werkgevers.Name = "grp_Werkgevers"
+        Me.grp_Werkgevers.Size = New System.Drawing.Size(180, 68)
+        Me.grp_Werkgevers.TabIndex = 59
+        Me.grp_Werkgevers.TabStop = False
+        Me.grp_Werkgevers.Text = "Werkgevers weergeven"
+        '
+        'rdb_WerkgeverNaam
+        '
+        Me.rdb_WerkgeverNaam.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.rdb_WerkgeverNaam.Location = New System.Drawing.Point(21, 41)
+        Me.rdb_WerkgeverNaam.Name = "rdb_WerkgeverNaam"
+        Me.rdb_WerkgeverNaam.Size = New System.Drawing.Size(133, 18)
+        Me.rdb_WerkgeverNaam.TabIndex = 2
+        Me.rdb_WerkgeverNaam.TabStop = True
+        Me.rdb_WerkgeverNaam.Text = "Op naam"
+        Me.rdb_WerkgeverNaam.UseVisualStyleBackColor = True
+        '
+        'rdb_WerkGeverNummer
+        '
+        Me.rdb_WerkGeverNummer.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.rdb_WerkGeverNummer.Location = New System.Drawing.Point(21, 19)
+        Me.rdb_WerkGeverNummer.Name = "rdb_WerkGeverNummer"
+        Me.rdb_WerkGeverNummer.Size = New System.Drawing.Size(133, 18)
+        Me.rdb_WerkGeverNummer.TabIndex = 1
+        Me.rdb_WerkGeverNummer.TabStop = True
+        Me.rdb_WerkGeverNummer.Text = "Op nummer"
+        Me.rdb_WerkGeverNummer.UseVisualStyleBackColor = True
+        '
+        'cmd_Print
+        '
+        Me.cmd_Print.Location = New System.Drawing.Point(235, 39)
+        Me.cmd_Print.Name = "cmd_Print"
+        Me.cmd_Print.Size = New System.Drawing.Size(95, 23)
+        Me.cmd_Print.TabIndex = 1
+        Me.cmd_Print.Text = "&Ok"
+        Me.cmd_Print.UseVisualStyleBackColor = True
+        '
+        'cmd_Einde
+        '
+        Me.cmd_Einde.Location = New System.Drawing.Point(235, 68)
+        Me.cmd_Einde.Name = "cmd_Einde"
+        Me.cmd_Einde.Size = New System.Drawing.Size(95, 23)
+        Me.cmd_Einde.TabIndex = 3
+        Me.cmd_Einde.Text = "&Einde"
+        Me.cmd_Einde.UseVisualStyleBackColor = True
+        '
+        'txt_Zoek
+        '
+        Me.txt_Zoek.Location = New System.Drawing.Point(33, 39)
+        Me.txt_Zoek.Name = "txt_Zoek"
+        Me.txt_Zoek.Size = New System.Drawing.Size(180, 20)
+        Me.txt_Zoek.TabIndex = 60
+        '
+        'frm_KiesWerkGever
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(351, 316)
+        Me.Controls.Add(Me.txt_Zoek)
+        Me.Controls.Add(Me.cmd_Einde)
+        Me.Controls.Add(Me.cmd_Print)
+        Me.Controls.Add(Me.grp_Werkgevers)
+        Me.Controls.Add(Me.lst_WerkGevers)
+        Me.Controls.Add(Me.lbl_WerkGever)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "frm_KiesWerkGever"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Lijst werkgevers"
+        Me.grp_Werkgevers.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents lbl_WerkGever As System.Windows.Forms.Label
+    Friend WithEvents lst_WerkGevers As System.Windows.Forms.ListBox
+    Friend WithEvents grp_Werkgevers As System.Windows.Forms.GroupBox
+    Friend WithEvents rdb_WerkgeverNaam As System.Windows.Forms.RadioButton
+    Friend WithEvents rdb_WerkGeverNummer As System.Windows.Forms.RadioButton
+    Friend WithEvents cmd_Print As System.Windows.Forms.Button
+    Friend WithEvents cmd_Einde As System.Windows.Forms.Button
+    Friend WithEvents txt_Zoek As System.Windows.Forms.TextBox
+
+End Class

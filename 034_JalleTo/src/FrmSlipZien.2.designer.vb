@@ -1,0 +1,67 @@
+Partial Class FrmSlipZien
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents lblPer As System.Windows.Forms.Label
+    Friend WithEvents lblPerDat As System.Windows.Forms.Label
+    Friend WithEvents lblTijdvak As System.Windows.Forms.Label
+    Friend WithEvents lblDagen As System.Windows.Forms.Label
+    Friend WithEvents lblZiekte As System.Windows.Forms.Label
+    Friend WithEvents lblUrenDP As System.Windows.Forms.Label
+    Friend WithEvents lblOveruren As System.Windows.Forms.Label
+    Friend WithEvents lblLft As System.Windows.Forms.Label
+    Friend WithEvents lblAowRechtEindMnd As System.Windows.Forms.Label
+    Friend WithEvents lblPTfact As System.Windows.Forms.Label
+    Friend WithEvents lblByz2 As System.Windows.Forms.Label
+    Friend WithEvents lblTest1 As System.Windows.Forms.Label
+    Friend WithEvents lblTest2 As System.Windows.Forms.Label
+    Friend WithEvents SStab1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents FgNB As System.Windows.Forms.DataGridView
+    Friend WithEvents FGWG As System.Windows.Forms.DataGridView
+    Friend WithEvents lblTvtEind3 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtEind2 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtEind1 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtEind0 As System.Windows.Forms.Label
+    Friend WithEvents lblAutoPlus3 As System.Windows.Forms.Label
+    Friend WithEvents lblAutoPlus2 As System.Windows.Forms.Label
+    Friend WithEvents lblAutoPlus1 As System.Windows.Forms.Label
+    Friend WithEvents lblAutoPlus0 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtBegin3 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtBegin2 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtBegin1 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtBegin0 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtOm3 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtOm2 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtOm1 As System.Windows.Forms.Label
+    Friend WithEvents lblTvtOm0 As System.Windows.Forms.Label
+    Friend WithEvents lblSNkop5 As System.Windows.Forms.Label
+    Friend WithEvents lblSNkop4 As System.Windows.Forms.Label
+    Friend WithEvents lblSNkop3 As System.Windows.Forms.Label
+    Friend WithEvents lblSNkop2 As System.Windows.Forms.Label
+    Friend WithEvents lblSNkop1 As System.Windows.Forms.Label
+    Friend WithEvents lblSNKop0 As System.Windows.Forms.Label
+    Friend WithEvents GHandMin3 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GHandPlus3 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GHandMin2 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GHandPlus2 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GHandMin1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GhandPlus1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GHandMin0 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GHandPlus0 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents CmdVolg As System.Windows.Forms.Button
+    Friend WithEvents CmdBenA As System.Windows.Forms.Button
+    Friend WithEvents CmdBoekEinde As System.Windows.Forms.Button
+    Friend WithEvents CmdTerug As System.Windows.Forms.Button
+    Friend WithEvents cmdAndere As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmWgMut
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblPicKop As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents CmdVolgnr As System.Windows.Forms.Button
+    Friend WithEvents CmdVorige As System.Windows.Forms.Button
+    Friend WithEvents cmdExit As System.Windows.Forms.Button
+    Friend WithEvents CmdAndere As System.Windows.Forms.Button
+    Friend WithEvents cmdPrint As System.Windows.Forms.Button
+    Friend WithEvents cmdRTB As System.Windows.Forms.Button
+    Friend WithEvents CmdAfd As System.Windows.Forms.Button
+    Friend WithEvents cmdGrootboek As System.Windows.Forms.Button
+    Friend WithEvents cmdGrondies As System.Windows.Forms.Button
+    Friend WithEvents cmdCaoEmps As System.Windows.Forms.Button
+    Friend WithEvents label9 As System.Windows.Forms.Label
+    Friend WithEvents lblNr As System.Windows.Forms.Label
+    Friend WithEvents lblNaam As System.Windows.Forms.Label
+    Friend WithEvents txtNaam As System.Windows.Forms.TextBox
+    Friend WithEvents label15 As System.Windows.Forms.Label
+    Friend WithEvents txtZoeknaam As System.Windows.Forms.TextBox
+    Friend WithEvents SStab1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabAlgemeen As System.Windows.Forms.TabPage
+    Friend WithEvents lblIntPolis As System.Windows.Forms.Label
+    Friend WithEvents lblUvi As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lbl_PC As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtMeldNweEmp As System.Windows.Forms.TextBox
+    Friend WithEvents txtMelding As System.Windows.Forms.TextBox
+    Friend WithEvents txtBoodsch As System.Windows.Forms.TextBox
+    Friend WithEvents MebLBnr As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtBBic As System.Windows.Forms.TextBox
+    Friend WithEvents txtEmail As System.Windows.Forms.TextBox
+    Friend WithEvents txtFaxnr As System.Windows.Forms.TextBox
+    Friend WithEvents txtTelnr As System.Windows.Forms.TextBox
+    Friend WithEvents txtContact As System.Windows.Forms.TextBox
+    Friend WithEvents txtPlaats As System.Windows.Forms.TextBox
+    Friend WithEvents txtHuisnr As System.Windows.Forms.TextBox
+    Friend WithEvents txtStraat As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmWgMut
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SubTabInhSocF As System.Windows.Forms.TabPage
+    Friend WithEvents FrmPrSl As System.Windows.Forms.GroupBox
+    Friend WithEvents OptPrSl2 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptPrSl1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptPrSl0 As System.Windows.Forms.RadioButton
+    Friend WithEvents cmdZA2 As System.Windows.Forms.Button
+    Friend WithEvents txtPdfOpslag As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents CmdLVP As System.Windows.Forms.Button
+    Friend WithEvents MebPerDat As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents lblPerDatum As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents FGW As System.Windows.Forms.DataGridView
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents FGsf As System.Windows.Forms.DataGridView
+    Friend WithEvents ChkCumJN As System.Windows.Forms.CheckBox
+    Friend WithEvents GResBedrag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GResPlafond As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GResVloer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GResProc As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lblResGrtCred As System.Windows.Forms.Label
+    Friend WithEvents lblResGrtDeb As System.Windows.Forms.Label
+    Friend WithEvents lblResLkUitk As System.Windows.Forms.Label
+    Friend WithEvents lblResLkInh As System.Windows.Forms.Label
+    Friend WithEvents ComResGrtCred As System.Windows.Forms.ComboBox
+    Friend WithEvents ComResGrtDeb As System.Windows.Forms.ComboBox
+    Friend WithEvents ComResLkUitk As System.Windows.Forms.ComboBox
+    Friend WithEvents ComResLkInh As System.Windows.Forms.ComboBox
+    Friend WithEvents ComResOpbouw As System.Windows.Forms.ComboBox
+    Friend WithEvents txtBicRes As System.Windows.Forms.TextBox
+    Friend WithEvents lblRes3 As System.Windows.Forms.Label
+    Friend WithEvents lblBanknrResv As System.Windows.Forms.Label
+    Friend WithEvents LblProdCodePA As System.Windows.Forms.Label
+    Friend WithEvents TxtProdCodePA As System.Windows.Forms.TextBox
+    Friend WithEvents GResVrijPer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lblRes6 As System.Windows.Forms.Label
+    Friend WithEvents ChkResByzL As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkVakBon As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkUitkVrijv As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkResPrJN As System.Windows.Forms.CheckBox
+    Friend WithEvents FraResWE As System.Windows.Forms.GroupBox
+    Friend WithEvents OptResWE1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptResWE0 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtResNaam As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents ChkResAktief As System.Windows.Forms.CheckBox
+    Friend WithEvents ComRes As System.Windows.Forms.ListBox
+End Class
