@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class Frm4Afzender
     Dim LengteVeldRelatienr As Integer = 7

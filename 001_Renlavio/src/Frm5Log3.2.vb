@@ -1,6 +1,6 @@
 Option Explicit On
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Partial Public Class Frm5Log3
     Inherits System.Windows.Forms.Form
 

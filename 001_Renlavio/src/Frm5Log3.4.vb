@@ -1,7 +1,7 @@
 Imports C1.C1Pdf
 Imports System.Data.OleDb
 Imports System.DateTime
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.Reflection.Emit
 Partial Public Class Frm5Log3
     Inherits System.Windows.Forms.Form

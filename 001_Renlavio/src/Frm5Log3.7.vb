@@ -1,5 +1,5 @@
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class Frm5Log3
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports System.Environment
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Public Class FrmHist
 
     Private Sub cmdX_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdX.Click

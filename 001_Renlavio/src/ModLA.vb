@@ -1,5 +1,5 @@
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Module ModLA
     Public HI(,) As String = New String(3, 100) {}
     Public Const SW_HIDE As Integer = 0

@@ -34,7 +34,7 @@ Partial Class FrmEH
         Me.Label1 = New System.Windows.Forms.Label()
         Me.LstEmp = New System.Windows.Forms.ListBox()
         Me.FraEmpVolg = New System.Windows.Forms.GroupBox()
-        Me.txtAfd = New SelnoDor.LogiSalNumberBox()
+        Me.txtAfd = New SelnoDor.SelnoDorNumberBox()
         Me.CmdSortEmp = New System.Windows.Forms.Button()
         Me.lblAfdNr = New System.Windows.Forms.Label()
         Me.OptEV1 = New System.Windows.Forms.RadioButton()
@@ -43,7 +43,7 @@ Partial Class FrmEH
         Me.Cmdeind = New System.Windows.Forms.Button()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.CmdOpen = New System.Windows.Forms.Button()
-        Me.GPeriode = New SelnoDor.LogiSalNumberBox()
+        Me.GPeriode = New SelnoDor.SelnoDorNumberBox()
         Me.Lpd = New System.Windows.Forms.Label()
         Me.LPe = New System.Windows.Forms.Label()
         Me.CmdHist = New System.Windows.Forms.Button()
@@ -57,10 +57,10 @@ Partial Class FrmEH
         Me.TxtOmschr = New System.Windows.Forms.TextBox()
         Me.lblOmschr = New System.Windows.Forms.Label()
         Me.lblVraag = New System.Windows.Forms.Label()
-        Me.GGrondslag = New SelnoDor.LogiSalNumberBox()
+        Me.GGrondslag = New SelnoDor.SelnoDorNumberBox()
         Me.DtpPerDatum = New System.Windows.Forms.DateTimePicker()
         Me.MebPerDatum = New System.Windows.Forms.MaskedTextBox()
-        Me.Gboekjaar = New SelnoDor.LogiSalNumberBox()
+        Me.Gboekjaar = New SelnoDor.SelnoDorNumberBox()
         Me.LblBoekjaar = New System.Windows.Forms.Label()
         Me.FraWgVolg.SuspendLayout()
         Me.FraEmpVolg.SuspendLayout()
@@ -504,12 +504,12 @@ Partial Class FrmEH
     Friend WithEvents lblAfdNr As System.Windows.Forms.Label
     Friend WithEvents OptEV1 As System.Windows.Forms.RadioButton
     Friend WithEvents OptEV0 As System.Windows.Forms.RadioButton
-    Friend WithEvents txtAfd As SelnoDor.LogiSalNumberBox
+    Friend WithEvents txtAfd As SelnoDor.SelnoDorNumberBox
     Friend WithEvents CD1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents Cmdeind As System.Windows.Forms.Button
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents CmdOpen As System.Windows.Forms.Button
-    Friend WithEvents GPeriode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GPeriode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Lpd As System.Windows.Forms.Label
     Friend WithEvents LPe As System.Windows.Forms.Label
     Friend WithEvents CmdHist As System.Windows.Forms.Button
@@ -523,9 +523,9 @@ Partial Class FrmEH
     Friend WithEvents TxtOmschr As System.Windows.Forms.TextBox
     Friend WithEvents lblOmschr As System.Windows.Forms.Label
     Friend WithEvents lblVraag As System.Windows.Forms.Label
-    Friend WithEvents GGrondslag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GGrondslag As SelnoDor.SelnoDorNumberBox
     Friend WithEvents DtpPerDatum As System.Windows.Forms.DateTimePicker
     Friend WithEvents MebPerDatum As System.Windows.Forms.MaskedTextBox
-    Friend WithEvents Gboekjaar As SelnoDor.LogiSalNumberBox
+    Friend WithEvents Gboekjaar As SelnoDor.SelnoDorNumberBox
     Friend WithEvents LblBoekjaar As System.Windows.Forms.Label
 End Class

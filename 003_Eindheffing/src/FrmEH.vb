@@ -1,5 +1,5 @@
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Every handler catches its own exceptions, names itself in ErModule and calls ErPres, so an error

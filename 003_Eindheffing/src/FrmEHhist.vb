@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Windows.Forms
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Public Class FrmEHhist
     Private Sub FrmEHhist_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try

@@ -1,5 +1,5 @@
 Imports C1.C1Preview
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports SelnoDor
 Imports System.Drawing.Printing
 Imports System.IO

@@ -23,13 +23,13 @@ Partial Class FrmSubs
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmSubs))
-        Me.GPeriode = New SelnoDor.LogiSalNumberBox
+        Me.GPeriode = New SelnoDor.SelnoDorNumberBox
         Me.FraWgVolg = New System.Windows.Forms.GroupBox
         Me.OptNr1 = New System.Windows.Forms.RadioButton
         Me.OptNr0 = New System.Windows.Forms.RadioButton
         Me.List1 = New System.Windows.Forms.ListBox
         Me.LL = New System.Windows.Forms.ListBox()
-        Me.GSubs = New SelnoDor.LogiSalNumberBox()
+        Me.GSubs = New SelnoDor.SelnoDorNumberBox()
         Me.lblVraag = New System.Windows.Forms.Label()
         Me.lblOmschr = New System.Windows.Forms.Label()
         Me.TxtOmschr = New System.Windows.Forms.TextBox()
@@ -302,13 +302,13 @@ Partial Class FrmSubs
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents GPeriode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GPeriode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents FraWgVolg As System.Windows.Forms.GroupBox
     Friend WithEvents OptNr1 As System.Windows.Forms.RadioButton
     Friend WithEvents OptNr0 As System.Windows.Forms.RadioButton
     Friend WithEvents List1 As System.Windows.Forms.ListBox
     Friend WithEvents LL As System.Windows.Forms.ListBox
-    Friend WithEvents GSubs As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GSubs As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblVraag As System.Windows.Forms.Label
     Friend WithEvents lblOmschr As System.Windows.Forms.Label
     Friend WithEvents TxtOmschr As System.Windows.Forms.TextBox

@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Books a tax reduction or subsidy for the employer selected in List1 by appending one line to

@@ -27,7 +27,7 @@ Partial Class Frm_NweNr
         Me.cmdMaak = New System.Windows.Forms.Button()
         Me.lblNwe = New System.Windows.Forms.Label()
         Me.lbl_AlsCopie = New System.Windows.Forms.Label()
-        Me.lgs_WgNummer = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_WgNummer = New SelnoDor.SelnoDorNumberBox()
         Me.SuspendLayout()
         '
         'CmdCancel
@@ -110,6 +110,6 @@ Partial Class Frm_NweNr
     Friend WithEvents cmdMaak As System.Windows.Forms.Button
     Friend WithEvents lblNwe As System.Windows.Forms.Label
     Friend WithEvents lbl_AlsCopie As System.Windows.Forms.Label
-    Friend WithEvents lgs_WgNummer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_WgNummer As SelnoDor.SelnoDorNumberBox
 
 End Class

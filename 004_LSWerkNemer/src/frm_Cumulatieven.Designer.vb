@@ -46,16 +46,16 @@ Partial Class frm_Cumulatieven
     Friend WithEvents lbl_Pensioen1 As Label
     Friend WithEvents grb_WerknemersVerzekeringen As GroupBox
     Friend WithEvents lbl_VerzekeringWerknemersDeel As Label
-    Friend WithEvents lgs_VerzekeringWerknemerDeel10 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel9 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel8 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel7 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel6 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel5 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel4 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel3 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerknemerDeel1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel10 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel9 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel8 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel7 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel6 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel5 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel4 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel3 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerknemerDeel1 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_VerzekeringWerkgeversDeel As Label
     Friend WithEvents lbl_WerknemersVerzekering10 As Label
     Friend WithEvents lbl_WerknemersVerzekering9 As Label
@@ -66,29 +66,29 @@ Partial Class frm_Cumulatieven
     Friend WithEvents lbl_WerknemersVerzekering4 As Label
     Friend WithEvents lbl_WerknemersVerzekering3 As Label
     Friend WithEvents lbl_WerknemersVerzekering2 As Label
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel10 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel9 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel8 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel7 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel6 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel5 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel4 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel3 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VerzekeringWerkgeverDeel1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel10 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel9 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel8 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel7 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel6 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel5 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel4 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel3 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VerzekeringWerkgeverDeel1 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_WerknemersVerzekering1 As Label
     Friend WithEvents grb_SocialeFondsen As GroupBox
     Friend WithEvents lbl_SocialeFondsenWerknemer As Label
-    Friend WithEvents lgs_SociaalFondsWerknemer10 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer9 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer8 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer7 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer6 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer5 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer4 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer3 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerknemer1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer10 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer9 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer8 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer7 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer6 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer5 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer4 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer3 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerknemer1 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_SocialeFondsenWerkgever As Label
     Friend WithEvents lbl_SociaalFonds10 As Label
     Friend WithEvents lbl_SociaalFonds9 As Label
@@ -99,65 +99,65 @@ Partial Class frm_Cumulatieven
     Friend WithEvents lbl_SociaalFonds4 As Label
     Friend WithEvents lbl_SociaalFonds3 As Label
     Friend WithEvents lbl_SociaalFonds2 As Label
-    Friend WithEvents lgs_SociaalFondsWerkgever10 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever9 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever8 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever7 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever6 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever5 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever4 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever3 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SociaalFondsWerkgever1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever10 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever9 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever8 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever7 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever6 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever5 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever4 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever3 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SociaalFondsWerkgever1 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_SociaalFonds1 As Label
     Friend WithEvents lbl_WerknemerVerbinden As Label
-    Friend WithEvents lgs_LoonDagen As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GewerkteUren As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_LoonHeffing As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_ArbeidsKorting As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_AantalJarenLevensLoopVerlofKorting As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_OpgenomenJarenLevensLoopVerlofKorting As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagLoonG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagPensioenB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagPensioenG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagLoonB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagWaoGatB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagWaoGatG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagVutB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagVutG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagLoonvdLoonheffingB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagLoonvdLoonheffingG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagSvwLoonB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagSvwLoonG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagZvwLoonB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagZvwLoonG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagNettoB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GrondslagNettoG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Grondslag9BB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Grondslag9BG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Grondslag8AB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Grondslag8AG As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_WerkgeverVerbinden As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel1 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel1 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel10 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel10 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel9 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel9 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel8 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel8 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel7 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel7 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel6 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel6 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel5 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel5 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel4 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel4 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerknemersDeel3 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PensioenWerkgeversDeel3 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_LoonDagen As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GewerkteUren As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_LoonHeffing As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_ArbeidsKorting As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_AantalJarenLevensLoopVerlofKorting As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_OpgenomenJarenLevensLoopVerlofKorting As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagLoonG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagPensioenB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagPensioenG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagLoonB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagWaoGatB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagWaoGatG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagVutB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagVutG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagLoonvdLoonheffingB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagLoonvdLoonheffingG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagSvwLoonB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagSvwLoonG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagZvwLoonB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagZvwLoonG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagNettoB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GrondslagNettoG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Grondslag9BB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Grondslag9BG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Grondslag8AB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Grondslag8AG As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_WerkgeverVerbinden As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel1 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel1 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel10 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel10 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel9 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel9 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel8 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel8 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel7 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel7 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel6 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel6 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel5 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel5 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel4 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel4 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerknemersDeel3 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PensioenWerkgeversDeel3 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Panel1 As Panel
     Friend WithEvents lbl_FormTitle As Label
     Friend WithEvents pcb_Logo As PictureBox

@@ -36,7 +36,7 @@ Partial Class frm_KiesWerknemer
         Me.cmd_Annuleer = New System.Windows.Forms.Button()
         Me.lbl_Tip = New System.Windows.Forms.Label()
         Me.lbl_Aanmaken = New System.Windows.Forms.Label()
-        Me.lgs_WgNummer = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_WgNummer = New SelnoDor.SelnoDorNumberBox()
         Me.grp_Werkgevers = New System.Windows.Forms.GroupBox()
         Me.rdb_WerkgeverNaam = New System.Windows.Forms.RadioButton()
         Me.rdb_WerkGeverNummer = New System.Windows.Forms.RadioButton()
@@ -328,7 +328,7 @@ Partial Class frm_KiesWerknemer
     Friend WithEvents cmd_Annuleer As Button
     Friend WithEvents lbl_Tip As Label
     Friend WithEvents lbl_Aanmaken As Label
-    Friend WithEvents lgs_WgNummer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_WgNummer As SelnoDor.SelnoDorNumberBox
     Friend WithEvents grp_Werkgevers As GroupBox
     Friend WithEvents rdb_WerkGeverNummer As RadioButton
     Friend WithEvents rdb_WerkgeverNaam As RadioButton

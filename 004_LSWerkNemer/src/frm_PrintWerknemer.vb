@@ -4,7 +4,7 @@ Imports C1.Win.C1Preview
 Imports C1.C1Preview
 Imports System.IO
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSalDataClasses
 Imports C1.C1Pdf
 Imports C1.C1Pdf.Serialization

@@ -25,22 +25,22 @@ Partial Class frm_Rooster
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_Rooster))
         Me.lbl_UrenPerDag = New System.Windows.Forms.Label()
         Me.lbl_Maandag = New System.Windows.Forms.Label()
-        Me.lgs_UrenMaandag = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_UrenDinsdag = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_UrenMaandag = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_UrenDinsdag = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_Dinsdag = New System.Windows.Forms.Label()
-        Me.lgs_UrenWoensdag = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_UrenWoensdag = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_Woensdag = New System.Windows.Forms.Label()
-        Me.lgs_UrenDonderdag = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_UrenDonderdag = New SelnoDor.SelnoDorNumberBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.lgs_UrenVrijdag = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_UrenVrijdag = New SelnoDor.SelnoDorNumberBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.lgs_UrenZaterdag = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_UrenZaterdag = New SelnoDor.SelnoDorNumberBox()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.lgs_UrenZondag = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_UrenZondag = New SelnoDor.SelnoDorNumberBox()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.lgs_UrenPerWeek = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_UrenPerWeek = New SelnoDor.SelnoDorNumberBox()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.lgs_DagenPerWeek = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_DagenPerWeek = New SelnoDor.SelnoDorNumberBox()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.cmd_Einde = New System.Windows.Forms.Button()
         Me.lbl_LetOp1 = New System.Windows.Forms.Label()
@@ -366,22 +366,22 @@ Partial Class frm_Rooster
     End Sub
     Friend WithEvents lbl_UrenPerDag As Label
     Friend WithEvents lbl_Maandag As Label
-    Friend WithEvents lgs_UrenMaandag As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_UrenDinsdag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_UrenMaandag As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_UrenDinsdag As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_Dinsdag As Label
-    Friend WithEvents lgs_UrenWoensdag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_UrenWoensdag As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_Woensdag As Label
-    Friend WithEvents lgs_UrenDonderdag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_UrenDonderdag As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label1 As Label
-    Friend WithEvents lgs_UrenVrijdag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_UrenVrijdag As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label2 As Label
-    Friend WithEvents lgs_UrenZaterdag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_UrenZaterdag As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label3 As Label
-    Friend WithEvents lgs_UrenZondag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_UrenZondag As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label4 As Label
-    Friend WithEvents lgs_UrenPerWeek As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_UrenPerWeek As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label5 As Label
-    Friend WithEvents lgs_DagenPerWeek As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_DagenPerWeek As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label6 As Label
     Friend WithEvents cmd_Einde As Button
     Friend WithEvents lbl_LetOp1 As Label

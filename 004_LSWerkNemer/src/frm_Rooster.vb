@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Weekly schedule for an hourly employee. The seven day boxes feed the week totals, and Emp(86)

@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Drawing.Size
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports System.Windows.Forms.DataFormats
-Imports LogiSal.LogiSalDateBox
+Imports LogiSal.SelnoDorDateBox
 Imports SelnoDor
 Imports LS_WerkNemer.WerknemerGeneral
 Imports System.Windows.Forms.LinkLabel

@@ -3,28 +3,28 @@ Partial Class frm_WerkNemer
 
     Friend WithEvents cmd_StamKaart As System.Windows.Forms.Button
     Friend WithEvents cmd_MsvPrint As System.Windows.Forms.Button
-    Friend WithEvents lgs_BsnNummer As SelnoDor.LogiSalBsnBox
-    Friend WithEvents lgs_DatumInDienst As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_HistorischInDienst As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_DatumEindContract As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_DatumUitDienst As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_LoonHeffingTijdvak1 As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_LoonHeffingTijdvak2 As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_LoonHeffingTijdvak3 As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_LoonLHVorigJaar As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_BijzonderTariefPercentage As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_ArtiestGage As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SporterBuitenlandGage As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_ReserveringPB As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_ReserveringBegin As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_SchaalSalarisVoltijd As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_LoonDagenWeek As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_UrenWeek As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_AfwijkendBrutoUurLoon As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_AfwijkendNettoUurLoon As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_VastJaarLoon As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_LoonCodeBedrag As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_GeboorteDatum As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_BsnNummer As SelnoDor.SelnoDorBsnBox
+    Friend WithEvents lgs_DatumInDienst As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_HistorischInDienst As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_DatumEindContract As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_DatumUitDienst As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_LoonHeffingTijdvak1 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_LoonHeffingTijdvak2 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_LoonHeffingTijdvak3 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_LoonLHVorigJaar As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_BijzonderTariefPercentage As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_ArtiestGage As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SporterBuitenlandGage As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_ReserveringPB As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_ReserveringBegin As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_SchaalSalarisVoltijd As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_LoonDagenWeek As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_UrenWeek As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_AfwijkendBrutoUurLoon As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_AfwijkendNettoUurLoon As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_VastJaarLoon As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_LoonCodeBedrag As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_GeboorteDatum As SelnoDor.SelnoDorDateBox
     Friend WithEvents sfd_EdmExport As System.Windows.Forms.SaveFileDialog
     Friend WithEvents cbo_Woonland As System.Windows.Forms.ComboBox
     Friend WithEvents cbo_Nationaliteit As System.Windows.Forms.ComboBox

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports C1.C1Zip
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frm_WerkNemer
     Inherits System.Windows.Forms.Form

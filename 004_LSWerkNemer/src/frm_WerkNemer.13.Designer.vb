@@ -11,14 +11,14 @@ Partial Class frm_WerkNemer
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents chk_ZwVerzekerd As System.Windows.Forms.CheckBox
-    Friend WithEvents lgs_Netto1RekNr As SelnoDor.LogiSalIbanBox
-    Friend WithEvents lgs_Netto2RekNr As SelnoDor.LogiSalIbanBox
-    Friend WithEvents lgs_Netto3RekNr As SelnoDor.LogiSalIbanBox
-    Friend WithEvents lgs_ReserveRekNr As SelnoDor.LogiSalIbanBox
-    Friend WithEvents lgs_LevensloopRekNr As SelnoDor.LogiSalIbanBox
-    Friend WithEvents lgs_BankSpaarRekNr As SelnoDor.LogiSalIbanBox
+    Friend WithEvents lgs_Netto1RekNr As SelnoDor.SelnoDorIbanBox
+    Friend WithEvents lgs_Netto2RekNr As SelnoDor.SelnoDorIbanBox
+    Friend WithEvents lgs_Netto3RekNr As SelnoDor.SelnoDorIbanBox
+    Friend WithEvents lgs_ReserveRekNr As SelnoDor.SelnoDorIbanBox
+    Friend WithEvents lgs_LevensloopRekNr As SelnoDor.SelnoDorIbanBox
+    Friend WithEvents lgs_BankSpaarRekNr As SelnoDor.SelnoDorIbanBox
     Friend WithEvents cbo_InkomensCode As System.Windows.Forms.ComboBox
-    Friend WithEvents lgs_InkomstenVerhoudingNummer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_InkomstenVerhoudingNummer As SelnoDor.SelnoDorNumberBox
     Friend WithEvents cbo_LoonCodeTab2 As System.Windows.Forms.ComboBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents lbl_LoonCodeTab3 As System.Windows.Forms.Label
@@ -30,9 +30,9 @@ Partial Class frm_WerkNemer
     Friend WithEvents lbl_LoonCodeTab6 As System.Windows.Forms.Label
     Friend WithEvents cbo_LoonCodeTab6 As System.Windows.Forms.ComboBox
     Friend WithEvents lbl_RedenEindeIKV As System.Windows.Forms.Label
-    Friend WithEvents lgs_FiscaalContractLoon As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_FiscaalContractLoon As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_FiscaalContractLoon As System.Windows.Forms.Label
-    Friend WithEvents lgs_KostenVoordeel As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_KostenVoordeel As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_KostenVoordeel As System.Windows.Forms.Label
     Friend WithEvents col_LoonCodeNr As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents col_Omschrijving As System.Windows.Forms.DataGridViewTextBoxColumn

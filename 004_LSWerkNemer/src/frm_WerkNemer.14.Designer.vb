@@ -18,7 +18,7 @@ Partial Class frm_WerkNemer
     Friend WithEvents grpSchoonmaak As System.Windows.Forms.GroupBox
     Friend WithEvents lbl_SchoonmaakOlpCode As System.Windows.Forms.Label
     Friend WithEvents cbo_SchoonmaakOlpCode As System.Windows.Forms.ComboBox
-    Friend WithEvents lgs_SchoonmaakBeroepsCode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_SchoonmaakBeroepsCode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_SchoonmaakBeroepsCode As System.Windows.Forms.Label
     Friend WithEvents lbl_SchoonmaakCao As System.Windows.Forms.Label
     Friend WithEvents cbo_SchoonmaakCao As System.Windows.Forms.ComboBox
@@ -36,10 +36,10 @@ Partial Class frm_WerkNemer
     Friend WithEvents lbl_BouwGemoedsbezwaarde As System.Windows.Forms.Label
     Friend WithEvents cbo_BouwGemoedsBezwaarde As System.Windows.Forms.ComboBox
     Friend WithEvents lbl_BouwBeroepsCode As System.Windows.Forms.Label
-    Friend WithEvents lgs_BouwBeroepsCode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_BouwBeroepsCode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_BouwCaoCode As System.Windows.Forms.Label
     Friend WithEvents cbo_BouwCao As System.Windows.Forms.ComboBox
-    Friend WithEvents lgs_DetailHandelBeroepsCode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_DetailHandelBeroepsCode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_DetailHandelBeroepsCode As System.Windows.Forms.Label
     Friend WithEvents grpAWf As System.Windows.Forms.GroupBox
     Friend WithEvents btnHelp As System.Windows.Forms.Button

@@ -1,7 +1,7 @@
 Imports C1.C1Zip
 Imports System.Data.SqlClient
 Imports LogiSal.Controle
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports Newtonsoft.Json
 
 Partial Public Class frm_WerkNemer

@@ -207,7 +207,7 @@ Partial Public Class frm_WerkNemer
             ElseIf Not lgs_DatumInDienst.IsEmpty Then
                 ' A True result is treated as a leaving date before the start date.
                 If lgs_DatumUitDienst.ControleOpDatum(lgs_DatumInDienst.DatumAsDate,
-                                                         LogiSalDateBox.CheckOpties.DatumGelijkOfNadatum) Then
+                                                         SelnoDorDateBox.CheckOpties.DatumGelijkOfNadatum) Then
                     MessageBox.Show("Datum uit dienst moet zijn op of na datum in dienst. Vul anders 00/00/0000 in.",
                                     "Datum uit dienst",
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -6,7 +6,7 @@ Imports LS_WerkNemer.LogiSalDataClasses
 Imports LS_WerkNemer.LogiSalCustomControls
 Imports Newtonsoft.Json
 Imports System.Net.Http
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frm_WerkNemer
 

@@ -281,7 +281,7 @@ Partial Public Class frm_WerkNemer
             If lgs_DatumInDienst.IsEmpty = False Then
                 ' A True result is treated as the end date failing the on-or-after rule. The
                 ' comparison is skipped when no hire date is filled in.
-                If lgs_DatumEindContract.ControleOpDatum(lgs_DatumInDienst.DatumAsDate, LogiSalDateBox.CheckOpties.OpOfNaDatum) = True Then
+                If lgs_DatumEindContract.ControleOpDatum(lgs_DatumInDienst.DatumAsDate, SelnoDorDateBox.CheckOpties.OpOfNaDatum) = True Then
                     MessageBox.Show("Datum eind contract moet zijn op of na datum in dienst. Vul anders 00/00/0000 in.", "Datum eind contract", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     lgs_DatumEindContract.Select()
                     Exit Sub

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Windows
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frm_WerkNemer
     Inherits System.Windows.Forms.Form

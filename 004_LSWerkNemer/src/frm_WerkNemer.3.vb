@@ -2,7 +2,7 @@ Imports System.Math
 Imports Newtonsoft.Json.Linq
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports System.Security.Cryptography
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frm_WerkNemer
     Inherits System.Windows.Forms.Form

@@ -3,7 +3,7 @@ Option Strict On
 Imports LogiSal.SharedClass
 Imports SelnoDor
 Imports C1.Win.C1Report
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frm_WerkNemer
     Inherits System.Windows.Forms.Form

@@ -30,11 +30,11 @@ Partial Public Class frm_WerkNemer
             If lgs_DatumInDienst.IsEmpty Then Exit Sub
             ' If boekJaar is not numeric, Integer.Parse throws and the handler ends in the catch
             ' block.
-            If lgs_DatumInDienst.ControleOpJaar(Integer.Parse(instellingen.boekJaar) + 1, SelnoDor.LogiSalDateBox.CheckOpties.Bovengrens) Then
+            If lgs_DatumInDienst.ControleOpJaar(Integer.Parse(instellingen.boekJaar) + 1, SelnoDor.SelnoDorDateBox.CheckOpties.Bovengrens) Then
                 MessageBox.Show("Datum in dienst jaartal klopt niet.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 lgs_DatumInDienst.Reset(False)
                 lgs_DatumInDienst.Select()
-            ElseIf lgs_DatumInDienst.ControleOpJaar(1900, SelnoDor.LogiSalDateBox.CheckOpties.Ondergrens) Then
+            ElseIf lgs_DatumInDienst.ControleOpJaar(1900, SelnoDor.SelnoDorDateBox.CheckOpties.Ondergrens) Then
                 MessageBox.Show("Datum in dienst kan niet eerder dan 1900 zijn", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 lgs_DatumInDienst.Reset(False)
                 lgs_DatumInDienst.Select()

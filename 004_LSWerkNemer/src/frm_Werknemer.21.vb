@@ -1,5 +1,5 @@
 Imports C1.C1Report
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.ComponentModel
 Imports System.Net.Http
 Imports System.Net.Http.Headers

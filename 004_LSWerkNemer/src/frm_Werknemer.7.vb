@@ -1,6 +1,6 @@
 Imports C1.Win.C1Report
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.Data.EF.Context
 Imports LogiSal.Data.EF.Model
 Imports SelnoDor.Services

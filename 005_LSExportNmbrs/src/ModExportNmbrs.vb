@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Module ModExportNmbrs
     Public myHelpProvider As New HelpProvider

@@ -31,26 +31,26 @@ Partial Class frm_Export
         Me.cmd_Einde = New System.Windows.Forms.Button()
         Me.PBwg = New System.Windows.Forms.ProgressBar()
         Me.grpSZ = New System.Windows.Forms.GroupBox()
-        Me.lgsVerlof3 = New SelnoDor.LogiSalNumberBox()
+        Me.lgsVerlof3 = New SelnoDor.SelnoDorNumberBox()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.lgsVerlof4 = New SelnoDor.LogiSalNumberBox()
+        Me.lgsVerlof4 = New SelnoDor.SelnoDorNumberBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.lgsVerlof2 = New SelnoDor.LogiSalNumberBox()
+        Me.lgsVerlof2 = New SelnoDor.SelnoDorNumberBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.lgsVerlof1 = New SelnoDor.LogiSalNumberBox()
+        Me.lgsVerlof1 = New SelnoDor.SelnoDorNumberBox()
         Me.lblVerlof1 = New System.Windows.Forms.Label()
         Me.lblVakgeld = New System.Windows.Forms.Label()
-        Me.lgsResVakg = New SelnoDor.LogiSalNumberBox()
+        Me.lgsResVakg = New SelnoDor.SelnoDorNumberBox()
         Me.PBemp = New System.Windows.Forms.ProgressBar()
         Me.LL = New System.Windows.Forms.ListBox()
         Me.chkOntslagen = New System.Windows.Forms.CheckBox()
-        Me.lsnJaar = New SelnoDor.LogiSalNumberBox()
+        Me.lsnJaar = New SelnoDor.SelnoDorNumberBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.CD1 = New System.Windows.Forms.SaveFileDialog()
-        Me.lsnDebnr = New SelnoDor.LogiSalNumberBox()
+        Me.lsnDebnr = New SelnoDor.SelnoDorNumberBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.lsnBedrijfnr = New SelnoDor.LogiSalNumberBox()
+        Me.lsnBedrijfnr = New SelnoDor.SelnoDorNumberBox()
         Me.Panel1.SuspendLayout()
         CType(Me.pcb_Logo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpSZ.SuspendLayout()
@@ -414,23 +414,23 @@ Partial Class frm_Export
     Friend WithEvents PBwg As System.Windows.Forms.ProgressBar
     Friend WithEvents grpSZ As System.Windows.Forms.GroupBox
     Friend WithEvents lblVakgeld As System.Windows.Forms.Label
-    Friend WithEvents lgsResVakg As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgsVerlof3 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgsResVakg As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgsVerlof3 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents lgsVerlof4 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgsVerlof4 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents lgsVerlof2 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgsVerlof2 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents lgsVerlof1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgsVerlof1 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblVerlof1 As System.Windows.Forms.Label
     Friend WithEvents PBemp As System.Windows.Forms.ProgressBar
     Friend WithEvents LL As System.Windows.Forms.ListBox
     Friend WithEvents chkOntslagen As System.Windows.Forms.CheckBox
-    Friend WithEvents lsnJaar As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lsnJaar As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents CD1 As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents lsnDebnr As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lsnDebnr As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents lsnBedrijfnr As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lsnBedrijfnr As SelnoDor.SelnoDorNumberBox
 End Class

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Public Class frm_Export
     Dim FilenameEmps As String
     Dim FilenameWgs As String

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.IO.Directory
-Imports LogiSAL.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports Google.Apis.Auth.OAuth2
 Imports Google.Apis.Gmail.v1
 Imports Google.Apis.Gmail.v1.Data

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frm_Mail
     Inherits System.Windows.Forms.Form

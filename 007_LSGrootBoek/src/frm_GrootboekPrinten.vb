@@ -2,7 +2,7 @@ Imports C1.C1Preview
 Imports C1.Win.C1Preview
 Imports SelnoDor
 Imports System.Drawing.Printing
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 ''' <summary>
 ''' Preview screen for the ledger account chart. One document is built at load, and Print, printer
 ''' choice, PDF and e-mail all use it.

@@ -30,18 +30,18 @@ Partial Class frmBetaalSlipPeriode
         Me.rdb_TijdVak = New System.Windows.Forms.RadioButton()
         Me.rdb_ProductieTijdvak = New System.Windows.Forms.RadioButton()
         Me.pnl_Periode = New System.Windows.Forms.Panel()
-        Me.lgs_PeriodeVan = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_PeriodeVan = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_PeriodeTM = New System.Windows.Forms.Label()
         Me.lbl_PeriodeVan = New System.Windows.Forms.Label()
-        Me.lgs_PeriodeTM = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_PeriodeTM = New SelnoDor.SelnoDorNumberBox()
         Me.pnl_Tijdvak = New System.Windows.Forms.Panel()
-        Me.lgs_TijdvakTM = New SelnoDor.LogiSalDateBox()
-        Me.lgs_TijdVakVan = New SelnoDor.LogiSalDateBox()
+        Me.lgs_TijdvakTM = New SelnoDor.SelnoDorDateBox()
+        Me.lgs_TijdVakVan = New SelnoDor.SelnoDorDateBox()
         Me.lbl_TijdvakTM = New System.Windows.Forms.Label()
         Me.lbl_TijdvakVan = New System.Windows.Forms.Label()
         Me.pnl_ProductieTijdvak = New System.Windows.Forms.Panel()
-        Me.lgs_ProductieTijdvakTM = New SelnoDor.LogiSalDateBox()
-        Me.lgs_ProductieTijdvakVan = New SelnoDor.LogiSalDateBox()
+        Me.lgs_ProductieTijdvakTM = New SelnoDor.SelnoDorDateBox()
+        Me.lgs_ProductieTijdvakVan = New SelnoDor.SelnoDorDateBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.grp_Opties = New System.Windows.Forms.GroupBox()
@@ -49,7 +49,7 @@ Partial Class frmBetaalSlipPeriode
         Me.chk_KolomMaakDatum = New System.Windows.Forms.CheckBox()
         Me.chk_GewoonLoon = New System.Windows.Forms.CheckBox()
         Me.lbl_EenAfdeling = New System.Windows.Forms.Label()
-        Me.lgs_AfdelingNummer = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_AfdelingNummer = New SelnoDor.SelnoDorNumberBox()
         Me.chk_TsfEnVakgFonds = New System.Windows.Forms.CheckBox()
         Me.chk_BankSparen = New System.Windows.Forms.CheckBox()
         Me.chk_TweedeRekening = New System.Windows.Forms.CheckBox()
@@ -69,7 +69,7 @@ Partial Class frmBetaalSlipPeriode
         Me.DtpPerDatum = New System.Windows.Forms.DateTimePicker()
         Me.lblSepatekst = New System.Windows.Forms.Label()
         Me.chk_SepaBestand = New System.Windows.Forms.CheckBox()
-        Me.lgs_BetaalDatum = New SelnoDor.LogiSalDateBox()
+        Me.lgs_BetaalDatum = New SelnoDor.SelnoDorDateBox()
         Me.lbl_BetaalDatum = New System.Windows.Forms.Label()
         Me.pnl_Periode.SuspendLayout
         Me.pnl_Tijdvak.SuspendLayout
@@ -624,11 +624,11 @@ End Sub
     Friend WithEvents pnl_Tijdvak As System.Windows.Forms.Panel
     Friend WithEvents lbl_TijdvakTM As System.Windows.Forms.Label
     Friend WithEvents lbl_TijdvakVan As System.Windows.Forms.Label
-    Friend WithEvents lgs_TijdvakTM As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_TijdVakVan As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_TijdvakTM As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_TijdVakVan As SelnoDor.SelnoDorDateBox
     Friend WithEvents pnl_ProductieTijdvak As System.Windows.Forms.Panel
-    Friend WithEvents lgs_ProductieTijdvakTM As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_ProductieTijdvakVan As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_ProductieTijdvakTM As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_ProductieTijdvakVan As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents grp_Opties As System.Windows.Forms.GroupBox
@@ -637,7 +637,7 @@ End Sub
     Friend WithEvents chk_BankSparen As System.Windows.Forms.CheckBox
     Friend WithEvents chk_TsfEnVakgFonds As System.Windows.Forms.CheckBox
     Friend WithEvents lbl_EenAfdeling As System.Windows.Forms.Label
-    Friend WithEvents lgs_AfdelingNummer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_AfdelingNummer As SelnoDor.SelnoDorNumberBox
     Friend WithEvents chk_KolomMaakDatum As System.Windows.Forms.CheckBox
     Friend WithEvents chk_GewoonLoon As System.Windows.Forms.CheckBox
     Friend WithEvents sfd_SaveBestandAs As System.Windows.Forms.SaveFileDialog
@@ -646,10 +646,10 @@ End Sub
     Friend WithEvents lbl_FormTitle As System.Windows.Forms.Label
     Friend WithEvents chk_PrintBestandsLocatie As System.Windows.Forms.CheckBox
     Friend WithEvents cmd_Terug As System.Windows.Forms.Button
-    Friend WithEvents lgs_PeriodeVan As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_PeriodeVan As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_PeriodeTM As System.Windows.Forms.Label
     Friend WithEvents lbl_PeriodeVan As System.Windows.Forms.Label
-    Friend WithEvents lgs_PeriodeTM As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_PeriodeTM As SelnoDor.SelnoDorNumberBox
     Friend WithEvents txtBoodschap As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
@@ -659,7 +659,7 @@ End Sub
     Friend WithEvents TxtSepatekst As System.Windows.Forms.TextBox
     Friend WithEvents ChkBatch As System.Windows.Forms.CheckBox
     Friend WithEvents chk_SepaBestand As System.Windows.Forms.CheckBox
-    Friend WithEvents lgs_BetaalDatum As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_BetaalDatum As SelnoDor.SelnoDorDateBox
     Friend WithEvents lbl_BetaalDatum As System.Windows.Forms.Label
     Friend WithEvents DtpPerDatum As System.Windows.Forms.DateTimePicker
 End Class

@@ -2,7 +2,7 @@ Imports System.IO
 Imports C1.C1Zip
 Imports System.Text
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frmBetaalSlipPeriode
 

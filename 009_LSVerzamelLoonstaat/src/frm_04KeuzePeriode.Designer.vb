@@ -31,12 +31,12 @@ Partial Class frm_04KeuzePeriode
         Me.cmd_Printen = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.lbl_PeriodeVan = New System.Windows.Forms.Label()
-        Me.lgs_PeriodeVan = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_PeriodeTM = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_PeriodeVan = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_PeriodeTM = New SelnoDor.SelnoDorNumberBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.lbl_TijdvanVan = New System.Windows.Forms.Label()
-        Me.lgs_TijdvakVan = New SelnoDor.LogiSalDateBox()
-        Me.lgs_TijdvakTM = New SelnoDor.LogiSalDateBox()
+        Me.lgs_TijdvakVan = New SelnoDor.SelnoDorDateBox()
+        Me.lgs_TijdvakTM = New SelnoDor.SelnoDorDateBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.sfd_SaveFileAs = New System.Windows.Forms.SaveFileDialog()
         Me.cbo_Afdeling = New System.Windows.Forms.ComboBox()
@@ -311,12 +311,12 @@ Partial Class frm_04KeuzePeriode
     Friend WithEvents cmd_Printen As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents lbl_PeriodeVan As System.Windows.Forms.Label
-    Friend WithEvents lgs_PeriodeVan As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PeriodeTM As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_PeriodeVan As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PeriodeTM As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents lbl_TijdvanVan As System.Windows.Forms.Label
-    Friend WithEvents lgs_TijdvakVan As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_TijdvakTM As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_TijdvakVan As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_TijdvakTM As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents sfd_SaveFileAs As System.Windows.Forms.SaveFileDialog
     Friend WithEvents cbo_Afdeling As System.Windows.Forms.ComboBox

@@ -1,6 +1,6 @@
 Option Explicit On
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frm_04KeuzePeriode
     Dim PTx As Integer

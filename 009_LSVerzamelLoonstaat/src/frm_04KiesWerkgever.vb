@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frm_04KiesWerkgever
     Private listWerkGevers As New List(Of SelnoDor.objListWerkGever)

@@ -18,6 +18,49 @@ Public Class objMailGegevens
         SerieLoonAangiftes
         SerieJaarOpgaves
         EnkeleMail
+        ' The names the modules pass for the same files.
+        MailOnderdeelsPdf = SeriePrintenSlips
+        listPrintenSlips = SeriePrintenSlips
+        MailPdfAlleWerkNemers = SeriePrintenKostPrijs
+        listPrintenKostprijs = SeriePrintenKostPrijs
+        listLA = SerieLoonAangiftes
+        listJO = SerieJaarOpgaves
+        AltijdWeer = EnkeleMail
+        Attachment = EnkeleMail
+        Attachments = EnkeleMail
+        DirectMailMetSelectieMet_1attachment = EnkeleMail
+        EmailSommierPerBrief = EnkeleMail
+        ExploitantMail = EnkeleMail
+        FactuurAuto = EnkeleMail
+        InPdf = EnkeleMail
+        LogiSal = EnkeleMail
+        LoonAangifte = EnkeleMail
+        MaakMail = EnkeleMail
+        Mail = EnkeleMail
+        MailControleRegistratieAteliers = EnkeleMail
+        MailReceipt = EnkeleMail
+        MailsturenVerzamelLoonstaat = EnkeleMail
+        MetBijlage = EnkeleMail
+        NieuwBericht = EnkeleMail
+        PDF = EnkeleMail
+        Print = EnkeleMail
+        Rapportage = EnkeleMail
+        ReadyMade = EnkeleMail
+        StamkaartWg = EnkeleMail
+        Utf8Pgnaam = EnkeleMail
+        VanRapportage4 = EnkeleMail
+        Verzenden = EnkeleMail
+        bcc = EnkeleMail
+        bePDFverbruik = EnkeleMail
+        bestaand = EnkeleMail
+        email = EnkeleMail
+        enkeleLaS = EnkeleMail
+        enmVerzendAutomatisch = EnkeleMail
+        gmail_com = EnkeleMail
+        instellingen = EnkeleMail
+        listLog = EnkeleMail
+        saveEmailByClient = EnkeleMail
+        vanOpslag = EnkeleMail
     End Enum
 
     Private _werkNemerNaam As String

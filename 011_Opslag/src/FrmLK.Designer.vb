@@ -31,7 +31,7 @@ Partial Class FrmLK
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.LstLK = New System.Windows.Forms.ListBox()
         Me.ChkSchaalSal = New System.Windows.Forms.CheckBox()
-        Me.GP = New SelnoDor.LogiSalNumberBox()
+        Me.GP = New SelnoDor.SelnoDorNumberBox()
         Me.LblProcent = New System.Windows.Forms.Label()
         Me.chk_Afronden = New System.Windows.Forms.CheckBox()
         Me.rdb_AfrondingBoven = New System.Windows.Forms.RadioButton()
@@ -227,7 +227,7 @@ Partial Class FrmLK
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents LstLK As System.Windows.Forms.ListBox
     Friend WithEvents ChkSchaalSal As System.Windows.Forms.CheckBox
-    Friend WithEvents GP As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GP As SelnoDor.SelnoDorNumberBox
     Friend WithEvents LblProcent As System.Windows.Forms.Label
     Friend WithEvents chk_Afronden As System.Windows.Forms.CheckBox
     Friend WithEvents rdb_AfrondingBoven As System.Windows.Forms.RadioButton

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports C1.Win.C1Preview
 Imports C1.C1Pdf
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports C1.C1Preview.Export
 Imports System.Diagnostics
 Imports SelnoDor

@@ -37,6 +37,18 @@ Public Class SelnoDorDateBox
         gelijkAan
         groterOfGelijkAan
         kleinerOfGelijkAan
+        ' The names the modules use: the argument before the option, the field's value after it,
+        ' so groterAls is true when the argument is later than the field's date; the bounds and
+        ' the on-or-after checks are true when the field's value fails them.
+        GelijkAanBoekJaar = gelijkAan
+        groterAls = kleinerDan
+        NaDatum = kleinerDan
+        DatumGelijkOfNadatum = kleinerDan
+        OpOfNaDatum = kleinerDan
+        Ondergrens = kleinerDan
+        kleinerAls = groterDan
+        Bovengrens = groterDan
+        kleinerEnGelijkAan = groterOfGelijkAan
     End Enum
 
 #Region "Properties"

@@ -26,7 +26,7 @@ Partial Class frmKeuzePeriodeAfdeling
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.lbl_FormTitle = New System.Windows.Forms.Label()
         Me.pcb_Logo = New System.Windows.Forms.PictureBox()
-        Me.lgs_Periode = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_Periode = New SelnoDor.SelnoDorNumberBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cmd_Zoek = New System.Windows.Forms.Button()
         Me.cmd_Verwijderen = New System.Windows.Forms.Button()
@@ -213,7 +213,7 @@ Partial Class frmKeuzePeriodeAfdeling
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents lbl_FormTitle As System.Windows.Forms.Label
     Friend WithEvents pcb_Logo As System.Windows.Forms.PictureBox
-    Friend WithEvents lgs_Periode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_Periode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cmd_Zoek As System.Windows.Forms.Button
     Friend WithEvents cmd_Verwijderen As System.Windows.Forms.Button

@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.ReportLayOutItems
 Imports LogiSal.ReportFunctions
 Imports LogiSalDataClasses

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frm_KiesWerknemer
   Inherits System.Windows.Forms.Form

@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Holds one employee's statement data. The properties repeat those of Norratec, but the BSN here is

@@ -12,14 +12,14 @@ Partial Public Class GeneralFunctions
     ''' <param name="Decs">Het aantal decimalen waarop 
     ''' afgekapt moet worden</param>
     ''' <returns>Afgekapt bedrag</returns>
-    Public Shared Function TruncateDecimals(ByVal KapBedrag As Double, ByVal Decs As Integer) As Double
+    Public Shared Function Afkap(ByVal KapBedrag As Double, ByVal Decs As Integer) As Double
         Dim Ntal As Long
         Dim Nul As String
         Dim IsNeg As Boolean
         Dim NewBedr As Double
         Try
             Fase = 00
-            ErrorContext = DoubleToString(KapBedrag)
+            ErBnaam = DoubleToString(KapBedrag)
             Fase = 04
             Fase = 08
             If KapBedrag < 0 Then
@@ -54,12 +54,12 @@ Partial Public Class GeneralFunctions
             Fase = 16
             ' Restoring the sign here makes truncation go toward zero for both signs.
             If IsNeg Then NewBedr = NewBedr * -1
-            TruncateDecimals = NewBedr
+            Afkap = NewBedr
             Exit Function
         Catch ex As Exception
             ErModule = "GeneralFunctions - Function Afkap"
             ErPres()
-            TruncateDecimals = KapBedrag
+            Afkap = KapBedrag
         Finally
         End Try
     End Function
@@ -68,16 +68,16 @@ Partial Public Class GeneralFunctions
         Dim HoogsteSN As Integer = 0
         Try
             Fase = 00
-            ErrorContext = ""
+            ErBnaam = ""
             ' Bepaal hoogste periode
             Fase = 08
             If lsfLaatste > 1 Then
                 ' Row 1, column 2 is the starting value whether or not row 1 is a STARTSLIP row.
                 ' With one row or none, the result is 0.
-                HoogsteSN = CShort(SlipFields(1, 2))
+                HoogsteSN = CShort(SL(1, 2))
                 For q = 1 To lsfLaatste
-                    If SlipFields(q, 1) = "STARTSLIP" Then
-                        If CShort(SlipFields(q, 2)) > HoogsteSN Then HoogsteSN = CShort(SlipFields(q, 2))
+                    If SL(q, 1) = "STARTSLIP" Then
+                        If CShort(SL(q, 2)) > HoogsteSN Then HoogsteSN = CShort(SL(q, 2))
                     End If
                 Next
             End If
@@ -99,7 +99,7 @@ Partial Public Class GeneralFunctions
         Dim DatFormaat As DateTimeFormatInfo = New DateTimeFormatInfo()
         Try
             Fase = 00
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             DatFormaat.ShortDatePattern = "dd/MM/yyyy"
             DatFormaat.DateSeparator = "/"
             Fase = 01
@@ -126,7 +126,7 @@ Partial Public Class GeneralFunctions
             Return leeftijd
         Catch ex As Exception
             ErModule = "GeneralFunctions - Function BepaalLeeftijd"
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ErPres()
             Return 0
         Finally
@@ -138,11 +138,11 @@ Partial Public Class GeneralFunctions
         ' voor dat er weer nieuwe worden ingelezen.
         Try
             Fase = 00
-            ErrorContext = ""
+            ErBnaam = ""
             ' Only rows 0 to 149 are cleared here, while LeesBoeking clears up to row 150.
             For k = 0 To 149
                 For kk = 0 To Slipvelden
-                    CurrentBooking(k, kk) = ""
+                    lsf(k, kk) = ""
                 Next
             Next
         Catch ex As Exception
@@ -156,24 +156,24 @@ Partial Public Class GeneralFunctions
         Dim i As Integer
         Try
             Fase = 00
-            ErrorContext = ""
+            ErBnaam = ""
             ' In bulk mode the open-file check is skipped, and the caller always continues.
             If Bulken Then Return False ' Bij bulken het hele lot van de band accepteren
-            FileAlreadyOpenFlag = 0 ' Check Best Open
+            CBO = 0 ' Check Best Open
             Fase = 23
             ' Each line of OPENBEST.FIX has its quotes removed and is compared with
-            ' BookingFileName without regard to case. Oude ends up holding the last line read.
-            Using reader As New StreamReader(DataPath & "OPENBEST.FIX")
+            ' Bnaam without regard to case. Oude ends up holding the last line read.
+            Using reader As New StreamReader(Pad & "OPENBEST.FIX")
                 Do While Not reader.EndOfStream
                     i = i + 1
                     Oude = reader.ReadLine.Replace("""", "")
-                    If UCase(Oude) = UCase(BookingFileName) Then FileAlreadyOpenFlag = 1
+                    If UCase(Oude) = UCase(Bnaam) Then CBO = 1
                 Loop
             End Using
             ' True tells the caller to stop and False to continue. Answering Yes continues despite
             ' the match.
-            If FileAlreadyOpenFlag = 1 Then
-                If MessageBox.Show("Bestand " & BookingFileName & " is al geopend." & Environment.NewLine _
+            If CBO = 1 Then
+                If MessageBox.Show("Bestand " & Bnaam & " is al geopend." & Environment.NewLine _
                 & "Wilt u toch doorgaan?", applicationTitle, MessageBoxButtons.YesNo) = DialogResult.Yes Then
                     Return False
                 Else
@@ -197,7 +197,7 @@ Partial Public Class GeneralFunctions
         Dim i As Integer
         totalDigits = 9
         Try
-            ErrorContext = "WG " & EmployerNumber & " emp " & EmployeeNumber & " bsn " & bsnNummer
+            ErBnaam = "WG " & WgNr & " emp " & EmpNr & " bsn " & bsnNummer
             bsnNummer = bsnNummer.Replace(".", "")
             bsnNummer = bsnNummer.Replace(",", "")
             bsnNummer = bsnNummer.Trim
@@ -231,7 +231,7 @@ Partial Public Class GeneralFunctions
     Public Shared Function CheckEmail(Email As String, Optional showMessage As Boolean = True) As Boolean
         Try
             Dim Mess As String = ""
-            ErrorContext = Email
+            ErBnaam = Email
             ' Welke controles zijn er mogelijk?
             ' Niet meer dan een @
             ' Moet een @ hebben
@@ -299,26 +299,26 @@ Partial Public Class GeneralFunctions
     Public Shared Sub BuildHeaderFooter()
         Try
             For d = 1 To 6 Step 1
-                HeaderLines(d) = " "
+                Kop(d) = " "
             Next
             ' In demo mode all six parts read DEMONSTRATIE, but parts 2, 4 and 6 are overwritten
             ' below. The word therefore remains only in parts 1, 3 and 5.
             If DemoVersie Then
                 For d = 1 To 6 Step 1
-                    HeaderLines(d) = "DEMONSTRATIE"
+                    Kop(d) = "DEMONSTRATIE"
                 Next
             End If
 
             ' Middendeel (Het 4e element van de kopzin in het midden van het rapport, zie specs van C1Report)
-            HeaderLines(4) = "SelnoDor® Salaris"
+            Kop(4) = "SelnoDor® Salaris"
             Lpos = 4
 
             ' Links (Het 2e element van de kopzin links in het rapport, zie specs van C1Reports)
-            HeaderLines(2) = instellingen.naamKantoor
+            Kop(2) = instellingen.naamKantoor
             Kpos = 2
 
             ' rechts (Het 6e element van de kopzin rechts in het rapport, zie specs van C1Report)
-            HeaderLines(6) = Date.Now.ToString
+            Kop(6) = Date.Now.ToString
         Catch ex As Exception
             ErModule = "GeneralFunctions - DoeKopVoet"
             ErPres()
@@ -336,7 +336,7 @@ Partial Public Class GeneralFunctions
         Dim width As Integer = 0   ' Breedte
         Try
             Fase = 00
-            ErrorContext = ""
+            ErBnaam = ""
             Fase = 03
             Str = instellingen.schermInstelling
             ' When multiUser equals this code, the user's own setting replaces the general one
@@ -424,16 +424,16 @@ Partial Public Class GeneralFunctions
         Dim i As Integer = 0
         Try
             Fase = 00
-            ErrorContext = EmpGebDat
+            ErBnaam = EmpGebDat
             Fase = 04
             If ConvertToDate(EmpGebDat, Geb0, "00/00/0000", False, "") = False Then
                 Leeftijd0101 = 0
                 Exit Function
             Else
                 Fase = 05
-                ' Element 33 of AlgPercentages is used as the year. If it does not form a valid
+                ' Element 33 of AP is used as the year. If it does not form a valid
                 ' date, the result stays 0.
-                If ConvertToDate("01/01/" & CStr(AlgPercentages(33)), JrAan0, "00/00/0000", False, "") Then
+                If ConvertToDate("01/01/" & CStr(AP(33)), JrAan0, "00/00/0000", False, "") Then
                     Fase = 07
                     ' The result is always one less than the difference in years. Born in 1985
                     ' with year 2024 gives 38, and someone born on 1 January also gets 38.
@@ -459,7 +459,7 @@ Partial Public Class GeneralFunctions
         Dim Vergelijk As Date
         Try
             Fase = 00
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ' Gebdat is een string die een datum bevat. Deze wordt
             ' via CDate omgezet in een datum.
             ' De jarenvergelijking gebeurt eerst,
@@ -492,7 +492,7 @@ Partial Public Class GeneralFunctions
             Return Leeftijd1
         Catch ex As Exception
             ErModule = "GeneralFunctions - Function LeeftijdBeginMaand"
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ErPres()
         End Try
     End Function
@@ -503,7 +503,7 @@ Partial Public Class GeneralFunctions
         Dim Vergelijk As Date
         Try
             Fase = 00
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ' EmpGebDat is een string die een datum bevat. Deze wordt
             ' via CDate omgezet in een datum.
             ' De jarenvergelijking gebeurt eerst,
@@ -531,7 +531,7 @@ Partial Public Class GeneralFunctions
             Return Leeftijd1
         Catch ex As Exception
             ErModule = "GeneralFunctions - Function LeeftijdEindVorigeMaand"
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ErPres()
         End Try
     End Function
@@ -542,7 +542,7 @@ Partial Public Class GeneralFunctions
         LeeftijdEindMaand = 0
         Try
             Fase = 00
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ' Gebdat is een string die een datum bevat. Deze wordt
             ' via CDate omgezet in een datum.
             ' De jarenvergelijking gebeurt eerst,
@@ -568,7 +568,7 @@ Partial Public Class GeneralFunctions
             Return Leeftijd1
         Catch ex As Exception
             ErModule = "GeneralFunctions - Function LeeftijdEindMaand"
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ErPres()
         End Try
     End Function
@@ -579,7 +579,7 @@ Partial Public Class GeneralFunctions
         LeeftijdEindVolgendeMaand = 0
         Try
             Fase = 00
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ' Gebdat is een string die een datum bevat. Deze wordt
             ' via CDate omgezet in een datum.
             ' De jarenvergelijking gebeurt eerst,
@@ -605,7 +605,7 @@ Partial Public Class GeneralFunctions
             Return Leeftijd
         Catch ex As Exception
             ErModule = "GeneralFunctions - Function LeeftijdEindMaand"
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ErPres()
         End Try
     End Function
@@ -613,7 +613,7 @@ Partial Public Class GeneralFunctions
     Public Shared Function BerekenLeefTijd(geboorteDatum As String, peilDatum As Date, ByRef returnValue As Integer) As Boolean
         Try
             Fase = 00
-            ErrorContext = geboorteDatum
+            ErBnaam = geboorteDatum
             If geboorteDatum.Length <> 10 Then
                 FixDatum(geboorteDatum, "00/00/0000")
             End If
@@ -648,7 +648,7 @@ Partial Public Class GeneralFunctions
         LeeftijdOpDatum = 0
         Try
             Fase = 00
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             'De jarenvergelijking gebeurt eerst,
             'Daarna de maanden, als de maanden lager of gelijk zijn
             'wordt de dag er ook bij betrokken.
@@ -673,7 +673,7 @@ Partial Public Class GeneralFunctions
             LeeftijdOpDatum = leeftijd
         Catch ex As Exception
             ErModule = "GeneralFunctions - Function LeeftijdPerDatum"
-            ErrorContext = blGebDat
+            ErBnaam = blGebDat
             ErPres()
         Finally
         End Try
@@ -684,22 +684,22 @@ Partial Public Class GeneralFunctions
         ' Deze procedure haalt uit de boekingsstrings regels de boekingen tot
         ' de bovenste slipregel en plaatst ze gereed voor afhandeling
         Try
-            ErrorContext = ""
+            ErBnaam = ""
             Dim in1x, cw, x1, Herhx As Integer
             in1x = 0 : Herhx = 0
             CurrentSlipRow = 0 : SlLaatste = 0
-            ' Rows 0 to 150 are cleared, so CurrentBooking needs at least 151 rows and Slipvelden
+            ' Rows 0 to 150 are cleared, so lsf needs at least 151 rows and Slipvelden
             ' + 1 columns. A single slip of more than 150 rows runs past the array and ends in the
             ' catch.
             For x1 = 0 To 150
                 For cw = 0 To Slipvelden
-                    CurrentBooking(x1, cw) = ""
+                    lsf(x1, cw) = ""
                 Next
             Next
             ' With one row or none there is nothing to book. "LEEG" in row 1 marks that, and
             ' BoeknEind is left as it was.
             If lsfLaatste <= 1 Then
-                CurrentBooking(1, 1) = "LEEG"
+                lsf(1, 1) = "LEEG"
                 Exit Sub
             End If
             Do
@@ -707,20 +707,20 @@ Partial Public Class GeneralFunctions
                 SlLaatste = CurrentSlipRow
                 in1x = in1x + 1
                 For cw = 1 To Slipvelden
-                    CurrentBooking(CurrentSlipRow, cw) = SlipFields(in1x, cw)
+                    lsf(CurrentSlipRow, cw) = SL(in1x, cw)
                 Next
                 ' Each EINDESLIP closes one booking. After every closing row the next slip is
                 ' written from row 1 again, so when slip Bnr (counted from 1) closes, rows 1 to
                 ' SlLaatste hold exactly that slip, including its EINDESLIP row.
-                If CurrentBooking(CurrentSlipRow, 1) = "EINDESLIP" Then
+                If lsf(CurrentSlipRow, 1) = "EINDESLIP" Then
                     Herhx = Herhx + 1
                     If Herhx = Bnr Then Exit Do
                     CurrentSlipRow = 0
                 End If
             Loop Until in1x >= lsfLaatste
-            ' This is set once every row of SlipFields has been read, including when slip Bnr ends
+            ' This is set once every row of SL has been read, including when slip Bnr ends
             ' on the last row. It is never set back to False here. If there are fewer than Bnr
-            ' slips, CurrentBooking holds the rows after the last EINDESLIP.
+            ' slips, lsf holds the rows after the last EINDESLIP.
             If in1x >= lsfLaatste Then
                 BoeknEind = True
             End If
@@ -736,23 +736,23 @@ Partial Public Class GeneralFunctions
             Fase = 00
             Dim regel As Integer = 1
             ' Eerst de juiste file bepalen
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "EM" & EmployeeNumber & ".dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "EM" & EmpNr & ".dat"
             Fase = 03
-            Using reader As New StreamReader(ErrorContext)
+            Using reader As New StreamReader(ErBnaam)
                 Do While Not reader.EndOfStream
                     ' Line n of the file goes to index n, and index 0 stays unused.
-                    ' OriginalEmployeeLines keeps the lines as read, before the changes below.
-                    EmployeeFields(regel) = reader.ReadLine.Replace("""", "")
-                    OriginalEmployeeLines(regel) = EmployeeFields(regel)
+                    ' OriEmp keeps the lines as read, before the changes below.
+                    Emp(regel) = reader.ReadLine.Replace("""", "")
+                    OriEmp(regel) = Emp(regel)
                     regel = regel + 1
                 Loop
             End Using
             Fase = 08
             ' A field 7 shorter than two characters raises here.
-            If EmployeeFields(7).Substring(0, 2) = "AN" Then ' Netherlands-Antilles
-                EmployeeFields(7) = "BQ - Caribisch gebied"
+            If Emp(7).Substring(0, 2) = "AN" Then ' Netherlands-Antilles
+                Emp(7) = "BQ - Caribisch gebied"
             End If
-            If EmployeeFields(44).Length < 10 Then EmployeeFields(44) = "00/00/0000"
+            If Emp(44).Length < 10 Then Emp(44) = "00/00/0000"
         Catch ex As Exception
             ErModule = "GeneralFunctions - LeesEmployeeForVPmeld"
             ErPres()
@@ -763,19 +763,19 @@ Partial Public Class GeneralFunctions
         Try
             Fase = 00
             Dim a As Integer = 1
-            ErrorContext = DataPath & "cao.fix"
+            ErBnaam = Pad & "cao.fix"
             Fase = 07
-            Using reader As New StreamReader(ErrorContext)
+            Using reader As New StreamReader(ErBnaam)
                 Do While Not reader.EndOfStream
                     ' Semicolons become " - ". Lines start at index 1, and CaoLaatste holds their
                     ' count.
-                    CaoLines(a) = reader.ReadLine.Replace(";", " - ")
+                    Cao(a) = reader.ReadLine.Replace(";", " - ")
                     a = a + 1
                 Loop
             End Using
             Fase = 11
             CaoLaatste = a - 1
-            Oude = CaoLines(1)
+            Oude = Cao(1)
         Catch ex As Exception
             ErModule = "GeneralFunctions - LeesCaoFix"
             ErPres()
@@ -785,11 +785,11 @@ Partial Public Class GeneralFunctions
     Public Shared Sub LeesDagenFix()
         Try
             Fase = 00
-            ErrorContext = ""
+            ErBnaam = ""
             Dim i As Integer = 0
-            ErrorContext = DataPath & "DAGEN.FIX"
+            ErBnaam = Pad & "DAGEN.FIX"
             Fase = 21
-            Using reader As New StreamReader(ErrorContext)
+            Using reader As New StreamReader(ErBnaam)
                 Do While Not reader.EndOfStream
                     ' Lines start at index 1, and no count of them is kept.
                     i = i + 1 : DagenFix(i) = reader.ReadLine.Replace("""", "")
@@ -805,23 +805,23 @@ Partial Public Class GeneralFunctions
     Public Shared Sub LeesEmpDex()
         Try
             Fase = 00
-            ErrorContext = ""
+            ErBnaam = ""
             Fase = 03
             ' All 10000 slots are cleared first, so entries from a longer earlier file do not
-            ' survive past the new last line. EmployeeIndex and OrigEDex need at least 10001
+            ' survive past the new last line. EmpDex and OrigEDex need at least 10001
             ' elements.
             For p = 1 To 10000
-                EmployeeIndex(p) = ""
+                EmpDex(p) = ""
                 OrigEDex(p) = ""
             Next
             Dim p1 As Integer = 0
             Fase = 05
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "emdex.dat"
-            Using reader As New StreamReader(ErrorContext)
+            ErBnaam = Pad & WgNr & "\" & WgNr & "emdex.dat"
+            Using reader As New StreamReader(ErBnaam)
                 Do While Not reader.EndOfStream
                     p1 = p1 + 1
-                    EmployeeIndex(p1) = (reader.ReadLine.Replace("""", ""))
-                    OrigEDex(p1) = EmployeeIndex(p1)
+                    EmpDex(p1) = (reader.ReadLine.Replace("""", ""))
+                    OrigEDex(p1) = EmpDex(p1)
                 Loop
             End Using
             ' Both counters hold the number of lines read, which is 0 for an empty file.

@@ -18,18 +18,18 @@ Partial Public Class GeneralFunctions
             Dim loonCount As Integer
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             loonCount = 0
 
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "LK" & EmployeeNumber & ".DAT"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "LK" & EmpNr & ".DAT"
             ' Array.Clear counts elements across the flattened two-dimensional array, so only the
             ' first 155 are cleared.
-            Array.Clear(EmployeeLoonCodes, 0, 155)
+            Array.Clear(Wlk, 0, 155)
 
 
             Fase = 6
-            If System.IO.File.Exists(ErrorContext) Then
-                Using objStream As New StreamReader(ErrorContext)
+            If System.IO.File.Exists(ErBnaam) Then
+                Using objStream As New StreamReader(ErBnaam)
                     ' Each loop step reads one code line and, if it is not empty, also reads its
                     ' value line. teller counts loop steps, not lines, so at most 30 pairs are
                     ' read. A blank code line leaves that slot empty.
@@ -38,8 +38,8 @@ Partial Public Class GeneralFunctions
                         If Not strRecord Is Nothing Then
                             strKode1 = strRecord.Replace("""", "")
                             If Not strKode1.Length = 0 Then
-                                EmployeeLoonCodes(1, teller) = strKode1
-                                EmployeeLoonCodes(2, teller) = objStream.ReadLine().Replace("""", "")
+                                Wlk(1, teller) = strKode1
+                                Wlk(2, teller) = objStream.ReadLine().Replace("""", "")
                                 loonCount += 1
                             End If
                         End If
@@ -62,32 +62,32 @@ Partial Public Class GeneralFunctions
     Public Shared Sub LeesEmpStam()
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Dim bi As Integer
 
             Fase = 1
             ' Clearing all 211 fields first means a shorter file cannot leave fields from the
             ' previously loaded employee.
             For bi = 1 To 211 ' leidt de oude file in 
-                EmployeeFields(bi) = ""
+                Emp(bi) = ""
             Next
             bi = 0
 
             Fase = 3
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "EM" & EmployeeNumber & ".dat"
-            Using strFileReader As New StreamReader(ErrorContext)
+            ErBnaam = Pad & WgNr & "\" & WgNr & "EM" & EmpNr & ".dat"
+            Using strFileReader As New StreamReader(ErBnaam)
                 Do While Not strFileReader.EndOfStream
                     bi += 1
-                    EmployeeFields(bi) = strFileReader.ReadLine().Replace("""", "")
+                    Emp(bi) = strFileReader.ReadLine().Replace("""", "")
                 Loop
             End Using
-            sociaalInformatie = LeesSociaalInfo(EmployeeFields(41))
-            olpInformatie = LeesOlpInfo(EmployeeFields(43))
+            sociaalInformatie = LeesSociaalInfo(Emp(41))
+            olpInformatie = LeesOlpInfo(Emp(43))
 
             ' Field 58 is padded with "0" to at least 30 characters; for example "101" becomes
             ' "101" followed by 27 zeros.
-            Do While EmployeeFields(58).Length < 30
-                EmployeeFields(58) &= "0"
+            Do While Emp(58).Length < 30
+                Emp(58) &= "0"
             Loop
 
         Catch ex As Exception
@@ -106,14 +106,14 @@ Partial Public Class GeneralFunctions
             Dim b As Integer
 
             Fase = 5
-            If forImport Then ErrorContext = fileName Else ErrorContext = DataPath & "fondsen.fix"
+            If forImport Then ErBnaam = fileName Else ErBnaam = Pad & "fondsen.fix"
 
             ' Row 0 is filled with "0", and file lines start at row 1.
             For bi = 0 To 24
-                FondsTable(0, bi) = "0"
+                lvp6(0, bi) = "0"
             Next
 
-            Using strFileReader As New StreamReader(ErrorContext)
+            Using strFileReader As New StreamReader(ErBnaam)
                 Do While Not strFileReader.EndOfStream
                     strReg = strFileReader.ReadLine().Replace("""", "")
                     strVelden = strReg.Split(CChar(";"))
@@ -121,10 +121,10 @@ Partial Public Class GeneralFunctions
                     For b = 0 To 15
                         ' Fields 0..23 of each line go to columns 1..24, so column n holds field
                         ' n-1. A line with fewer than 24 fields throws.
-                        FondsTable(teller, b + 1) = strVelden(b)
+                        lvp6(teller, b + 1) = strVelden(b)
                     Next
                     For b = 16 To 23
-                        FondsTable(teller, b + 1) = strVelden(b)
+                        lvp6(teller, b + 1) = strVelden(b)
                     Next
                 Loop
             End Using
@@ -139,12 +139,12 @@ Partial Public Class GeneralFunctions
     Public Shared Sub LeesLHpercFix()
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Dim teller As Integer
 
             Fase = 3
-            ErrorContext = DataPath & "LHPERC.FIX"
-            Using strFileReader As New StreamReader(ErrorContext)
+            ErBnaam = Pad & "LHPERC.FIX"
+            Using strFileReader As New StreamReader(ErBnaam)
                 Do While Not strFileReader.EndOfStream
                     Fase = 5
                     teller = teller + 1
@@ -163,10 +163,10 @@ Partial Public Class GeneralFunctions
             End Using
 
             Fase = 75
-            ErrorContext = DataPath & "lhpercap.fix"
-            If File.Exists(ErrorContext) Then
+            ErBnaam = Pad & "lhpercap.fix"
+            If File.Exists(ErBnaam) Then
                 teller = 0
-                Using strFileReader As New StreamReader(ErrorContext)
+                Using strFileReader As New StreamReader(ErBnaam)
                     Do While Not strFileReader.EndOfStream
                         teller += 1
                         If teller > 100 Then Exit Do
@@ -177,10 +177,10 @@ Partial Public Class GeneralFunctions
             End If
 
             Fase = 123
-            ErrorContext = DataPath & "lhpercju.fix"
-            If File.Exists(ErrorContext) Then
+            ErBnaam = Pad & "lhpercju.fix"
+            If File.Exists(ErBnaam) Then
                 teller = 0
-                Using strFileReader As New StreamReader(ErrorContext)
+                Using strFileReader As New StreamReader(ErBnaam)
                     Do While Not strFileReader.EndOfStream
                         teller += 1
                         If teller > 100 Then Exit Do
@@ -201,10 +201,10 @@ Partial Public Class GeneralFunctions
             Dim teller As Integer = 1
 
             Fase = 0
-            ErrorContext = DataPath & "licgeg.kop"
+            ErBnaam = Pad & "licgeg.kop"
 
             Fase = 17
-            Using strFileReader As New StreamReader(ErrorContext)
+            Using strFileReader As New StreamReader(ErBnaam)
                 Do While Not strFileReader.EndOfStream
                     LicGeg(teller) = strFileReader.ReadLine().Replace("""", "")
                     teller = teller + 1
@@ -224,17 +224,17 @@ Partial Public Class GeneralFunctions
             Dim delimiter As String = ""
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
 
             Fase = 3
             If strLocWgNr = "MAS" Then
-                ErrorContext = DataPath & "MASLK.FIX" 'masterloonkodes
+                ErBnaam = Pad & "MASLK.FIX" 'masterloonkodes
             Else
-                ErrorContext = DataPath & strLocWgNr & "\" & strLocWgNr & "LK.dat"
+                ErBnaam = Pad & strLocWgNr & "\" & strLocWgNr & "LK.dat"
             End If
 
 
-            Using prueba As New StreamReader(ErrorContext)
+            Using prueba As New StreamReader(ErBnaam)
                 strRecord = prueba.ReadLine().Replace("""", "")
 
                 ' The delimiter is taken from the first line only: a comma at index 1 or 2 means
@@ -251,7 +251,7 @@ Partial Public Class GeneralFunctions
             Fase = 5
             ' The file is opened again so the first line, already read for the delimiter test, is
             ' also read as record 0.
-            Using strFileReader As New StreamReader(ErrorContext)
+            Using strFileReader As New StreamReader(ErBnaam)
                 'Omschrijving Type Nummer Tarief     Max Naam  Vrije?   Decimalen  Vrijstelling
                 'Type= 1 loon/vergoeding
                 'Type= 2 Commissie
@@ -262,22 +262,22 @@ Partial Public Class GeneralFunctions
                 'Tarief < 0 lastensheet tarief
 
                 For teller = 0 To 99
-                    ' ErrorContext is set before and after each read, so a failure reports the
+                    ' ErBnaam is set before and after each read, so a failure reports the
                     ' record index and, once read, its text. Exactly 100 records of at least 8
                     ' fields are required. A shorter file makes ReadLine return Nothing, and the
                     ' Replace call then throws.
-                    ErrorContext = teller.ToString
+                    ErBnaam = teller.ToString
                     strRecord = strFileReader.ReadLine.Replace("""", "")
-                    ErrorContext = teller.ToString() & " " & strRecord
+                    ErBnaam = teller.ToString() & " " & strRecord
                     strReg = strRecord.Split(CType(delimiter, Char)) ' verdeel de regel in de velden
-                    LoonKodeTable(1, teller) = strReg(0)       'naam
-                    LoonKodeTable(2, teller) = strReg(1)       'type
-                    LoonKodeTable(3, teller) = strReg(2)       'nummer
-                    LoonKodeTable(4, teller) = strReg(3)       'Tarief
-                    LoonKodeTable(5, teller) = strReg(4)       'Maximum  lastensheet tarief x.xxxx
-                    LoonKodeTable(6, teller) = strReg(5)       'Naam
-                    LoonKodeTable(7, teller) = strReg(6)       'vrijstelling
-                    LoonKodeTable(8, teller) = strReg(7)       'aantal decimalen
+                    LK(1, teller) = strReg(0)       'naam
+                    LK(2, teller) = strReg(1)       'type
+                    LK(3, teller) = strReg(2)       'nummer
+                    LK(4, teller) = strReg(3)       'Tarief
+                    LK(5, teller) = strReg(4)       'Maximum  lastensheet tarief x.xxxx
+                    LK(6, teller) = strReg(5)       'Naam
+                    LK(7, teller) = strReg(6)       'vrijstelling
+                    LK(8, teller) = strReg(7)       'aantal decimalen
                 Next
             End Using
         Catch ex As Exception
@@ -291,11 +291,11 @@ Partial Public Class GeneralFunctions
             Dim bi As Integer
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
 
-            ErrorContext = DataPath & "MINLOON.FIX"
+            ErBnaam = Pad & "MINLOON.FIX"
             Fase = 61
-            Using strFileReader As New StreamReader(ErrorContext)
+            Using strFileReader As New StreamReader(ErBnaam)
                 Do While Not strFileReader.EndOfStream
                     bi += 1
                     Oude = strFileReader.ReadLine()
@@ -315,10 +315,10 @@ Partial Public Class GeneralFunctions
             Dim strDeze As String
 
             Fase = 0
-            ErrorContext = DataPath & "natioos.fix"
+            ErBnaam = Pad & "natioos.fix"
 
             Fase = 6
-            Using strFileReader As New StreamReader(ErrorContext, Encoding.UTF7)
+            Using strFileReader As New StreamReader(ErBnaam, Encoding.UTF7)
                 Do While Not strFileReader.EndOfStream
 
                     bi += 1
@@ -339,17 +339,17 @@ Partial Public Class GeneralFunctions
     Public Shared Sub LeesReserveringen(ByVal strLocWgNr As String)
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
 
             Fase = 300
             If strLocWgNr = "MAS" Then
-                ErrorContext = DataPath & "MASRESER.FIX"
+                ErBnaam = Pad & "MASRESER.FIX"
             Else
-                ErrorContext = DataPath & strLocWgNr & "\" & strLocWgNr & "RESER.DAT"
+                ErBnaam = Pad & strLocWgNr & "\" & strLocWgNr & "RESER.DAT"
             End If
 
             Fase = 6
-            Using strFileReader As New StreamReader(ErrorContext)
+            Using strFileReader As New StreamReader(ErBnaam)
                 ' The file is read as 9 blocks of 30 lines, 270 lines in order, and a shorter file
                 ' throws.
                 For bi As Integer = 1 To 9
@@ -368,7 +368,7 @@ Partial Public Class GeneralFunctions
         Try
             Dim bi As Integer
 
-            ErrorContext = bestand
+            ErBnaam = bestand
 
             Fase = 0
             bi = 1
@@ -392,9 +392,9 @@ Partial Public Class GeneralFunctions
     Public Shared Sub LeesWgAfd()
         Try
             Fase = 0
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "Afd.dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "Afd.dat"
 
-            Using strFileReader As New StreamReader(ErrorContext)
+            Using strFileReader As New StreamReader(ErBnaam)
                 ' The file must hold 100 department lines followed by 50 BHP lines.
                 For bi As Integer = 1 To 100
                     Afd(bi) = strFileReader.ReadLine().Replace("""", "")
@@ -414,7 +414,7 @@ Partial Public Class GeneralFunctions
             Dim teller As Integer
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
 
             Fase = 3
             ' This clears indexes 0..1000. The file fills from index 1, so index 0 is not filled
@@ -422,7 +422,7 @@ Partial Public Class GeneralFunctions
             Array.Clear(WGdex, 0, 1001)
             teller = 0
             Fase = 9
-            Using strFileReader As New StreamReader(DataPath & "DEXWG.KOP")
+            Using strFileReader As New StreamReader(Pad & "DEXWG.KOP")
                 Do While Not strFileReader.EndOfStream
                     teller += 1
                     WGdex(teller) = strFileReader.ReadLine().Replace("""", "").Trim()
@@ -446,8 +446,8 @@ Partial Public Class GeneralFunctions
     End Sub
 
     Private Shared Sub SendSlipMethodToDefaultIfNone()
-        If Not EmployerData(44).StartsWith("SendSlipMethod=") Then
-            EmployerData(44) = "SendSlipMethod=EmailWithPdf"
+        If Not WG(44).StartsWith("SendSlipMethod=") Then
+            WG(44) = "SendSlipMethod=EmailWithPdf"
             SchrijfWgStam()
         End If
     End Sub
@@ -458,17 +458,17 @@ Partial Public Class GeneralFunctions
             Dim whkcnt As Integer
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             bi = 0
 
             'leidt de file WG STAM IN
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "wg.dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "wg.dat"
             Fase = 14
 
-            Using strFileReader As New StreamReader(ErrorContext)
+            Using strFileReader As New StreamReader(ErBnaam)
                 Do While Not strFileReader.EndOfStream
                     bi = bi + 1
-                    EmployerData(bi) = strFileReader.ReadLine().Replace("""", "")
+                    WG(bi) = strFileReader.ReadLine().Replace("""", "")
                 Loop
             End Using
 
@@ -484,24 +484,24 @@ Partial Public Class GeneralFunctions
 
                 ' The ten spaces of padding let Substring(0, 7) run on short or empty fields
                 ' without throwing.
-                If (EmployerData(whkcnt) & "          ").Substring(0, 7) = "WNSWHK*" And EmployerData(whkcnt - 1) = "J" Then
+                If (WG(whkcnt) & "          ").Substring(0, 7) = "WNSWHK*" And WG(whkcnt - 1) = "J" Then
 
-                    If EmployerData(whkcnt + 21).Trim = "" Then
+                    If WG(whkcnt + 21).Trim = "" Then
                         SectorWhk = ""
                     Else
                         Try
                             ' A non-numeric sector makes CInt throw, and the inner Catch then sets
                             ' SectorWhk to "" without reporting an error.
-                            Dim SectorI As Integer = CInt(EmployerData(whkcnt + 21))
+                            Dim SectorI As Integer = CInt(WG(whkcnt + 21))
                             ' The range check depends on LvpLaatste, so LeesFondsen2006 must have
-                            ' run before this. Column Slipvelden (15) of FondsTable holds field 14
+                            ' run before this. Column Slipvelden (15) of lvp6 holds field 14
                             ' of the fondsen line, because that reader shifts fields by one.
-                            If SectorI > 0 And SectorI <= LvpLaatste AndAlso FondsTable(SectorI, Slipvelden).Length >= 6 _
-                            AndAlso FondsTable(SectorI, Slipvelden).Substring(0, 3) = "HK=" _
+                            If SectorI > 0 And SectorI <= LvpLaatste AndAlso lvp6(SectorI, Slipvelden).Length >= 6 _
+                            AndAlso lvp6(SectorI, Slipvelden).Substring(0, 3) = "HK=" _
                             Then
                                 ' For example "HK=123..." gives "123". If no block matches,
                                 ' SectorWhk keeps whatever value it had before this call.
-                                SectorWhk = FondsTable(SectorI, Slipvelden).Substring(3, 3)
+                                SectorWhk = lvp6(SectorI, Slipvelden).Substring(3, 3)
                                 Exit Do
                             End If
                         Catch ex As Exception
@@ -517,12 +517,12 @@ Partial Public Class GeneralFunctions
             Fase = 18
 
             ' SectorID is the first 3 characters of field 14, or "000" when the field is shorter.
-            If EmployerData(14).Length >= 3 Then SectorID = EmployerData(14).Substring(0, 3) Else SectorID = "000"
+            If WG(14).Length >= 3 Then SectorID = WG(14).Substring(0, 3) Else SectorID = "000"
 
             ' Field 40 is padded with "0" to at least 60 characters.
-            If EmployerData(40).Length < 60 Then
-                Do While EmployerData(40).Length < 60
-                    EmployerData(40) &= "0"
+            If WG(40).Length < 60 Then
+                Do While WG(40).Length < 60
+                    WG(40) &= "0"
                 Loop
             End If
 
@@ -535,12 +535,12 @@ Partial Public Class GeneralFunctions
     'Sectoren
     Public Shared Sub LeesSectoren()
         Try
-            ' This sets the shared BookingFileName, so after this call SchrijfOpenBestandenFix
-            ' writes or removes "sectoren.fix" unless BookingFileName is set again.
-            BookingFileName = "sectoren.fix"
-            ErrorContext = BookingFileName
+            ' This sets the shared Bnaam, so after this call SchrijfOpenBestandenFix
+            ' writes or removes "sectoren.fix" unless Bnaam is set again.
+            Bnaam = "sectoren.fix"
+            ErBnaam = Bnaam
 
-            Using objStream As New StreamReader(DataPath & BookingFileName)
+            Using objStream As New StreamReader(Pad & Bnaam)
                 Do While Not objStream.EndOfStream
                     ' Sectlaatste is never reset here, so a second call appends after the entries
                     ' of the first.
@@ -557,7 +557,7 @@ Partial Public Class GeneralFunctions
     Public Shared Sub Pause(ByVal dblSecs As Double)
         Try 'dblSecs is in seconden, dus 1.5= 1,5 sec
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
 
             ' CInt rounds, so 1.5 seconds becomes 1500 ms. A negative value other than -1 makes
             ' Sleep throw.
@@ -586,12 +586,12 @@ Partial Public Class GeneralFunctions
             Dim bi As Integer
 
             Fase = 0
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "emdex.dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "emdex.dat"
 
             Fase = 4
-            Using strFileWriter As New StreamWriter(ErrorContext)
+            Using strFileWriter As New StreamWriter(ErBnaam)
                 For bi = 1 To EmpLaatste
-                    strFileWriter.Write(""""c & EmployeeIndex(bi) & """" + Environment.NewLine)
+                    strFileWriter.Write(""""c & EmpDex(bi) & """" + Environment.NewLine)
                 Next
                 strFileWriter.Flush()
             End Using
@@ -605,14 +605,14 @@ Partial Public Class GeneralFunctions
     Public Shared Sub SchrijfEmpStam()
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Dim bi As Integer
             'combineer de umc 2003 informatie
             With sociaalInformatie
                 ' Field 41 is rebuilt from sociaalInformatie before writing. The order of the
                 ' parts is the stored layout of that field, so reordering changes what every
                 ' position means.
-                EmployeeFields(41) = .invloedVerzekeringsPlicht & ";" &
+                Emp(41) = .invloedVerzekeringsPlicht & ";" &
                           .contractDuur & ";" &
                           .codeLagerLoon & ";" &
                           .arbeidsPatroon & ";" &
@@ -631,7 +631,7 @@ Partial Public Class GeneralFunctions
             With olpInformatie
                 ' Field 43 is rebuilt from olpInformatie in the same way, and its part order is
                 ' its stored layout.
-                EmployeeFields(43) = .caoCode & ";" &
+                Emp(43) = .caoCode & ";" &
                           .beroepenCode & ";" &
                           .aanleveringsCode & ";" &
                           .olpCode & ";" &
@@ -645,11 +645,11 @@ Partial Public Class GeneralFunctions
 
             End With
             Fase = 3
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "EM" & EmployeeNumber & ".dat"
-            Using strFileWriter As New StreamWriter(ErrorContext)
+            ErBnaam = Pad & WgNr & "\" & WgNr & "EM" & EmpNr & ".dat"
+            Using strFileWriter As New StreamWriter(ErBnaam)
                 ' Always exactly 211 lines are written, the same range LeesEmpStam clears.
                 For bi = 1 To 211
-                    strFileWriter.Write(""""c & EmployeeFields(bi) & """" + Environment.NewLine)
+                    strFileWriter.Write(""""c & Emp(bi) & """" + Environment.NewLine)
                 Next
                 strFileWriter.Flush()
 
@@ -665,10 +665,10 @@ Partial Public Class GeneralFunctions
             Dim bi As Integer
 
             Fase = 0
-            ErrorContext = DataPath & "licgeg.kop"
+            ErBnaam = Pad & "licgeg.kop"
 
             Fase = 9
-            Using strFileWriter As New StreamWriter(ErrorContext)
+            Using strFileWriter As New StreamWriter(ErBnaam)
                 ' Always 100 lines are written, while LeesLicentieGegevens reads as many lines as
                 ' the file has.
                 For bi = 1 To 100
@@ -683,30 +683,30 @@ Partial Public Class GeneralFunctions
     End Sub
 
     Public Shared Sub SchrijfOpenBestandenFix(ByVal writeFile As Boolean, Optional ByVal ClearAll As Boolean = False)
-        ' geen schrijven indien de BookingFileName niet is gevuld.
+        ' geen schrijven indien de Bnaam niet is gevuld.
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Dim boekstukFile As List(Of String)
             boekstukFile = New List(Of String)
 
             Fase = 3
-            If BookingFileName Is Nothing And Not ClearAll Then Exit Sub
-            ErrorContext = DataPath & "openbest.fix"
+            If Bnaam Is Nothing And Not ClearAll Then Exit Sub
+            ErBnaam = Pad & "openbest.fix"
 
             If writeFile Then
                 Fase = 14
                 ' schrijf de boekstuknaam om
-                Using strFileWriter As New StreamWriter(ErrorContext)
+                Using strFileWriter As New StreamWriter(ErBnaam)
                     ' StreamWriter overwrites, so afterwards the file holds only the current
                     ' booking name.
-                    strFileWriter.WriteLine(BookingFileName)
+                    strFileWriter.WriteLine(Bnaam)
                 End Using
             Else
                 Fase = 18
                 ' verwijder de boekstuknaam, ga eerst de fil inlezen begin nieuwe lijst
                 If Not ClearAll Then
-                    Using strFileReader As New StreamReader(ErrorContext)
+                    Using strFileReader As New StreamReader(ErBnaam)
                         Do While Not strFileReader.EndOfStream
                             boekstukFile.Add(strFileReader.ReadLine())
                         Loop
@@ -714,24 +714,24 @@ Partial Public Class GeneralFunctions
                     ' maak de nieuwe lijst met boekstuknummers zonder de laatst afgehandelde
                     Fase = 31
                     For Each wisBestand As String In boekstukFile
-                        ' Only the first list entry that contains BookingFileName anywhere in it
+                        ' Only the first list entry that contains Bnaam anywhere in it
                         ' is removed. The Exit For is required, because removing from the list and
                         ' then letting For Each move on throws an InvalidOperationException.
-                        If wisBestand.Contains(BookingFileName) Then
+                        If wisBestand.Contains(Bnaam) Then
                             boekstukFile.Remove(wisBestand)
                             Exit For
                         End If
                     Next
                     Fase = 37
                     ' overschrijf het openbest.fix file met de nieuwe lijst
-                    Using strFileWriter As New StreamWriter(ErrorContext)
+                    Using strFileWriter As New StreamWriter(ErBnaam)
                         For Each bestand As String In boekstukFile
                             strFileWriter.WriteLine(bestand)
                         Next
                     End Using
                 Else
                     'Alle boekstukken moeten afgesloten worden.
-                    System.IO.File.Create(ErrorContext).Dispose()
+                    System.IO.File.Create(ErBnaam).Dispose()
                     'verzeker je ervan dat het bestand leeg is en bewaar het bestand.
 
                 End If
@@ -751,28 +751,28 @@ Partial Public Class GeneralFunctions
         Try
             Dim bi, br As Integer
             Fase = 0
-            ErrorContext = strLocWgNr
+            ErBnaam = strLocWgNr
             BoeknEind = False
 
             Fase = 3
             'clear the lsf file
             For row As Integer = 0 To 10000
                 For col As Integer = 0 To Slipvelden
-                    SlipFields(row, col) = ""
+                    SL(row, col) = ""
                 Next
             Next
 
             Fase = 5
-            ErrorContext = DataPath & strLocWgNr & "\" & strLocWgNr & "SL" & strLocEmpnr & ".dat"
+            ErBnaam = Pad & strLocWgNr & "\" & strLocWgNr & "SL" & strLocEmpnr & ".dat"
 
             ' A missing file is marked with "LEEG" in row 1, sets lsfLaatste to 1 and returns
             ' False.
-            If Not File.Exists(ErrorContext) Then
-                SlipFields(1, 1) = "LEEG"
+            If Not File.Exists(ErBnaam) Then
+                SL(1, 1) = "LEEG"
                 lsfLaatste = 1
                 Return False
             Else
-                Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(ErrorContext)
+                Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(ErBnaam)
                     Fase = 6
                     With MyReader
                         .TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
@@ -788,15 +788,15 @@ Partial Public Class GeneralFunctions
                                 ' is reported by the inner Catch.
                                 For bii As Integer = 0 To strCurrentField.Length - 1
                                     bi = bi + 1
-                                    ErrorContext = bi.ToString() & "= " & br.ToString()
+                                    ErBnaam = bi.ToString() & "= " & br.ToString()
                                     'get rid of apostrophes
-                                    SlipFields(br, bi) = strCurrentField(bii).Replace("""", "")
+                                    SL(br, bi) = strCurrentField(bii).Replace("""", "")
                                 Next
                                 bi = 0
                             Loop
                             lsfLaatste = br
                         Catch ex As MalformedLineException
-                            ErrorContext = ErrorContext & " malformed"
+                            ErBnaam = ErBnaam & " malformed"
                             ErModule = "GeneralFunctions - LeesSlipFile"
                             ErPres()
                             Return False
@@ -809,8 +809,8 @@ Partial Public Class GeneralFunctions
                 End Using
             End If
             ' If() turns Nothing into "" before the test. A non-numeric column 9 in row 1 triggers
-            ' the serial repair. SlipFields still holds the values read before that repair.
-            If Not IsNumeric(If(SlipFields(1, 9), "")) Then
+            ' the serial repair. SL still holds the values read before that repair.
+            If Not IsNumeric(If(SL(1, 9), "")) Then
                 FixSlipsSerials(strLocWgNr, strLocEmpnr)
             End If
             Return True

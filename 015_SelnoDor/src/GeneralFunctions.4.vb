@@ -7,7 +7,7 @@ Partial Public Class GeneralFunctions
     Public Shared Function GetNextSlipSerial(slipsArray As String(,), requestedPeriod As Integer) As String
         Dim slipsUbound As Integer = slipsArray.GetUpperBound(0)
         Dim volgendeSerieNr As Integer = 0
-        ' A second bound of Slipvelden means 16 columns in the 1-based layout of SlipFields, so
+        ' A second bound of Slipvelden means 16 columns in the 1-based layout of SL, so
         ' marker, period and serial sit one column further right than in the 0-based array from
         ' GetSlips.
         Dim blnNewFile As Boolean = (slipsArray.GetUpperBound(1) = Slipvelden)
@@ -35,7 +35,7 @@ Partial Public Class GeneralFunctions
         ' A missing or empty file still gives one row of empty fields, indexed 0 to Slipvelden -
         ' 1.
         Dim slArray(0, Slipvelden - 1) As String
-        Dim slipsFileName As String = DataPath & wgNr & "\" & wgNr & "SL" & wnNr & ".dat"
+        Dim slipsFileName As String = Pad & wgNr & "\" & wgNr & "SL" & wnNr & ".dat"
         If Not System.IO.File.Exists(slipsFileName) Then Return slArray ' we verwachten na 2026 lege slips-bestanden, oude bestanden niet, die hebben alleen de StartSlip regel
         Dim readText() As String = System.IO.File.ReadAllLines(slipsFileName)
         Dim slipsUbound As Integer = readText.GetUpperBound(0)
@@ -88,7 +88,7 @@ Partial Public Class GeneralFunctions
                 End If
             Next
             ' This replaces the whole file. Fields are written without quotes.
-            System.IO.File.WriteAllText(DataPath & wgNr & "\" & wgNr & "SL" & wnNr & ".dat", sb.ToString)
+            System.IO.File.WriteAllText(Pad & wgNr & "\" & wgNr & "SL" & wnNr & ".dat", sb.ToString)
         Catch ex As Exception
             If IsDeveloper() Then Throw ex
             ErModule = "GeneralFunctions - SchrijfSlipfile"
@@ -97,10 +97,10 @@ Partial Public Class GeneralFunctions
     End Sub
 
     Public Shared Sub SchrijfSlipFile(strLocWgNr As String, strLocEmpnr As String)
-        SaveSlips(SlipFields, strLocWgNr, strLocEmpnr)
-        ' In the 1-based SlipFields, (1, 9) is the serial of the first row. FixSlipsSerials runs
+        SaveSlips(SL, strLocWgNr, strLocEmpnr)
+        ' In the 1-based SL, (1, 9) is the serial of the first row. FixSlipsSerials runs
         ' only after the file is written.
-        If Not IsNumeric(If(SlipFields(1, 9), "")) Then
+        If Not IsNumeric(If(SL(1, 9), "")) Then
             FixSlipsSerials(strLocWgNr, strLocEmpnr)
         End If
     End Sub
@@ -108,7 +108,7 @@ Partial Public Class GeneralFunctions
     Public Shared Sub SchrijfVPMeld(fileName As String, regel As String)
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Fase = 5
             Dim strCheck As IO.StreamWriter
             If Not IO.File.Exists(fileName) Then
@@ -129,11 +129,11 @@ Partial Public Class GeneralFunctions
     Public Shared Sub SchrijfWgDex()
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Fase = 4
-            ' ErrorContext holds the file path so the error report shows which file failed.
-            ErrorContext = DataPath & "DEXWG.KOP"
-            Dim myStream As System.IO.StreamWriter = New IO.StreamWriter(ErrorContext)
+            ' ErBnaam holds the file path so the error report shows which file failed.
+            ErBnaam = Pad & "DEXWG.KOP"
+            Dim myStream As System.IO.StreamWriter = New IO.StreamWriter(ErBnaam)
             Dim myCount As Integer
             Using myStream
                 ' Index 0 is never written. Each entry becomes one quoted line.
@@ -150,10 +150,10 @@ Partial Public Class GeneralFunctions
     Public Shared Sub SchrijfWgReserv()
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Fase = 15
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "reser.dat"
-            Using myStream As New IO.StreamWriter(ErrorContext)
+            ErBnaam = Pad & WgNr & "\" & WgNr & "reser.dat"
+            Using myStream As New IO.StreamWriter(ErBnaam)
                 ' This writes 9 × 30 = 270 quoted lines in row order, with index 0 of both
                 ' dimensions skipped.
                 For num As Integer = 1 To 9
@@ -172,13 +172,13 @@ Partial Public Class GeneralFunctions
     Public Shared Sub SchrijfWgStam()
         Try
             Fase = 0
-            ErrorContext = ""
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "WG.dat"
+            ErBnaam = ""
+            ErBnaam = Pad & WgNr & "\" & WgNr & "WG.dat"
             Fase = 6
-            Using myStream As New IO.StreamWriter(ErrorContext)
-                ' EmployerData needs an upper bound of at least 950. Index 0 is not written.
+            Using myStream As New IO.StreamWriter(ErBnaam)
+                ' WG needs an upper bound of at least 950. Index 0 is not written.
                 For num As Integer = 1 To 950
-                    myStream.Write(Chr(34) & EmployerData(num) & Chr(34) & System.Environment.NewLine)
+                    myStream.Write(Chr(34) & WG(num) & Chr(34) & System.Environment.NewLine)
                 Next
                 myStream.Flush()
             End Using
@@ -191,7 +191,7 @@ Partial Public Class GeneralFunctions
     Public Shared Sub SetReportPosition(frm As Form)
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             ' A minimized window is not recorded.
             If frm.WindowState = FormWindowState.Minimized Then Exit Sub
             Dim waar As String
@@ -318,16 +318,16 @@ Partial Public Class GeneralFunctions
     Public Shared Sub UniekePeriodeJaNee(Upernr As Integer)
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             UniekePeriode = True
             Dim periodenr As Integer = 0
             ' With one slip row or none, the period always counts as unique.
             If lsfLaatste > 1 Then
-                Dim fromper As Short = SlipFields(1, 2)
+                Dim fromper As Short = SL(1, 2)
                 For periodenr = 1 To lsfLaatste
                     ' A non-numeric period makes CShort raise, and the scan ends in the error
                     ' handler.
-                    If SlipFields(periodenr, 1) = "STARTSLIP" AndAlso CShort(SlipFields(periodenr, 2)) = Upernr Then
+                    If SL(periodenr, 1) = "STARTSLIP" AndAlso CShort(SL(periodenr, 2)) = Upernr Then
                         UniekePeriode = False
                     End If
                 Next
@@ -342,7 +342,7 @@ Partial Public Class GeneralFunctions
         Dim beginPos As Integer
         Try
             Fase = 0
-            ErrorContext = OorsprStr
+            ErBnaam = OorsprStr
             stringlengte = Len(OorsprStr)
             beginPos = Pos - 1
             ' Pos is 1-based. A short string is padded with spaces first. For example, "AB", Pos
@@ -357,7 +357,7 @@ Partial Public Class GeneralFunctions
             Return Left(OorsprStr, beginPos) & Vervangdoor & Right(OorsprStr, stringlengte - beginPos - Len(Vervangdoor))
         Catch myerror As Exception
             ErModule = "GeneralFunctions - Function VervangDeelString"
-            ErrorContext = OorsprStr
+            ErBnaam = OorsprStr
             ErPres()
             Return OorsprStr
         End Try
@@ -365,11 +365,11 @@ Partial Public Class GeneralFunctions
     Public Shared Sub VPmeldExportAlles(mSVMeenemen As Boolean, vpReady As Boolean)
         Try
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             For myCount As Integer = 1 To EmpLaatste
                 ' The employee number is the first 4 characters of the index entry. It is set in
                 ' the shared field because the next calls take no employee argument.
-                EmployeeNumber = EmployeeIndex(myCount).Substring(0, 4)
+                EmpNr = EmpDex(myCount).Substring(0, 4)
                 LeesEmployeeForVPmeld()
                 ' An error for one employee ends the loop, and the remaining employees are not
                 ' exported.

@@ -18,9 +18,9 @@ Partial Public Class GeneralFunctions
         Try
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Fase = 2
-            pad = EmployerData(45)
+            pad = WG(45)
             If pad.Substring(pad.Length - 1, 1) <> "\" Then pad &= "\"
             Fase = 3
             ' The first file GetFiles returns is used. IMP000001.txt in the same folder is used
@@ -35,19 +35,19 @@ Partial Public Class GeneralFunctions
             Fase = 101
             vpMeld = """_PS1.1"";" '1
             Fase = 102
-            vpMeld &= EmployeeFields(9).Replace(".", "") & ";" '2 emp.socialeverzerkeringsnr2()
+            vpMeld &= Emp(9).Replace(".", "") & ";" '2 emp.socialeverzerkeringsnr2()
             Fase = 103
-            vpMeld &= """" & EmployerData(12).Replace(".", "") & """;" '3
+            vpMeld &= """" & WG(12).Replace(".", "") & """;" '3
             Fase = 104
-            Dim mNaam As String = EmployeeFields(1).Trim
+            Dim mNaam As String = Emp(1).Trim
             If mNaam.Length > 25 Then mNaam = mNaam.Substring(0, 25)
             vpMeld &= """" & mNaam & """;" '4
             Fase = 105
-            ' The padded value is written back into EmployeeFields(2), so the shared employee
+            ' The padded value is written back into Emp(2), so the shared employee
             ' fields change as a side effect. The first 10 characters hold the initials and the
             ' rest holds the prefix.
-            If EmployeeFields(2).Length < 11 Then EmployeeFields(2) = AddCharToString(EmployeeFields(2), " ", EmployeeFields(2).Length + 10, StartPosition.ToEnd, 0)
-            Dim mVoorv As String = EmployeeFields(2).Substring(10, EmployeeFields(2).Length - 10)
+            If Emp(2).Length < 11 Then Emp(2) = AddCharToString(Emp(2), " ", Emp(2).Length + 10, StartPosition.ToEnd, 0)
+            Dim mVoorv As String = Emp(2).Substring(10, Emp(2).Length - 10)
             If mVoorv = "" Then mVoorv = " "
             ' A prefix that is empty or starts with a space is sent as "@".
             If mVoorv.Substring(0, 1) = " " Then mVoorv = "@"
@@ -56,23 +56,23 @@ Partial Public Class GeneralFunctions
             Fase = 106
             vpMeld &= """@"";" '6 Geslacht V
             Fase = 107
-            If EmployeeFields(2).Length < 11 Then EmployeeFields(2) = AddCharToString(EmployeeFields(2), " ", EmployeeFields(2).Length + 10, StartPosition.ToEnd, 0)
-            Dim mInit As String = EmployeeFields(2).Substring(0, 10).Trim.Replace(".", "")
+            If Emp(2).Length < 11 Then Emp(2) = AddCharToString(Emp(2), " ", Emp(2).Length + 10, StartPosition.ToEnd, 0)
+            Dim mInit As String = Emp(2).Substring(0, 10).Trim.Replace(".", "")
             If mInit.Length > 6 Then mInit = mInit.Substring(0, 6)
             vpMeld &= """" & mInit & """;" '7
             Fase = 108
             ' Turns a dd?mm?yyyy field into yyyymmdd, for example "05/03/1980" into "19800305". A
             ' field shorter than 10 characters throws and aborts the whole record.
-            vpMeld &= EmployeeFields(10).Substring(6, 4) & EmployeeFields(10).Substring(3, 2) & EmployeeFields(10).Substring(0, 2) & ";" '8 dtmCHRNAISSANCE)
+            vpMeld &= Emp(10).Substring(6, 4) & Emp(10).Substring(3, 2) & Emp(10).Substring(0, 2) & ";" '8 dtmCHRNAISSANCE)
             Fase = 109
             ' Only the second character is tested, and a field shorter than two characters throws.
-            If EmployeeFields(11).Substring(1, 1).ToUpper = "V" Then vpMeld &= "2;" Else vpMeld &= "1;" '9 wnmSEXE() ,M F V K
+            If Emp(11).Substring(1, 1).ToUpper = "V" Then vpMeld &= "2;" Else vpMeld &= "1;" '9 wnmSEXE() ,M F V K
             Fase = 110
-            If Val(EmployeeFields(11)) = 2 Then vpMeld &= "2;" Else vpMeld &= "1;" '10 wni DONT "M" 1 "V" 2
+            If Val(Emp(11)) = 2 Then vpMeld &= "2;" Else vpMeld &= "1;" '10 wni DONT "M" 1 "V" 2
             Fase = 111
             vpMeld &= "@;" '11 emp.sex4()
             Fase = 112
-            Dim mNatNr As String = EmployeeFields(16).Trim
+            Dim mNatNr As String = Emp(16).Trim
             If mNatNr = "" Then mNatNr = "@"
             ' A leading lowercase "p" is dropped only when it is the first character.
             If mNatNr.IndexOf("p") = 0 Then mNatNr = mNatNr.Substring(1).Trim
@@ -83,12 +83,12 @@ Partial Public Class GeneralFunctions
             Fase = 114
             vpMeld &= """@"";" '15 _emp.brxmemo(0)
             Fase = 115
-            Dim mStraat As String = EmployeeFields(3).Trim
+            Dim mStraat As String = Emp(3).Trim
             If mStraat = "" Then mStraat = "@"
             If mStraat.Length > 24 Then mStraat = mStraat.Substring(0, 24)
             vpMeld &= """" & mStraat & """;" '16 emp.adres()
             Fase = 116
-            Dim mNummer As String = EmployeeFields(4).Trim
+            Dim mNummer As String = Emp(4).Trim
             'hoofd en toevoeging scheiden (zeker bij 0000 AB XX of 0000 XX
             Fase = 1161
             ' Only the leading digits go into mBericht, the house number. Everything from the
@@ -112,15 +112,15 @@ Partial Public Class GeneralFunctions
             If mDecimalen.Length > 4 Then mDecimalen = mDecimalen.Substring(0, 4)
             vpMeld &= mBericht & ";""" & mDecimalen & """;" '17 100; bus 1 = 100 a bus 1 '17 emp.adres2() BUS en nummer
             Fase = 118
-            Dim mPostC As String = EmployeeFields(5).Replace(" ", "").Trim
+            Dim mPostC As String = Emp(5).Replace(" ", "").Trim
             mPostC = mPostC.Replace("_", "")
             vpMeld &= """" & mPostC & """;" '18 emp.adres3()
             Fase = 119
-            Dim mPlaats As String = EmployeeFields(6).Trim
+            Dim mPlaats As String = Emp(6).Trim
             If mPlaats.Length > 24 Then mPlaats = mPlaats.Substring(0, 24)
             vpMeld &= """" & mPlaats & """;" '19 emp.adres4()
             Fase = 120
-            Dim mTaalaard As String = EmployeeFields(7).Trim
+            Dim mTaalaard As String = Emp(7).Trim
             If mTaalaard.Length = 0 Then
                 mTaalaard = "@"
             ElseIf mTaalaard.Substring(0, 2).ToUpper = "NL" Or mTaalaard.Substring(0, 2).ToUpper = "NE" Then
@@ -131,7 +131,7 @@ Partial Public Class GeneralFunctions
             Fase = 121
             vpMeld &= """@"";" ' 21 emp.tpost()
             Fase = 122
-            Dim mTelefoon As String = EmployeeFields(8).Trim
+            Dim mTelefoon As String = Emp(8).Trim
             If mTelefoon.Length = 0 Then
                 mTelefoon = "@"
             ElseIf mTelefoon.Length > Slipvelden Then
@@ -147,7 +147,7 @@ Partial Public Class GeneralFunctions
             Fase = 26
             vpMeld &= """@"";" '26 toevoeging postbus.
             Fase = 27
-            Dim mPostNr As String = EmployeeFields(31).Trim
+            Dim mPostNr As String = Emp(31).Trim
             If mPostNr.Length = 0 Then
                 mPostNr = "@"
             ElseIf mPostNr.Length > 6 Then
@@ -159,16 +159,16 @@ Partial Public Class GeneralFunctions
             Fase = 29
             ' Only an exactly 10-character date is rearranged to yyyymmdd. Anything else becomes
             ' "@".
-            If EmployeeFields(32).Trim.Length = 10 Then
-                vpMeld &= """" & EmployeeFields(32).Substring(6, 4) & EmployeeFields(32).Substring(3, 2) & EmployeeFields(32).Substring(0, 2) & """;" '29 emp.vervallen()
+            If Emp(32).Trim.Length = 10 Then
+                vpMeld &= """" & Emp(32).Substring(6, 4) & Emp(32).Substring(3, 2) & Emp(32).Substring(0, 2) & """;" '29 emp.vervallen()
             Else
                 vpMeld &= """@"";"
             End If
             Fase = 30
             vpMeld &= "@;" '30 emp.mvervallen()
             Fase = 31
-            If EmployeeFields(35).Trim.Length = 10 Then
-                vpMeld &= """" & EmployeeFields(35).Substring(6, 4) & EmployeeFields(35).Substring(3, 2) & EmployeeFields(35).Substring(0, 2) & """;" '31 emp.vervallen()
+            If Emp(35).Trim.Length = 10 Then
+                vpMeld &= """" & Emp(35).Substring(6, 4) & Emp(35).Substring(3, 2) & Emp(35).Substring(0, 2) & """;" '31 emp.vervallen()
             Else
                 vpMeld &= """@"";"
             End If
@@ -192,9 +192,9 @@ Partial Public Class GeneralFunctions
                 If Val(VPCodeAard) <> 0 Then
                     mAard = VPCodeAard.ToString
                 Else
-                    If Val(EmployeeFields(18)) = 1 Then
+                    If Val(Emp(18)) = 1 Then
                         mAard = "3" 'Leerling
-                    ElseIf EmployeeFields(14) = EmployeeFields(19) Then
+                    ElseIf Emp(14) = Emp(19) Then
                         mAard = "*" 'Stage
                     End If
                 End If
@@ -209,22 +209,22 @@ Partial Public Class GeneralFunctions
                 vpMeld &= """@"";" 'Detachering
                 vpMeld &= """@"";" 'Matrix
                 Fase = 12
-                Dim ontslagReden As String = EmployeeFields(13).Trim
+                Dim ontslagReden As String = Emp(13).Trim
                 If ontslagReden.Length = 0 Or ontslagReden = ".." Then ontslagReden = "@"
                 vpMeld &= """" & ontslagReden & """;" 'wnmReasonForStatutChange()
                 Fase = 13
                 ' The entry date must be dd?mm?yyyy with at least 10 characters, or the record is
                 ' lost.
-                vpMeld &= EmployeeFields(14).Substring(6, 4) & EmployeeFields(14).Substring(3, 2) & EmployeeFields(14).Substring(0, 2) & ";" 'emp.datumindienst()) ' WNDDIENST
+                vpMeld &= Emp(14).Substring(6, 4) & Emp(14).Substring(3, 2) & Emp(14).Substring(0, 2) & ";" 'emp.datumindienst()) ' WNDDIENST
                 Fase = 14
-                If IsDate(EmployeeFields(19)) Then
-                    vpMeld &= EmployeeFields(19).Substring(6, 4) & EmployeeFields(19).Substring(3, 2) & EmployeeFields(19).Substring(0, 2) & ";" 'wnToDateExecution()
+                If IsDate(Emp(19)) Then
+                    vpMeld &= Emp(19).Substring(6, 4) & Emp(19).Substring(3, 2) & Emp(19).Substring(0, 2) & ";" 'wnToDateExecution()
                 Else
                     vpMeld &= "@;" 'wnToDateExecution()
                 End If
 
                 Fase = Slipvelden
-                Dim mSchaal As String = EmployeeFields(40).Trim
+                Dim mSchaal As String = Emp(40).Trim
                 ' Zero or non-numeric gives "@", and a single digit is zero-padded, so "7" becomes
                 ' "07".
                 If Val(mSchaal) = 0 Then
@@ -270,7 +270,7 @@ Partial Public Class GeneralFunctions
                     ' The weekly figure times four is rounded by Convert.ToInt16. For example 20
                     ' gives 80, but 25 gives 100, which is above 99 and is written as "@". An
                     ' empty or zero field falls back to 20, and a shift pattern always writes 0.
-                    mGlobalWeek = Convert.ToInt16(Val(EmployeeFields(92)) * 4) 'to monthly value
+                    mGlobalWeek = Convert.ToInt16(Val(Emp(92)) * 4) 'to monthly value
                     If mGlobalWeek = 0 Then mGlobalWeek = 20 'default value
                 Else
                     Fase = 213
@@ -285,11 +285,11 @@ Partial Public Class GeneralFunctions
                 Fase = 22
                 ' Builds hhmm. The hours are kept only when they are one or two characters after
                 ' padding, so "8" becomes "0800". Longer values give "00" hours.
-                Dim mDuur As String = Replace(EmployeeFields(93).Trim, ",", ".")
+                Dim mDuur As String = Replace(Emp(93).Trim, ",", ".")
                 If mDuur.Length = 1 Then mDuur = "0" & mDuur
                 If mDuur.Length <> 2 Then mDuur = "00"
                 Fase = 221
-                Dim a As Double = Val(EmployeeFields(93)) - Val(mDuur)
+                Dim a As Double = Val(Emp(93)) - Val(mDuur)
                 Dim mMinuten As String
                 If a > 0 Then
                     Fase = 222
@@ -306,7 +306,7 @@ Partial Public Class GeneralFunctions
                 vpMeld &= "@;" '23 Transport
                 Fase = 24
                 'wnbFunded()
-                Dim mSubsidie As String = EmployeeFields(45).Trim
+                Dim mSubsidie As String = Emp(45).Trim
                 ' Empty, dot-first or zero values become "@". Otherwise only the last four
                 ' characters are kept.
                 If mSubsidie.Length = 0 Or mSubsidie.IndexOf(".") = 0 Or Val(mSubsidie) = 0 Then
@@ -326,12 +326,12 @@ Partial Public Class GeneralFunctions
                 ' 95. Either flag set gives "1", and "N" at p*30+21 then gives "0". Without a
                 ' match the value stays "2".
                 For c As Integer = 1 To 20
-                    If (EmployerData(c * 30 + 22) & "******").Substring(0, 6) = "WNSWAO" Then p = c
+                    If (WG(c * 30 + 22) & "******").Substring(0, 6) = "WNSWAO" Then p = c
                 Next
                 If p > 0 And p < 13 Then
-                    If EmployeeFields(94).Substring(p - 1, 1) = "1" Or EmployeeFields(95).Substring(p - 1, 1) = "1" Then
+                    If Emp(94).Substring(p - 1, 1) = "1" Or Emp(95).Substring(p - 1, 1) = "1" Then
                         Vakantie = "1" 'Half loon
-                        If EmployerData(p * 30 + 21) = "N" Then Vakantie = "0" 'enkel begin
+                        If WG(p * 30 + 21) = "N" Then Vakantie = "0" 'enkel begin
                     End If
                 End If
                 vpMeld &= Vakantie & ";" 'wniOne%Day()
@@ -340,13 +340,13 @@ Partial Public Class GeneralFunctions
                 Fase = 261
                 p = 0
                 For c As Integer = 1 To 20
-                    If (EmployerData(c * 30 + 22) & "******").Substring(0, 5) = "WNSWE" Then p = c 'pensioen..
+                    If (WG(c * 30 + 22) & "******").Substring(0, 5) = "WNSWE" Then p = c 'pensioen..
                 Next
                 Fase = 262
                 If p > 0 And p < 13 Then ', behoeft beslist aanpassing for pensioensgerechtigde leeftijd since 1-1-2013
-                    If EmployeeFields(94).Substring(p - 1, 1) = "1" Or EmployeeFields(95).Substring(p - 1, 1) = "1" Then
+                    If Emp(94).Substring(p - 1, 1) = "1" Or Emp(95).Substring(p - 1, 1) = "1" Then
                         Pension = "1" 'Half loon
-                        If EmployerData(p * 30 + 21) = "N" Then Pension = "0" 'enkel begin
+                        If WG(p * 30 + 21) = "N" Then Pension = "0" 'enkel begin
                     End If
                 End If
                 Fase = 263
@@ -354,13 +354,13 @@ Partial Public Class GeneralFunctions
                 ' position found above is checked a second time. A WNSWAO entry also matches this
                 ' five-character prefix, and the last match wins.
                 For c As Integer = 1 To 20
-                    If (EmployerData(c * 30 + 22) & "******").Substring(0, 5) = "WNSWA" Then p = c 'Aanvullingsvergoeding
+                    If (WG(c * 30 + 22) & "******").Substring(0, 5) = "WNSWA" Then p = c 'Aanvullingsvergoeding
                 Next
                 Fase = 264
                 If p > 0 And p < 13 Then
-                    If EmployeeFields(94).Substring(p - 1, 1) = "1" Or EmployeeFields(95).Substring(p - 1, 1) = "1" Then
+                    If Emp(94).Substring(p - 1, 1) = "1" Or Emp(95).Substring(p - 1, 1) = "1" Then
                         Pension = "1" 'Half loon
-                        If EmployerData(p * 30 + 21) = "N" Then Pension = "0" 'enkel begin
+                        If WG(p * 30 + 21) = "N" Then Pension = "0" 'enkel begin
                     End If
                 End If
                 vpMeld &= Pension & ";" 'wniOnePension()
@@ -369,22 +369,22 @@ Partial Public Class GeneralFunctions
                 Fase = 271
                 p = 0
                 For c As Integer = 1 To 20
-                    If (EmployerData(c * 30 + 22) & "******").Substring(0, 6) = "WNSZFW" Then p = c
+                    If (WG(c * 30 + 22) & "******").Substring(0, 6) = "WNSZFW" Then p = c
                 Next
                 Fase = 272
                 If p > 0 And p < 13 Then
-                    If EmployeeFields(94).Substring(p - 1, 1) = "1" Or EmployeeFields(95).Substring(p - 1, 1) = "1" Then
+                    If Emp(94).Substring(p - 1, 1) = "1" Or Emp(95).Substring(p - 1, 1) = "1" Then
                         maandloon = "1" 'Half loon
-                        If EmployerData(p * 30 + 21) = "N" Then maandloon = "0" 'enkel begin
+                        If WG(p * 30 + 21) = "N" Then maandloon = "0" 'enkel begin
                     End If
                 End If
                 vpMeld &= maandloon & ";" 'wniOneSalary()
                 Fase = 28
                 vpMeld &= "@;" 'wnmOtherInformation()
                 Fase = 29
-                ' EmployeeNumber needs at least four characters, because characters 2 to 4 are
+                ' EmpNr needs at least four characters, because characters 2 to 4 are
                 ' used.
-                vpMeld &= """" & EmployerNumber & "-" & EmployeeNumber.Substring(1, 3) & """;" '30 wnmNoNiss()
+                vpMeld &= """" & WgNr & "-" & EmpNr.Substring(1, 3) & """;" '30 wnmNoNiss()
                 Fase = 30
                 vpMeld &= "@;" '31 wnmNoNissBis()
                 Fase = 31
@@ -420,7 +420,7 @@ Partial Public Class GeneralFunctions
         Try
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
             If SorteerOpNummer = True Then
                 Array.Sort(WGdex, 0, WGDexlaatste + 1)
             Else
@@ -454,28 +454,28 @@ Partial Public Class GeneralFunctions
         Try
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
 
             Dim codeTijd As String = ""
             Dim healthDigits As String = ""
             If sorteerOpNummer = False Then
                 'nummers overvoeren
                 For w As Integer = 1 To EmpLaatste
-                    codeTijd = EmployeeIndex(w).Substring(0, 4)
-                    healthDigits = EmployeeIndex(w).Substring(4).Trim
+                    codeTijd = EmpDex(w).Substring(0, 4)
+                    healthDigits = EmpDex(w).Substring(4).Trim
                     ' For example "0012 Jansen" becomes "Jansen 0012" for the name sort and is
                     ' restored after it.
-                    EmployeeIndex(w) = healthDigits & " " & codeTijd
+                    EmpDex(w) = healthDigits & " " & codeTijd
                 Next
-                Array.Sort(EmployeeIndex, 0, EmpLaatste + 1)
+                Array.Sort(EmpDex, 0, EmpLaatste + 1)
                 'nummers terugnemen op plaats
                 For w As Integer = 1 To EmpLaatste
-                    codeTijd = EmployeeIndex(w).Substring(EmployeeIndex(w).Length - 4)
-                    healthDigits = EmployeeIndex(w).Substring(0, EmployeeIndex(w).Length - 4).Trim
-                    EmployeeIndex(w) = codeTijd & " " & healthDigits
+                    codeTijd = EmpDex(w).Substring(EmpDex(w).Length - 4)
+                    healthDigits = EmpDex(w).Substring(0, EmpDex(w).Length - 4).Trim
+                    EmpDex(w) = codeTijd & " " & healthDigits
                 Next
             Else
-                Array.Sort(EmployeeIndex, 0, EmpLaatste + 1)
+                Array.Sort(EmpDex, 0, EmpLaatste + 1)
             End If
 
         Catch ex As Exception
@@ -493,7 +493,7 @@ Partial Public Class GeneralFunctions
 
         Try
 
-            ErrorContext = value.ToString
+            ErBnaam = value.ToString
             'pleasebewarned met returnNothing in true mand aan nummer 0 wordt niks getoond
             If value = 0 And returnNothing = True Then Return Nothing
 
@@ -539,10 +539,10 @@ Partial Public Class GeneralFunctions
             ' In Visual Basic an empty string compares equal to Nothing, so "" returns "" here. A
             ' value made only of spaces gets past this check and returns Nothing below.
             If value = Nothing Then
-                ErrorContext = "Waarde is Nothing"
+                ErBnaam = "Waarde is Nothing"
                 Return ""
             Else
-                ErrorContext = value
+                ErBnaam = value
             End If
 
             value = Trim(value.Replace(" ", ""))
@@ -616,7 +616,7 @@ Partial Public Class GeneralFunctions
         Try
 
             Fase = 0
-            ErrorContext = datum1 & " " & datum2
+            ErBnaam = datum1 & " " & datum2
             If datum1.Length <> 10 Then FixDatum(datum1, "00/00/0000")
             If datum2.Length <> 10 Then FixDatum(datum2, "00/00/0000")
 
@@ -664,14 +664,14 @@ Partial Public Class GeneralFunctions
         Try
 
             Fase = 203
-            ErrorContext = DataPath & "layout.kop"
+            ErBnaam = Pad & "layout.kop"
 
-            Using sr As New StreamReader(ErrorContext)
-                ' Fills LayoutLines(1) to (5999), so the array needs at least 6000 slots, and
+            Using sr As New StreamReader(ErBnaam)
+                ' Fills LO(1) to (5999), so the array needs at least 6000 slots, and
                 ' index 0 is not filled. A shorter file makes ReadLine return Nothing and throw.
                 ' The error handler then runs, and the lines already read are kept.
                 For w As Integer = 1 To 5999
-                    LayoutLines(w) = sr.ReadLine.Replace(Chr(34), "")
+                    LO(w) = sr.ReadLine.Replace(Chr(34), "")
                 Next
 
             End Using
@@ -688,9 +688,9 @@ Partial Public Class GeneralFunctions
         Try
 
             Fase = 0
-            ErrorContext = ""
+            ErBnaam = ""
 
-            Using sr As New StreamReader(DataPath & "OPENMODU.FIX")
+            Using sr As New StreamReader(Pad & "OPENMODU.FIX")
                 While sr.EndOfStream = False
                     ' The match ignores case and removes quotes only from the file line.
                     If sr.ReadLine.Replace(Chr(34), "").ToUpper = moduleNaam.ToUpper Then Return True
@@ -710,7 +710,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Sub SchrijfOpenModuleFix(addToFile As Boolean, moduleName As String)
 
-        Dim file As String = DataPath & "OpenModu.Fix"
+        Dim file As String = Pad & "OpenModu.Fix"
         ' This creates an empty file first so the add and remove calls always find it. Dispose
         ' releases the handle File.Create leaves open. File names on Windows ignore case, so this
         ' is the same file CheckModuleOpen reads.

@@ -5,7 +5,6 @@ Imports SelnoDorCustomControls
 Imports SelnoDorDataClasses
 
 Partial Public Class GeneralFunctions
-    Public Const Slipvelden As Int32 = 15    '13 + 8/9 + 4 
 
 #Region "OpenmođificeFile"
 
@@ -61,7 +60,7 @@ Partial Public Class GeneralFunctions
 
     Private Shared Sub ShowPermissionsError()
         ' instellingen must be set, because its version number is read here.
-        MessageBox.Show($"Error 5. Het programma kan geen data schrijven in de map {DataPath}{System.Environment.NewLine}U heeft een rechtenprobleem.{System.Environment.NewLine}Start het systeem opnieuw op.{System.Environment.NewLine}Als dat niet helpt raadpleeg uw systeembeheerder.{System.Environment.NewLine}SelnoDor versie = {instellingen.versieNummer}{System.Environment.NewLine}", "Rechtenprobleem", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show($"Error 5. Het programma kan geen data schrijven in de map {Pad}{System.Environment.NewLine}U heeft een rechtenprobleem.{System.Environment.NewLine}Start het systeem opnieuw op.{System.Environment.NewLine}Als dat niet helpt raadpleeg uw systeembeheerder.{System.Environment.NewLine}SelnoDor versie = {instellingen.versieNummer}{System.Environment.NewLine}", "Rechtenprobleem", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
 #End Region
@@ -109,11 +108,11 @@ Partial Public Class GeneralFunctions
 
             Try
                 data(Kpos) = instellingen.naamKantoor  'naam kantoor
-                ' A "1" in character 12 of EmployerData(40) hides the office name on payslips, and
+                ' A "1" in character 12 of WG(40) hides the office name on payslips, and
                 ' one in character 13 hides it elsewhere. Characters 14 and 15 do the same for the
                 ' program name. "<> Nothing" is also False for an empty string.
-                If EmployerData(40) <> Nothing Then
-                    Dim temp As String = EmployerData(40)
+                If WG(40) <> Nothing Then
+                    Dim temp As String = WG(40)
                     If temp.Length >= 12 Then
                         If temp.Substring(11, 1) = "1" And isSlipFile Then
                             data(Kpos) = ""
@@ -126,8 +125,8 @@ Partial Public Class GeneralFunctions
                     LogiSign = "SelnoDor® Salaris"     'naam programma
                 End If
                 data(Lpos) = LogiSign
-                If EmployerData(40) <> Nothing Then
-                    Dim temp As String = EmployerData(40)
+                If WG(40) <> Nothing Then
+                    Dim temp As String = WG(40)
                     If temp.Length >= 14 Then
                         If isSlipFile And temp.Substring(13, 1) = "1" Then
                             data(Lpos) = ""
@@ -184,7 +183,7 @@ Partial Public Class GeneralFunctions
             Else
                 ' With a small licence set, only the employer whose number equals it gets real
                 ' headers. Every other employer gets the demo text, even when DemoVersie is False.
-                If EmployerNumber <> instellingen.kleineLicentie Then
+                If WgNr <> instellingen.kleineLicentie Then
                     For s As Integer = 1 To 6   'Demoversie
                         data(s) = "DEMONSTRATIE"
                     Next
@@ -193,8 +192,8 @@ Partial Public Class GeneralFunctions
             End If
 
             data(Kpos) = instellingen.naamKantoor  'naam kantoor
-            If EmployerData(40) <> Nothing Then
-                Dim temp As String = EmployerData(40)
+            If WG(40) <> Nothing Then
+                Dim temp As String = WG(40)
                 If temp.Length >= 12 Then
                     If isSlipFile And temp.Substring(11, 1) = "1" Then
                         data(Kpos) = ""
@@ -208,8 +207,8 @@ Partial Public Class GeneralFunctions
                 LogiSign = "SelnoDor® Salaris"     'naam programma
             End If
             data(Lpos) = LogiSign
-            If EmployerData(40) <> Nothing Then
-                Dim temp As String = EmployerData(40)
+            If WG(40) <> Nothing Then
+                Dim temp As String = WG(40)
                 If temp.Length >= 14 Then
                     If isSlipFile And temp.Substring(13, 1) = "1" Then
                         data(Lpos) = ""
@@ -228,7 +227,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Function Afronden(ByVal value As String, ByVal aantalDecimalen As Integer) As Double
         Try
-            ErrorContext = value
+            ErBnaam = value
             value = value.Replace(",", ".")
             ' Both comma and dot count as the decimal mark: they are first unified to a dot, then
             ' turned into a comma when the current culture uses one. Input is expected without
@@ -247,7 +246,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Function Afronden(ByVal value As Double, ByVal aantalDecimalen As Integer) As Double
         Try
-            ErrorContext = value.ToString()
+            ErBnaam = value.ToString()
             ' aantalDecimalen outside 0 to 15 makes Math.Round throw, which returns 0 via the
             ' Catch.
             Return Math.Round(value, aantalDecimalen, MidpointRounding.AwayFromZero)
@@ -264,7 +263,7 @@ Partial Public Class GeneralFunctions
     Private Shared Function CheckInvoer(ByRef value As String, ByVal mask As String) As Boolean
         Try
             Fase = 0
-            ErrorContext = value
+            ErBnaam = value
             If value.Trim.Length = 0 Then Return False
             If value.Replace(" ", "") = "//" Then Return False
             Dim temp As Integer
@@ -288,7 +287,7 @@ Partial Public Class GeneralFunctions
         Dim dtfi As DateTimeFormatInfo = New DateTimeFormatInfo()
         Try
             Fase = 0
-            ErrorContext = value
+            ErBnaam = value
             ' A day-month value gets the booking year appended, so it is read within boekJaar.
             If mask = "00/00" Then value = value & "-" & instellingen.boekJaar
 
@@ -326,7 +325,7 @@ Partial Public Class GeneralFunctions
         ConvertToInt32 = 0
         Dim tmpValue As Int32 = 0
 
-        ErrorContext = value
+        ErBnaam = value
         Try
             If value = "" Then Return 0
             If value = Nothing Then Return 0
@@ -357,7 +356,7 @@ Partial Public Class GeneralFunctions
     ''' </summary>
     Public Shared Function ConvertToInt32(ByVal value As Double) As Int32
         Try
-            ErrorContext = value.ToString()
+            ErBnaam = value.ToString()
             Dim valueStr As String = value.ToString()
 
             valueStr = valueStr.Replace(",", ".")
@@ -382,7 +381,7 @@ Partial Public Class GeneralFunctions
     ''' </summary>
     Public Shared Function ConvertToInt32(ByVal value As Decimal) As Int32
         Try
-            ErrorContext = value.ToString()
+            ErBnaam = value.ToString()
             Dim valueStr As String = value.ToString()
 
             valueStr = valueStr.Replace(",", ".")
@@ -404,7 +403,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Function ConvertToBoolean(ByVal value As String) As Boolean
         Try
-            ErrorContext = value
+            ErBnaam = value
             ' This also catches an empty string. Only "1", "ja" and "true" (in any case) count as
             ' True, with no trimming, so " 1" is False.
             If value = Nothing Then Return False
@@ -421,7 +420,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Function ConvertToBoolean(ByVal value As Integer) As Boolean
         Try
-            ErrorContext = value.ToString()
+            ErBnaam = value.ToString()
             ' Only 1 is True; VB's own True value, -1, gives False.
             If value = 1 Then
                 Return True
@@ -439,7 +438,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Function ConvertToDecimal(ByVal value As String) As Decimal
         Try
-            ErrorContext = value
+            ErBnaam = value
             If value = "" Then Return 0
             If value.IndexOf(".") = 0 Then value = "0" & value
             Dim tmpValue As Decimal
@@ -466,7 +465,7 @@ Partial Public Class GeneralFunctions
     Public Shared Function ConvertToDouble(ByVal value As String) As Double
         Try
             ' A Nothing value throws here and returns 0 via the Catch.
-            ErrorContext = "Wg " & EmployerNumber & " Emp " & EmployeeNumber & " Value " & value.ToString()
+            ErBnaam = "Wg " & WgNr & " Emp " & EmpNr & " Value " & value.ToString()
             If value.Trim() = "" Then Return 0
             ' "0.-", and any four-character value starting with it, is read as zero.
             If value = "0.-" Then value = "0"
@@ -507,18 +506,18 @@ Partial Public Class GeneralFunctions
 
     Public Shared Sub SchrijfLooncodesWn()
         Try
-            ErrorContext = ""
+            ErBnaam = ""
             Fase = 0
-            ' DataPath must end with a separator. Employer 12 and employee 7 give DataPath &
+            ' Pad must end with a separator. Employer 12 and employee 7 give Pad &
             ' "12\12LK7.dat", and that folder must exist.
-            ErrorContext = DataPath & EmployerNumber & "\" & EmployerNumber & "LK" & EmployeeNumber & ".dat"
-            Using s As New StreamWriter(ErrorContext)
-                ' This writes 60 quoted lines: row 1, then row 2 of EmployeeLoonCodes, for each
+            ErBnaam = Pad & WgNr & "\" & WgNr & "LK" & EmpNr & ".dat"
+            Using s As New StreamWriter(ErBnaam)
+                ' This writes 60 quoted lines: row 1, then row 2 of Wlk, for each
                 ' code from 1 to 30. The array must reach (2, 30), and an existing file is
                 ' overwritten.
                 For l As Integer = 1 To 30
-                    s.Write(Chr(34) & EmployeeLoonCodes(1, l) & Chr(34) & System.Environment.NewLine)
-                    s.Write(Chr(34) & EmployeeLoonCodes(2, l) & Chr(34) & System.Environment.NewLine)
+                    s.Write(Chr(34) & Wlk(1, l) & Chr(34) & System.Environment.NewLine)
+                    s.Write(Chr(34) & Wlk(2, l) & Chr(34) & System.Environment.NewLine)
                 Next
                 s.Flush()
             End Using
@@ -540,7 +539,7 @@ Partial Public Class GeneralFunctions
             ' Fase records the step reached; input too short for a Substring ends in the Catch
             ' with that value kept.
             Fase = 5
-            ErrorContext = datum
+            ErBnaam = datum
             ' The result is dd-mm-yyyy. Slashes become dashes, and a time part after the first
             ' space is dropped, so "1/2/24" becomes "01-02-2024".
             datum = datum.Replace("/", "-")
@@ -603,7 +602,7 @@ Partial Public Class GeneralFunctions
         Dim dtfi As DateTimeFormatInfo = CultureInfo.CurrentCulture.DateTimeFormat
         Try
             Fase = 0
-            ErrorContext = datum
+            ErBnaam = datum
             ' datum must be dd-mm-yyyy at fixed positions. Month-first or year-first patterns are
             ' reordered with slashes; for example, "03-04-2024" becomes "04/03/2024" under
             ' M/d/yyyy. Any other pattern leaves datum unchanged.
@@ -629,7 +628,7 @@ Partial Public Class GeneralFunctions
         CDatum = Now
         Dim dtfi As DateTimeFormatInfo
         Try
-            ErrorContext = DdMmJjjj
+            ErBnaam = DdMmJjjj
             dtfi = New DateTimeFormatInfo()
             If mask = "00/00" Or mask = "00-00" Then DdMmJjjj = DdMmJjjj & "-" & instellingen.boekJaar
             dtfi.ShortDatePattern = "dd/MM/yyyy"
@@ -637,7 +636,7 @@ Partial Public Class GeneralFunctions
             Return Convert.ToDateTime(DdMmJjjj, dtfi)
         Catch ex As Exception
             ErModule = "ModAltijd - CDatum"
-            ErrorContext = DdMmJjjj
+            ErBnaam = DdMmJjjj
             ErPres()
         End Try
     End Function
@@ -647,13 +646,13 @@ Partial Public Class GeneralFunctions
         Dim cl As CultureInfo = CultureInfo.CreateSpecificCulture("nl-NL")
         Try
             Fase = 0
-            ErrorContext = value
+            ErBnaam = value
             ' Parsing is day-first Dutch. Failure or Nothing input returns False without calling
             ' ErPres.
             Return DateTime.TryParse(value, cl, DateTimeStyles.None, datum)
         Catch ex As Exception
             ErModule = "ModAltijd - IsDatum"
-            ErrorContext = value
+            ErBnaam = value
             Return False
         End Try
     End Function

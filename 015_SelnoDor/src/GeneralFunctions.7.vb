@@ -9,7 +9,7 @@ Partial Public Class GeneralFunctions
                             Optional ByRef startFolder As String = vbNullString) As Boolean
         Dim folderDialog As New FolderBrowserDialog
         Try
-            Fase = 0 : ErrorContext = title
+            Fase = 0 : ErBnaam = title
 
             ' The default vbNullString is Nothing, so without a start folder the dialog opens at
             ' its own default.
@@ -62,7 +62,7 @@ Partial Public Class GeneralFunctions
 
         iban = input
         Try
-            ErrorContext = "checkIban " & input
+            ErBnaam = "checkIban " & input
 
             ' An empty string is marked invalid here, so it never reaches Substring(4).
             If iban.Length = 0 Then fout = True
@@ -112,7 +112,7 @@ Partial Public Class GeneralFunctions
     ''' </summary>
     Private Shared Function IbanLettersToCijfers(iban As String) As String
         Try
-            ErrorContext = "IbanLettersToCijfers " & iban : Fase = 0 : ErrorContext = ""
+            ErBnaam = "IbanLettersToCijfers " & iban : Fase = 0 : ErBnaam = ""
 
             ' vervangingsregels:
             '  A-> 10
@@ -147,7 +147,7 @@ Partial Public Class GeneralFunctions
     Private Shared Function Mod97(ibanNummer As String) As Boolean
         Dim cijfer As Integer, doorgetal As Long=0
         Try
-            Fase = 0 : ErrorContext = "Mod97 " & ibanNummer
+            Fase = 0 : ErBnaam = "Mod97 " & ibanNummer
 
             For i As Integer = 0 To ibanNummer.Length - 1
                 cijfer = Integer.Parse(ibanNummer.Substring(i, 1))
@@ -164,7 +164,7 @@ Partial Public Class GeneralFunctions
     Public Shared Function LicentieCheck() As Boolean
         Dim licentie As Integer
         Try
-            Fase = 0 : ErrorContext = ""
+            Fase = 0 : ErBnaam = ""
             ' The licence type is the 17th character of the key. A shorter or non-numeric key
             ' throws, and the check then returns False.
             licentie = Convert.ToInt16(instellingen.sleutel.Substring(16, 1))
@@ -172,19 +172,19 @@ Partial Public Class GeneralFunctions
             ' Types 1 to 4 are limited only when the current employer is
             ' instellingen.kleineLicentie. Types 5 to 8 are limited for every employer. Any other
             ' type passes.
-            If (licentie = 2 Or licentie = 1) And EmpLaatste > 1 And EmployerNumber = instellingen.kleineLicentie Then
+            If (licentie = 2 Or licentie = 1) And EmpLaatste > 1 And WgNr = instellingen.kleineLicentie Then
                 MessageBox.Show("Administratie is geblokkeerd ivm overschrijding van maximale aantal van 1." &
                                 Environment.NewLine & "Overleg met Renvofen voor een upgrade.", "Licentie LogiSal")
                 Return False
             End If
 
-            If licentie = 3 And EmpLaatste >= 5 And EmployerNumber = instellingen.kleineLicentie Then
+            If licentie = 3 And EmpLaatste >= 5 And WgNr = instellingen.kleineLicentie Then
                 MessageBox.Show("U kunt met deze licentie maximaal 5 werknemers aanmaken." & Environment.NewLine &
                                 "Overleg met Renvofen voor een upgrade.", "Licentie LogiSal")
                 Return False
             End If
 
-            If licentie = 4 And EmpLaatste >= 50 And EmployerNumber = instellingen.kleineLicentie Then
+            If licentie = 4 And EmpLaatste >= 50 And WgNr = instellingen.kleineLicentie Then
                 MessageBox.Show("U kunt met deze licentie maximaal 50 werknemers aanmaken." & Environment.NewLine &
                                 "Overleg met Renvofen voor een upgrade.", "Licentie LogiSal")
                 Return False
@@ -242,7 +242,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Sub CloseForm(formName As String)
         Try
-            Fase = 0 : ErrorContext = ""
+            Fase = 0 : ErBnaam = ""
 
             ' Exit For is needed because closing a form removes it from OpenForms, and continuing
             ' the For Each over the changed collection would throw. Names are compared
@@ -259,7 +259,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Sub ModuleUitLijst(moduleNaam As String)
         Try
-            Fase = 0 : ErrorContext = ""
+            Fase = 0 : ErBnaam = ""
 
             If instellingen.listOpenModules.Count = 0 Then Exit Sub
 
@@ -279,13 +279,13 @@ Partial Public Class GeneralFunctions
 
     Public Shared Sub LeegOpenBestandModule()
         Try
-            Fase = 0 : ErrorContext = ""
+            Fase = 0 : ErBnaam = ""
 
             ' Leaves both files present and empty. Dispose releases the handle that File.Create
-            ' keeps open, so other code can open the files. DataPath must end with a path
+            ' keeps open, so other code can open the files. Pad must end with a path
             ' separator.
-            File.Delete(DataPath & "openmodu.fix") : File.Delete(DataPath & "openbest.fix")
-            File.Create(DataPath & "openmodu.fix").Dispose() : File.Create(DataPath & "openbest.fix").Dispose()
+            File.Delete(Pad & "openmodu.fix") : File.Delete(Pad & "openbest.fix")
+            File.Create(Pad & "openmodu.fix").Dispose() : File.Create(Pad & "openbest.fix").Dispose()
 
         Catch ex As Exception
             ErModule = "LogiSalClasses - GeneralFunctions - LeegOpenBestandModule"
@@ -295,7 +295,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Sub SelectAll(listBox As ListBox)
         Try
-            Fase = 0 : ErrorContext = ""
+            Fase = 0 : ErBnaam = ""
 
             listBox.Focus()
 
@@ -311,7 +311,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Sub SelectAll(listView As ListView)
         Try
-            Fase = 0 : ErrorContext = ""
+            Fase = 0 : ErBnaam = ""
 
             listView.Focus()
 
@@ -326,13 +326,13 @@ Partial Public Class GeneralFunctions
     End Sub
 
     ''' <summary>
-    ''' Each layout takes a block of 200 entries in LayoutLines. Entries 11 to 200 of the block are
-    ''' copied to SelectedValues(1..190). Example: layout 2 reads LayoutLines(211..400). Layout 30
-    ''' needs LayoutLines to reach index 6000.
+    ''' Each layout takes a block of 200 entries in LO. Entries 11 to 200 of the block are
+    ''' copied to SV(1..190). Example: layout 2 reads LO(211..400). Layout 30
+    ''' needs LO to reach index 6000.
     ''' </summary>
     Public Shared Sub GetLayout(layoutCode As Integer)
         Try
-            Fase = 0 : ErrorContext = ""
+            Fase = 0 : ErBnaam = ""
 
             ' A code above 100 maps to the same layout, so 105 uses layout 5.
             If layoutCode > 100 Then layoutCode -= 100
@@ -349,8 +349,8 @@ Partial Public Class GeneralFunctions
             Fase = 3
 
             For i As Integer = 1 To 190
-                ErrorContext = i.ToString & " layout-100   " & layoutCode.ToString
-                SelectedValues(i) = (LayoutLines((layoutCode - 1)*200 + 10 + i))
+                ErBnaam = i.ToString & " layout-100   " & layoutCode.ToString
+                SV(i) = (LO((layoutCode - 1)*200 + 10 + i))
             Next
 
         Catch ex As Exception
@@ -484,11 +484,11 @@ Partial Public Class GeneralFunctions
     Public Shared Function BepaalOpbouwPdfbestand(ByRef opbouwPdfbestand As String) As Boolean
         Dim input As New InputBox(), boodschap As String, antw As String = ""
         Try
-            Fase = 0 : ErrorContext = ""
+            Fase = 0 : ErBnaam = ""
             ' PadRight(11) keeps Substring from throwing on a short value. The stored choice is
             ' 0-based and the dialog is 1-based, so a stored "1" suggests option 2. A blank value
             ' suggests option 1.
-            Dim suggestie As String = EmployerData(40).PadRight(11).Substring(10, 1)
+            Dim suggestie As String = WG(40).PadRight(11).Substring(10, 1)
             If suggestie.Trim.Length = 0 Then
                 suggestie = "1"
             Else

@@ -4,6 +4,16 @@ Partial Public Class GeneralFunctions
         ToStart
         ToEnd
         ToUserposition
+        ' The names the modules use for the same two ways.
+        Left = ToStart
+        Links = ToStart
+        Begin = ToStart
+        LeftChar = ToStart
+        addbeginmeth = ToStart
+        Right = ToEnd
+        rechts = ToEnd
+        Achteraan = ToEnd
+        addendmeth = ToEnd
     End Enum
 
 #Region "Structured Metadata members"
@@ -219,75 +229,75 @@ Partial Public Class GeneralFunctions
         Dim Som As Double = 0
         Try
             Dim Weekloon As Double = 0
-            ErrorContext = ""
+            ErBnaam = ""
             Fase = 0
             EindLoon = Schaalsal
             'Vaste wekelijkse loonelementen toevoegen
             Fase = 2
             For i As Integer = 1 To 30
-                If (Val(EmployeeLoonCodes(1, i)) > 99 And Val(EmployeeLoonCodes(1, i)) < 200) Then
+                If (Val(Wlk(1, i)) > 99 And Val(Wlk(1, i)) < 200) Then
                     ' Code 100 is left out whenever a scale salary is passed.
-                    If Not (Schaalsal > 0 And Val(EmployeeLoonCodes(1, i)) = 100) Then
-                        ' Rows of LoonKodeTable are numbered from code 100, so code 137 reads row
+                    If Not (Schaalsal > 0 And Val(Wlk(1, i)) = 100) Then
+                        ' Rows of LK are numbered from code 100, so code 137 reads row
                         ' 37. Character 11 of that row set to "J" puts the element into the weekly
                         ' wage. A row shorter than 11 characters throws, and the method then
                         ' returns 0.
-                        If LoonKodeTable(4, ConvertToInt32(Val(EmployeeLoonCodes(1, i)) - 100)).Substring(10, 1) = "J" Then 'loonelement in weekloon?
-                            Weekloon += ConvertToDouble(EmployeeLoonCodes(2, i))
+                        If LK(4, ConvertToInt32(Val(Wlk(1, i)) - 100)).Substring(10, 1) = "J" Then 'loonelement in weekloon?
+                            Weekloon += ConvertToDouble(Wlk(2, i))
                         End If
                     End If
                 End If
             Next
             'Op ploegloon
             Fase = 4
-            If Weekloon > 0 AndAlso Val(EmployerData(18)) <> Val(EmployeeFields(93)) Then
-                ' Rescales the weekly elements by EmployerData(18) over EmployeeFields(93),
+            If Weekloon > 0 AndAlso Val(WG(18)) <> Val(Emp(93)) Then
+                ' Rescales the weekly elements by WG(18) over Emp(93),
                 ' rounded to cents: 50 * 38 / 40 = 47.5.
-                Weekloon = AfrondXDec(Weekloon * Val(EmployerData(18)) / Val(EmployeeFields(93)), 2)
+                Weekloon = AfrondXDec(Weekloon * Val(WG(18)) / Val(Emp(93)), 2)
             End If
             EindLoon += Weekloon
 
             '-- Omzetten in maand of jaarbasis
             Fase = 6
-            ' EmployeeFields(90) picks the multiplier: 0 gives 12, 1 gives 52, 2 gives 13, 3 gives
+            ' Emp(90) picks the multiplier: 0 gives 12, 1 gives 52, 2 gives 13, 3 gives
             ' 4 and 4 gives 260. Any other value leaves the amount as it is. The weekly elements
             ' added just before are multiplied too.
-            If Val(EmployeeFields(90)) = 0 Then EindLoon *= 12
-            If Val(EmployeeFields(90)) = 1 Then EindLoon *= 52
-            If Val(EmployeeFields(90)) = 2 Then EindLoon *= 13
-            If Val(EmployeeFields(90)) = 3 Then EindLoon *= 4
-            If Val(EmployeeFields(90)) = 4 Then EindLoon *= 260
+            If Val(Emp(90)) = 0 Then EindLoon *= 12
+            If Val(Emp(90)) = 1 Then EindLoon *= 52
+            If Val(Emp(90)) = 2 Then EindLoon *= 13
+            If Val(Emp(90)) = 3 Then EindLoon *= 4
+            If Val(Emp(90)) = 4 Then EindLoon *= 260
 
             ' Vaste maandelijkse loonelementen toevoegen
             Fase = 8
             For i As Integer = 1 To 30
-                If Val(EmployeeLoonCodes(1, i)) > 99 And Val(EmployeeLoonCodes(1, i)) < 200 Then
+                If Val(Wlk(1, i)) > 99 And Val(Wlk(1, i)) < 200 Then
                     ' Character 12 of the code's row set to "J" marks an element added after the
-                    ' conversion. Its amount comes from row wlkPos of EmployeeLoonCodes, chosen by
+                    ' conversion. Its amount comes from row wlkPos of Wlk, chosen by
                     ' the caller.
-                    If LoonKodeTable(4, ConvertToInt32(Val(EmployeeLoonCodes(1, i)) - 100)).Substring(11, 1) = "J" Then
-                        Som += Val(EmployeeLoonCodes(wlkPos, i))
+                    If LK(4, ConvertToInt32(Val(Wlk(1, i)) - 100)).Substring(11, 1) = "J" Then
+                        Som += Val(Wlk(wlkPos, i))
                     End If
                 End If
             Next
             Fase = 10
             If Som <> 0 Then
-                Dim B As Double = AlgPercentages(7)
-                ' Zorg is tested first, so EmployerData(43) is never read for the care sector.
+                Dim B As Double = AP(7)
+                ' Zorg is tested first, so WG(43) is never read for the care sector.
                 ' Otherwise its seventh character picks the factor, and a shorter string throws.
                 If Zorg Then
                     B = 260
-                ElseIf EmployerData(43).Substring(6, 1) = "0" Then
+                ElseIf WG(43).Substring(6, 1) = "0" Then
                     B = 261
-                ElseIf EmployerData(43).Substring(6, 1) = "1" Then
-                    B = AlgPercentages(7)
-                ElseIf EmployerData(43).Substring(6, 1) = "2" Then
+                ElseIf WG(43).Substring(6, 1) = "1" Then
+                    B = AP(7)
+                ElseIf WG(43).Substring(6, 1) = "2" Then
                     B = 260
                 Else
-                    B = AlgPercentages(7)
+                    B = AP(7)
                 End If
-                ' Example: Som 2, EmployerData(18) 38 and B 260 give 2 * 38 / 5 * 260 = 3952.
-                Som = Som * Val(EmployerData(18)) / 5 * B
+                ' Example: Som 2, WG(18) 38 and B 260 give 2 * 38 / 5 * 260 = 3952.
+                Som = Som * Val(WG(18)) / 5 * B
                 EindLoon += Som
             End If
 
@@ -298,12 +308,12 @@ Partial Public Class GeneralFunctions
                 If Val(ResStam(1, 12)) > 0 Then 'het laagste loon
                     Fase = 121
                     Dim LIPmaand As Double = Val(ResStam(1, 10))
-                    Dim RulesKort As Double = Val(EmployerData(74)) - LIPmaand
+                    Dim RulesKort As Double = Val(WG(74)) - LIPmaand
                     Dim opt1 As Double = 0
                     Dim opt2 As Double = 0
                     ' opt1 is the larger of the minimum in ResStam(1, 12) and LIPmaand percent of
-                    ' the wage. opt2 adds the rest of the EmployerData(74) percentage. Example:
-                    ' wage 30000, LIPmaand 8, EmployerData(74) 8.5 and minimum 1000 give opt1 =
+                    ' the wage. opt2 adds the rest of the WG(74) percentage. Example:
+                    ' wage 30000, LIPmaand 8, WG(74) 8.5 and minimum 1000 give opt1 =
                     ' 2400 and opt2 = 150, so the result is 32550.
                     If Val(ResStam(1, 12)) > EindLoon * LIPmaand / 100 Then
                         opt1 = Val(ResStam(1, 12))
@@ -316,10 +326,10 @@ Partial Public Class GeneralFunctions
                     EindLoon = Math.Ceiling(EindLoon + opt1 + opt2)
                 Else 'oud zorg loon
                     Fase = 125
-                    EindLoon = Math.Ceiling(EindLoon * (1 + (Val(EmployerData(74)) / 100)))
+                    EindLoon = Math.Ceiling(EindLoon * (1 + (Val(WG(74)) / 100)))
                 End If
             Else
-                EindLoon = AfrondXDec(EindLoon * (1 + (Val(EmployerData(74)) / 100)), 2)
+                EindLoon = AfrondXDec(EindLoon * (1 + (Val(WG(74)) / 100)), 2)
             End If
 
             Fase = 14
@@ -384,17 +394,17 @@ Partial Public Class GeneralFunctions
                 Fase = 485
                 ' A value shorter than one period block counts as not loaded, so the employer
                 ' record is read again.
-                If EmployerData(21).Length < 10 Then LeesWgStam()
+                If WG(21).Length < 10 Then LeesWgStam()
                 'Probeer via aangifte-minimumbedrag-tijdvakken een match te vinden met de periode van de aangifte
                 Fase = 501
                 Dim leeftijdsDag As String = "01/01/" + ditJaar.ToString
                 Dim LeeftijdsDagVanTijdvakken(13, 1) As String
                 For luk As Integer = 0 To 13
-                    ' EmployerData(21) holds 14 blocks of 10 characters starting at position 2.
+                    ' WG(21) holds 14 blocks of 10 characters starting at position 2.
                     ' Each block has five characters for the start day and month and five for the
                     ' end, and ditJaar is added to both. Block 1 reads positions 12 and 17.
-                    LeeftijdsDagVanTijdvakken(luk, 0) = Mid(EmployerData(21), 2 + luk * 10, 5) + "/" + ditJaar.ToString
-                    LeeftijdsDagVanTijdvakken(luk, 1) = Mid(EmployerData(21), 7 + luk * 10, 5) + "/" + ditJaar.ToString
+                    LeeftijdsDagVanTijdvakken(luk, 0) = Mid(WG(21), 2 + luk * 10, 5) + "/" + ditJaar.ToString
+                    LeeftijdsDagVanTijdvakken(luk, 1) = Mid(WG(21), 7 + luk * 10, 5) + "/" + ditJaar.ToString
                 Next
                 Fase = 503
                 Try
@@ -415,7 +425,7 @@ Partial Public Class GeneralFunctions
                 'Dienstdatum in dit jaar
                 Fase = 510
                 ' A service start after that day moves the age date to the service start.
-                If CDatum(EmployeeFields(14), "00/00/0000") > CDatum(leeftijdsDag, "00/00/0000") Then leeftijdsDag = EmployeeFields(14)
+                If CDatum(Emp(14), "00/00/0000") > CDatum(leeftijdsDag, "00/00/0000") Then leeftijdsDag = Emp(14)
 
                 Fase = 610
                 LeeftijdEersteDagAangiftetijdvak = LeeftijdOpDatum(ffGebDd, leeftijdsDag)

@@ -16,50 +16,50 @@ Partial Public Class GeneralFunctions
   Public Shared SlLaatste As Integer
   Public Shared LvpLaatste As Integer
   Public Shared VPCodeAard As Integer
-  Public Shared FondsTable(1000, 24) As String
+  Public Shared lvp6(1000, 24) As String
   Public Shared LicGeg(100) As String
   Public Shared instellingen As New objInstellingen
   Public Shared gebruiker As New objUser
   Public Shared InstelKopGelezen As Boolean = False
   Public Shared Sectoren(100) As String
-  Public Shared OriginalEmployeeLines(211) As String
+  Public Shared OriEmp(211) As String
   Public Shared Ber(1500000) As String
-  Public Shared CaoLines(2000) As String
+  Public Shared Cao(2000) As String
   Public Shared Natn(300) As String
   Public Shared MinLoon(200) As Double
   Public Shared BerLaatste As Integer
   Public Shared CaoLaatste As Integer
   Public Shared NatnLaatste As Integer
   Public Shared DagenFix(100) As String
-  Public Shared AlgPercentages(210) As Double
+  Public Shared AP(210) As Double
   Public Shared LP(100) As Double
   Public Shared WGdex(1000) As String
-  Public Shared EmployerData(950) As String
+  Public Shared WG(950) As String
   Public Shared Afd(100) As String
   Public Shared BHP(50) As String
   Public Shared ResStam(9, 30) As String
-  Public Shared LoonKodeTable(8, 100) As String
-  Public Shared EmployeeIndex(10000) As String
-  Public Shared EmployeeFields(211) As String
+  Public Shared LK(8, 100) As String
+  Public Shared EmpDex(10000) As String
+  Public Shared Emp(211) As String
   Public Shared sociaalInformatie As New sSociaalInformatie
   Public Shared olpInformatie As New sOlpInformatie
-  Public Shared SlipFields(10000, 15) As String
-  Public Shared CurrentBooking(150, 15) As String
-  Public Shared EmployeeLoonCodes(4, 30) As String
+  Public Shared SL(10000, 15) As String
+  Public Shared lsf(150, 15) As String
+  Public Shared Wlk(4, 30) As String
   Public Shared OrigEDex(10000) As String
   Public Shared BpBp(1400, 7) As Double
   Public Shared TabelBB(20, 7) As Double
   Public Shared lpC(100) As Double
   Public Shared lpB(100) As Double
   Public Shared lpA(100) As Double
-  Public Shared HeaderLines(6) As String
-  Public Shared LayoutLines(6010) As String
-  Public Shared ErrorContext As String
+  Public Shared Kop(6) As String
+  Public Shared LO(6010) As String
+  Public Shared ErBnaam As String
   Public Shared Result As DialogResult
   Public Shared Resp As MsgBoxResult
   Public Shared ErModule As String
   Public Shared Fase As Integer
-  Public Shared DataPath As String
+  Public Shared Pad As String
   Public Shared FN As Integer
   Public Shared TC As String
   Public Shared LI As String
@@ -73,11 +73,11 @@ Partial Public Class GeneralFunctions
   Public Shared emailBnaam As String
   Public Shared emailStatus As String
   Public Shared WGDexlaatste As Integer
-  Public Shared EmployerNumber As String
+  Public Shared WgNr As String
   Public Shared SectorID As String
   Public Shared SectorWhk As String
   Public Shared EmpLaatste As Integer
-  Public Shared EmployeeNumber As String
+  Public Shared EmpNr As String
   Public Shared EmpNaam As String
   Public Shared Leeftijd As Integer
   Public Shared Lft0101 As Integer
@@ -93,8 +93,8 @@ Partial Public Class GeneralFunctions
   Public Shared OEDlaatste As Integer
   Public Shared FM As String
   Public Shared Bulken As Boolean
-  Public Shared FileAlreadyOpenFlag As Integer
-  Public Shared BookingFileName As String
+  Public Shared CBO As Integer
+  Public Shared Bnaam As String
   Public Shared VorigeWG As String
   Public Shared Kpos As Integer
   Public Shared Lpos As Integer
@@ -104,7 +104,7 @@ Partial Public Class GeneralFunctions
   Public Shared Sectlaatste As Integer
   Public Const Slipvelden As Integer = 15
   Private Shared decimalSeperator As String = System.Windows.Forms.Application.CurrentCulture.NumberFormat.NumberDecimalSeparator
-  Public Shared SelectedValues(200) As String
+  Public Shared SV(200) As String
 
   Public Shared Function GetAssemblyVersion() As String
     Return FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly().Location).FileVersion
@@ -145,15 +145,15 @@ Partial Public Class GeneralFunctions
 
   Public Shared Function GetStartDirectory() As Boolean
     Try
-      Fase = 0 : ErrorContext = ""
-      DataPath = ConvertToUncPath(Application.StartupPath) + "\"
+      Fase = 0 : ErBnaam = ""
+      Pad = ConvertToUncPath(Application.StartupPath) + "\"
 
-      If File.Exists(DataPath & "instel.kop") Then Return True
+      If File.Exists(Pad & "instel.kop") Then Return True
 
       Dim jaar As String = Left(GetAssemblyVersion(), 4)
       Dim dirFile As String = String.Format("c:\Dev_LogiSal_{0}.txt", jaar)
       If File.Exists(dirFile) Then
-        DataPath = GetStartDirectoryFromFile(dirFile)
+        Pad = GetStartDirectoryFromFile(dirFile)
         Return True
       End If
 
@@ -169,7 +169,7 @@ Partial Public Class GeneralFunctions
   Private Shared Function GetStartDirectoryFromFile(ByVal fileWithDir As String) As String
     Dim listDirs As List(Of String) = New List(Of String)
     Try
-      Fase = 0 : ErrorContext = fileWithDir
+      Fase = 0 : ErBnaam = fileWithDir
 
       Using sr As StreamReader = New StreamReader(fileWithDir)
         Do While sr.EndOfStream = False
@@ -183,7 +183,7 @@ Partial Public Class GeneralFunctions
       For x As Integer = 1 To listDirs.Count
         idTekst = idTekst + x.ToString + " " + listDirs(x - 1) + Environment.NewLine
       Next
-      Dim idNr As Integer = InputBox(idTekst, "LogiSal", 1)
+      Dim idNr As Integer = Interaction.InputBox(idTekst, "LogiSal", 1)
       Return listDirs(idNr - 1).ToString
 
     Catch ex As Exception
@@ -222,7 +222,7 @@ Partial Public Class GeneralFunctions
 
   Public Shared Function AddCharToString(ByVal WithString As String, ByVal Character As String, ByVal MaxLength As Integer, ByVal startPosition As StartPosition, Optional ByVal Position As Integer = 0) As String
     Try
-      ErrorContext = WithString : Fase = 0
+      ErBnaam = WithString : Fase = 0
       If WithString = Nothing Then WithString = ""
 
       Select Case startPosition
@@ -311,7 +311,7 @@ Partial Public Class GeneralFunctions
       FoutMelding = FoutMelding & vbCr
       FoutMelding = FoutMelding & "Fase      : " & Str(Fase)
       FoutMelding = FoutMelding & vbCr
-      FoutMelding = FoutMelding & "Bestand : " & ErrorContext
+      FoutMelding = FoutMelding & "Bestand : " & ErBnaam
       FoutMelding = FoutMelding & vbCr
       FoutMelding = FoutMelding & "Versie  : " & instellingen.versieNummer
       FoutMelding = FoutMelding & vbCr
@@ -330,10 +330,10 @@ Partial Public Class GeneralFunctions
 
   Public Shared Sub StartAltijd()
     Try
-      Fase = 0 : ErrorContext = ""
+      Fase = 0 : ErBnaam = ""
 
       Fase = 10
-      If DataPath = Nothing Then
+      If Pad = Nothing Then
         If GetStartDirectory() = False Then QuitApplication()
       End If
 
@@ -350,7 +350,7 @@ Partial Public Class GeneralFunctions
 
       Fase = 40
       LeesAlgpercFix()
-      ditJaar = AlgPercentages(33)
+      ditJaar = AP(33)
 
       Fase = 50
       applicationTitle += ditJaar.ToString
@@ -366,7 +366,7 @@ Partial Public Class GeneralFunctions
   Public Shared Sub BepaalKlantnr()
     Try
       Dim AssemblyVersion As String = GetAssemblyVersionYear()
-      Dim oKey As New LogisalKey(AssemblyVersion)
+      Dim oKey As New SelnoDorKey(AssemblyVersion)
       Dim KEYK As String = oKey.KeyKn
       Dim SleutelFout As Boolean = False
 
@@ -405,15 +405,15 @@ Partial Public Class GeneralFunctions
     Try
       Dim apSl, ap_Tmp As String
 
-      Fase = 0 : ErrorContext = DataPath & "ALGPERC.FIX"
+      Fase = 0 : ErBnaam = Pad & "ALGPERC.FIX"
 
-      Using objReader As New StreamReader(ErrorContext)
+      Using objReader As New StreamReader(ErBnaam)
         Do While objReader.EndOfStream = False
           Nrsl += 1
           apSl = objReader.ReadLine()
           ap_Tmp = apSl
 
-          AlgPercentages(Nrsl) = Val(ap_Tmp)
+          AP(Nrsl) = Val(ap_Tmp)
         Loop
       End Using
     Catch ex As Exception
@@ -426,14 +426,14 @@ Partial Public Class GeneralFunctions
     Dim blnOmdat As Boolean = False
     Try
       Fase = 2
-      If Vergelijkdatum = "" Then Vergelijkdatum = EmployeeFields(14)
+      If Vergelijkdatum = "" Then Vergelijkdatum = Emp(14)
       If Vergelijkdatum = "00/00/0000" Then Exit Function
       If Not IsDate(Vergelijkdatum) Then Exit Function
 
       Fase = 4
       Dim dateVergelijk As Date = DateTime.Parse(Vergelijkdatum)
-      Dim datePersoon As Date = DateTime.Parse(EmployeeFields(10))
-      Dim dateDummy As Date = DateTime.Parse(EmployeeFields(10))
+      Dim datePersoon As Date = DateTime.Parse(Emp(10))
+      Dim dateDummy As Date = DateTime.Parse(Emp(10))
       Dim dateAowOp As Date = dateDummy.AddYears(65)
 
       If datePersoon.Year <= 1947 Then
@@ -492,7 +492,7 @@ Partial Public Class GeneralFunctions
     Try
       Dim Bedrijfsruimte As String = instellingen.naamKantoor.ToUpper
       Dim inputSleutel As String = instellingen.sleutel
-      Dim oKey As New LogisalKey(ditJaar)
+      Dim oKey As New SelnoDorKey(ditJaar)
       Dim Key As String = oKey.Key
       Dim BijtelAa As Integer = oKey.BijtelAa
       Dim BijtelBb As Integer = oKey.BijtelBb
@@ -503,7 +503,7 @@ Partial Public Class GeneralFunctions
       Dim Tijdstring As String
       Dim Uitkom As Integer
 
-      ErrorContext = "" : Fase = 8
+      ErBnaam = "" : Fase = 8
       Dim SL As String = inputSleutel
       If CheckIfTijdelijkeSleutel(instellingen.sleutel) Then Return True
       SleutelInhoud = Mid$(SL, 17, 2) + Mid$(SL, 21, 2) + Mid$(SL, 8, 2) + Mid$(SL, 11, 2) + Mid$(SL, 6, 1) + Mid$(SL, 14, 1)
@@ -519,7 +519,7 @@ Partial Public Class GeneralFunctions
       If Left(SL, 2) = Oude Then
         Fase = 18
         If Mid$(SL, 16, 1) = "1" Or Mid$(SL, 16, 1) = "2" Or Mid$(SL, 16, 1) = "3" Or Mid$(SL, 16, 1) = "4" Then
-          If Val(EmployerNumber) <> Val(instellingen.kleineLicentie) Then DemoVersie = True
+          If Val(WgNr) <> Val(instellingen.kleineLicentie) Then DemoVersie = True
         End If
 
         Fase = 23
@@ -574,7 +574,7 @@ SleutelFout:
 
   Public Shared Function AfrondXDec(ByVal afTRget As Double, Decs As Integer) As Double
     Try
-      ErrorContext = afTRget.ToString
+      ErBnaam = afTRget.ToString
       Return Math.Round(afTRget, Decs, MidpointRounding.AwayFromZero)
     Catch ex As Exception
       ErModule = "GeneralFunctions - AfrondXDec"

@@ -8,14 +8,14 @@ Imports SelnoDorCustomControls
 Public Class ReportFunctions
 
     ''' <summary>
-    ''' Replaces the shared GeneralFunctions.SelectedValues. AddKader reads its frame positions and
+    ''' Replaces the shared GeneralFunctions.SV. AddKader reads its frame positions and
     ''' colours from fixed indexes of that array when fromSjabloon is True.
     ''' </summary>
     Public WriteOnly Property SlipFileLayout() As String()
         'alleen nodig als er een l.o.n.slipformulier wordt gebruikt -
         'berekeningen kunnen hierdoor gemakkelijker overgenomen worden.
         Set(ByVal layoutspecs As String())
-            GeneralFunctions.SelectedValues = layoutspecs
+            GeneralFunctions.SV = layoutspecs
         End Set
     End Property
 
@@ -26,6 +26,8 @@ Public Class ReportFunctions
         Werkgever
         Werknemer
         Pagina
+        GeheelVenster = Pagina
+        slip = Pagina
     End Enum
 
 
@@ -33,7 +35,7 @@ Public Class ReportFunctions
 
     ''' <summary>
     ''' Adds a framed rectangle to the report body. When fromSjabloon is True, the layout comes from
-    ''' GeneralFunctions.SelectedValues; otherwise it comes from reportItems with fixed offsets of
+    ''' GeneralFunctions.SV; otherwise it comes from reportItems with fixed offsets of
     ''' 15mm left and 20mm top. Any error is shown in a message box and nothing is added.
     ''' </summary>
     Public Sub AddKader(ByVal report As C1PrintDocument, ByVal onderdeel As Onderdeel, ByVal fromSjabloon As Boolean, Optional ByVal reportItems As ReportLayOutItems = Nothing)
@@ -50,34 +52,34 @@ Public Class ReportFunctions
             If fromSjabloon Then
                 Select Case onderdeel
                     Case Is = ReportFunctions.Onderdeel.Werkgever
-                        backgrColor = GeneralFunctions.SelectedValues(46)
-                        lineColor = GeneralFunctions.SelectedValues(47)
-                        positionLeft = CInt(GeneralFunctions.SelectedValues(42))
-                        positionTop = CInt(GeneralFunctions.SelectedValues(43))
+                        backgrColor = GeneralFunctions.SV(46)
+                        lineColor = GeneralFunctions.SV(47)
+                        positionLeft = CInt(GeneralFunctions.SV(42))
+                        positionTop = CInt(GeneralFunctions.SV(43))
                         ' Width works out to the right edge minus the left edge, because the page
                         ' width cancels. For example, left 20 and right edge 190 gives 170mm.
                         ' Index 44 is an edge coordinate, not a margin.
-                        textWidth = report.PageLayout.PageSettings.Width.Value - positionLeft - (report.PageLayout.PageSettings.Width.Value - CDbl(GeneralFunctions.SelectedValues(44)))
-                        textHeight = report.PageLayout.PageSettings.Height.Value - positionTop - (report.PageLayout.PageSettings.Height.Value - CDbl(GeneralFunctions.SelectedValues(45)))
+                        textWidth = report.PageLayout.PageSettings.Width.Value - positionLeft - (report.PageLayout.PageSettings.Width.Value - CDbl(GeneralFunctions.SV(44)))
+                        textHeight = report.PageLayout.PageSettings.Height.Value - positionTop - (report.PageLayout.PageSettings.Height.Value - CDbl(GeneralFunctions.SV(45)))
                         transparant = False
                     Case Is = ReportFunctions.Onderdeel.Werknemer
-                        backgrColor = GeneralFunctions.SelectedValues(66)
-                        lineColor = GeneralFunctions.SelectedValues(67)
-                        positionLeft = CInt(GeneralFunctions.SelectedValues(62))
-                        positionTop = CInt(GeneralFunctions.SelectedValues(63))
-                        textWidth = report.PageLayout.PageSettings.Width.Value - positionLeft - (report.PageLayout.PageSettings.Width.Value - CDbl(GeneralFunctions.SelectedValues(64)))
-                        textHeight = report.PageLayout.PageSettings.Height.Value - positionTop - (report.PageLayout.PageSettings.Height.Value - CDbl(GeneralFunctions.SelectedValues(65)))
+                        backgrColor = GeneralFunctions.SV(66)
+                        lineColor = GeneralFunctions.SV(67)
+                        positionLeft = CInt(GeneralFunctions.SV(62))
+                        positionTop = CInt(GeneralFunctions.SV(63))
+                        textWidth = report.PageLayout.PageSettings.Width.Value - positionLeft - (report.PageLayout.PageSettings.Width.Value - CDbl(GeneralFunctions.SV(64)))
+                        textHeight = report.PageLayout.PageSettings.Height.Value - positionTop - (report.PageLayout.PageSettings.Height.Value - CDbl(GeneralFunctions.SV(65)))
                         transparant = False
                     Case Is = ReportFunctions.Onderdeel.Pagina
                         backgrColor = "-1"
-                        lineColor = GeneralFunctions.SelectedValues(4)
-                        positionLeft = CInt(GeneralFunctions.SelectedValues(5))
-                        positionTop = CInt(GeneralFunctions.SelectedValues(7))
+                        lineColor = GeneralFunctions.SV(4)
+                        positionLeft = CInt(GeneralFunctions.SV(5))
+                        positionTop = CInt(GeneralFunctions.SV(7))
                         ' The page frame uses fixed A4 portrait sizes (210 x 297mm), whatever the
                         ' report's page settings are. For example, margins of 10 and 10 give a
                         ' width of 190mm.
-                        textWidth = 210 - CDbl(GeneralFunctions.SelectedValues(5)) - CDbl(GeneralFunctions.SelectedValues(6))
-                        textHeight = 297 - CDbl(GeneralFunctions.SelectedValues(7)) - CDbl(GeneralFunctions.SelectedValues(8))
+                        textWidth = 210 - CDbl(GeneralFunctions.SV(5)) - CDbl(GeneralFunctions.SV(6))
+                        textHeight = 297 - CDbl(GeneralFunctions.SV(7)) - CDbl(GeneralFunctions.SV(8))
                         transparant = True
                 End Select
             Else
@@ -197,7 +199,7 @@ Public Class ReportFunctions
             ' clears fontBold afterwards.
             reportItems.fontBold = False
         Catch ex As Exception
-            MessageBox.Show("reportFunctions - AddText " & GeneralFunctions.Fase.ToString & GeneralFunctions.ErrorContext & Environment.NewLine & ex.Message)
+            MessageBox.Show("reportFunctions - AddText " & GeneralFunctions.Fase.ToString & GeneralFunctions.ErBnaam & Environment.NewLine & ex.Message)
         End Try
     End Sub
     Public Sub AddText(ByVal report As C1PrintDocument, ByRef reportItems As ReportLayOutItems, ByVal value As String, ByVal addKader As Boolean, ByVal backColor As Boolean, ByVal textWidth As Integer, ByVal textHeight As Integer)
@@ -214,7 +216,7 @@ Public Class ReportFunctions
             report.Body.Children.Add(text)
 
         Catch ex As Exception
-            MessageBox.Show("reportFunctions - Addtext" & GeneralFunctions.Fase.ToString & GeneralFunctions.ErrorContext & Environment.NewLine & ex.Message)
+            MessageBox.Show("reportFunctions - Addtext" & GeneralFunctions.Fase.ToString & GeneralFunctions.ErBnaam & Environment.NewLine & ex.Message)
         End Try
     End Sub
     Public Sub SetReportMargins(ByVal report As C1PrintDocument, ByVal reportItems As ReportLayOutItems)
@@ -333,7 +335,7 @@ Public Class ReportFunctions
             text.Text = value
             report.Body.Children.Add(text)
         Catch ex As Exception
-            MessageBox.Show("reportFunctions - AddText" & GeneralFunctions.Fase.ToString & GeneralFunctions.ErrorContext & Environment.NewLine & ex.Message)
+            MessageBox.Show("reportFunctions - AddText" & GeneralFunctions.Fase.ToString & GeneralFunctions.ErBnaam & Environment.NewLine & ex.Message)
         End Try
     End Sub
 
@@ -349,7 +351,7 @@ Public Class ReportFunctions
             text.Text = value
             report.Body.Children.Add(text)
         Catch ex As Exception
-            MessageBox.Show("reportFunctions - AddText" & GeneralFunctions.Fase.ToString & GeneralFunctions.ErrorContext & Environment.NewLine & ex.Message)
+            MessageBox.Show("reportFunctions - AddText" & GeneralFunctions.Fase.ToString & GeneralFunctions.ErBnaam & Environment.NewLine & ex.Message)
         End Try
     End Sub
 
@@ -365,7 +367,7 @@ Public Class ReportFunctions
             text.Text = value
             report.Body.Children.Add(text)
         Catch ex As Exception
-            MessageBox.Show("reportFunctions - Addtext" & GeneralFunctions.Fase.ToString & GeneralFunctions.ErrorContext & Environment.NewLine & ex.Message)
+            MessageBox.Show("reportFunctions - Addtext" & GeneralFunctions.Fase.ToString & GeneralFunctions.ErBnaam & Environment.NewLine & ex.Message)
         End Try
     End Sub
 

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Windows.Forms
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Restores administrations from a backup folder (txt_Bron) into the data folder (txt_Bestemming,

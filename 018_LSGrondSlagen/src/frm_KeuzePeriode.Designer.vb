@@ -31,12 +31,12 @@ Partial Class frm_KeuzePeriode
         Me.cmd_Einde = New System.Windows.Forms.Button()
         Me.lbl_PeriodeVan = New System.Windows.Forms.Label()
         Me.lbl_PeriodeTM = New System.Windows.Forms.Label()
-        Me.lgs_PeriodeVan = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_PeriodeTM = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_PeriodeVan = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_PeriodeTM = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_DatumTM = New System.Windows.Forms.Label()
         Me.lbl_TijdvanVan = New System.Windows.Forms.Label()
-        Me.lgs_TijdvakVan = New SelnoDor.LogiSalDateBox()
-        Me.lgs_TijdvakTM = New SelnoDor.LogiSalDateBox()
+        Me.lgs_TijdvakVan = New SelnoDor.SelnoDorDateBox()
+        Me.lgs_TijdvakTM = New SelnoDor.SelnoDorDateBox()
         Me.chk_AllePeriodes = New System.Windows.Forms.CheckBox()
         Me.rdb_Periode = New System.Windows.Forms.RadioButton()
         Me.rdb_Tijdvak = New System.Windows.Forms.RadioButton()
@@ -320,12 +320,12 @@ Partial Class frm_KeuzePeriode
     Friend WithEvents cmd_Einde As System.Windows.Forms.Button
     Friend WithEvents lbl_PeriodeVan As System.Windows.Forms.Label
     Friend WithEvents lbl_PeriodeTM As System.Windows.Forms.Label
-    Friend WithEvents lgs_PeriodeVan As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PeriodeTM As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_PeriodeVan As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PeriodeTM As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_DatumTM As System.Windows.Forms.Label
     Friend WithEvents lbl_TijdvanVan As System.Windows.Forms.Label
-    Friend WithEvents lgs_TijdvakVan As SelnoDor.LogiSalDateBox
-    Friend WithEvents lgs_TijdvakTM As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_TijdvakVan As SelnoDor.SelnoDorDateBox
+    Friend WithEvents lgs_TijdvakTM As SelnoDor.SelnoDorDateBox
     Friend WithEvents chk_AllePeriodes As System.Windows.Forms.CheckBox
     Friend WithEvents rdb_Periode As System.Windows.Forms.RadioButton
     Friend WithEvents rdb_Tijdvak As System.Windows.Forms.RadioButton

@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frm_01Start
 

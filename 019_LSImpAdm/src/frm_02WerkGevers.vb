@@ -1,5 +1,5 @@
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frm_02WerkGevers
     Private listAdministraties As New List(Of objAdministratie)

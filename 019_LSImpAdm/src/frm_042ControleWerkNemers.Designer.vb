@@ -34,7 +34,7 @@ Partial Class frm_042ControleWerkNemers
         Me.lbl_BestaandeWerknemers = New System.Windows.Forms.Label()
         Me.lbl_Aanwijzing = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.lgs_WerkNemerNummer = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_WerkNemerNummer = New SelnoDor.SelnoDorNumberBox()
         Me.Panel1.SuspendLayout()
         CType(Me.pcb_Logo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -198,5 +198,5 @@ Partial Class frm_042ControleWerkNemers
     Friend WithEvents lbl_BestaandeWerknemers As Label
     Friend WithEvents lbl_Aanwijzing As Label
     Friend WithEvents Label1 As Label
-    Friend WithEvents lgs_WerkNemerNummer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_WerkNemerNummer As SelnoDor.SelnoDorNumberBox
 End Class

@@ -1,5 +1,5 @@
-Imports LogiSal.GeneralFunctions
-Imports LogiSal.LogiSalNumberBox
+Imports SelnoDor.GeneralFunctions
+Imports LogiSal.SelnoDorNumberBox
 Imports LogiSal.strEmp
 ''' <summary>
 ''' Wizard step shown when the chosen employee number already exists. It collects a free replacement

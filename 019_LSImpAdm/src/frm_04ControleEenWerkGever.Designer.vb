@@ -31,7 +31,7 @@ Partial Class frm_04ControleEenWerkGever
         Me.cmd_Volgende = New System.Windows.Forms.Button()
         Me.cmd_Help = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.lgs_AdministratieNummer = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_AdministratieNummer = New SelnoDor.SelnoDorNumberBox()
         Me.Panel1.SuspendLayout()
         CType(Me.pcb_Logo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -161,5 +161,5 @@ Partial Class frm_04ControleEenWerkGever
     Friend WithEvents cmd_Volgende As Button
     Friend WithEvents cmd_Help As Button
     Friend WithEvents Label1 As Label
-    Friend WithEvents lgs_AdministratieNummer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_AdministratieNummer As SelnoDor.SelnoDorNumberBox
 End Class

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Math
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.GeneralVariables
 Imports System.Windows.Forms
 Imports System.Text

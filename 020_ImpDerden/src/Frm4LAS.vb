@@ -1,5 +1,5 @@
 Imports LogiSal.CustomComboClass
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class Frm4Las
     ''' <summary>

@@ -33,7 +33,7 @@ Partial Class Frm6Opties
         Me.ChkOntslag = New System.Windows.Forms.CheckBox()
         Me.ChkLK = New System.Windows.Forms.CheckBox()
         Me.ChkEmpNumMee = New System.Windows.Forms.CheckBox()
-        Me.TxtLk = New SelnoDor.LogiSalNumberBox()
+        Me.TxtLk = New SelnoDor.SelnoDorNumberBox()
         Me.Panel1.SuspendLayout()
         CType(Me.pcb_Logo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -187,5 +187,5 @@ Partial Class Frm6Opties
     Friend WithEvents ChkOntslag As System.Windows.Forms.CheckBox
     Friend WithEvents ChkLK As System.Windows.Forms.CheckBox
     Friend WithEvents ChkEmpNumMee As System.Windows.Forms.CheckBox
-    Friend WithEvents TxtLk As SelnoDor.LogiSalNumberBox
+    Friend WithEvents TxtLk As SelnoDor.SelnoDorNumberBox
 End Class

@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSalDataClasses
 
 Public Class Frm6Opties

@@ -3,7 +3,7 @@ Imports LogiSalCustomControls.clsTabNavButtons
 Imports LogiSalClasses.frmOpstartcLasses
 Imports LogiSalClasses.clsBaseOpstart
 Imports LS_Instellingen.frmInstellingen
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 
 Module InstellingenAlgemeen

@@ -30,12 +30,12 @@ Partial Class frm_CheckBoekingenKies
         Me.rdb_WerkgeverNaam = New System.Windows.Forms.RadioButton()
         Me.rdb_WerkGeverNummer = New System.Windows.Forms.RadioButton()
         Me.grp_Selecties = New System.Windows.Forms.GroupBox()
-        Me.lgs_GroepsCode = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_GroepsCode = New SelnoDor.SelnoDorNumberBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.lbl_PeriodeEinde = New System.Windows.Forms.Label()
         Me.lbl_PeriodeBegin = New System.Windows.Forms.Label()
-        Me.lgs_PeriodeEinde = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_PeriodeBegin = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_PeriodeEinde = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_PeriodeBegin = New SelnoDor.SelnoDorNumberBox()
         Me.cmd_Print = New System.Windows.Forms.Button()
         Me.cmd_Einde = New System.Windows.Forms.Button()
         Me.cms_SelectieOngedaan = New System.Windows.Forms.ContextMenuStrip(Me.components)
@@ -252,12 +252,12 @@ Partial Class frm_CheckBoekingenKies
     Friend WithEvents rdb_WerkgeverNaam As System.Windows.Forms.RadioButton
     Friend WithEvents rdb_WerkGeverNummer As System.Windows.Forms.RadioButton
     Friend WithEvents grp_Selecties As System.Windows.Forms.GroupBox
-    Friend WithEvents lgs_PeriodeEinde As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_PeriodeBegin As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_PeriodeEinde As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_PeriodeBegin As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_PeriodeEinde As System.Windows.Forms.Label
     Friend WithEvents lbl_PeriodeBegin As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents lgs_GroepsCode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_GroepsCode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents cmd_Print As System.Windows.Forms.Button
     Friend WithEvents cmd_Einde As System.Windows.Forms.Button
     Friend WithEvents cms_SelectieOngedaan As ContextMenuStrip

@@ -1,5 +1,5 @@
 Imports C1.C1Preview
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.DataFuncties.DataFuncties
 Imports System.IO
 Public Class frm_FondsenLijst

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.DataClasses
 Imports LogiSal.InitDataClasses
 Imports C1.Win.C1Report

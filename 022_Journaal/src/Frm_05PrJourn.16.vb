@@ -1,6 +1,6 @@
 Imports System.IO
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class Frm_05PrJourn
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports LogiSalDataClasses.DataAccess
 Imports LogiSalDataClasses.CrmData
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSalClasses
 Imports SelnoDor
 Imports System.Math

@@ -3,7 +3,7 @@ Imports C1.C1Preview
 Imports C1.C1Report
 Imports LogiSal.CustomControls
 Imports LogiSal.DataClasses
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 
 Partial Public Class Frm_05PrJourn

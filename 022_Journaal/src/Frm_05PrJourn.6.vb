@@ -1,5 +1,5 @@
 Imports C1.C1Preview
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class Frm_05PrJourn
   Inherits System.Windows.Forms.Form

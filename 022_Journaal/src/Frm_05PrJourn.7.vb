@@ -1,6 +1,6 @@
 Imports C1.C1Preview
 Imports C1.C1Preview.DataProvider
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.C1ReportFunctions
 Imports LogiSal.ModLogiSal
 Imports System.Math

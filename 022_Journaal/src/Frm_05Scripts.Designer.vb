@@ -22,7 +22,7 @@ Partial Class Frm_05Scripts
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.lgs_Scripts = New SelnoDor.LogiSalScripts()
+        Me.lgs_Scripts = New SelnoDor.SelnoDorScripts()
         Me.SuspendLayout()
         '
         'lgs_Scripts
@@ -44,5 +44,5 @@ Partial Class Frm_05Scripts
 
     End Sub
 
-    Friend WithEvents lgs_Scripts As SelnoDor.LogiSalScripts
+    Friend WithEvents lgs_Scripts As SelnoDor.SelnoDorScripts
 End Class

@@ -1,5 +1,5 @@
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class Frm_05Scripts
     Private Sub lgs_Scripts_KeyDown(sender As Object, e As KeyEventArgs) Handles lgs_Scripts.KeyDown

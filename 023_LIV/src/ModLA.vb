@@ -1,7 +1,7 @@
 Imports System.Globalization
 Imports System.IO
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Module ModLA
     Public SchermOorspr As String, AllTheWay As Boolean

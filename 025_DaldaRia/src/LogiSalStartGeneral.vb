@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Net
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Module LogiSalStartGeneral
     Public Users(10) As String
     Public layOutFromWerkgever As Boolean = False

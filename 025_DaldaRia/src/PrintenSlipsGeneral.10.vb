@@ -2,7 +2,7 @@ Imports System.Runtime.CompilerServices
 Imports C1.C1Preview
 Imports C1.C1Preview.Export
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Module PrintenSlipsGeneral
 

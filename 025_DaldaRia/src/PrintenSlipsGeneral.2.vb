@@ -1,5 +1,5 @@
 Imports LogiSalDataClasses
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Module PrintenSlipsGeneral
     Private Sub GetBasisGegevensForReport(ByRef salarisSpecificatie As objSalarisSpecificatie)

@@ -3,7 +3,7 @@ Imports C1.C1Report
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports System.Math
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Partial Module PrintenSlipsGeneral
 
     Private Sub LoonheffingsGegevensForReport(ByRef printTeller As Integer, slipTeller As Integer)

@@ -1,5 +1,5 @@
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports SelnoDor.StaticData
 Imports SelnoDor.StaticData.Enums
 Imports SelnoDor.StaticData.DataFileMethods

@@ -1,6 +1,6 @@
 Imports C1.C1Preview
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.ReportFunctions
 
 Partial Module PrintenSlipsGeneral

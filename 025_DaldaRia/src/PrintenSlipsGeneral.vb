@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports C1.C1Report
 Imports C1.Win.C1Report
 Imports Microsoft.VisualBasic.FileIO.FileSystem
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Module PrintenSlipsGeneral
 

@@ -5,7 +5,7 @@ Imports System.Net
 Imports System.Net.Http
 Imports System.Text
 Imports Newtonsoft.Json
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Friend Class RepositoryFondsenUpdate
 

@@ -41,8 +41,8 @@ Partial Class frm_01Datum
         Me.ColumnHeader5 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader6 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.cmd_Selecteer = New System.Windows.Forms.Button()
-        Me.lgs_ProductieDatum = New SelnoDor.LogiSalDateBox()
-        Me.lgs_ProductieDdTm = New SelnoDor.LogiSalDateBox()
+        Me.lgs_ProductieDatum = New SelnoDor.SelnoDorDateBox()
+        Me.lgs_ProductieDdTm = New SelnoDor.SelnoDorDateBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Panel1.SuspendLayout()
         CType(Me.pcb_Logo, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -247,7 +247,7 @@ Partial Class frm_01Datum
     Friend WithEvents cmd_KostPrijs As System.Windows.Forms.Button
     Friend WithEvents cmd_SalarisSpecificatie As System.Windows.Forms.Button
     Friend WithEvents lbl_Datum As System.Windows.Forms.Label
-    Friend WithEvents lgs_ProductieDatum As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_ProductieDatum As SelnoDor.SelnoDorDateBox
     Friend WithEvents lvw_Slips As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
@@ -258,6 +258,6 @@ Partial Class frm_01Datum
     Friend WithEvents cmd_Selecteer As System.Windows.Forms.Button
     Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
-    Friend WithEvents lgs_ProductieDdTm As SelnoDor.LogiSalDateBox
+    Friend WithEvents lgs_ProductieDdTm As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
 End Class

@@ -43,7 +43,7 @@ Partial Class frm_01EmployeeKies
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
         Me.lblKop = New System.Windows.Forms.Label()
-        Me.GPeriode = New SelnoDor.LogiSalNumberBox()
+        Me.GPeriode = New SelnoDor.SelnoDorNumberBox()
         Me.LPe = New System.Windows.Forms.Label()
         Me.btn_VBLdoen = New System.Windows.Forms.Button()
         Me.grp_Werknemers.SuspendLayout()
@@ -336,7 +336,7 @@ Partial Class frm_01EmployeeKies
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents lblKop As System.Windows.Forms.Label
-    Friend WithEvents GPeriode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GPeriode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents LPe As System.Windows.Forms.Label
     Friend WithEvents btn_VBLdoen As System.Windows.Forms.Button
 End Class

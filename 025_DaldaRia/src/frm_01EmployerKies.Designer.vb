@@ -33,7 +33,7 @@ Partial Class frm_01EmployerKies
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
         Me.lblKop = New System.Windows.Forms.Label()
-        Me.GPeriode = New SelnoDor.LogiSalNumberBox()
+        Me.GPeriode = New SelnoDor.SelnoDorNumberBox()
         Me.LPe = New System.Windows.Forms.Label()
         Me.btn_VBLdoen = New System.Windows.Forms.Button()
         Me.grp_Werkgevers.SuspendLayout()
@@ -210,7 +210,7 @@ Partial Class frm_01EmployerKies
     Friend WithEvents PictureBox1 As PictureBox
     Friend WithEvents PictureBox2 As PictureBox
     Friend WithEvents lblKop As Label
-    Friend WithEvents GPeriode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GPeriode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents LPe As Label
     Friend WithEvents btn_VBLdoen As Button
 End Class

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 Imports Newtonsoft.Json
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.objListWerkGever
 Imports LogiSal.objListWerkNemer
 Imports LogiSal.LogiSalDexItem

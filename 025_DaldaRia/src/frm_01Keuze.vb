@@ -1,7 +1,7 @@
 Option Explicit On
 
 Imports LogiSalClasses
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frm_01Keuze
 

@@ -37,8 +37,8 @@ Partial Class frm_01WerkgeverOpties
         Me.rdb_Alleperiodes = New System.Windows.Forms.RadioButton()
         Me.rdb_EenPeriode = New System.Windows.Forms.RadioButton()
         Me.lbl_Periode = New System.Windows.Forms.Label()
-        Me.lgs_Periode = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_Afdeling = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_Periode = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_Afdeling = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_Afdeling = New System.Windows.Forms.Label()
         Me.chk_GeenEmail = New System.Windows.Forms.CheckBox()
         Me.chk_ZonderEss = New System.Windows.Forms.CheckBox()
@@ -328,8 +328,8 @@ Partial Class frm_01WerkgeverOpties
     Friend WithEvents rdb_Alleperiodes As Windows.Forms.RadioButton
     Friend WithEvents rdb_EenPeriode As Windows.Forms.RadioButton
     Friend WithEvents lbl_Periode As Windows.Forms.Label
-    Friend WithEvents lgs_Periode As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Afdeling As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_Periode As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Afdeling As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_Afdeling As Windows.Forms.Label
     Friend WithEvents chk_GeenEmail As Windows.Forms.CheckBox
     Friend WithEvents chk_ZonderEss As Windows.Forms.CheckBox

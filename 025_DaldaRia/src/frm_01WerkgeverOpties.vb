@@ -1,5 +1,5 @@
 Imports System.Windows
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.Collections.Generic
 
 Public Class frm_01WerkgeverOpties

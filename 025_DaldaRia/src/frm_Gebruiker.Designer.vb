@@ -71,12 +71,12 @@ Partial Class frm_Gebruiker
         Me.chk_Opslag = New System.Windows.Forms.CheckBox()
         Me.chk_CheckList = New System.Windows.Forms.CheckBox()
         Me.grp_Toegangen = New System.Windows.Forms.GroupBox()
-        Me.lgs_AdministratieToegang = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_AdministratieToegang = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_Toegangen2 = New System.Windows.Forms.Label()
-        Me.lgs_Administratie4 = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_Administratie3 = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_Administratie2 = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_Administratie1 = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_Administratie4 = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_Administratie3 = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_Administratie2 = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_Administratie1 = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_Toegangen1 = New System.Windows.Forms.Label()
         Me.txt_Email = New System.Windows.Forms.TextBox()
         Me.Label5 = New System.Windows.Forms.Label()
@@ -794,12 +794,12 @@ Partial Class frm_Gebruiker
     Friend WithEvents chk_Opslag As CheckBox
     Friend WithEvents chk_CheckList As CheckBox
     Friend WithEvents grp_Toegangen As GroupBox
-    Friend WithEvents lgs_AdministratieToegang As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_AdministratieToegang As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_Toegangen2 As Label
-    Friend WithEvents lgs_Administratie4 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Administratie3 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Administratie2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Administratie1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_Administratie4 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Administratie3 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Administratie2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Administratie1 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_Toegangen1 As Label
     Friend WithEvents txt_Email As TextBox
     Friend WithEvents Label5 As Label

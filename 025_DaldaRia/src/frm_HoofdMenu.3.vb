@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Newtonsoft
 Imports Newtonsoft.Json
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.Diagnostics
 
 Partial Public Class frm_HoofdMenu

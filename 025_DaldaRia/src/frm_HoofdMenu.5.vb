@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports LogiSal.ControlChars
 Imports LogiSal.Declarations
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.QueryFunctions
 Imports System.Security.Cryptography
 

@@ -1,5 +1,5 @@
 Imports System.Text
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frm_HoofdMenu
     Inherits System.Windows.Forms.Form

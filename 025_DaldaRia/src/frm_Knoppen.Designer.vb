@@ -29,8 +29,8 @@ Partial Class frm_Knoppen
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.lbl_FormTitle = New System.Windows.Forms.Label()
         Me.pcb_Logo = New System.Windows.Forms.PictureBox()
-        Me.lgs_Hoogte = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_Breedte = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_Hoogte = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_Breedte = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_Hoogte = New System.Windows.Forms.Label()
         Me.lbl_Breedte = New System.Windows.Forms.Label()
         Me.btn_KleurPrintenSlips = New System.Windows.Forms.Button()
@@ -544,8 +544,8 @@ Partial Class frm_Knoppen
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents lbl_FormTitle As System.Windows.Forms.Label
     Friend WithEvents pcb_Logo As System.Windows.Forms.PictureBox
-    Friend WithEvents lgs_Hoogte As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_Breedte As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_Hoogte As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_Breedte As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_Hoogte As System.Windows.Forms.Label
     Friend WithEvents lbl_Breedte As System.Windows.Forms.Label
     Friend WithEvents btn_KleurPrintenSlips As System.Windows.Forms.Button

@@ -1,5 +1,5 @@
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Settings screen for the main menu buttons. All state lives in strKnopGeg, a string of tagged

@@ -1,5 +1,5 @@
 Imports LogiSal.CustomControls
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frm_LayoutOptions
     Inherits Form

@@ -1,5 +1,5 @@
 Imports System.Drawing.Text
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.Drawing
 Partial Public Class frm_LayoutOptions
     Inherits System.Windows.Forms.Form

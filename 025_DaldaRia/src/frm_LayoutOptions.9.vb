@@ -4,7 +4,7 @@ Imports C1.Win.C1Report
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports System.Windows
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frm_LayoutOptions
     Inherits System.Windows.Forms.Form

@@ -4,7 +4,7 @@ Imports Newtonsoft.Json
 Partial Public Class frm_LayoutOptions
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents lgs_PositieLogisal As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_PositieLogisal As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_PositieLogisal As Label
     Friend WithEvents chk_LogiSalPrint As CheckBox
 

@@ -55,14 +55,14 @@ Partial Class frm_LicentieGegevens
         Me.lblAgh = New System.Windows.Forms.Label()
         Me.lblZorgWelzijn = New System.Windows.Forms.Label()
         Me.txt_RelNrZorgWelzijn = New System.Windows.Forms.TextBox()
-        Me.lgs_RelatieNummerRenlavio = New SelnoDor.LogiSalMaskedBox()
+        Me.lgs_RelatieNummerRenlavio = New SelnoDor.SelnoDorMaskedBox()
         Me.Label12 = New System.Windows.Forms.Label()
-        Me.lgs_InzendNummerAO = New SelnoDor.LogiSalMaskedBox()
-        Me.lgs_CordaresNummer = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_RelatieNummerGuo = New SelnoDor.LogiSalMaskedBox()
-        Me.lgs_AansluitNummerUvi = New SelnoDor.LogiSalMaskedBox()
-        Me.lgs_BeconNummer = New SelnoDor.LogiSalMaskedBox()
-        Me.lgs_LoonBelastingNummer = New SelnoDor.LogiSalMaskedBox()
+        Me.lgs_InzendNummerAO = New SelnoDor.SelnoDorMaskedBox()
+        Me.lgs_CordaresNummer = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_RelatieNummerGuo = New SelnoDor.SelnoDorMaskedBox()
+        Me.lgs_AansluitNummerUvi = New SelnoDor.SelnoDorMaskedBox()
+        Me.lgs_BeconNummer = New SelnoDor.SelnoDorMaskedBox()
+        Me.lgs_LoonBelastingNummer = New SelnoDor.SelnoDorMaskedBox()
         Me.txt_RelatieNummerRecreatie = New System.Windows.Forms.TextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -73,7 +73,7 @@ Partial Class frm_LicentieGegevens
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.txt_Intermediair = New System.Windows.Forms.TextBox()
-        Me.lgs_AdministratieNummer = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_AdministratieNummer = New SelnoDor.SelnoDorNumberBox()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.chk_LandControle = New System.Windows.Forms.CheckBox()
         Me.grp_LoonAangifte = New System.Windows.Forms.GroupBox()
@@ -829,11 +829,11 @@ Partial Class frm_LicentieGegevens
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents txt_Intermediair As System.Windows.Forms.TextBox
     Friend WithEvents txt_RelatieNummerRecreatie As System.Windows.Forms.TextBox
-    Friend WithEvents lgs_LoonBelastingNummer As SelnoDor.LogiSalMaskedBox
-    Friend WithEvents lgs_BeconNummer As SelnoDor.LogiSalMaskedBox
-    Friend WithEvents lgs_AansluitNummerUvi As SelnoDor.LogiSalMaskedBox
-    Friend WithEvents lgs_RelatieNummerGuo As SelnoDor.LogiSalMaskedBox
-    Friend WithEvents lgs_AdministratieNummer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_LoonBelastingNummer As SelnoDor.SelnoDorMaskedBox
+    Friend WithEvents lgs_BeconNummer As SelnoDor.SelnoDorMaskedBox
+    Friend WithEvents lgs_AansluitNummerUvi As SelnoDor.SelnoDorMaskedBox
+    Friend WithEvents lgs_RelatieNummerGuo As SelnoDor.SelnoDorMaskedBox
+    Friend WithEvents lgs_AdministratieNummer As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents chk_LandControle As System.Windows.Forms.CheckBox
     Friend WithEvents grp_LoonAangifte As System.Windows.Forms.GroupBox
@@ -843,12 +843,12 @@ Partial Class frm_LicentieGegevens
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents txt_AangifteProgramma As System.Windows.Forms.TextBox
     Friend WithEvents txt_AangifteXml As System.Windows.Forms.TextBox
-    Friend WithEvents lgs_CordaresNummer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_CordaresNummer As SelnoDor.SelnoDorNumberBox
     Friend WithEvents fld_AangifteXml As System.Windows.Forms.FolderBrowserDialog
     Friend WithEvents ofd_AangifteProgramma As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents lgs_InzendNummerAO As SelnoDor.LogiSalMaskedBox
+    Friend WithEvents lgs_InzendNummerAO As SelnoDor.SelnoDorMaskedBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents lgs_RelatieNummerRenlavio As SelnoDor.LogiSalMaskedBox
+    Friend WithEvents lgs_RelatieNummerRenlavio As SelnoDor.SelnoDorMaskedBox
     Friend WithEvents lblZorgWelzijn As System.Windows.Forms.Label
     Friend WithEvents txt_RelNrZorgWelzijn As System.Windows.Forms.TextBox
     Friend WithEvents chk_CheckRenlavioUpdate As System.Windows.Forms.CheckBox

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Net.Http
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class RepositoryDownloadSilentUpdate
 

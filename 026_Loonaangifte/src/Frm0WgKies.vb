@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Diagnostics.Process
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Form for choosing an employer. Each action button opens the next screen and closes this form.

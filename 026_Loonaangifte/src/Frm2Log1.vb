@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 ''' <summary>
 ''' Log screen of the wage-tax return. It resets the totals, reads the end-levy and reduction files,
 ''' and checks the AWf rate bookings per employee.

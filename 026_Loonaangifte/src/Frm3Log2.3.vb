@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Partial Public Class Frm3Log2
     Inherits System.Windows.Forms.Form
 

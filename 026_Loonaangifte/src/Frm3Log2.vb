@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.GDIPrintFunctions
 Imports LogiSal.Announcements
 Imports LogiSal.Parameters

@@ -1,6 +1,6 @@
 Imports SelnoDor
 Imports LogiSal.Sjablonen
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class Frm6PrLA
     Inherits System.Windows.Forms.Form

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports C1.C1Preview
 Imports System.Drawing
 Imports System.Runtime.InteropServices
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class Frm6PrLA
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Shared state and helpers for the payroll return. AlleVarLeeg resets most of this state between

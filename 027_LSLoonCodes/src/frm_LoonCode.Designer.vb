@@ -42,9 +42,9 @@ Partial Class frm_LoonCode
         Me.lbl_Credit = New System.Windows.Forms.Label()
         Me.lst_Credit = New System.Windows.Forms.ListBox()
         Me.lbl_OverUren = New System.Windows.Forms.Label()
-        Me.lgs_OverUren = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_OverUren = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_LoonCodeBedrag = New System.Windows.Forms.Label()
-        Me.lgs_LoonCodeBedrag = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_LoonCodeBedrag = New SelnoDor.SelnoDorNumberBox()
         Me.Panel1.SuspendLayout()
         CType(Me.pcb_Logo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -319,7 +319,7 @@ Partial Class frm_LoonCode
     Friend WithEvents lbl_Credit As System.Windows.Forms.Label
     Friend WithEvents lst_Credit As System.Windows.Forms.ListBox
     Friend WithEvents lbl_OverUren As System.Windows.Forms.Label
-    Friend WithEvents lgs_OverUren As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_OverUren As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lbl_LoonCodeBedrag As System.Windows.Forms.Label
-    Friend WithEvents lgs_LoonCodeBedrag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_LoonCodeBedrag As SelnoDor.SelnoDorNumberBox
 End Class

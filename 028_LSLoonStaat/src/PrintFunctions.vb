@@ -1,5 +1,5 @@
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Each routine looks up a table by name in a C1PrintDocument and writes formatted text into its

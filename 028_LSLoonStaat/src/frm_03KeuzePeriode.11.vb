@@ -1,6 +1,6 @@
 Imports System.IO
 Imports LogiSal.CustomControls
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports C1.Win.C1Report

@@ -1,7 +1,7 @@
 Imports Microsoft.Office.Interop
 Imports LogiSal.Base
 Imports LogiSal.Elem
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.MagTijd
 Imports LogiSal.PcInstellingen
 Imports C1.Win.C1Report

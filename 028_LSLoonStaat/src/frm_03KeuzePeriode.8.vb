@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSalClasses
 
 Partial Public Class frm_03KeuzePeriode

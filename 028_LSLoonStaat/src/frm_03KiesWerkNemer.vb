@@ -1,6 +1,6 @@
 Imports C1.C1Report
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Start screen: choose an employer, then one employee or all, and hand over to frm_03KeuzePeriode.

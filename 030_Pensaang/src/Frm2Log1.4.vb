@@ -1,5 +1,5 @@
 Imports Microsoft.VisualBasic
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class Frm2Log1
     Inherits System.Windows.Forms.Form

@@ -3,7 +3,7 @@ Imports C1.C1Report
 Imports C1.C1Pdf
 Imports C1.Win.C1Report
 Imports LogiSal.ADODB
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Partial Public Class Frm5Log3
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 ''' <summary>
 ''' This form previews the pension declaration read from AangifteZien and offers print, PDF, e-mail
 ''' and several ways to save or send the XML. Most of its state is shared globals such as WG, Xom,

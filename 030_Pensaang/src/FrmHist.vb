@@ -1,6 +1,6 @@
 Imports System.IO
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.DeclareDB
 
 Public Class FrmHist

@@ -1,5 +1,5 @@
 Imports C1.Win.C1Report
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.Xml
 Imports System.Xml.Serialization
 Imports System.Text

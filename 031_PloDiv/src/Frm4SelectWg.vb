@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Public Class Frm4SelectWg
     Private searchFor As String
     Private useSearch As Boolean = False

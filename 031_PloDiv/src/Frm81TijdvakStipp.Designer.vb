@@ -35,15 +35,15 @@ Partial Class Frm81TijdvakStipp
         Me.cmd_Help = New System.Windows.Forms.Button()
         Me.LblPernrStiplu = New System.Windows.Forms.Label()
         Me.lblGrenzen = New System.Windows.Forms.Label()
-        Me.txtStipluPerNr = New SelnoDor.LogiSalNumberBox()
+        Me.txtStipluPerNr = New SelnoDor.SelnoDorNumberBox()
         Me.DtpDdTm = New System.Windows.Forms.DateTimePicker()
         Me.DtpDdVan = New System.Windows.Forms.DateTimePicker()
         Me.MebDdTm = New System.Windows.Forms.MaskedTextBox()
         Me.MebDdVan = New System.Windows.Forms.MaskedTextBox()
         Me.lbl_TijdvakTM = New System.Windows.Forms.Label()
         Me.lbl_TijdvakVan = New System.Windows.Forms.Label()
-        Me.GPervan = New SelnoDor.LogiSalNumberBox()
-        Me.GPertm = New SelnoDor.LogiSalNumberBox()
+        Me.GPervan = New SelnoDor.SelnoDorNumberBox()
+        Me.GPertm = New SelnoDor.SelnoDorNumberBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Panel1.SuspendLayout()
@@ -339,15 +339,15 @@ Partial Class Frm81TijdvakStipp
     Friend WithEvents cmd_Help As System.Windows.Forms.Button
     Friend WithEvents LblPernrStiplu As System.Windows.Forms.Label
     Friend WithEvents lblGrenzen As System.Windows.Forms.Label
-    Friend WithEvents txtStipluPerNr As SelnoDor.LogiSalNumberBox
+    Friend WithEvents txtStipluPerNr As SelnoDor.SelnoDorNumberBox
     Friend WithEvents DtpDdTm As System.Windows.Forms.DateTimePicker
     Friend WithEvents DtpDdVan As System.Windows.Forms.DateTimePicker
     Friend WithEvents MebDdTm As System.Windows.Forms.MaskedTextBox
     Friend WithEvents MebDdVan As System.Windows.Forms.MaskedTextBox
     Friend WithEvents lbl_TijdvakTM As System.Windows.Forms.Label
     Friend WithEvents lbl_TijdvakVan As System.Windows.Forms.Label
-    Friend WithEvents GPervan As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GPertm As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GPervan As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GPertm As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
 End Class

@@ -1,7 +1,7 @@
 Imports System.Environment
 Imports System.IO
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class Frm9Maak
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports LogiSalDataClasses
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 
 Partial Public Class Frm9Maak

@@ -1,6 +1,6 @@
 #Region "Imports"
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 #End Region
 
 Partial Public Class Frm9Maak

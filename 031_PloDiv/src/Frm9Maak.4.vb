@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Partial Public Class Frm9Maak
     Inherits System.Windows.Forms.Form
 

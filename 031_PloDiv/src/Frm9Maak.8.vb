@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.Constants
 Imports System.Data.SqlClient
 Imports LogiSalDataClasses

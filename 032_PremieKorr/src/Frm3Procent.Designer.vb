@@ -35,10 +35,10 @@ Partial Class Frm3Procent
         Me.lblNw = New System.Windows.Forms.Label()
         Me.lblSectOud = New System.Windows.Forms.Label()
         Me.LblSectNw = New System.Windows.Forms.Label()
-        Me.GProcOud = New SelnoDor.LogiSalNumberBox()
-        Me.GProcNw = New SelnoDor.LogiSalNumberBox()
-        Me.GSectOud = New SelnoDor.LogiSalNumberBox()
-        Me.GSectNw = New SelnoDor.LogiSalNumberBox()
+        Me.GProcOud = New SelnoDor.SelnoDorNumberBox()
+        Me.GProcNw = New SelnoDor.SelnoDorNumberBox()
+        Me.GSectOud = New SelnoDor.SelnoDorNumberBox()
+        Me.GSectNw = New SelnoDor.SelnoDorNumberBox()
         Me.lblNaamInh = New System.Windows.Forms.Label()
         Me.LblAofNew = New System.Windows.Forms.Label()
         Me.LblAofOld = New System.Windows.Forms.Label()
@@ -301,10 +301,10 @@ Partial Class Frm3Procent
     Friend WithEvents lblNw As Windows.Forms.Label
     Friend WithEvents lblSectOud As Windows.Forms.Label
     Friend WithEvents LblSectNw As Windows.Forms.Label
-    Friend WithEvents GProcOud As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GProcNw As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GSectOud As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GSectNw As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GProcOud As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GProcNw As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GSectOud As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GSectNw As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblNaamInh As Windows.Forms.Label
     Friend WithEvents LblAofNew As Windows.Forms.Label
     Friend WithEvents LblAofOld As Windows.Forms.Label

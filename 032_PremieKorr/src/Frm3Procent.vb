@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports PremieKorr.ModPremieKorr
 
 Public Class Frm3Procent

@@ -1,5 +1,5 @@
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Public Class Frm4Periode
   ''' <summary>
   ''' Enter is turned into Tab so the user steps through the fields. Suppressing the key press keeps

@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 ''' <summary>
 ''' Dialog that writes the employees in werknemerList to a file in one of three formats, using the
 ''' field and decimal separators chosen on the form.

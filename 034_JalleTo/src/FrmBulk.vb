@@ -1,6 +1,6 @@
 Imports SelnoDor
 Imports LogiSalClasses
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 
 ''' <summary>

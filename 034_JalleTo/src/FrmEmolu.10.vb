@@ -1,7 +1,7 @@
 Option Explicit On
 Option Strict On
 
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frmEmolu
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Option Explicit Off
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.Convert
 Imports LogiSal.DigitsManipulation
 Imports LogiSal.Rounding

@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Public Class FrmHistorie
     '
     Private Sub FrmBoekWyz_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing

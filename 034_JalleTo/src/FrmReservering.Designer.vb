@@ -39,7 +39,7 @@ Partial Class FrmReservering
         Me.AnnuleerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.lblVrijval = New System.Windows.Forms.Label()
         Me.ChkVVAA = New System.Windows.Forms.CheckBox()
-        Me.GVrijval = New SelnoDor.LogiSalNumberBox()
+        Me.GVrijval = New SelnoDor.SelnoDorNumberBox()
         Me.cmdOK = New System.Windows.Forms.Button()
         Me.cmdUitv = New System.Windows.Forms.Button()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
@@ -295,7 +295,7 @@ Partial Class FrmReservering
     Friend WithEvents AnnuleerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents lblVrijval As System.Windows.Forms.Label
     Friend WithEvents ChkVVAA As System.Windows.Forms.CheckBox
-    Friend WithEvents GVrijval As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GVrijval As SelnoDor.SelnoDorNumberBox
     Friend WithEvents cmdOK As System.Windows.Forms.Button
     Friend WithEvents cmdUitv As System.Windows.Forms.Button
     Friend WithEvents Nr As DataGridViewTextBoxColumn

@@ -50,14 +50,14 @@ Partial Class FrmSlipZien
     Friend WithEvents lblSNkop2 As System.Windows.Forms.Label
     Friend WithEvents lblSNkop1 As System.Windows.Forms.Label
     Friend WithEvents lblSNKop0 As System.Windows.Forms.Label
-    Friend WithEvents GHandMin3 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GHandPlus3 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GHandMin2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GHandPlus2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GHandMin1 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GhandPlus1 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GHandMin0 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GHandPlus0 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GHandMin3 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GHandPlus3 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GHandMin2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GHandPlus2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GHandMin1 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GhandPlus1 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GHandMin0 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GHandPlus0 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents CmdVolg As System.Windows.Forms.Button
     Friend WithEvents CmdBenA As System.Windows.Forms.Button
     Friend WithEvents CmdBoekEinde As System.Windows.Forms.Button

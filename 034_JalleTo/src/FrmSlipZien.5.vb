@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports ws = LogiSal.GeneralFunctions
 
 Partial Public Class FrmSlipZien

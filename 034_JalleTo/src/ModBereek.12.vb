@@ -1,5 +1,5 @@
 Imports LogiSal.CustomControls.LsGrid
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports JalleTo.JalleToBas
 Imports JalleTo.Lonen
 Imports System.Data.OleDb

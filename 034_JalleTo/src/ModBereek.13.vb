@@ -1,6 +1,6 @@
 #Region "Imports"
 Imports System.Math
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.DatabaseFunctions
 #End Region
 

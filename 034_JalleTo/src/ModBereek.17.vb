@@ -1,7 +1,7 @@
 Imports LogiSalDataClasses.TableHelper
 Imports LogiSalClasses.GlobalVariables
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSalCustomControls
 Imports LogiSalDataClasses
 Partial Module ModBereek

@@ -1,5 +1,5 @@
 Imports System.Globalization
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports JalleTo.JalleToBas
 
 Partial Module ModBereek

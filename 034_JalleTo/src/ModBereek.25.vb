@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports LogiSal.Controls
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Module ModBereek
 

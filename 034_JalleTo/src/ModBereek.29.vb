@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.Windows
 Imports System.Runtime.InteropServices
 Partial Module ModBereek

@@ -1,5 +1,5 @@
 Imports System.Math
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports JalleTo.JalleToBas
 
 Partial Module ModBereek

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports SelnoDor
 Imports System.Windows.Forms
 Imports System.Data.Odbc
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 
 Partial Module ModBereek

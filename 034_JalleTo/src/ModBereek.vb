@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Module ModBereek
 	

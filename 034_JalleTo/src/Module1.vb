@@ -1,7 +1,7 @@
 Option Explicit On
 Option Strict On
 #Region "Imports"
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 #End Region
 

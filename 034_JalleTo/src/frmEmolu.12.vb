@@ -1,5 +1,5 @@
 Imports System.ComponentModel.DataAnnotations
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.LogiSalNumeriekFuncties
 Imports System.Runtime.ExceptionServices
 

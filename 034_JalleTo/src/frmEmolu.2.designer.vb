@@ -50,12 +50,12 @@ Partial Class frmEmolu
     Friend WithEvents lblLaagsteUurloon As Label
     Friend WithEvents lblTest As Label
     Friend WithEvents LA2 As Label
-    Friend WithEvents GU2 As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GLK As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GLD As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GZD As SelnoDor.LogiSalNumberBox
-    Friend WithEvents Gkms As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GAfwBUL As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GafwNUL As SelnoDor.LogiSalNumberBox
-    Friend WithEvents Guren As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GU2 As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GLK As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GLD As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GZD As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents Gkms As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GAfwBUL As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GafwNUL As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents Guren As SelnoDor.SelnoDorNumberBox
 End Class

@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.CustomDateControls.LogiSalDateUserControl
 
 Partial Public Class frmEmolu

@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports System.Math
 Partial Public Class frmEmolu
     Inherits System.Windows.Forms.Form

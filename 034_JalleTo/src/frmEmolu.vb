@@ -60,7 +60,7 @@ Partial Public Class frmEmolu
     Friend WithEvents GrpZiekProcent As System.Windows.Forms.GroupBox
     Friend WithEvents BtnZiekProcentAnn As System.Windows.Forms.Button
     Friend WithEvents BtnZiekProcentOK As System.Windows.Forms.Button
-    Friend WithEvents GZiekProcent As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GZiekProcent As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblZiekProcent As System.Windows.Forms.Label
     Friend WithEvents Cmd0BestjeWg As System.Windows.Forms.Button
     Friend WithEvents lblIncLL As System.Windows.Forms.Label

@@ -50,7 +50,7 @@ Partial Class frmKies
         Me.CmdNotitie = New System.Windows.Forms.Button()
         Me.DtpPerDatum = New System.Windows.Forms.DateTimePicker()
         Me.MebPerDatum = New System.Windows.Forms.MaskedTextBox()
-        Me.GPeriode = New SelnoDor.LogiSalNumberBox()
+        Me.GPeriode = New SelnoDor.SelnoDorNumberBox()
         Me.lstAfd = New System.Windows.Forms.ListBox()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.ToolStripStatusLabel1 = New System.Windows.Forms.ToolStripStatusLabel()
@@ -414,7 +414,7 @@ Partial Class frmKies
     Friend WithEvents ChkInclOntslagen As System.Windows.Forms.CheckBox
     Friend WithEvents OptEV1 As System.Windows.Forms.RadioButton
     Friend WithEvents OptEV0 As System.Windows.Forms.RadioButton
-    Friend WithEvents GPeriode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GPeriode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents CD1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents CmdBereken As System.Windows.Forms.Button
     Friend WithEvents CmdB As System.Windows.Forms.Button

@@ -23,7 +23,7 @@ Partial Class frmScripts
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmScripts))
-        Me.lgs_Scripts = New SelnoDor.LogiSalScripts()
+        Me.lgs_Scripts = New SelnoDor.SelnoDorScripts()
         Me.SuspendLayout()
         '
         'lgs_Scripts
@@ -48,5 +48,5 @@ Partial Class frmScripts
 
     End Sub
 
-    Friend WithEvents lgs_Scripts As SelnoDor.LogiSalScripts
+    Friend WithEvents lgs_Scripts As SelnoDor.SelnoDorScripts
 End Class

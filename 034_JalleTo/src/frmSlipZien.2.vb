@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSalClasses
 Imports LogiSalDataClasses
 

@@ -34,8 +34,8 @@ Partial Class Frm_KeuzePer
         Me.lbl_TijdvakTM = New System.Windows.Forms.Label()
         Me.lbl_TijdvakVan = New System.Windows.Forms.Label()
         Me.pnl_Periode = New System.Windows.Forms.Panel()
-        Me.GPerTM = New SelnoDor.LogiSalNumberBox()
-        Me.GPerVan = New SelnoDor.LogiSalNumberBox()
+        Me.GPerTM = New SelnoDor.SelnoDorNumberBox()
+        Me.GPerVan = New SelnoDor.SelnoDorNumberBox()
         Me.lbl_PeriodeTM = New System.Windows.Forms.Label()
         Me.lbl_PeriodeVan = New System.Windows.Forms.Label()
         Me.rdb_TijdVak = New System.Windows.Forms.RadioButton()
@@ -312,8 +312,8 @@ Partial Class Frm_KeuzePer
     Friend WithEvents CmdGo As System.Windows.Forms.Button
     Friend WithEvents CmdExit As System.Windows.Forms.Button
     Friend WithEvents CmdTerug As System.Windows.Forms.Button
-    Friend WithEvents GPerTM As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GPerVan As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GPerTM As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GPerVan As SelnoDor.SelnoDorNumberBox
     Friend WithEvents MebDdTm As System.Windows.Forms.MaskedTextBox
     Friend WithEvents MebDdVan As System.Windows.Forms.MaskedTextBox
     Friend WithEvents ChkHeleJaar As System.Windows.Forms.CheckBox

@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports C1.Win.C1Report
 Imports System.Runtime.InteropServices
 Imports System.Drawing.Text

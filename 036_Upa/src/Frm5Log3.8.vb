@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 
 Partial Public Class Frm5Log3

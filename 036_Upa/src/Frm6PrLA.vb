@@ -1,5 +1,5 @@
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports LogiSal.ReportFunctions
 Imports LogiSal.ReportLayOutItems
 Imports C1.Win.C1Preview
@@ -91,7 +91,7 @@ Public Class Frm6PrLA
             Fase = 3
             ReportFunctions.SetPreviewControlButtons(Prev)
 
-            GeneralFunctions.GetReportPosition3(Me)
+            GeneralFunctions.GetReportPosition(Me)
 
             reportItems = ReportFunctions.GetReportDefaultItems()
             ReportFunctions.SetReportMargins(CP, reportItems)

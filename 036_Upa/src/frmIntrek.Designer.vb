@@ -28,12 +28,12 @@ Partial Class frmIntrek
         Me.btnKlaar = New System.Windows.Forms.Button()
         Me.btnAnnuleer = New System.Windows.Forms.Button()
         Me.lblPersnr = New System.Windows.Forms.Label()
-        Me.lgsNumiv = New SelnoDor.LogiSalNumberBox()
+        Me.lgsNumiv = New SelnoDor.SelnoDorNumberBox()
         Me.lblNumIv = New System.Windows.Forms.Label()
         Me.lblBsn = New System.Windows.Forms.Label()
         Me.btnOk = New System.Windows.Forms.Button()
         Me.lstI = New System.Windows.Forms.ListBox()
-        Me.lgs_BsnNummer = New SelnoDor.LogiSalBsnBox()
+        Me.lgs_BsnNummer = New SelnoDor.SelnoDorBsnBox()
         Me.txtPersNr = New System.Windows.Forms.TextBox()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -194,11 +194,11 @@ Partial Class frmIntrek
     Friend WithEvents btnKlaar As Button
     Friend WithEvents btnAnnuleer As Button
     Friend WithEvents lblPersnr As Label
-    Friend WithEvents lgsNumiv As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgsNumiv As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblNumIv As Label
     Friend WithEvents lblBsn As Label
     Friend WithEvents btnOk As Button
     Friend WithEvents lstI As ListBox
-    Friend WithEvents lgs_BsnNummer As SelnoDor.LogiSalBsnBox
+    Friend WithEvents lgs_BsnNummer As SelnoDor.SelnoDorBsnBox
     Friend WithEvents txtPersNr As TextBox
 End Class

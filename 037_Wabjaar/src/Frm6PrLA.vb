@@ -1,5 +1,5 @@
 Option Explicit On
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports SelnoDor
 Imports System.Data.OleDb
 Imports System.Drawing.Text

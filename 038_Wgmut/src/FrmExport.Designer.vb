@@ -48,7 +48,7 @@ Partial Class frmExport
         Me.FrmScheidingsteken = New System.Windows.Forms.GroupBox()
         Me.Optscheidingsteken1 = New System.Windows.Forms.RadioButton()
         Me.OptScheidingsteken0 = New System.Windows.Forms.RadioButton()
-        Me.GKpPosities = New SelnoDor.LogiSalNumberBox()
+        Me.GKpPosities = New SelnoDor.SelnoDorNumberBox()
         Me.lblKpPosities = New System.Windows.Forms.Label()
         Me.KpOnderdruk = New System.Windows.Forms.CheckBox()
         Me.ChkExtraExact = New System.Windows.Forms.CheckBox()
@@ -421,7 +421,7 @@ Partial Class frmExport
     Friend WithEvents FrmScheidingsteken As System.Windows.Forms.GroupBox
     Friend WithEvents Optscheidingsteken1 As System.Windows.Forms.RadioButton
     Friend WithEvents OptScheidingsteken0 As System.Windows.Forms.RadioButton
-    Friend WithEvents GKpPosities As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GKpPosities As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblKpPosities As System.Windows.Forms.Label
     Friend WithEvents KpOnderdruk As System.Windows.Forms.CheckBox
     Friend WithEvents ChkExtraExact As System.Windows.Forms.CheckBox

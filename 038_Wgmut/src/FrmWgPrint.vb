@@ -3,7 +3,7 @@ Imports System.Drawing.Printing
 Imports System.IO
 Imports C1.C1Preview
 Imports C1.C1Pdf
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 
 ''' <summary>

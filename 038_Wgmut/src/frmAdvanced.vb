@@ -7,7 +7,7 @@ Partial Public Class frmAdvanced
   'Required by the Windows Form Designer
   Private components As System.ComponentModel.IContainer
   Friend WithEvents OptBeginEindeMaand As System.Windows.Forms.RadioButton
-  Friend WithEvents GVitaliteit As SelnoDor.LogiSalNumberBox
+  Friend WithEvents GVitaliteit As SelnoDor.SelnoDorNumberBox
   Friend WithEvents lblVitaliteit As System.Windows.Forms.Label
   Friend WithEvents OptOpEenJan As System.Windows.Forms.RadioButton
   Friend WithEvents OptRekenMethodeM As System.Windows.Forms.RadioButton

@@ -25,11 +25,11 @@ Partial Class frmLogo
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmLogo))
         Me.Frame10 = New System.Windows.Forms.GroupBox()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.lgs_LogoBreedte = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_LogoBreedte = New SelnoDor.SelnoDorNumberBox()
         Me.txt_LogoBestandsNaam = New System.Windows.Forms.TextBox()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.lgs_LogoTop = New SelnoDor.LogiSalNumberBox()
-        Me.lgs_LogoLeft = New SelnoDor.LogiSalNumberBox()
+        Me.lgs_LogoTop = New SelnoDor.SelnoDorNumberBox()
+        Me.lgs_LogoLeft = New SelnoDor.SelnoDorNumberBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.chk_LogoAfdrukken = New System.Windows.Forms.CheckBox()
@@ -278,8 +278,8 @@ Partial Class frmLogo
     Friend WithEvents chk_LogoAfdrukken As System.Windows.Forms.CheckBox
     Friend WithEvents txt_LogoBestandsNaam As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents lgs_LogoTop As SelnoDor.LogiSalNumberBox
-    Friend WithEvents lgs_LogoLeft As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_LogoTop As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents lgs_LogoLeft As SelnoDor.SelnoDorNumberBox
     Friend WithEvents LblJpgKop As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents List1 As System.Windows.Forms.ListBox
@@ -290,5 +290,5 @@ Partial Class frmLogo
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents lgs_LogoBreedte As SelnoDor.LogiSalNumberBox
+    Friend WithEvents lgs_LogoBreedte As SelnoDor.SelnoDorNumberBox
 End Class

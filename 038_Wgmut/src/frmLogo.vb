@@ -1,5 +1,5 @@
 Imports System.IO
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frmLogo
     ' LogoInfo = chk_LogoAfdrukken; As Left; afstand Top; afstand vind; naam Logobestand

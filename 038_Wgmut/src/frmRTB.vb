@@ -1,4 +1,4 @@
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Public Class frmRTB
     Private Sub frmRTB_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed

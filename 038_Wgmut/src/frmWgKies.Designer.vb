@@ -32,7 +32,7 @@ Partial Class frmWgKies
         Me.CmdOpen = New System.Windows.Forms.Button()
         Me.cmdHerstel = New System.Windows.Forms.Button()
         Me.cmdNwe = New System.Windows.Forms.Button()
-        Me.Getal1 = New SelnoDor.LogiSalNumberBox()
+        Me.Getal1 = New SelnoDor.SelnoDorNumberBox()
         Me.cmdMaak = New System.Windows.Forms.Button()
         Me.lblNwe = New System.Windows.Forms.Label()
         Me.txt_Zoek = New System.Windows.Forms.TextBox()
@@ -211,7 +211,7 @@ Partial Class frmWgKies
     Friend WithEvents CmdOpen As Button
     Friend WithEvents cmdHerstel As Button
     Friend WithEvents cmdNwe As Button
-    Friend WithEvents Getal1 As SelnoDor.LogiSalNumberBox
+    Friend WithEvents Getal1 As SelnoDor.SelnoDorNumberBox
     Friend WithEvents cmdMaak As Button
     Friend WithEvents lblNwe As Label
     Friend WithEvents txt_Zoek As TextBox

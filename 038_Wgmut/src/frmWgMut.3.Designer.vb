@@ -11,13 +11,13 @@ Partial Class frmWgMut
     Friend WithEvents TabLoonaangifte As System.Windows.Forms.TabPage
     Friend WithEvents TabDiversen As System.Windows.Forms.TabPage
     Friend WithEvents lblRelIntPol As System.Windows.Forms.Label
-    Friend WithEvents GGrek As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GGrek As SelnoDor.SelnoDorNumberBox
     Friend WithEvents txtGBic As System.Windows.Forms.TextBox
     Friend WithEvents txtPvfAchmea As System.Windows.Forms.TextBox
     Friend WithEvents lblPvfAchmea As System.Windows.Forms.Label
     Friend WithEvents lblGSaldo As System.Windows.Forms.Label
     Friend WithEvents lblGRek As System.Windows.Forms.Label
-    Friend WithEvents GUren As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GUren As SelnoDor.SelnoDorNumberBox
     Friend WithEvents MebUvi As System.Windows.Forms.MaskedTextBox
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents FraLoongeg As System.Windows.Forms.GroupBox
@@ -34,15 +34,15 @@ Partial Class frmWgMut
     Friend WithEvents chkOntOpSl As System.Windows.Forms.CheckBox
     Friend WithEvents chkMinloon As System.Windows.Forms.CheckBox
     Friend WithEvents ChkZD As System.Windows.Forms.CheckBox
-    Friend WithEvents GZP As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GZD As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GZP As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GZD As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents Label21 As System.Windows.Forms.Label
     Friend WithEvents SStabExport As System.Windows.Forms.TabControl
     Friend WithEvents SubTabExpBH As System.Windows.Forms.TabPage
     Friend WithEvents CmdExport As System.Windows.Forms.Button
     Friend WithEvents FrmPos As System.Windows.Forms.GroupBox
-    Friend WithEvents GGrtPos As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GGrtPos As SelnoDor.SelnoDorNumberBox
     Friend WithEvents Label24 As System.Windows.Forms.Label
     Friend WithEvents FrmAfd As System.Windows.Forms.GroupBox
     Friend WithEvents OptAfd1 As System.Windows.Forms.RadioButton

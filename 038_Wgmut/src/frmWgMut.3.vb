@@ -1,5 +1,5 @@
 Imports System.Text
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 Imports SelnoDor.Services
 Partial Public Class frmWgMut
     Inherits System.Windows.Forms.Form

@@ -18,10 +18,10 @@ Partial Class frmWgMut
     Friend WithEvents Label29 As System.Windows.Forms.Label
     Friend WithEvents FGsf As System.Windows.Forms.DataGridView
     Friend WithEvents ChkCumJN As System.Windows.Forms.CheckBox
-    Friend WithEvents GResBedrag As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GResPlafond As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GResVloer As SelnoDor.LogiSalNumberBox
-    Friend WithEvents GResProc As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GResBedrag As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GResPlafond As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GResVloer As SelnoDor.SelnoDorNumberBox
+    Friend WithEvents GResProc As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblResGrtCred As System.Windows.Forms.Label
     Friend WithEvents lblResGrtDeb As System.Windows.Forms.Label
     Friend WithEvents lblResLkUitk As System.Windows.Forms.Label
@@ -36,7 +36,7 @@ Partial Class frmWgMut
     Friend WithEvents lblBanknrResv As System.Windows.Forms.Label
     Friend WithEvents LblProdCodePA As System.Windows.Forms.Label
     Friend WithEvents TxtProdCodePA As System.Windows.Forms.TextBox
-    Friend WithEvents GResVrijPer As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GResVrijPer As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblRes6 As System.Windows.Forms.Label
     Friend WithEvents ChkResByzL As System.Windows.Forms.CheckBox
     Friend WithEvents ChkVakBon As System.Windows.Forms.CheckBox

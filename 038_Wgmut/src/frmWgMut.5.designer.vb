@@ -3,44 +3,44 @@ Partial Class frmWgMut
 
     Friend WithEvents Frame1 As System.Windows.Forms.GroupBox
     Friend WithEvents Label44 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind12 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin12 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind12 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin12 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label43 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind11 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin11 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind11 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin11 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label42 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind10 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin10 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind10 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin10 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label41 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind9 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin9 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind9 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin9 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label40 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind8 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin8 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind8 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin8 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label39 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind7 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin7 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind7 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin7 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label38 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind6 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin6 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind6 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin6 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label37 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind5 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin5 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind5 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin5 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label36 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind4 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin4 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind4 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin4 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label35 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind3 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin3 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind3 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin3 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label34 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind2 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin2 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind2 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin2 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label33 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind1 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin1 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind1 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin1 As SelnoDor.SelnoDorDateBox
     Friend WithEvents Label32 As System.Windows.Forms.Label
-    Friend WithEvents MebLaTvEind0 As SelnoDor.LogiSalDateBox
-    Friend WithEvents MebLaTvBegin0 As SelnoDor.LogiSalDateBox
+    Friend WithEvents MebLaTvEind0 As SelnoDor.SelnoDorDateBox
+    Friend WithEvents MebLaTvBegin0 As SelnoDor.SelnoDorDateBox
     Friend WithEvents chkPerDat As System.Windows.Forms.CheckBox
     Friend WithEvents ChkMeldKopie As System.Windows.Forms.CheckBox
     Friend WithEvents lstLaTv As System.Windows.Forms.ListBox

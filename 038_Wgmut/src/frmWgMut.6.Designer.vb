@@ -16,7 +16,7 @@ Partial Class frmWgMut
     Friend WithEvents OptBasUur1 As System.Windows.Forms.RadioButton
     Friend WithEvents OptBasUur0 As System.Windows.Forms.RadioButton
     Friend WithEvents lblGroep As System.Windows.Forms.Label
-    Friend WithEvents GGroepscode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GGroepscode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblSysUur As System.Windows.Forms.Label
     Friend WithEvents lblSystDag As System.Windows.Forms.Label
     Friend WithEvents TxtPC As System.Windows.Forms.MaskedTextBox
@@ -33,9 +33,9 @@ Partial Class frmWgMut
     Friend WithEvents ChkNmLogiSal As System.Windows.Forms.CheckBox
     Friend WithEvents ChkNLHrest As System.Windows.Forms.CheckBox
     Friend WithEvents ChkNmLicHoud As System.Windows.Forms.CheckBox
-    Friend WithEvents lgs_Iban As SelnoDor.LogiSalIbanBox
-    Friend WithEvents lgs_Grek As SelnoDor.LogiSalIbanBox
-    Friend WithEvents lgs_BankNrRes As SelnoDor.LogiSalIbanBox
+    Friend WithEvents lgs_Iban As SelnoDor.SelnoDorIbanBox
+    Friend WithEvents lgs_Grek As SelnoDor.SelnoDorIbanBox
+    Friend WithEvents lgs_BankNrRes As SelnoDor.SelnoDorIbanBox
     Friend WithEvents DataGridViewTextBoxColumn1 As DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn2 As DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn3 As DataGridViewTextBoxColumn

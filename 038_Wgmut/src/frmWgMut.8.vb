@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Partial Public Class frmWgMut
     Inherits System.Windows.Forms.Form

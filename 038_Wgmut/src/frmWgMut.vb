@@ -23,7 +23,7 @@ Partial Public Class frmWgMut
   Friend WithEvents ChkTellerRes As CheckBox
   Friend WithEvents OptResWe2 As RadioButton
   Friend WithEvents lblMaxORT As Label
-  Friend WithEvents GMaxUurlORT As SelnoDor.LogiSalNumberBox
+  Friend WithEvents GMaxUurlORT As SelnoDor.SelnoDorNumberBox
   Friend WithEvents btn_ZetUitBijEmps As Button
   Friend WithEvents btn_ZetAanBijEmps As Button
   Friend WithEvents txt_RelIntPol As TextBox
@@ -43,7 +43,7 @@ Partial Public Class frmWgMut
   Friend WithEvents lsbSect As ListBox
   Friend WithEvents lblSector As Label
   Friend WithEvents btnZipHD As Button
-  Friend WithEvents GStartPeriodeLA As SelnoDor.LogiSalNumberBox
+  Friend WithEvents GStartPeriodeLA As SelnoDor.SelnoDorNumberBox
   Friend WithEvents Label4 As Label
   Friend WithEvents SubTabNorratec As TabPage
   Friend WithEvents Panel1 As Panel

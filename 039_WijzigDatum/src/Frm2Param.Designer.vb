@@ -31,11 +31,11 @@ Partial Class Frm2Param
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.pcb_Logo = New System.Windows.Forms.PictureBox()
         Me.lblPerNr = New System.Windows.Forms.Label()
-        Me.GPeriode = New SelnoDor.LogiSalNumberBox()
+        Me.GPeriode = New SelnoDor.SelnoDorNumberBox()
         Me.lblPDoud = New System.Windows.Forms.Label()
         Me.lblPDnieuw = New System.Windows.Forms.Label()
-        Me.PDoud = New SelnoDor.LogiSalDateBox()
-        Me.PDnieuw = New SelnoDor.LogiSalDateBox()
+        Me.PDoud = New SelnoDor.SelnoDorDateBox()
+        Me.PDnieuw = New SelnoDor.SelnoDorDateBox()
         Me.chk_Begindatum = New System.Windows.Forms.CheckBox()
         Me.Panel1.SuspendLayout()
         CType(Me.pcb_Logo, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -212,10 +212,10 @@ Partial Class Frm2Param
     Friend WithEvents lbl_FormTitle As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents lblPerNr As Label
-    Friend WithEvents GPeriode As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GPeriode As SelnoDor.SelnoDorNumberBox
     Friend WithEvents lblPDoud As Label
     Friend WithEvents lblPDnieuw As Label
-    Friend WithEvents PDoud As SelnoDor.LogiSalDateBox
-    Friend WithEvents PDnieuw As SelnoDor.LogiSalDateBox
+    Friend WithEvents PDoud As SelnoDor.SelnoDorDateBox
+    Friend WithEvents PDnieuw As SelnoDor.SelnoDorDateBox
     Friend WithEvents chk_Begindatum As CheckBox
 End Class

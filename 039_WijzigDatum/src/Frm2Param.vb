@@ -1,5 +1,5 @@
 Imports System.Windows.Forms.MaskInputRejectedEventArgs
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 
 Public Class Frm2Param

@@ -36,7 +36,7 @@ Partial Class FrmBoek
         Me.MebPerDatum = New System.Windows.Forms.MaskedTextBox()
         Me.LblDD = New System.Windows.Forms.Label()
         Me.LblBedrag = New System.Windows.Forms.Label()
-        Me.GBedrag = New SelnoDor.LogiSalNumberBox()
+        Me.GBedrag = New SelnoDor.SelnoDorNumberBox()
         Me.TxtTekst = New System.Windows.Forms.TextBox()
         Me.LblOmschr = New System.Windows.Forms.Label()
         Me.LL = New System.Windows.Forms.ListBox()
@@ -319,6 +319,6 @@ Partial Class FrmBoek
     Friend WithEvents WijzigenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents VerwijderenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AnnuleerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GBedrag As SelnoDor.LogiSalNumberBox
+    Friend WithEvents GBedrag As SelnoDor.SelnoDorNumberBox
     Friend WithEvents cmdReset As System.Windows.Forms.Button
 End Class

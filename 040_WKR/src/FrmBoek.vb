@@ -4,7 +4,7 @@ Option Explicit On
 Option Strict On
 
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 #End Region
 

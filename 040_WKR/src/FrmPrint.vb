@@ -2,7 +2,7 @@ Option Compare Binary
 Option Explicit On
 Option Strict On
 
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 ''' <summary>
 ''' Preview form for the yearly work-related costs report. It also books the remaining final levy

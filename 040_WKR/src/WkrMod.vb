@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Windows.Forms
 Imports SelnoDor
-Imports LogiSal.GeneralFunctions
+Imports SelnoDor.GeneralFunctions
 
 Module WkrMod
     '------------------------------- Declaraties --------------------------------------------------
