@@ -14,11 +14,12 @@ Public Class Frm0WgKies
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
                     ' keuzeMenu "64" is the cleaning choice and reads with the "RENLAVIO-BPFSGB" key.
-                    ' Every other choice reads with "RENLAVIO".
+                    ' Every other choice reads with "RENLAVIO". An empty employer index gives Nothing,
+                    ' which is kept as an empty list.
                     If SelnoDor.GeneralFunctions.instellingen.keuzeMenu = "64" Then
-                        listWerkGevers = objListWerkGever.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, "RENLAVIO-BPFSGB")
+                        listWerkGevers = If(objListWerkGever.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, "RENLAVIO-BPFSGB"), New List(Of SelnoDor.objListWerkGever))
                     Else
-                        listWerkGevers = objListWerkGever.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, "RENLAVIO")
+                        listWerkGevers = If(objListWerkGever.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, "RENLAVIO"), New List(Of SelnoDor.objListWerkGever))
                     End If
                     useList = listWerkGevers
                 Else
@@ -178,7 +179,7 @@ Public Class Frm0WgKies
                     MessKop = "Programmeer keuze"
                     MessBody = "Bouw, Schoonmaak, Architect ( 1 2 3)"
                     InpBoxDefault = "1"
-                    InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                    InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                     If InpBoxAntw Is "" Then InpBoxAntw = InpBoxDefault
 
                     If InpBoxAntw = "1" Then

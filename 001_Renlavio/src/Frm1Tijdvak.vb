@@ -270,7 +270,7 @@ Public Class Frm1Tijdvak
             Oude = "Hiermee verzorgt LogiSal voor u een (handmatige) intrekking van een werknemer in het tijdvak waarvoor u aangifte doet."
             Oude = Oude & "U kunt meerdere werknemers invoeren door weer op de knop HI te klikken." & "Geef het werknemernummer:"
             Fase = 5 : MessBody = Oude : MessKop = "RENLAVIO Intrekkingen"
-            InpBoxAntw = InputBox(MessBody, MessKop)
+            InpBoxAntw = Interaction.InputBox(MessBody, MessKop)
             Dim hnr As String = InpBoxAntw.ToString : Fase = 7
             ' An empty answer, from Cancel or a blank entry, becomes "0000". "7" becomes "0007".
             Do Until Len(hnr) >= 4

@@ -2146,7 +2146,7 @@ Public Class Frm2Log1
                                         MessBody = MessBody & "2 = TKP " & Environment.NewLine
                                         MessKop = "LogiSal RENLAVIO"
                                         InpBoxDefault = "1"
-                                        InpBoxAntw = InputBox(MessBody, MessKop)
+                                        InpBoxAntw = Interaction.InputBox(MessBody, MessKop)
 
                                         If InpBoxAntw = "" Then
                                             PAvoorRENLAVIO = True

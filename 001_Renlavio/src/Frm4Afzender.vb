@@ -188,10 +188,10 @@ Partial Public Class Frm4Afzender
             xTelnr = txtTelnr.Text
             ' Contact name is cut to 35 characters and phone number to 25.
             If Len(xContPers) > 35 Then
-                xContPers = Left(xContPers, 35)
+                xContPers = Strings.Left(xContPers, 35)
             End If
             If Len(xTelnr) > 25 Then
-                xTelnr = Left(xTelnr, 25)
+                xTelnr = Strings.Left(xTelnr, 25)
             End If
 
 #Region "Regels relatienummer"
@@ -240,7 +240,7 @@ Partial Public Class Frm4Afzender
                 Dim HuidigeDir As String = CurDir()
                 Fout = 0
                 Oude = LicGeg(18)
-                If Right(Oude, 1) <> "\" Then Oude &= "\"
+                If Strings.Right(Oude, 1) <> "\" Then Oude &= "\"
                 Fase = 21001
                 ' ChDir tests whether the directory in LicGeg(18) is reachable. If it fails, Xom
                 ' falls back to "\".
@@ -331,28 +331,28 @@ Partial Public Class Frm4Afzender
             ' zero, so month 3 becomes 103 and then "03".
             MaandDag = Month(Now) + 100
             'X Jaar/Maand
-            X &= Right(IntegerToString(MaandDag), 2)
+            X &= Strings.Right(IntegerToString(MaandDag), 2)
             X &= "-"
             'yKenmerk Jaar/Maand
-            yKenmerk &= Right(IntegerToString(MaandDag), 2)
+            yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2)
             MaandDag = Now.Day + 100
-            X &= Right(IntegerToString(MaandDag), 2)
-            yKenmerk &= Right(IntegerToString(MaandDag), 2) & "."
+            X &= Strings.Right(IntegerToString(MaandDag), 2)
+            yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2) & "."
             X &= "T"
 
             'tijd
             MaandDag = TimeOfDay.Hour + 100
-            X &= Right(IntegerToString(MaandDag), 2)
+            X &= Strings.Right(IntegerToString(MaandDag), 2)
             X &= ":"
-            yKenmerk &= Right(IntegerToString(MaandDag), 2) & "."
+            yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2) & "."
             MaandDag = TimeOfDay.Minute + 100
-            X &= Right(IntegerToString(MaandDag), 2)
+            X &= Strings.Right(IntegerToString(MaandDag), 2)
             X &= ":"
-            yKenmerk &= Right(IntegerToString(MaandDag), 2) & "."
+            yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2) & "."
             MaandDag = TimeOfDay.Second + 100
-            X &= Right(IntegerToString(MaandDag), 2)
+            X &= Strings.Right(IntegerToString(MaandDag), 2)
 
-            yKenmerk &= Right(IntegerToString(MaandDag), 2) & "."
+            yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2) & "."
 
             XmlTijdstip = X
             'kenmerk mag niet het haakje bevatten.  
@@ -409,7 +409,7 @@ Partial Public Class Frm4Afzender
                 Fase = 42
                 ' Zero-pads on the left and keeps the last 7 characters, so WG(33) = "12345" shows
                 ' as "0012345".
-                txtRenlavioRelatienr.Text = Right("000000000" + WG(33), 7)
+                txtRenlavioRelatienr.Text = Strings.Right("000000000" + WG(33), 7)
                 xRenlavioLeverancier = WG(1).Trim
             Else
                 Fase = 43

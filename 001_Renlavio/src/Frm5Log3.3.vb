@@ -16,14 +16,14 @@ Partial Public Class Frm5Log3
                 Oude = Emp(37)
             Else
                 Oude = Trim(Emp(37))
-                If Len(Oude) > 4 Then Oude = Right(Oude, 4)
-                Do While Left(Oude, 1) = "0" And Len(Oude) > 1
-                    Oude = Right(Oude, Len(Oude) - 1)
+                If Len(Oude) > 4 Then Oude = Strings.Right(Oude, 4)
+                Do While Strings.Left(Oude, 1) = "0" And Len(Oude) > 1
+                    Oude = Strings.Right(Oude, Len(Oude) - 1)
                 Loop
             End If
             ' Left-padding to four digits means the result is always the last four characters, so
             ' "12345" gives "2345" and "7" gives "0007".
-            Oude = "0000" & Oude : Oude = Right(Oude, 4)
+            Oude = "0000" & Oude : Oude = Strings.Right(Oude, 4)
 
             ' An all-zero number is never written; it becomes 9753.
             If Oude = "0000" Then Oude = "9753"        ' als laatste nog niet gered
@@ -62,7 +62,7 @@ Partial Public Class Frm5Log3
                 If DEIV >= 0 Then
                     LTe = "Datum uit dienst opnemen " & DuitD(EN, Gtv) : LL.Items.Add(LTe)
                     ' Turns dd/mm/yyyy into yyyy-mm-dd.
-                    Oude = Right(DuitD(EN, Gtv), 4) & "-" & Mid(DuitD(EN, Gtv), 4, 2) & "-" & Left(DuitD(EN, Gtv), 2)
+                    Oude = Strings.Right(DuitD(EN, Gtv), 4) & "-" & Mid(DuitD(EN, Gtv), 4, 2) & "-" & Strings.Left(DuitD(EN, Gtv), 2)
                     Writer.WriteLine(Tabs(4) & "<datumEinde>{0}</datumEinde>", Oude)
                     Writer.WriteLine(Tabs(4) & "<redenEinde>{0}</redenEinde>", olpInformatie.redenEindeIkvCode)
 

@@ -1254,5 +1254,149 @@ Partial Public Class Frm6PrLA
         Catch ex As Exception : ErModule = "RENLAVIO - Frm6PrLa - Sub PrintTabelIntrekkingen" : ErPres()
         End Try
     End Sub
+    ''' <summary>
+    ''' One row per pensioenVerzekeringverhouding of each inkomstenverhouding in the leveringRENLAVIO
+    ''' block; an employee without one gets a row of its own. The last row totals the premie.
+    ''' </summary>
+    Private Sub PrintTabelPerWerknemer()
+        Try
+            ErBnaam = ""
+            Fase = 111
+            Dim Tb As New List(Of String())
+            Tb.Add({"Werknemer", "Product", "DatAanv", "DatEind", "ProductLoon", "Grondslag", "Premie", "Uren"})
+            Dim TotPremie As Double = 0
+            Dim ZoekVanaf As Integer = TA1
+            Do
+                Fase = 161
+                Z1 = ZoekInX("<inkomstenverhouding>", ZoekVanaf, TA2)
+                If Z1 = 0 Then Exit Do
+                Z2 = ZoekInX("</inkomstenverhouding>", Z1, TA2)
+                If Z2 = 0 Then Z2 = TA2
+                Oude = ""
+                Z3 = ZoekInX("<personeelsnummer>", Z1, Z2) : If Z3 > 0 Then Oude = Mid(Ber(Z3), P1, P2 - P1)
+                Z3 = ZoekInX("<bsn>", Z1, Z2) : If Z3 > 0 Then Oude &= "  " & Mid(Ber(Z3), P1, P2 - P1)
+                Dim Werknemer As String = Oude
+                Dim Rijen As Integer = 0
+                J2 = Z1
+                Do
+                    Fase = 201
+                    J1 = ZoekInX("<pensioenVerzekeringverhouding>", J2, Z2)
+                    If J1 = 0 Then Exit Do
+                    J2 = ZoekInX("</pensioenVerzekeringverhouding>", J1, Z2)
+                    If J2 = 0 Then J2 = Z2
+                    Dim Rij(7) As String
+                    ' Only the first row of an employee names the employee.
+                    If Rijen = 0 Then Rij(0) = Werknemer
+                    Z3 = ZoekInX("<productkeuze>", J1, J2) : If Z3 > 0 Then Rij(1) = Mid(Ber(Z3), P1, P2 - P1)
+                    Z3 = ZoekInX("<productvariant>", J1, J2) : If Z3 > 0 Then Rij(1) &= "-" & Mid(Ber(Z3), P1, P2 - P1)
+                    Z3 = ZoekInX("<datumAanvang>", J1, J2) : If Z3 > 0 Then Rij(2) = Mid(Ber(Z3), P1, P2 - P1)
+                    Z3 = ZoekInX("<datumEinde>", J1, J2) : If Z3 > 0 Then Rij(3) = Mid(Ber(Z3), P1, P2 - P1)
+                    Z3 = ZoekInX("<productLoon>", J1, J2) : If Z3 > 0 Then Rij(4) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False)
+                    Z3 = ZoekInX("<premiegrondslag>", J1, J2) : If Z3 > 0 Then Rij(5) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False)
+                    Z3 = ZoekInX("<premie>", J1, J2)
+                    If Z3 > 0 Then
+                        Rij(6) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False)
+                        TotPremie += Val(Mid(Ber(Z3), P1, P2 - P1))
+                    End If
+                    Z3 = ZoekInX("<uren>", J1, J2) : If Z3 > 0 Then Rij(7) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False)
+                    Tb.Add(Rij)
+                    Rijen += 1
+                    J2 += 1
+                Loop
+                If Rijen = 0 Then Tb.Add({Werknemer, "", "", "", "", "", "", ""})
+                ZoekVanaf = Z2 + 1
+            Loop
+            Tb.Add({"Totaal premie", "", "", "", "", "", FormatNumber(TotPremie, 2, False, False), ""})
+
+            Fase = 364
+            Dim T2 As C1.C1Preview.RenderTable = New C1.C1Preview.RenderTable(CP)
+            With T2
+                .BreakAfter = C1.C1Preview.BreakEnum.Line
+                .X = "20mm"
+                .Y = "prev.bottom + 2mm"
+                .Style.Font = New Drawing.Font(CP.Style.Font.FontFamily, 7)
+                .Style.TextAlignVert = 1   ' Middle
+                .Style.TextAlignHorz = 2   ' Right
+                If Mid$(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
+                .CellStyle.Padding.All = "1mm"
+                .RowSizingMode = C1.C1Preview.TableSizingModeEnum.FitChildren
+                .Width = C1.C1Preview.Unit.Auto
+                .Cols(0).Width = "35mm" : .Cols(1).Width = "15mm" : .Cols(2).Width = "18mm" : .Cols(3).Width = "18mm"
+                .Cols(4).Width = "20mm" : .Cols(5).Width = "20mm" : .Cols(6).Width = "18mm" : .Cols(7).Width = "14mm"
+                .Cols(0).Style.TextAlignHorz = 0   ' Left
+                .Style.GridLines.All = New C1.C1Preview.LineDef(("0.5pt"), Color.Gray)
+                .RowGroups(0, 1).Header = C1.C1Preview.TableHeaderEnum.Page
+                For row = 0 To Tb.Count - 1
+                    For col = 0 To 7
+                        .Cells(row, col).Text = Tb(row)(col)
+                    Next col
+                Next row
+            End With
+            CP.Body.Children.Add(T2)
+
+        Catch ex As Exception : ErModule = "RENLAVIO - Frm6PrLa - Sub PrintTabelPerWerknemer" : ErPres()
+        End Try
+    End Sub
+    ''' <summary>
+    ''' One row per collectievePensioenVerzekeringsgegevensLevering (the product totals of the
+    ''' levering) and a last row with the totals of all products.
+    ''' </summary>
+    Private Sub PrintTabelTotalen()
+        Try
+            ErBnaam = ""
+            Fase = 111
+            Dim Tb As New List(Of String())
+            Tb.Add({"Product", "ProductLoon", "Grondslag", "Premie"})
+            Dim Tot(3) As Double
+            Dim ZoekVanaf As Integer = TA1
+            Do
+                Z1 = ZoekInX("<collectievePensioenVerzekeringsgegevensLevering>", ZoekVanaf, TA2)
+                If Z1 = 0 Then Exit Do
+                Z2 = ZoekInX("</collectievePensioenVerzekeringsgegevensLevering>", Z1, TA2)
+                If Z2 = 0 Then Z2 = TA2
+                Dim Rij(3) As String
+                Z3 = ZoekInX("<productkeuze>", Z1, Z2) : If Z3 > 0 Then Rij(0) = Mid(Ber(Z3), P1, P2 - P1)
+                Z3 = ZoekInX("<productvariant>", Z1, Z2) : If Z3 > 0 Then Rij(0) &= "-" & Mid(Ber(Z3), P1, P2 - P1)
+                Dim Veld() As String = {"", "<productLoon>", "<premiegrondslag>", "<premie>"}
+                For col = 1 To 3
+                    Z3 = ZoekInX(Veld(col), Z1, Z2)
+                    If Z3 > 0 Then
+                        Rij(col) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False)
+                        Tot(col) += Val(Mid(Ber(Z3), P1, P2 - P1))
+                    End If
+                Next
+                Tb.Add(Rij)
+                ZoekVanaf = Z2 + 1
+            Loop
+            Tb.Add({"Totaal", FormatNumber(Tot(1), 2, False, False), FormatNumber(Tot(2), 2, False, False), FormatNumber(Tot(3), 2, False, False)})
+
+            Fase = 364
+            Dim T3 As C1.C1Preview.RenderTable = New C1.C1Preview.RenderTable(CP)
+            With T3
+                .BreakAfter = C1.C1Preview.BreakEnum.Line
+                .X = "20mm"
+                .Y = "prev.bottom + 2mm"
+                .Style.Font = New Drawing.Font(CP.Style.Font.FontFamily, 7)
+                .Style.TextAlignVert = 1   ' Middle
+                .Style.TextAlignHorz = 2   ' Right
+                If Mid$(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
+                .CellStyle.Padding.All = "1mm"
+                .RowSizingMode = C1.C1Preview.TableSizingModeEnum.FitChildren
+                .Width = C1.C1Preview.Unit.Auto
+                For col = 0 To 3 : .Cols(col).Width = "25mm" : Next
+                .Cols(0).Style.TextAlignHorz = 0   ' Left
+                .Style.GridLines.All = New C1.C1Preview.LineDef(("0.5pt"), Color.Gray)
+                .RowGroups(0, 1).Header = C1.C1Preview.TableHeaderEnum.Page
+                For row = 0 To Tb.Count - 1
+                    For col = 0 To 3
+                        .Cells(row, col).Text = Tb(row)(col)
+                    Next col
+                Next row
+            End With
+            CP.Body.Children.Add(T3)
+
+        Catch ex As Exception : ErModule = "RENLAVIO - Frm6PrLa - Sub PrintTabelTotalen" : ErPres()
+        End Try
+    End Sub
 
 End Class

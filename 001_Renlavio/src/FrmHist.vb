@@ -255,7 +255,7 @@ Public Class FrmHist
             Fase = 23
             AangifteZien = Pad & WgNr & "\" & XLHs(I)
             ' Drops the last four characters, so "12345.xml" becomes "12345".
-            XKenmerk = Left(AangifteZien, Len(AangifteZien) - 4)
+            XKenmerk = Strings.Left(AangifteZien, Len(AangifteZien) - 4)
 
             Fase = 25
             VanHist = True

@@ -154,7 +154,7 @@ Partial Public Class frm_Cumulatieven
         End Try
     End Sub
 
-    Private Sub frm_Cumulatieven_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_Cumulatieven_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try
             SelnoDor.GeneralFunctions.Fase = 0
             SelnoDor.GeneralFunctions.ErBnaam = ""
@@ -173,7 +173,7 @@ Partial Public Class frm_Cumulatieven
         End Try
     End Sub
 
-    Private Sub frm_Cumulatieven_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frm_Cumulatieven_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             '---------------------
             SelnoDor.GeneralFunctions.ErBnaam = ""

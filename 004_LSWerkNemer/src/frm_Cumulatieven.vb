@@ -162,7 +162,7 @@ Partial Public Class frm_Cumulatieven
     ''' Calls GegevensToArray while the form is closing. e.Cancel is never set, so a failed copy
     ''' does not keep the form open.
     ''' </summary>
-    Private Sub frm_Cumulatieven_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm_Cumulatieven_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             GeneralFunctions.ErBnaam = ""
             GeneralFunctions.Fase = 0

@@ -159,7 +159,7 @@ Public Class frm_LBverklaring
             SetReportPosition(Me)
             ' Settings are written only when the whole application is quitting, not when just this
             ' form closes.
-            If WerknemerGeneral.quitingApplication Then
+            If GeneralFunctions.quitingApplication Then
                 lcSchrijfGebruikerEnInstellingen()
             End If
 
@@ -177,7 +177,7 @@ Public Class frm_LBverklaring
             Fase = 0
             ErBnaam = ""
             SetReportPosition(Me)
-            If WerknemerGeneral.quitingApplication Then
+            If GeneralFunctions.quitingApplication Then
                 lcSchrijfGebruikerEnInstellingen()
             Else
                 ' Unless the application is quitting, closing this form shows the employee form

@@ -103,7 +103,7 @@ Public Class frm_PrintWerknemer
             ' quitting, settings are written and frm_WerkNemer is not shown. Otherwise
             ' frm_WerkNemer must still be in Application.OpenForms. If it is not, the lookup
             ' yields Nothing, the Visible call throws, and ErPres reports it.
-            If WerknemerGeneral.quitingApplication Then
+            If GeneralFunctions.quitingApplication Then
                 GeneralFunctions.lcSchrijfGebruikerEnInstellingen() 'complete processing afsluiting environment
             Else
                 Application.OpenForms("frm_WerkNemer").Visible = True
@@ -510,7 +510,7 @@ Public Class frm_PrintWerknemer
 
             ' The default answer is "1". Cancel returns an empty string. That, like any answer
             ' other than 1 to 3, adds no content, so the preview stays empty.
-            papierSoort = InputBox("Leg het papier van uw keuze in de printer en kies hieronder: " & Environment.NewLine & "1 = Op blanco papier" & Environment.NewLine & "2 = Invullen op Gakformulier MSV" & Environment.NewLine & "3 = Invullen op Pienformulier melding arbeidsverhouding", "LogiSal", "1", -1, -1)
+            papierSoort = Interaction.InputBox("Leg het papier van uw keuze in de printer en kies hieronder: " & Environment.NewLine & "1 = Op blanco papier" & Environment.NewLine & "2 = Invullen op Gakformulier MSV" & Environment.NewLine & "3 = Invullen op Pienformulier melding arbeidsverhouding", "LogiSal", "1", -1, -1)
             Select Case papierSoort
                 Case "1" 'Blanco papier
                     PrintBlanco(reportItems)

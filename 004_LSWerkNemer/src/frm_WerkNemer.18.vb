@@ -237,7 +237,7 @@ Partial Public Class frm_WerkNemer
             If name.Length <> 0 Then
                 If name.Length < 26 Then
                     ' Padding to 26 keeps both 25-character Substring calls below in range.
-                    name = AddCharToString(name, " ", 26, StartPosition.Links, 0)
+                    name = AddCharToString(name, " ", 26, GeneralFunctions.StartPosition.Links, 0)
                 End If
                 edmAchterNaam = DeleteChar(name.Substring(0, 25), " ", True)
                 edmVoorvoegsel = DeleteChar(name.Substring(name.Length - 25), " ", True)

@@ -528,8 +528,7 @@ Partial Public Class frm_WerkNemer
 
             ' If GetBicNummer returns Nothing, the Length check above throws a
             ' NullReferenceException. The Catch turns that into an ErPres call, and controlTo is
-            ' left unchanged. The same happens when bicNummers has not been assigned before this
-            ' method runs.
+            ' left unchanged.
             IbanBicNummer = bicNummers.GetBicNummer(IbanNummer)
             ' Only a result of exactly eight characters is written. Any other length leaves
             ' controlTo as it was, with no message, so the user's previous text stays. For

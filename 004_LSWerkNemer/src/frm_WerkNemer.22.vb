@@ -310,7 +310,7 @@ Partial Public Class frm_WerkNemer
 
     End Function
 
-    Private Sub lgs_SchoonmaakBeroepsCode_Leave(sender As Object, e As EventArgs)
+    Private Sub lgs_SchoonmaakBeroepsCode_Leave(sender As Object, e As EventArgs) Handles lgs_SchoonmaakBeroepsCode.Leave
 
         Try
             '24-05-21

@@ -4,7 +4,7 @@ Imports SelnoDor
 Partial Public Class frm_WerkNemer
     Inherits System.Windows.Forms.Form
 
-    Private Sub txtWwPdfSpec_Enter(sender As Object, e As EventArgs)
+    Private Sub txtWwPdfSpec_Enter(sender As Object, e As EventArgs) Handles txtWwPdfSpec.Enter
         Try
             Fase = 0
             ErBnaam = ""
@@ -17,7 +17,7 @@ Partial Public Class frm_WerkNemer
         End Try
     End Sub
 
-    Private Sub txtWwPdfSpec_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txtWwPdfSpec_LostFocus(sender As Object, e As EventArgs) Handles txtWwPdfSpec.LostFocus
         Try
             ' InStr is 1-based and returns 0 when no space is found. A password containing a space
             ' is cleared and focus is sent back to the field.
@@ -56,7 +56,7 @@ Partial Public Class frm_WerkNemer
                     ' LK is indexed by component number minus 100. A component counts only if flag
                     ' 1 is "1" and neither position 12 nor 14 is "J", so the "J" found in
                     ' positions 11 to 14 must be at 11 or 13.
-                    If Left(LK(4, ConvertToInt32(Wlk(1, I)) - 100), 1) = "1" AndAlso Not (Mid(LK(4, ConvertToInt32(Wlk(1, I)) - 100), 12, 1) = "J" Or Mid(LK(4, ConvertToInt32(Wlk(1, I)) - 100), 14, 1) = "J") Then
+                    If Strings.Left(LK(4, ConvertToInt32(Wlk(1, I)) - 100), 1) = "1" AndAlso Not (Mid(LK(4, ConvertToInt32(Wlk(1, I)) - 100), 12, 1) = "J" Or Mid(LK(4, ConvertToInt32(Wlk(1, I)) - 100), 14, 1) = "J") Then
                         Fase = 14
                         Oude = Mid(LK(4, ConvertToInt32(Wlk(1, I)) - 100), 11, 4)
                         If InStr(Oude, "J") Then

@@ -35,7 +35,7 @@ Partial Public Class frm_WerkNemer
             EmployeeTotalenToArray()
 
             Fase = 655
-            TydEmp(1) = AddCharToString(txt_AchterNaam.Text, " ", 36, StartPosition.addendmeth, 0)  '1: Werknemer: AchterNaam
+            TydEmp(1) = AddCharToString(txt_AchterNaam.Text, " ", 36, GeneralFunctions.StartPosition.addendmeth, 0)  '1: Werknemer: AchterNaam
 
             Fase = 6551
             TydEmp(2) = txt_VoorLetters.Text ' Werknemer: VoorLetters
@@ -88,7 +88,7 @@ Partial Public Class frm_WerkNemer
 
             ' The department is stored 1-based and padded at the start to 2 positions, so index 4
             ' becomes " 5".
-            TydEmp(17) = AddCharToString((cbo_Afdeling.SelectedIndex + 1).ToString, " ", 2, StartPosition.addbeginmeth, 0) 'Werknemer: Afdeling '17
+            TydEmp(17) = AddCharToString((cbo_Afdeling.SelectedIndex + 1).ToString, " ", 2, GeneralFunctions.StartPosition.addbeginmeth, 0) 'Werknemer: Afdeling '17
 
             Fase = 6552
             If lst_Ontslag.SelectedIndex = -1 Then lst_Ontslag.SelectedIndex = 0
@@ -160,13 +160,13 @@ Partial Public Class frm_WerkNemer
             TydEmp(39) = txt_GeboorteNaam.Text
             ' geboortenaam 25 posities links uitgelijnd, daarna voorvoegsel tot 35 posities
             If TydEmp(39).Length > 25 Then TydEmp(39) = TydEmp(39).Substring(0, 25)
-            TydEmp(39) = AddCharToString(TydEmp(39), " ", 25, StartPosition.addendmeth, 0)
+            TydEmp(39) = AddCharToString(TydEmp(39), " ", 25, GeneralFunctions.StartPosition.addendmeth, 0)
             Fase = 6553
             TydEmp(39) = TydEmp(39) & txt_GeboorteNaamVoorVoegsel.Text
             ' The birth name already takes 25 positions, so at most 10 characters of the prefix
             ' remain.
             If TydEmp(39).Length > 35 Then TydEmp(39) = TydEmp(39).Substring(0, 35)
-            TydEmp(39) = AddCharToString(TydEmp(39), " ", 35, StartPosition.addendmeth, 0)
+            TydEmp(39) = AddCharToString(TydEmp(39), " ", 35, GeneralFunctions.StartPosition.addendmeth, 0)
 
             Fase = 6554
             TydEmp(40) = cbo_AardArbVerh.Text            'Werknemer: ArbeidsVerhouding '40

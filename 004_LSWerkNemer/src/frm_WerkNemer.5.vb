@@ -56,11 +56,11 @@ Partial Public Class frm_WerkNemer
                             currentSector = eSector.sectorBouw
                         ElseIf Emp(45).PadRight(4).Substring(0, 2) = "43" Then
                             currentSector = eSector.sectorArchitect
-                        ElseIf Left(Emp(45), 3) = "633" Or Left(Emp(45), 3) = "604" _
-                            Or Left(Emp(45), 4) = "2742" Or Left(Emp(45), 4) = "1094" Or Left(Emp(45), 4) = "1060" Or Left(Emp(45), 4) = "8058" Then
+                        ElseIf Strings.Left(Emp(45), 3) = "633" Or Strings.Left(Emp(45), 3) = "604" _
+                            Or Strings.Left(Emp(45), 4) = "2742" Or Strings.Left(Emp(45), 4) = "1094" Or Strings.Left(Emp(45), 4) = "1060" Or Strings.Left(Emp(45), 4) = "8058" Then
                             currentSector = eSector.sectorUitzend
-                        ElseIf Left(WG(25), 3) = "633" Or Left(WG(25), 3) = "604" _
-                                Or Left(WG(42), 4) = "2742" Or Left(WG(42), 4) = "1094" Or Left(WG(42), 4) = "1060" Or Left(WG(42), 4) = "8058" Then
+                        ElseIf Strings.Left(WG(25), 3) = "633" Or Strings.Left(WG(25), 3) = "604" _
+                                Or Strings.Left(WG(42), 4) = "2742" Or Strings.Left(WG(42), 4) = "1094" Or Strings.Left(WG(42), 4) = "1060" Or Strings.Left(WG(42), 4) = "8058" Then
                             currentSector = eSector.sectorUitzend
                         Else
                             currentSector = eSector.sectorOverig
@@ -70,7 +70,7 @@ Partial Public Class frm_WerkNemer
 
             SectorID = SectorID
             ' Set on every path, separate from the sector chosen above.
-            If Left(WG(25), 4) = "1547" Then
+            If Strings.Left(WG(25), 4) = "1547" Then
                 SectorGrBlPl = True
             Else
                 SectorGrBlPl = False

@@ -53,7 +53,7 @@ Partial Public Class frm_WerkNemer
     ''' Nothing until an instance is assigned; calling a member before then throws
     ''' NullReferenceException.
     ''' </summary>
-    Private bicNummers As SelnoDor.objBicNummer      'uplus31757
+    Private bicNummers As New SelnoDor.objBicNummer      'uplus31757
     ''' <summary>
     ''' Not declared WithEvents, so no Handles clause can name it. A handler for it has to be
     ''' attached with AddHandler and detached with RemoveHandler.

@@ -120,7 +120,7 @@ Partial Public Class frm_Mail
 
                     End Try
                     'verwijder de attachment
-                    Dim st As IO.FileStream
+                    Dim st As System.IO.FileStream
                     ' Every stream in lstStreams is disposed after each send attempt, whether or
                     ' not it succeeded.
                     For Each st In lstStreams
@@ -397,7 +397,7 @@ Partial Public Class frm_Mail
     Private Sub cmd_SmtpSend_MouseLeave(sender As Object, e As EventArgs) Handles cmd_SmtpSend.MouseLeave
         BovenSend = False
     End Sub
-    Private Sub GPoort_Leave(sender As Object, e As EventArgs)
+    Private Sub GPoort_Leave(sender As Object, e As EventArgs) Handles GPoort.Leave
         Try
             GeneralFunctions.Fase = 0
             GeneralFunctions.ErBnaam = ""
@@ -419,7 +419,7 @@ Partial Public Class frm_Mail
 
 #End Region
 
-    Private Sub btnAfzOpslaan_Click(sender As Object, e As EventArgs)
+    Private Sub btnAfzOpslaan_Click(sender As Object, e As EventArgs) Handles btnAfzOpslaan.Click
         Try
             SchrijfAfzenders(AfzLaatste)
             btnAfzOpslaan.Enabled = False
@@ -429,7 +429,7 @@ Partial Public Class frm_Mail
         End Try
     End Sub
 
-    Private Sub grp_Instellingen_Leave(sender As Object, e As EventArgs)
+    Private Sub grp_Instellingen_Leave(sender As Object, e As EventArgs) Handles grp_Twee.Leave
         Try
             SchrijfAfzNaarBestand()
         Catch ex As Exception

@@ -54,7 +54,7 @@ Partial Public Class frm_Mail
     Private Sub LstServers_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LstServers.SelectedIndexChanged
     End Sub
 
-    Private Sub btnShowList_Click(sender As Object, e As EventArgs)
+    Private Sub btnShowList_Click(sender As Object, e As EventArgs) Handles btnShowList.Click
         Try
             LstServers.Height = 147
             ' On an empty list, setting index 0 throws. The outer Catch swallows it and the list
@@ -72,7 +72,7 @@ Partial Public Class frm_Mail
     End Sub
 
 
-    Private Sub btnBccUitleg_Click(sender As Object, e As EventArgs)
+    Private Sub btnBccUitleg_Click(sender As Object, e As EventArgs) Handles btnBccUitleg.Click
         Try
             MessageBox.Show("Als u hier een BCC-adres invult, dan wordt deze bij elke e-mail die u verstuurt verzonden naar het gevulde BCC e-mail adres. Ongeacht de werkgever. Dit wordt vooral gebruikt wanneer uw verzonden e-mails niet bij de verzonden items komen van uw e-mailadres.", "BCC-gebruik", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
@@ -104,7 +104,7 @@ Partial Public Class frm_Mail
     Private Sub txt_Password_TextChanged(sender As Object, e As EventArgs) Handles txt_Password.TextChanged
     End Sub
 
-    Private Sub GoogleSignButton_Click(sender As Object, e As EventArgs)
+    Private Sub GoogleSignButton_Click(sender As Object, e As EventArgs) Handles GoogleSignButton.Click
         Try
             GeneralFunctions.Fase = 0
             GeneralFunctions.ErBnaam = ""
@@ -168,7 +168,7 @@ Partial Public Class frm_Mail
 
     End Sub
 
-    Private Sub txt_MailServer_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_MailServer_TextChanged(sender As Object, e As EventArgs) Handles txt_MailServer.TextChanged
         ' Restore the normal SMTP layout before testing, so moving away from Gmail undoes the
         ' Google layout.
         GoogleSignButton.Visible = False

@@ -141,7 +141,7 @@ Partial Module PrintenSlipsGeneral
                     exporter.Security.UserPassword = ww
                     exporter.Export(Pad & WgNr & "\" & bestaneNaam)
                 Else
-                    Dim ww As String = InputBox("Geef wachtwoord of leeg", "Wachtwoord").Trim()
+                    Dim ww As String = Interaction.InputBox("Geef wachtwoord of leeg", "Wachtwoord").Trim()
                     If ww = "" Then
                         c1PrintDocument.Export(Pad & WgNr & "\" & bestaneNaam, True)
                     Else

@@ -248,7 +248,7 @@ Partial Module PrintenSlipsGeneral
             salarisSpecificatie.EmployerName = DashIfEmpty(WG(1))
             salarisSpecificatie.EmployerLoonhefNr = WG(12)
 
-            salarisSpecificatie.LogisalKlantNr = LogiKlantnr.Trim
+            salarisSpecificatie.SelnodorKlantNr = LogiKlantnr.Trim
 
             salarisSpecificatie.DocPeriod = SL(1, 2)
             salarisSpecificatie.EmpEmployedSince = DateIfEmpty(Emp(14))

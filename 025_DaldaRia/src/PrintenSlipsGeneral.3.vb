@@ -185,7 +185,7 @@ Partial Module PrintenSlipsGeneral
             'Kosten ************************
             KostenBeschikkingArtiestForReport(printTeller)
             'Nedeco vrijstelling ************************
-            NedecoVrijstellingForReport(printTeller)
+            GartenixVrijstellingForReport(printTeller)
             ' Taken before the reservation and year-remark steps, so those do not count in Regels.
             Regels = printTeller + 1
             'NAT nummers ************************

@@ -3,6 +3,7 @@ Module StringExtensions
     ''' A null input throws. An empty input or a negative count returns the input unchanged.
     ''' Right("12345", 2) gives "45".
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
     Public Function Right(ByVal stringValue As String, ByVal nbrOfChars As Integer) As String
         If stringValue.Length <= 0 Then
             Right = stringValue

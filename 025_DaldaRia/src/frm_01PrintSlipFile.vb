@@ -1423,8 +1423,8 @@ Public Class frm_01PrintSlipFile
         If norratecResponse.EmployerLoonhefNr IsNot Nothing Then
             NorratecResponseListToLog(norratecResponse.EmployerLoonhefNr, salSpec)
         End If
-        If norratecResponse.LogisalKlantNr IsNot Nothing Then
-            NorratecResponseListToLog(norratecResponse.LogisalKlantNr, salSpec)
+        If norratecResponse.SelnodorKlantNr IsNot Nothing Then
+            NorratecResponseListToLog(norratecResponse.SelnodorKlantNr, salSpec)
         End If
         If norratecResponse.DocPeriod IsNot Nothing Then
             NorratecResponseListToLog(norratecResponse.DocPeriod, salSpec)

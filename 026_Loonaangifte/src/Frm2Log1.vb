@@ -871,7 +871,7 @@ Public Class Frm2Log1
                         ' Fallback end of the slip when no "EINDESLIP" follows. The scan below
                         ' then covers up to 100 rows past the start row.
                         EindField = w + 100
-                        For x = w To lsfLaatste
+                        For x As Integer = w To lsfLaatste
                             If lsf(x, 1) = "EINDESLIP" Then
                                 EindField = x
                                 Exit For
@@ -879,7 +879,7 @@ Public Class Frm2Log1
                         Next
                         Fase = 2040
                         Dim tr As Boolean = False
-                        For x = w To EindField
+                        For x As Integer = w To EindField
                             If lsf(x, 15) = "WNSWE*" And lsf(x, 12).ToUpper = "AWFFLEX" Then
                                 ' New amount is the rate percentage times the base in column 2,
                                 ' rounded to cents. For example, 2.64 % of 1000.00 gives 26.40.
@@ -932,7 +932,7 @@ Public Class Frm2Log1
                     Fase = 3030
                     If DezeSlip Then
                         EindField = w + 100
-                        For x = w To lsfLaatste
+                        For x As Integer = w To lsfLaatste
                             If lsf(x, 1) = "EINDESLIP" Then
                                 EindField = x
                                 Exit For
@@ -940,7 +940,7 @@ Public Class Frm2Log1
                         Next
                         Fase = 3040
                         Dim tr As Boolean = False
-                        For x = w To EindField
+                        For x As Integer = w To EindField
                             If lsf(x, 15) = "WNSWE*" And lsf(x, 12).ToUpper = "AWFVAST" Then
                                 Dim moneyTemp As Double = Math.Round((AwfHoog / 100) * Val(lsf(x, 2)), 2)
                                 lsf(x, 3) = Format(moneyTemp, "####0.00").Replace(",", ".")
@@ -992,7 +992,7 @@ Public Class Frm2Log1
                     Fase = 3030
                     If DezeSlip Then
                         EindField = w + 100
-                        For x = w To lsfLaatste
+                        For x As Integer = w To lsfLaatste
                             If lsf(x, 1) = "EINDESLIP" Then
                                 EindField = x
                                 Exit For
@@ -1000,7 +1000,7 @@ Public Class Frm2Log1
                         Next
                         Fase = 3040
                         Dim bb As Boolean = False
-                        For x = w To EindField
+                        For x As Integer = w To EindField
                             If lsf(x, 15) = "WNSWE*" And lsf(x, 12).ToUpper = "AWFVAST" Then
                                 Dim moneyTemp As Double = Math.Round((AwfHoog / 100) * Val(lsf(x, 2)), 2)
                                 lsf(x, 3) = Format(moneyTemp, "####0.00").Replace(",", ".")

@@ -60,12 +60,12 @@ Partial Public Class Frm5Log3
             ' IdBer is built from customer number, WgNr, the two-digit year, XOpslagVolgNr and the
             ' PuntenWeg(WG(12)) value. It is cut to 32 characters, so the tail of a long value is
             ' lost.
-            Oude = "K" & KlantNr & "W" & WgNr & "J" & Right(Jaar, 2) _
+            Oude = "K" & KlantNr & "W" & WgNr & "J" & Strings.Right(Jaar, 2) _
                     & "T" & XOpslagVolgNr & "L" & PuntenWeg(WG(12))
 
             ' IdBer allows at most 32 characters.
             If Len(Oude) > 32 Then
-                Oude = Left(Oude, 32)
+                Oude = Strings.Left(Oude, 32)
             End If
             X = Chr(9) & Chr(9)
             X = X & "<IdBer>" & Oude & "</IdBer>"
@@ -79,13 +79,13 @@ Partial Public Class Frm5Log3
             X = X & "-"
             ' Adding 100 and keeping the right two digits gives zero padding, e.g. month 3 becomes
             ' 103, which becomes "03".
-            X = X & Right(IntegerToString(Month(Now) + 100), 2)
+            X = X & Strings.Right(IntegerToString(Month(Now) + 100), 2)
             X = X & "-"
-            X = X & Right(IntegerToString(Now.Day + 100), 2)
+            X = X & Strings.Right(IntegerToString(Now.Day + 100), 2)
             X = X & "T"
-            X = X & Right(IntegerToString(TimeOfDay.Hour + 100), 2)
-            X = X & ":" & Right(IntegerToString(TimeOfDay.Minute + 100), 2)
-            X = X & ":" & Right(IntegerToString(TimeOfDay.Second + 100), 2)
+            X = X & Strings.Right(IntegerToString(TimeOfDay.Hour + 100), 2)
+            X = X & ":" & Strings.Right(IntegerToString(TimeOfDay.Minute + 100), 2)
+            X = X & ":" & Strings.Right(IntegerToString(TimeOfDay.Second + 100), 2)
             XmlTijdstip = X
 
             X = Chr(9) & Chr(9)
@@ -134,11 +134,11 @@ Partial Public Class Frm5Log3
             ' Pads or cuts the cleaned version to exactly 7 characters, e.g. "2.4b" becomes "2.4b
             ' ". The assembly version follows after a dash, and the whole value is capped at 35
             ' characters.
-            Oude = Oude & Left$(Oude2 & "       ", 7)
+            Oude = Oude & Strings.Left(Oude2 & "       ", 7)
             Fase = 27
             Oude = Oude & "-" & My.Application.Info.Version.ToString()
             ' GebrSwPakket allows at most 35 characters.
-            If Len(Oude) > 35 Then Oude = Left$(Oude, 35)
+            If Len(Oude) > 35 Then Oude = Strings.Left(Oude, 35)
             X = X & "<GebrSwPakket>" & Oude & "</GebrSwPakket>"
             myStreamWriter.WriteLine(X)
             CheckIso8859()
@@ -167,7 +167,7 @@ Partial Public Class Frm5Log3
                 Pft = Pft + 1
                 If Pft <= Mprf Then PrFouten(Pft) = LTe
                 Refresh()
-            ElseIf Left$(Oude, 5) = "00000" Then
+            ElseIf Strings.Left(Oude, 5) = "00000" Then
                 LTe = "FATAAL: LBNUMMER WERKGEVER IS FOUT:" & Oude
                 If LaSerie = False Then LL.Items.Add(LTe)
                 FataalFout = True
@@ -201,7 +201,7 @@ Partial Public Class Frm5Log3
             Next Ta
             Oude = Schoon
             ' The name is capped at 200 characters before TekenCheck gets the full line.
-            If Len(Oude) > 200 Then Oude = Left$(Oude, 200)
+            If Len(Oude) > 200 Then Oude = Strings.Left(Oude, 200)
 
             X = X & "<NmIP>" & Oude & "</NmIP>"
             X = TekenCheck(X, 200)
@@ -229,14 +229,14 @@ Partial Public Class Frm5Log3
                 ' DatAanvTv must be in dd-mm-yyyy form. The XML needs yyyy-mm-dd, so the parts are
                 ' swapped by position, e.g. "01-03-2024" becomes "2024-03-01". Any other input
                 ' length gives a wrong date without an error.
-                Oude = Right(DatAanvTv, 4) & "-" & Mid(DatAanvTv, 4, 2) & "-" & Left(DatAanvTv, 2)
+                Oude = Strings.Right(DatAanvTv, 4) & "-" & Mid(DatAanvTv, 4, 2) & "-" & Strings.Left(DatAanvTv, 2)
                 X = Chr(9) & Chr(9) & Chr(9)
                 X = X & "<DatAanvTv>" & Oude & "</DatAanvTv>"
                 myStreamWriter.WriteLine(X)
                 CheckIso8859()
 
                 Fase = 42
-                Oude = Right(DatEindTv, 4) & "-" & Mid(DatEindTv, 4, 2) & "-" & Left(DatEindTv, 2)
+                Oude = Strings.Right(DatEindTv, 4) & "-" & Mid(DatEindTv, 4, 2) & "-" & Strings.Left(DatEindTv, 2)
                 X = Chr(9) & Chr(9) & Chr(9)
                 X = X & "<DatEindTv>" & Oude & "</DatEindTv>"
                 myStreamWriter.WriteLine(X)
@@ -515,14 +515,14 @@ Partial Public Class Frm5Log3
                         Fase = 304
                         ' LaTV(T, 0) and LaTV(T, 1) hold start and end dates in dd-mm-yyyy form
                         ' and are reordered like DatAanvTv above.
-                        Oude = Right(LaTV(T, 0), 4) & "-" & Mid(LaTV(T, 0), 4, 2) & "-" & Left(LaTV(T, 0), 2)
+                        Oude = Strings.Right(LaTV(T, 0), 4) & "-" & Mid(LaTV(T, 0), 4, 2) & "-" & Strings.Left(LaTV(T, 0), 2)
                         X = Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9)
                         X = X & "<DatAanvTv>" & Oude & "</DatAanvTv>"
                         myStreamWriter.WriteLine(X)
                         CheckIso8859()
 
                         Fase = 306
-                        Oude = Right(LaTV(T, 1), 4) & "-" & Mid(LaTV(T, 1), 4, 2) & "-" & Left(LaTV(T, 1), 2)
+                        Oude = Strings.Right(LaTV(T, 1), 4) & "-" & Mid(LaTV(T, 1), 4, 2) & "-" & Strings.Left(LaTV(T, 1), 2)
                         X = Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9)
                         X = X & "<DatEindTv>" & Oude & "</DatEindTv>"
 

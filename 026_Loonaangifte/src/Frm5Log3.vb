@@ -298,18 +298,18 @@ Partial Public Class Frm5Log3
                         Fase = 207
                         ' Both ends of the period count. A start date equal to DatAanvTv or
                         ' DatEindTv still falls inside it.
-                        If DateDiff("d", CDatum(DatAanvTv, "00/00/0000"), CDatum(SelnoDor.Emp(14), "00/00/0000")) >= 0 And
-                            DateDiff("d", CDatum(DatEindTv, "00/00/0000"), CDatum(SelnoDor.Emp(14), "00/00/0000")) <= 0 Then
+                        If DateDiff("d", CDatum(DatAanvTv, "00/00/0000"), CDatum(SelnoDor.GeneralFunctions.Emp(14), "00/00/0000")) >= 0 And
+                            DateDiff("d", CDatum(DatEindTv, "00/00/0000"), CDatum(SelnoDor.GeneralFunctions.Emp(14), "00/00/0000")) <= 0 Then
                             'diensttredatum is in huidige tijdvak
                             IVIDatumEinde = True
                         End If
                         Fase = 208
                         ' An end date counts only when it is filled in. Without one, only the
                         ' start date can mark the employee here.
-                        If IsDatum(SelnoDor.Emp(19)) Then
+                        If IsDatum(SelnoDor.GeneralFunctions.Emp(19)) Then
                             'uit dienst of eind inzet is ingevuld
-                            If DateDiff("d", CDatum(DatAanvTv, "00/00/0000"), CDatum(SelnoDor.Emp(19), "00/00/0000")) >= 0 And
-                               DateDiff("d", CDatum(DatEindTv, "00/00/0000"), CDatum(SelnoDor.Emp(19), "00/00/0000")) <= 0 Then
+                            If DateDiff("d", CDatum(DatAanvTv, "00/00/0000"), CDatum(SelnoDor.GeneralFunctions.Emp(19), "00/00/0000")) >= 0 And
+                               DateDiff("d", CDatum(DatEindTv, "00/00/0000"), CDatum(SelnoDor.GeneralFunctions.Emp(19), "00/00/0000")) <= 0 Then
                                 'uitdienstdatum is in huidige tijdvak
                                 IVIDatumEinde = True
                             End If
@@ -332,14 +332,14 @@ Partial Public Class Frm5Log3
                     If NietOpgeven = False Then
                         Fase = 220
                         IVIDatumEinde = True
-                        Getal = DateDiff("n", CDatum(DatEindTv, "00/00/0000"), CDatum(SelnoDor.Emp(14), "00/00/0000"))
+                        Getal = DateDiff("n", CDatum(DatEindTv, "00/00/0000"), CDatum(SelnoDor.GeneralFunctions.Emp(14), "00/00/0000"))
                         If Getal > 0.0F Then
                             IVIDatumEinde = False
                         End If
                         Fase = 230
                         If IVIDatumEinde = True Then
-                            If IsDatum(SelnoDor.Emp(19)) = True Then
-                                Getal = DateDiff("n", CDatum(DatAanvTv, "00/00/0000"), CDatum(SelnoDor.Emp(19), "00/00/0000"))
+                            If IsDatum(SelnoDor.GeneralFunctions.Emp(19)) = True Then
+                                Getal = DateDiff("n", CDatum(DatAanvTv, "00/00/0000"), CDatum(SelnoDor.GeneralFunctions.Emp(19), "00/00/0000"))
                                 If Getal < 0.0F Then
                                     IVIDatumEinde = False
                                 End If

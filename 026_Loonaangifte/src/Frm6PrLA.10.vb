@@ -305,7 +305,7 @@ Partial Public Class Frm6PrLA
 
     Private Sub btnSepa_Click(sender As Object, e As EventArgs) Handles btnSepa.Click
         Try
-            Dim IBAN As String = AddCharToString(Wg(11), " ").Trim()
+            Dim IBAN As String = AddCharToString(Wg(11), " ", 34, StartPosition.ToEnd).Trim()
             If Not CheckIban(IBAN, True) Then
                 MessageBox.Show("Het IBAN van de werkgever is niet geldig. U kunt geen Sepa-bestand maken.", applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -327,7 +327,7 @@ Partial Public Class Frm6PrLA
                 MessBody = "Geef betaaldatum (DD-MM-JJJJ) "
                 MessKop = "Sepa"
                 InpBoxDefault = SepaBetaalDd
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw Is "" Then
                     Exit Sub
                 Else

@@ -134,18 +134,18 @@ Partial Public Class Frm6PrLA
 
                 Z3 = ZoekInX("<SignNm>", Z1, Z2)
                 ' The name is padded or cut to exactly 13 characters.
-                If Z3 > 0 Then Oude = Oude & "  " & Left(Mid(Ber(Z3), P1, P2 - P1) & Space(13), 13)
+                If Z3 > 0 Then Oude = Oude & "  " & Strings.Left(Mid(Ber(Z3), P1, P2 - P1) & Space(13), 13)
 
                 ' Only the first entity is removed, and it is deleted rather than replaced: "A
                 ' &amp; B" becomes "A  B". A match at position 1 is kept.
                 iE = InStr(Oude, "&amp;")
-                If iE > 1 Then Oude = Left(Oude, iE - 1) & Right(Oude, Len(Oude) - (iE + 4))
+                If iE > 1 Then Oude = Strings.Left(Oude, iE - 1) & Strings.Right(Oude, Len(Oude) - (iE + 4))
                 iE = InStr(Oude, "&apos;")
-                If iE > 1 Then Oude = Left(Oude, iE - 1) & Right(Oude, Len(Oude) - (iE + 5))
+                If iE > 1 Then Oude = Strings.Left(Oude, iE - 1) & Strings.Right(Oude, Len(Oude) - (iE + 5))
 
                 Nms(iR, 0) = Oude
 
-                Bed1 = GetXmlElementValue(Ber, "IngLbPh", Z1, Z2)
+                Bed1 = Methods.GetXmlElementValue(Ber, "IngLbPh", Z1, Z2, False)
 
                 Nms(iR, 1) = FormatNumber(Bed1, 2, , , , 0)
                 ' Totals grow only when neither flag is set; with either flag set the table is
@@ -156,9 +156,9 @@ Partial Public Class Frm6PrLA
                 Dim hg As Double
                 Dim uit As Double
 
-                vb = GetXmlElementValue(Ber, "PrAofLg", Z1, Z2)
-                hg = GetXmlElementValue(Ber, "PrAofHg", Z1, Z2)
-                uit = GetXmlElementValue(Ber, "PrAofUit", Z1, Z2)
+                vb = Methods.GetXmlElementValue(Ber, "PrAofLg", Z1, Z2, False)
+                hg = Methods.GetXmlElementValue(Ber, "PrAofHg", Z1, Z2, False)
+                uit = Methods.GetXmlElementValue(Ber, "PrAofUit", Z1, Z2, False)
                 ' Column 2 shows the sum of the three Aof premiums, and that sum goes into one
                 ' total.
                 Bed2 = vb + hg + uit
@@ -170,11 +170,11 @@ Partial Public Class Frm6PrLA
                 Dim WghZvw As Double
 
 
-                Bed1 = GetXmlElementValue(Ber, "OpslWko", Z1, Z2)
+                Bed1 = Methods.GetXmlElementValue(Ber, "OpslWko", Z1, Z2, False)
                 Nms(iR, 3) = FormatNumber(Bed1, 2, , , , 0)
                 If Not Tweedekeer And Not JeBentInPrintCorr Then ETPrWko = ETPrWko + Bed1
 
-                Bed1 = GetXmlElementValue(Ber, "PrGediffWhk", Z1, Z2)
+                Bed1 = Methods.GetXmlElementValue(Ber, "PrGediffWhk", Z1, Z2, False)
                 Nms(iR, 4) = FormatNumber(Bed1, 2, , , , 0)
                 If Not Tweedekeer And Not JeBentInPrintCorr Then ETPrWgaWhk = ETPrWgaWhk + Bed1
 
@@ -240,17 +240,17 @@ Partial Public Class Frm6PrLA
                     End If
                 End If
 
-                BijdrZvw = GetXmlElementValue(Ber, "BijdrZvw", Z1, Z2)
-                WghZvw = GetXmlElementValue(Ber, "WghZvw", Z1, Z2)
+                BijdrZvw = Methods.GetXmlElementValue(Ber, "BijdrZvw", Z1, Z2, False)
+                WghZvw = Methods.GetXmlElementValue(Ber, "WghZvw", Z1, Z2, False)
                 ' The column shows both Zvw amounts added, while the totals keep them apart.
                 Nms(iR, 7) = FormatNumber(BijdrZvw + WghZvw, 2, , , , 0)
                 If Not Tweedekeer And Not JeBentInPrintCorr Then ETBijdrZvw = ETBijdrZvw + BijdrZvw
                 If Not Tweedekeer And Not JeBentInPrintCorr Then ETWghZvw = ETWghZvw + WghZvw
 
-                Bed1 = GetXmlElementValue(Ber, "AantCtrcturenPWk", Z1, Z2)
+                Bed1 = Methods.GetXmlElementValue(Ber, "AantCtrcturenPWk", Z1, Z2, False)
                 Nms(iR, 8) = FormatNumber(Bed1, 2, , , , 0)
 
-                Bed1 = GetXmlElementValue(Ber, "AantVerlU", Z1, Z2)
+                Bed1 = Methods.GetXmlElementValue(Ber, "AantVerlU", Z1, Z2, False)
                 Nms(iR, 9) = FormatNumber(Bed1, 2, , , , 0)
 
                 Dim str As String
@@ -267,7 +267,7 @@ Partial Public Class Frm6PrLA
                 str = str & Mid(Ber(Z3), P1, P2 - P1)
                 Nms(iR, 10) = str
 
-                Bed1 = GetXmlElementValue(Ber, "OpgRchtVakBsl", Z1, Z2)
+                Bed1 = Methods.GetXmlElementValue(Ber, "OpgRchtVakBsl", Z1, Z2, False)
                 Nms(iR, 11) = FormatNumber(Bed1, 2, , , , 0)
 
                 ' Each missing indicator adds "N", so the column always has four parts.

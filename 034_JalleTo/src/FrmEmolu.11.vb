@@ -25,7 +25,7 @@ Partial Public Class frmEmolu
                 Oude += Environment.NewLine
                 Oude += "Als u gewoon alles doorbetaald gebruikt u 100."
                 Oude += Environment.NewLine
-                InpBoxAntw = InputBox(Oude, "Zorg en Welzijn Ziekte", "100")
+                InpBoxAntw = Interaction.InputBox(Oude, "Zorg en Welzijn Ziekte", "100")
                 ' An empty answer or Cancel counts as 100; the comma becomes a dot because Val
                 ' only reads a dot as decimal separator, and text Val cannot read gives 0.
                 If InpBoxAntw = "" Then
@@ -178,7 +178,7 @@ Partial Public Class frmEmolu
                     ' overwrites loonDagen.
                     If Len(Emp(86)) = 28 And Val(Emp(86)) <> 0 And IsDatum(PerBeginDd) Then
                         loonDagen = DagTel(ConvDatum(PerBeginDd), ConvDatum(PerDatum),
-                                           Val(Left(Emp(86), 4)) / 100,
+                                           Val(Strings.Left(Emp(86), 4)) / 100,
                                            Val(Mid(Emp(86), 5, 4)) / 100,
                                            Val(Mid(Emp(86), 9, 4)) / 100,
                                            Val(Mid(Emp(86), 13, 4)) / 100,

@@ -334,7 +334,7 @@ AftLbl6:
             Dim st As String
             nn = SelRow
             Oude = "Geef de omschrijving van deze looncode"
-            stk = InputBox(Oude, "Looncode", Trim(LK(2, ConvertToInt32(Wlk(1, nn)) - 100)))
+            stk = Interaction.InputBox(Oude, "Looncode", Trim(LK(2, ConvertToInt32(Wlk(1, nn)) - 100)))
             st = ""
             Fase = 15
             For k = 1 To Len(stk)

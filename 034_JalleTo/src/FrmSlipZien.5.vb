@@ -1,5 +1,5 @@
 Imports SelnoDor.GeneralFunctions
-Imports ws = LogiSal.GeneralFunctions
+Imports ws = SelnoDor.GeneralFunctions
 
 Partial Public Class FrmSlipZien
     Inherits System.Windows.Forms.Form
@@ -201,7 +201,7 @@ Partial Public Class FrmSlipZien
             Oude = Oude & "Voer het hogere bedrag aan loonheffing in of kies voor Annuleren/Cancel."
             Oude = Oude & Environment.NewLine
             Oude = Oude & "U hoeft geen minteken te gebruiken."
-            Dim Uitvoer As String = InputBox(Oude, "Loonheffing ")
+            Dim Uitvoer As String = Interaction.InputBox(Oude, "Loonheffing ")
             Fase = 8
             ' The amount is typed without a minus sign and stored negative, so "less than" means
             ' more tax withheld. For example, with BedLH = -250, typing 300 gives -300, which is
@@ -217,7 +217,7 @@ Partial Public Class FrmSlipZien
                 Oude = Oude & Environment.NewLine
                 Oude = Oude & "Vraag de helpdesk om toestemming en voer hieronder de code in."
                 Oude = Oude & Environment.NewLine
-                Dim Uitvoer2 As String = InputBox(Oude, "Loonheffing ")
+                Dim Uitvoer2 As String = Interaction.InputBox(Oude, "Loonheffing ")
                 Fase = 14
                 ' An empty answer, from Cancel or no code, leaves the wage tax unchanged.
                 If Uitvoer2 = "" Then

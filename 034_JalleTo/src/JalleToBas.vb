@@ -134,6 +134,7 @@ Module JalleToBas
     Public BWOrig As String = ""
     Public BWkopi As String = ""
     Public BWkopi2 As String = ""
+    Public TORSAVIO As Boolean ' uren uit BW overnemen (BepaalUrenAdhvSL); niets zet deze modus aan
     Public Ddif As Long
     Public UrenChanged As Boolean
     Public BoekWyz1 As Boolean
@@ -588,7 +589,7 @@ Module JalleToBas
                     Oude += "U kunt een geschat jaarloon ingeven bij WERKNEMER > tab FISCAAL."
                     Oude += Environment.NewLine
                     Oude += "Wilt u voor nu een percentage ingeven? "
-                    Oude = InputBox(Oude, "Bijzondere beloning", "52")
+                    Oude = Interaction.InputBox(Oude, "Bijzondere beloning", "52")
 
                     If Val(Oude) > 0 And Val(Oude) < 60 Then ByzP = Val(Oude)
 

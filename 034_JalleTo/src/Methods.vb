@@ -1,4 +1,4 @@
-Imports LogiSal.Data
+Imports SelnoDor.Data
 
 Public Class Methods
 

@@ -360,7 +360,7 @@ Partial Module ModBereek
                     AugPP = AantalDiff
                     If AugPP * 12 > MaandVerschil Then
                         AugPP = AugPP - 1
-                    ElseIf AugPP * 12 = MaandVerschil AndAlso Day(vRoos) < Day(nRoos) Then
+                    ElseIf AugPP * 12 = MaandVerschil AndAlso DateAndTime.Day(vRoos) < DateAndTime.Day(nRoos) Then
                         AugPP -= 1
                     End If
 

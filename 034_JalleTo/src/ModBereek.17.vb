@@ -116,11 +116,11 @@ Partial Module ModBereek
                         A70BerekenenPeriode(False)
                     End If
                 Case "RENLAVIO-BPFSGB"
-                    Dim Pensjaarloon As Double = A746BerekenenRENLAVIOSchoonmaakPensioen()
+                    A746BerekenenRENLAVIOSchoonmaakPensioen()
                     If Schoon701(1) = "701" Then
                     End If
                 Case "RENLAVIO-FBORAS"
-                    Dim Pensjaarloon As Double = A746BerekenenRENLAVIOSchoonmaakPensioen()
+                    A746BerekenenRENLAVIOSchoonmaakPensioen()
                     If Schoon721(1) = "721" Then
                     End If
                 Case "RENLAVIO-PPA-B"

@@ -414,4 +414,66 @@ Partial Module ModBereek
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Basisgegevens van de slip: rijen 1 t/m 19 uit periode, Emp() en WG(), de looncomponenten
+    ''' uit Wlk() vanaf rij 20 (omschrijving 0, code 1, eenheidsprijs 2, bedrag 3, aantal 4) en
+    ''' SlLaatste op de laatste looncomponent. Een vrijval ("Vrijval95n" in Wlk(4)) krijgt "95n" in kolom 5.
+    ''' </summary>
+    Public Sub A4Basisgegevens()
+        Try
+            Fase = 0 : ErBnaam = ""
+            SL(1, 1) = "STARTSLIP"
+            SL(1, 2) = JalleToBas.Periode
+            SL(1, 3) = JalleToBas.PerDatum
+            SL(1, 4) = Now.ToString("dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
+            SL(1, 5) = Emp(17)
+            Fase = 2
+            SL(2, 4) = Emp(94) & "*" & Emp(95)
+            SL(2, 6) = Emp(40)
+            SL(2, 7) = Emp(58)
+            SL(2, 8) = If(Val(Emp(77)) = 1, "Student", "")
+            BepaalCodeTabel()
+            SL(3, 3) = DoubleToString(loonDagen)
+            SL(3, 4) = DoubleToString(ZD)
+            SL(4, 2) = Emp(93)
+            SL(4, 3) = IntegerToString(Leeftijd)
+            SL(4, 6) = Emp(93)
+            SL(4, 11) = WG(18)
+            SL(4, 13) = If(Emp(58).Length > 23 AndAlso Emp(58).Substring(23, 1) = "1", "1", "0")
+            Fase = 5
+            SL(5, 7) = sociaalInformatie.Jaarurennorm.ToString
+            SL(5, 8) = sociaalInformatie.contractDuur.ToString
+            SL(5, 9) = sociaalInformatie.SchriftelijkeAO.ToString
+            SL(5, 10) = If(sociaalInformatie.invloedVerzekeringsPlicht = 4 Or sociaalInformatie.invloedVerzekeringsPlicht = 5, "1", "0")
+            SL(5, 11) = Emp(58).Substring(19, 1)
+            SL(5, 13) = If(SL(5, 8) = "0", "Onbepaalde tijd", "Bepaalde tijd") & If(SL(5, 9) = "1", " Schr", " Niet Schr") & If(SL(5, 10) = "1", " Oproep", "")
+            SL(10, 1) = Emp(14)
+            SL(10, 2) = Emp(19)
+            SL(10, 10) = olpInformatie.verbijzonderingIkvCode
+            SL(11, 7) = sociaalInformatie.invloedVerzekeringsPlicht.ToString
+            SL(18, 2) = Emp(10)
+            ' Loonheffing, werknemersverzekeringen, Zvw en Sv-loon; na de AOW-maand geen werknemersverzekeringen.
+            SL(19, 2) = "1" & If(RechtAowEindMnd, "0", "1") & "1" & If(RechtAowEindMnd, "0", "1")
+            Fase = 20
+            For i As Integer = 1 To WlkLaatste
+                Dim r As Integer = 19 + i
+                SL(r, 0) = Wlk(0, i)
+                SL(r, 1) = Wlk(1, i)
+                SL(r, 2) = Wlk(4, i)
+                SL(r, 3) = Wlk(2, i)
+                SL(r, 4) = Wlk(3, i)
+                SL(r, 5) = ""
+                Dim vv As Integer = InStr(Wlk(4, i) & "", "Vrijval")
+                If vv > 0 Then
+                    SL(r, 2) = Left(Wlk(4, i), vv - 1)
+                    SL(r, 5) = Mid(Wlk(4, i), vv + 7)
+                End If
+            Next
+            SlLaatste = 19 + WlkLaatste
+        Catch ex As Exception
+            ErModule = "JalleToN - ModBereek - A4Basisgegevens"
+            ErPres()
+        End Try
+    End Sub
+
 End Module

@@ -156,7 +156,7 @@ Partial Public Class frmEmolu
         Try
             ' The raw text is stored unchecked; Cancel returns an empty string, which is stored
             ' too.
-            EMP(57) = InputBox("Geef nieuw vast overeengekomen jaarloon in hele euro's ", "VOL")
+            EMP(57) = Interaction.InputBox("Geef nieuw vast overeengekomen jaarloon in hele euro's ", "VOL")
         Catch ex As Exception
             ErModule = "JalleToN - FrmEmolu - WijzigenVastOvereengekomenLooneenmalig"
             ErPres()

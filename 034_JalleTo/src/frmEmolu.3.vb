@@ -430,7 +430,7 @@ Partial Public Class frmEmolu
             ' A positive Ddif is reported as the hire date Emp(14) lying after the period date
             ' WG(28).
             If Val(GeneralFunctions.Emp(14)) <> 0 Then
-                Ddif = GeneralFunctions.ConvertToInt32(GeneralFunctions.DateDifference(GeneralFunctions.Emp(14), GeneralFunctions.WG(28), GeneralFunctions.returnType.Days))
+                Ddif = GeneralFunctions.ConvertToInt32(GeneralFunctions.DateDifference(GeneralFunctions.Emp(14), GeneralFunctions.WG(28), GeneralFunctions.returnType.dagen))
 
                 If Ddif > 0 Then
                     GeneralFunctions.Oude = "Datum in dienst ligt na periodedatum " & GeneralFunctions.Emp(14)

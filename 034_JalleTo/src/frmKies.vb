@@ -750,7 +750,7 @@ Public Class frmKies
     End Try
   End Sub
 
-  Private Sub GPeriode_GotFocus(sender As Object, e As EventArgs)
+  Private Sub GPeriode_GotFocus(sender As Object, e As EventArgs) Handles GPeriode.GotFocus
     Try
       GeneralFunctions.Fase = 0 : GeneralFunctions.ErBnaam = ""
       GPeriode.SelectAll()
@@ -1268,7 +1268,7 @@ Public Class frmKies
 
       If ConvertToDate(Emp(19), begrip, "00/00/0000", False, "") Then
         'startdatum wel juist
-        If DateDifference(Emp(19), periodeDatum, GeneralFunctions.returnType.days) < 0 Then
+        If DateDifference(Emp(19), periodeDatum, GeneralFunctions.returnType.dagen) < 0 Then
           Return True
         Else
           Return False

@@ -553,7 +553,7 @@ Partial Public Class frmWgMut
                     ModWg.MessKop = "E-mail ESS"
                     ModWg.MessBody = "Voor ESS is een e-mailadres bij Instellingen > Gegevens licentiehouder vereist." & Chr(13) & _
                         "Geef e-mail adres voor terugkoppeling of Enter voor cancel."
-                    ModWg.InpBoxAntw = InputBox(ModWg.MessBody, ModWg.MessKop, ModWg.InpBoxDefault)
+                    ModWg.InpBoxAntw = Interaction.InputBox(ModWg.MessBody, ModWg.MessKop, ModWg.InpBoxDefault)
 
                     ' An empty answer cancels the prompt, and the function returns False.
                     If ModWg.InpBoxAntw = "" Then

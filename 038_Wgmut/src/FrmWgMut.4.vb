@@ -28,14 +28,14 @@ Partial Public Class frmWgMut
             lcSchrijfGebruikerEnInstellingen()
 
             Fase = 1278 'nieuw
-            PFZW = False : Capgemini = False : upaTKP = False
+            PFZW = False : Fentavio = False : upaTKP = False
             ' Slots 52, 102 … 902 are scanned, and the first one with a known prefix sets its flag
             ' and stops the loop, so at most one of the three flags ends up True. The length test
             ' is needed because Substring(0, 6) throws on strings shorter than six characters.
             For n = 50 To 900 Step 50
                 If WG(n + 2).Length > 5 Then
                     If WG(n + 2).Substring(0, 6) = "UPAPZW" Then PFZW = True : Exit For
-                    If WG(n + 2).Substring(0, 6) = "UPACAP" Then Capgemini = True : Exit For
+                    If WG(n + 2).Substring(0, 6) = "UPACAP" Then Fentavio = True : Exit For
                     If WG(n + 2).Substring(0, 6) = "UPATKP" Then upaTKP = True : Exit For
                 End If
             Next n
@@ -214,7 +214,7 @@ Partial Public Class frmWgMut
             End If
             ' And binds tighter than Or, so this reads as (033 without Capgemini or TKP) or 001 or
             ' 018.
-            If SectorID = "033" And Capgemini = False And upaTKP = False Or SectorID = "001" Or SectorID = "018" Then
+            If SectorID = "033" And Fentavio = False And upaTKP = False Or SectorID = "001" Or SectorID = "018" Then
                 'info Pensioenuitvoerder / Polisnummer
                 lblIntPolis.Visible = False : lblRelIntPol.Visible = False : GIntPolis.Visible = False : txt_RelIntPol.Visible = False
             End If

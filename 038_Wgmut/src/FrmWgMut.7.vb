@@ -25,26 +25,26 @@ Partial Public Class frmWgMut
                 ' A value starting with "N" shows as 0. Otherwise the 10 characters from position
                 ' 3 are taken and leading zeros stripped, so "J 0000012345" becomes "12345". A
                 ' zero or non-numeric value also shows as 0.
-                If Left(WG(23 + (i * 30)), 1) = "N" Then
+                If Strings.Left(WG(23 + (i * 30)), 1) = "N" Then
                     Oude = "0"
                 Else
                     If Val(Mid(WG(23 + (i * 30)), 3, 10)) > 0 Then
                         Oude = Mid(WG(23 + (i * 30)), 3, 10)
-                        Do While Left(Oude, 1) = "0"
-                            Oude = Right(Oude, Len(Oude) - 1)
+                        Do While Strings.Left(Oude, 1) = "0"
+                            Oude = Strings.Right(Oude, Len(Oude) - 1)
                         Loop
                     Else
                         Oude = "0"
                     End If
                 End If
                 SF(i, 3) = Oude
-                If Left(WG(24 + (i * 30)), 1) = "N" Then
+                If Strings.Left(WG(24 + (i * 30)), 1) = "N" Then
                     Oude = "0"
                 Else
                     If Val(Mid(WG(24 + (i * 30)), 3, 10)) > 0 Then
                         Oude = Mid(WG(24 + (i * 30)), 3, 10)
-                        Do While Left(Oude, 1) = "0"
-                            Oude = Right(Oude, Len(Oude) - 1)
+                        Do While Strings.Left(Oude, 1) = "0"
+                            Oude = Strings.Right(Oude, Len(Oude) - 1)
                         Loop
                     Else
                         Oude = "0"
@@ -59,27 +59,27 @@ Partial Public Class frmWgMut
                 ' rates at positions 9-15 and 19-25 replace R and S. One leading zero is dropped,
                 ' so "0012500" becomes "012500".
                 If Len(WG(46 + (i * 30))) > 50 Then
-                    Oude = Left(WG(46 + (i * 30)), 5) & "/" & BoekJaar
+                    Oude = Strings.Left(WG(46 + (i * 30)), 5) & "/" & BoekJaar
                     If IsDatum(Oude) Then
                         If DateDiff("d", CDatum(WG(28), "00/00/0000"), CDatum(Oude, "00/00/0000")) <= 0 Then
                             Oude = Mid(WG(46 + (i * 30)), 9, 7)
-                            If Left(Oude, 1) = "0" Then Oude = Mid(WG(46 + (i * 30)), 10, 6)
+                            If Strings.Left(Oude, 1) = "0" Then Oude = Mid(WG(46 + (i * 30)), 10, 6)
                             R = Oude
                             Oude = Mid(WG(46 + (i * 30)), 19, 7)
-                            If Left(Oude, 1) = "0" Then Oude = Mid(WG(46 + (i * 30)), 20, 6)
+                            If Strings.Left(Oude, 1) = "0" Then Oude = Mid(WG(46 + (i * 30)), 20, 6)
                             S = Oude
 
                             ' The second change record is only looked at once the first has taken
                             ' effect. When both apply, the second one's rates win.
                             If Len(WG(47 + (i * 30))) > 50 Then
-                                Oude = Left(WG(47 + (i * 30)), 5) & "/" & BoekJaar
+                                Oude = Strings.Left(WG(47 + (i * 30)), 5) & "/" & BoekJaar
                                 If IsDatum(Oude) Then
                                     If DateDiff("d", CDatum(WG(28), "00/00/0000"), CDatum(Oude, "00/00/0000")) <= 0 Then
                                         Oude = Mid(WG(47 + (i * 30)), 9, 7)
-                                        If Left(Oude, 1) = "0" Then Oude = Mid(WG(47 + (i * 30)), 10, 6)
+                                        If Strings.Left(Oude, 1) = "0" Then Oude = Mid(WG(47 + (i * 30)), 10, 6)
                                         R = Oude
                                         Oude = Mid(WG(47 + (i * 30)), 19, 7)
-                                        If Left(Oude, 1) = "0" Then Oude = Mid(WG(47 + (i * 30)), 20, 6)
+                                        If Strings.Left(Oude, 1) = "0" Then Oude = Mid(WG(47 + (i * 30)), 20, 6)
                                         S = Oude
                                     End If
                                 End If
@@ -123,8 +123,8 @@ Partial Public Class frmWgMut
                 SF(i, 2) = WG(21 + (i * 30))
                 ' Entries whose code starts with "WNSWHK*" get the last 3 characters of the lvp6
                 ' result for slot 43 added to their name.
-                If Left(WG(22 + (i * 30)) & "     ", 7) = "WNSWHK*" Then
-                    SF(i, 1) = WG(20 + (i * 30)) & " " & Right(lvp6(ConvertToInt32(WG(43 + (i * 30))), 15), 3)
+                If Strings.Left(WG(22 + (i * 30)) & "     ", 7) = "WNSWHK*" Then
+                    SF(i, 1) = WG(20 + (i * 30)) & " " & Strings.Right(lvp6(ConvertToInt32(WG(43 + (i * 30))), 15), 3)
                 End If
                 ' Only the exact codes "WNSZVW*" and "WNSZVWV*" take AP(81); every other code
                 ' takes AP(80).
@@ -138,25 +138,25 @@ Partial Public Class frmWgMut
                 R = WG(25 + (i * 30))
                 S = WG(26 + (i * 30))
                 If Len(WG(46 + (i * 30))) > 50 Then
-                    Oude = Left(WG(46 + (i * 30)), 5) & "/" & BoekJaar
+                    Oude = Strings.Left(WG(46 + (i * 30)), 5) & "/" & BoekJaar
                     If IsDatum(Oude) Then
                         If DateDiff("d", CDatum(WG(28), "00/00/0000"), CDatum(Oude, "00/00/0000")) <= 0 Then
                             Oude = Mid(WG(46 + (i * 30)), 9, 7)
-                            If Left(Oude, 1) = "0" Then Oude = Mid(WG(46 + (i * 30)), 10, 6)
+                            If Strings.Left(Oude, 1) = "0" Then Oude = Mid(WG(46 + (i * 30)), 10, 6)
                             R = Oude
                             Oude = Mid(WG(46 + (i * 30)), 19, 7)
-                            If Left(Oude, 1) = "0" Then Oude = Mid(WG(46 + (i * 30)), 20, 6)
+                            If Strings.Left(Oude, 1) = "0" Then Oude = Mid(WG(46 + (i * 30)), 20, 6)
                             S = Oude
 
                             If Len(WG(47 + (i * 30))) > 50 Then
-                                Oude = Left(WG(47 + (i * 30)), 5) & "/" & BoekJaar
+                                Oude = Strings.Left(WG(47 + (i * 30)), 5) & "/" & BoekJaar
                                 If IsDatum(Oude) Then
                                     If DateDiff("d", CDatum(WG(28), "00/00/0000"), CDatum(Oude, "00/00/0000")) <= 0 Then
                                         Oude = Mid(WG(47 + (i * 30)), 9, 7)
-                                        If Left(Oude, 1) = "0" Then Oude = Mid(WG(47 + (i * 30)), 10, 6)
+                                        If Strings.Left(Oude, 1) = "0" Then Oude = Mid(WG(47 + (i * 30)), 10, 6)
                                         R = Oude
                                         Oude = Mid(WG(47 + (i * 30)), 19, 7)
-                                        If Left(Oude, 1) = "0" Then Oude = Mid(WG(47 + (i * 30)), 20, 6)
+                                        If Strings.Left(Oude, 1) = "0" Then Oude = Mid(WG(47 + (i * 30)), 20, 6)
                                         S = Oude
                                     End If
                                 End If

@@ -136,7 +136,7 @@ Partial Public Class frmWgMut
             Else
                 uit40 = uit40 & BoolNaarCijfer(ChkNmLicHoud.Checked) 'nummering licentiehoudend 
                 uit40 = uit40 & BoolNaarCijfer(ChkNLHrest.Checked) 'niet licentiehoudend rest nrs 
-                uit40 = uit40 & BoolNaarCijfer(ChkNmSelnoDor.Checked)  'Nummering SelnoDor
+                uit40 = uit40 & BoolNaarCijfer(ChkNmLogiSal.Checked)  'Nummering SelnoDor
                 uit40 = uit40 & BoolNaarCijfer(ChkCheckRest.Checked) 'restanten testen op meldingsnummers
             End If
             ' Position 16 is always "0". Then come 17 grey, 18 personal print, 19 (2 when

@@ -115,6 +115,55 @@ Module ModWg
 	Public upaTKP As Boolean
 
 	''' <summary>
+	''' Runs once after StartAltijd: per-user settings, licence data, slip layouts, field names,
+	''' CAO list, funds (lvp6) with their pick list LvpZien, and the packages of bhp.fix.
+	''' </summary>
+	Public Sub StartDezeModule()
+		Try
+			Fase = 0 : ErBnaam = ""
+			If instellingen.multiUser = "199959" Then
+				instellingen.werkGeverLaatstGeopend = gebruiker.werkGeverLaatstGeopend
+				instellingen.werkGeverVolgorde = gebruiker.werkGeverVolgorde
+				instellingen.werkNemerLaatstGeopend = gebruiker.werkNemerLaatstGeopend
+				instellingen.werkNemerVolgorde = gebruiker.werkNemerVolgorde
+				instellingen.KnoppenHoofdmenu = gebruiker.knoppenHoofdmenu
+				instellingen.StartSchermInstelling = gebruiker.startschermInstelling
+			End If
+			LeesLicentieGegevens()
+			BoekJaar = ditJaar.ToString
+			LeesLayouts()
+			LeesWgNames()
+			LeesCaoFix()
+			LeesFondsen2006(False, "")
+			' Column 0 is the fund number stored at WG(73 + InhNr * 30), column 1 the text shown.
+			For T As Integer = 1 To LvpLaatste
+				LvpZien(T, 0) = lvp6(T, 1)
+				LvpZien(T, 1) = lvp6(T, 1) & " = " & lvp6(T, 2)
+			Next
+			Fase = 9 : ErBnaam = Pad & "bhp.fix"
+			BHaantal = -1
+			Using er As New StreamReader(ErBnaam)
+				Do While Not er.EndOfStream
+					BHaantal += 1
+					BHpakketten(BHaantal) = AanhalingstekensWeg(er.ReadLine)
+				Loop
+			End Using
+		Catch ex As Exception
+			ErModule = "Wg - ModWg - StartDezeModule"
+			ErPres()
+		End Try
+	End Sub
+
+	''' <summary>
+	''' The AOF tariff counts as set once it is "Laag" or "Hoog"; frmAdvanced stores
+	''' "Niet ingesteld" when neither is chosen.
+	''' </summary>
+	<System.Runtime.CompilerServices.Extension()>
+	Public Function IsTariefChecked(ByVal aof As SelnoDor.Data.Aof) As Boolean
+		Return aof.HoogLaagTarief = "Laag" OrElse aof.HoogLaagTarief = "Hoog"
+	End Function
+
+	''' <summary>
 	''' Reads exactly 6000 lines of layout.kop into LO(1..6000), dropping every double quote. A file
 	''' with fewer lines ends in the error report, and LO keeps the lines read so far.
 	''' </summary>

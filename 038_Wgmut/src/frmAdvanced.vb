@@ -50,7 +50,7 @@ Partial Public Class frmAdvanced
   ''' Both start as Nothing, so calling any member on them before they are assigned throws a
   ''' NullReferenceException.
   ''' </summary>
-  Private _employerService As EmployerService
+  Private _employerService As New EmployerService(Pad)
   Private _employer As SelnoDor.Data.Employer
 
 End Class

@@ -317,7 +317,7 @@ Partial Public Class frmWgMut
             Oude = "Het laatste volgnummer van het digitale bestand = " & WG(31)
             Oude = Oude & Chr(13)
             Oude = Oude & "Geef hier het eerstvolgende nummer min 1 op: "
-            WG(31) = InputBox(Oude, "Stipp volgnr digitale loonopgaaf", Laatste)
+            WG(31) = Interaction.InputBox(Oude, "Stipp volgnr digitale loonopgaaf", Laatste)
 
         Catch ex As Exception
             ErModule = "WG(dn) - FrmWgMut - CmdPvfDigi-click"

@@ -84,7 +84,7 @@ Partial Public Class frmWgMut
   Dim NweImp As String
   Dim CloseKomtVan As String
   Dim ZendEmail As String
-  Dim bicNummers As SelnoDor.objBicNummer
+  Dim bicNummers As SelnoDor.objBicNummer = BicLijst
 
   ''' <summary>
   ''' Both flags start False for each new form instance. Being instance fields, they are not shared

@@ -73,6 +73,7 @@ Namespace C1.C1Preview
         AutomaticPageScaling
         AutoOverflow
         Page
+        Page_X
         Printer
         ScaleToPaper
     End Enum
@@ -789,7 +790,6 @@ Namespace C1.C1Preview
 
         Friend Sub New(ByVal doc As C1PrintDocument)
             _doc = doc
-            _measure.PageUnit = GraphicsUnit.Millimeter
             Dim ps As PageSettings = doc.PageLayout.PageSettings
             _left = Mm(ps.LeftMargin)
             BodyWidth = Mm(ps.Width) - _left - Mm(ps.RightMargin)
@@ -851,7 +851,7 @@ Namespace C1.C1Preview
             item.TextLeft = If(pad.Left.IsAuto, 0.5F, Mm(pad.Left))
             item.TextTop = If(pad.Top.IsAuto, 0.3F, Mm(pad.Top))
             Dim inner As Single = r.Width - item.TextLeft - If(pad.Right.IsAuto, 0.5F, Mm(pad.Right))
-            item.LineHeight = item.Font.GetHeight(_measure)
+            item.LineHeight = item.Font.GetHeight(25.4F)          ' pixels at 25.4 dpi are millimetres
             item.Text = Wrap(If(text, ""), item.Font, inner).ToArray()
             r.Height = item.Text.Length * item.LineHeight + item.TextTop + If(pad.Bottom.IsAuto, 0.3F, Mm(pad.Bottom))
             item.Rect = r
@@ -864,7 +864,7 @@ Namespace C1.C1Preview
                 Dim line As String = ""
                 For Each word As String In para.Split(" "c)
                     Dim tryLine As String = If(line = "", word, line & " " & word)
-                    If line <> "" AndAlso _measure.MeasureString(tryLine, font).Width > width Then
+                    If line <> "" AndAlso _measure.MeasureString(tryLine, font).Width * 25.4F / _measure.DpiX > width Then
                         lines.Add(line)
                         line = word
                     Else
@@ -894,38 +894,46 @@ Namespace C1.C1Preview
                     y = Math.Max(0, Mm(o.Y))
                 End If
                 Dim w As Single = If(o.Width.IsAuto, Math.Max(1, BodyWidth - x), Mm(o.Width))
-                If Not TypeOf o Is RenderTable AndAlso y > 0 AndAlso y + Height(o, w) > BodyHeight Then
+                ' Only an object in the flow goes on to the next page; one at a fixed Y stays.
+                If (o.Y.IsAuto OrElse o.Y.RefersToPrev) AndAlso Not TypeOf o Is RenderTable AndAlso y > 0 AndAlso y + Height(o, w) > BodyHeight Then
                     NewPage()
-                    y = If(o.Y.IsAuto OrElse o.Y.RefersToPrev, 0, Math.Max(0, Mm(o.Y)))
+                    y = 0
                 End If
                 o.Render(Me, x, y, w)
             Next
         End Sub
     End Class
 
-    ''' <summary>Draws laid-out pages on a printer or preview Graphics whose unit is the millimetre.</summary>
+    ''' <summary>Draws a laid-out page on a printer or preview Graphics, at scale pixels per mm from (dx, dy).</summary>
     Friend Module PageRenderer
-        Friend Sub Draw(ByVal g As Graphics, ByVal page As Page)
+        Friend Sub Draw(ByVal g As Graphics, ByVal page As Page, ByVal scale As Single, ByVal dx As Single, ByVal dy As Single)
+            Dim px As Func(Of RectangleF, RectangleF) = Function(r) New RectangleF(dx + r.X * scale, dy + r.Y * scale, r.Width * scale, r.Height * scale)
+            Using white As New SolidBrush(Color.White)
+                g.FillRectangle(white, px(New RectangleF(PointF.Empty, page.Size)))
+            End Using
             For Each it As PageItem In page.Items
+                Dim r As RectangleF = px(it.Rect)
                 If it.Back.A > 0 Then
                     Using b As New SolidBrush(it.Back)
-                        g.FillRectangle(b, it.Rect)
+                        g.FillRectangle(b, r)
                     End Using
                 End If
-                If it.Image IsNot Nothing Then g.DrawImage(it.Image, it.Rect)
-                For i As Integer = 0 To it.Text.Length - 1
-                    Using b As New SolidBrush(it.Color), f As New StringFormat With {.Alignment = CType(it.AlignH, StringAlignment), .FormatFlags = StringFormatFlags.NoWrap}
-                        g.DrawString(it.Text(i), it.Font, b, it.LineRect(i), f)
+                If it.Image IsNot Nothing Then g.DrawImage(it.Image, r)
+                If it.Text.Length > 0 Then
+                    Using b As New SolidBrush(it.Color), f As New StringFormat With {.Alignment = CType(it.AlignH, StringAlignment), .FormatFlags = StringFormatFlags.NoWrap Or StringFormatFlags.NoClip},
+                          font As New Font(it.Font.FontFamily, it.Font.SizeInPoints * 25.4F / 72 * scale, it.Font.Style, GraphicsUnit.Pixel)
+                        For i As Integer = 0 To it.Text.Length - 1
+                            g.DrawString(it.Text(i), font, b, px(it.LineRect(i)), f)
+                        Next
                     End Using
-                Next
+                End If
                 If it.Lines Is Nothing Then Continue For
-                Dim r As RectangleF = it.Rect
                 Dim ends As PointF()() = {({New PointF(r.Left, r.Top), New PointF(r.Left, r.Bottom)}), ({New PointF(r.Left, r.Top), New PointF(r.Right, r.Top)}),
                                           ({New PointF(r.Right, r.Top), New PointF(r.Right, r.Bottom)}), ({New PointF(r.Left, r.Bottom), New PointF(r.Right, r.Bottom)})}
                 For side As Integer = 0 To 3
                     Dim l As LineDef = it.Lines(side)
                     If l Is Nothing Then Continue For
-                    Using p As New Pen(l.Color, l.Width.ToMm(1))
+                    Using p As New Pen(l.Color, Math.Max(1, l.Width.ToMm(1) * scale))
                         g.DrawLine(p, ends(side)(0), ends(side)(1))
                     End Using
                 Next
@@ -975,8 +983,8 @@ Namespace C1.C1Preview
             job.DefaultPageSettings.Landscape = PageLayout.PageSettings.Landscape
             Dim n As Integer = 0
             AddHandler job.PrintPage, Sub(sender As Object, e As PrintPageEventArgs)
-                                          e.Graphics.PageUnit = GraphicsUnit.Millimeter
-                                          PageRenderer.Draw(e.Graphics, pages(n))
+                                          e.Graphics.PageUnit = GraphicsUnit.Pixel
+                                          PageRenderer.Draw(e.Graphics, pages(n), e.Graphics.DpiX / 25.4F, 0, 0)
                                           n += 1
                                           e.HasMorePages = n < pages.Count
                                       End Sub

@@ -88,12 +88,7 @@ Namespace C1.Win.C1Preview
             If _pages Is Nothing Then Return
             Dim top As Single = 10 + AutoScrollPosition.Y
             For Each p As Page In _pages
-                Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
-                e.Graphics.TranslateTransform(10 + AutoScrollPosition.X, top)
-                e.Graphics.ScaleTransform(PixelsPerMm, PixelsPerMm)
-                e.Graphics.FillRectangle(Brushes.White, 0, 0, p.Size.Width, p.Size.Height)
-                PageRenderer.Draw(e.Graphics, p)
-                e.Graphics.Restore(state)
+                PageRenderer.Draw(e.Graphics, p, PixelsPerMm, 10 + AutoScrollPosition.X, top)
                 top += p.Size.Height * PixelsPerMm + 10
             Next
         End Sub
@@ -126,7 +121,7 @@ Namespace C1.Win.C1Preview
     End Class
 
     Public Class PreviewThumbnailView
-        Inherits Panel
+        Inherits ListView
         Public Property UseImageAsThumbnail As Boolean
     End Class
 

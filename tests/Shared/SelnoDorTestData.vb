@@ -1,5 +1,7 @@
 Imports System.IO
 
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' A fresh data folder for one test: the shipped data/ copied into a new folder under the
 ''' case-insensitive view that .ci/run mounts (SELNODOR_VIEW), else under the temp folder, and made
