@@ -49,6 +49,43 @@ Partial Module PrintenSlipsGeneral
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The cost price lines of one specification as a table below the basic data; tableTeller
+    ''' gives each specification in one document its own table name.
+    ''' </summary>
+    Public Sub PrintKostPrijsGegevens(ByRef report As C1PrintDocument,
+                                      reportItems As ReportLayOutItems,
+                                      item As objSalarisSpecificatie,
+                                      tableTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+            reportItems.tableName = "TabelKostPrijs" & tableTeller
+            reportItems.tableColumnWidths = {"25mm", "65mm", "25mm", "25mm", "25mm"}
+            reportItems.tableColumnHeaders = {"", If(Engels, "Description", "Omschrijving"), If(Engels, "Base", "Grondslag"),
+                                              If(Engels, "% or Nr", "% of aantal"), If(Engels, "Amount", "Bedrag")}
+            reportItems.alignment = {AlignHorzEnum.Left, AlignHorzEnum.Left, AlignHorzEnum.Right, AlignHorzEnum.Right, AlignHorzEnum.Right}
+            reportItems.tableHeaderFontBold = True
+            reportItems.fontBold = False
+            reportItems.positionToPreviousControl = True
+            reportFunctions.AddTable(report, reportItems)
+
+            Dim row As Integer = 1
+            For Each regel As objKostPrijsGegevens In item.kostPrijsGegevens
+                reportFunctions.FillTableCell(report, reportItems.tableName, regel.label, row, 0, True)
+                reportFunctions.FillTableCell(report, reportItems.tableName, regel.kpomschr, row, 1)
+                reportFunctions.FillTableCell(report, reportItems.tableName, regel.grondSlag, row, 2)
+                reportFunctions.FillTableCell(report, reportItems.tableName, regel.percentageAantal, row, 3)
+                reportFunctions.FillTableCell(report, reportItems.tableName, regel.bedrag, row, 4)
+                row += 1
+            Next
+            MMteller += row * 5
+        Catch ex As Exception
+            ErModule = "PrintenSlips - PrintenSlipsGeneral - PrintKostPrijsGegevens"
+            ErPres()
+        End Try
+    End Sub
+
 
     Public Function GetNewPdfFileName(iskostprijsSpecificatie As Boolean) As String
         GetNewPdfFileName = ""

@@ -312,6 +312,32 @@ Partial Module PrintenSlipsGeneral
         End Try
     End Sub
 
+    Private Sub NettoGegevensTweedeDerdeForReport(ByRef printTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+            ' The second and third net accounts (Emp(27), Emp(50)) have the layout of Emp(16); each
+            ' is paid from the slip line whose code stands at characters 120 to 122.
+            For Each bankRegel As String In {Emp(27), Emp(50)}
+                bankRegel = If(bankRegel, "").PadRight(122)
+                If bankRegel.Substring(0, 34).Trim.Length = 0 Then Continue For
+                For slipTeller As Integer = 20 To SlLaatste
+                    If SL(slipTeller, 1) = bankRegel.Substring(119, 3) Then
+                        printTeller += 1
+                        PR(printTeller, 1) = If(Engels, "Net salary ", "Netto ") & bankRegel.Substring(0, 34).Trim
+                        If bankRegel.Substring(76, 1) = "1" Then PR(printTeller, 1) &= " " & bankRegel.Substring(45, 31).Trim
+                        ' Slip amounts for these codes are deductions, so the sign is flipped.
+                        PR(printTeller, 6) = FormatNumber(Val(SL(slipTeller, 3).Replace(",", ".")) * -1, 2, False, False, False)
+                        Exit For
+                    End If
+                Next
+            Next
+        Catch ex As Exception
+            ErModule = "PrintenSlips-PrintenSlipsGeneral-NettoGegevensTweedeDerdeForReport"
+            ErPres()
+        End Try
+    End Sub
+
     Private Sub OfficieelNettForReport(ByRef printTeller As Integer)
         Try
             Fase = 0

@@ -188,7 +188,7 @@ Partial Public Class frmWgMut
                 If CloseKomtVan = "Andere" Then
                     Application.OpenForms.Item("frmWgKies").Visible = True
                 ElseIf CloseKomtVan = "Grootboek" Then
-                    Shell("grootboek.exe " & gebruiker.loginNaam, AppWinStyle.NormalFocus)
+                    Shell(Pad & "grootboek.exe " & gebruiker.loginNaam, AppWinStyle.NormalFocus)
                     CloseForm("frmWgKies")
                 ElseIf CloseKomtVan = "SectorWijzigen" Then
                     frmHerstel.Show()

@@ -29,4 +29,19 @@ Public Class BerekenTests
         Assert.Contains(regels, Function(r) r.StartsWith("100;;3000.00;"))
         Assert.StartsWith("EINDESLIP", regels.Last)
     End Sub
+
+    <Fact>
+    Public Sub Serieverwerken_BoektAlleWerknemersVanDeWerkgever()
+        MetMeldingenDicht(Sub()
+                              Dim kies As New frmKies
+                              kies.Show()
+                              Klik(kies, "CmdB_Click_1")
+                              Klik(Scherm(Of FrmBulk)(), "OptBulkKeuze0_Click")
+                              Klik(Scherm(Of FrmBulk)(), "cmdBulk_Click")
+                              File.AppendAllText("/tmp/j34dbg.txt", "LL: " & String.Join(vbLf, CType(Scherm(Of FrmBulk)().Controls.Find("LL", True)(0), ListBox).Items.Cast(Of Object)) & vbLf)
+                          End Sub)
+        File.AppendAllText("/tmp/j34dbg.txt", String.Join(vbLf, Gezien) & vbLf)
+        Assert.Empty(Gezien)
+        Assert.Contains(File.ReadAllLines(Pad & "001" & Path.DirectorySeparatorChar & "001SL0001.dat"), Function(r) r.StartsWith("100;;3000.00;"))
+    End Sub
 End Class

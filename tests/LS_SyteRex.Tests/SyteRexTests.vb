@@ -22,6 +22,7 @@ Public Class SyteRexTests
         smtp = Process.Start(New ProcessStartInfo("/usr/bin/python3", $"""{Path.Combine(root, "stubs", "smtp", "smtp_standin.py")}"" {poort} ""{ontvangen}""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         smtp.StandardOutput.ReadLine()
         Environment.SetEnvironmentVariable("SELNODOR_GMAIL_MAP", Pad & "gmail")
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Pad & "config")
         Directory.CreateDirectory(Pad & "bin")
         File.WriteAllText(Pad & "bin/xdg-open", "#!/bin/sh" & vbLf & "echo ""$1"" > """ & Pad & "geopend.txt""" & vbLf)
         Process.Start("chmod", "+x """ & Pad & "bin/xdg-open""").WaitForExit()

@@ -15,7 +15,12 @@ Public Class ScratchTests
                               tv.lstTV.SelectedIndex = 1
                               Klik(tv, "CmdSnel")
                               Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing AndAlso Open(Of Frm6PrLA)().Visible)
-                              For Each f As Form In Application.OpenForms : Console.WriteLine("open: " & f.Name) : Next
+                              For Each f As Form In Application.OpenForms : Console.WriteLine("open: " & f.Name & " vis " & f.Visible & " act " & (Form.ActiveForm Is f)) : Next
+                              Dim l1 = Open(Of Frm2Log1)()
+                              If l1 IsNot Nothing Then
+                                  For Each it In l1.LL.Items : Console.WriteLine("LL1 " & it.ToString) : Next
+                              End If
+                              Console.WriteLine("AllTheWay " & ModLA.AllTheWay & " fase " & Fase & " ErModule " & ErModule)
                           End Sub)
         For Each g In Gezien : Console.WriteLine("MELDING " & g) : Next
         Dim xml = map & Wg & Path.DirectorySeparatorChar & "apgxml.tmp"

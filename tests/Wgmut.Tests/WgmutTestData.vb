@@ -4,6 +4,8 @@
 ''' </summary>
 Public Module WgmutTestData
     Public Function Gestart() As String
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList : f.Dispose() : Next
+        Gezien.Clear()
         MaakDataMap()
         instellingen.ReadFile()
         WGDexlaatste = 0
@@ -67,4 +69,59 @@ Public Module WgmutTestData
     Public Function Regels(bestand As String) As String()
         Return File.ReadAllLines(Pad & bestand).Select(Function(r) r.Replace("""", "")).ToArray
     End Function
+End Module
+
+Public Module WgmutUi
+    ''' <summary>Clicks a button as a user: the tab pages it sits on are brought to the front first.</summary>
+    Public Sub Klik(knop As Button)
+        Dim c As Control = knop
+        Do While c IsNot Nothing
+            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
+            c = c.Parent
+        Loop
+        knop.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A stand-in program in the data folder that writes its arguments to naam.args.</summary>
+    Public Sub NepProgramma(naam As String)
+        File.WriteAllText(Pad & naam, "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Pad & naam & ".args""" & vbLf)
+        Process.Start("chmod", "+x " & Pad & naam).WaitForExit()
+    End Sub
+
+    Public Function Argumenten(naam As String) As String
+        Dim tot As Date = Now.AddSeconds(10)
+        Do Until File.Exists(Pad & naam & ".args") OrElse Now > tot : Threading.Thread.Sleep(50) : Loop
+        Threading.Thread.Sleep(100)
+        Return File.ReadAllText(Pad & naam & ".args").Trim
+    End Function
+
+    Public ReadOnly Property Kies As frmWgKies
+        Get
+            Return Global.Wgmut.My.MyProject.Forms.frmWgKies
+        End Get
+    End Property
+
+    ''' <summary>The chooser shown on the data folder, then employer nr opened with Openen.</summary>
+    Public Function OpenWerkgever(nr As String) As frmWgMut
+        Kies.Show()
+        Kies.lst_WerkGevers.SelectedIndex = Kies.lst_WerkGevers.FindString(nr)
+        Klik(Kies.CmdOpen)
+        Return Open(Of frmWgMut)()
+    End Function
+End Module
+
+Public Module WgmutGebeurtenis
+    ''' <summary>Raises a control event the way a mouse does (OnClick, OnDoubleClick, ...).</summary>
+    Public Sub Doe(c As Control, methode As String)
+        GetType(Control).GetMethod(methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Replaces line n (1-based) of a data file.</summary>
+    Public Sub ZetRegel(bestand As String, n As Integer, waarde As String)
+        Dim r() As String = File.ReadAllLines(Pad & bestand)
+        r(n - 1) = """" & waarde & """"
+        File.WriteAllLines(Pad & bestand, r)
+    End Sub
 End Module
