@@ -457,14 +457,19 @@ Namespace C1.C1Preview
             MyBase.New(Nothing)
         End Sub
 
+        ''' <summary>The set width, or the image's own width in mm.</summary>
+        Private Function ImageWidth(ByVal w As Single) As Single
+            Return If(Width.IsAuto AndAlso Image IsNot Nothing, Image.Width / Image.HorizontalResolution * 25.4F, w)
+        End Function
+
         Friend Overrides Function ContentHeight(ByVal lay As PageLayouter, ByVal w As Single) As Single
             If Not Height.IsAuto Then Return lay.Mm(Height)
             If Image Is Nothing OrElse Image.Width = 0 Then Return 0
-            Return w * Image.Height / Image.Width
+            Return ImageWidth(w) * Image.Height / Image.Width
         End Function
 
         Friend Overrides Sub Render(ByVal lay As PageLayouter, ByVal x As Single, ByVal y As Single, ByVal w As Single)
-            lay.Add(New PageItem With {.Rect = New RectangleF(x, y, w, ContentHeight(lay, w)), .Image = Image})
+            lay.Add(New PageItem With {.Rect = New RectangleF(x, y, ImageWidth(w), ContentHeight(lay, w)), .Image = Image})
         End Sub
     End Class
 

@@ -67,7 +67,6 @@ Namespace C1.C1Preview.Export
                 pdf.Info.Subject = doc.DocumentInfo.Subject
                 If security IsNot Nothing AndAlso security.UserPassword <> "" Then
                     pdf.SecuritySettings.UserPassword = security.UserPassword
-                    pdf.SecuritySettings.OwnerPassword = security.UserPassword
                     pdf.SecuritySettings.PermitModifyDocument = security.AllowEditContent
                     pdf.SecuritySettings.PermitAnnotations = security.AllowEditAnnotations
                     pdf.SecuritySettings.PermitExtractContent = security.AllowCopyContent
