@@ -94,9 +94,9 @@ Public Class objListWerkGever
                     For j = 50 To 900 Step 30
                         If WG(j + 2).Length >= lenKantoor AndAlso WG(j + 2).Substring(0, lenKantoor) = Admikantoor Then
                             gevonden = True
-                            ' For a short "RENLAVIO" code, a slot equal to "RENLAVIO-BPFSGB" ends the search
+                            ' For the plain "RENLAVIO" code, a slot equal to "RENLAVIO-BPFSGB" ends the search
                             ' as not found, and later slots are not checked.
-                            If Admikantoor.Substring(0, 3) = "RENLAVIO" And Admikantoor.Length < 5 Then
+                            If Admikantoor.StartsWith("RENLAVIO") And Admikantoor.Length < 10 Then
                                 If WG(j + 2) = "RENLAVIO-BPFSGB" Then
                                     gevonden = False
                                     Exit For

@@ -74,10 +74,10 @@ Partial Public Class GeneralFunctions
             If lsfLaatste > 1 Then
                 ' Row 1, column 2 is the starting value whether or not row 1 is a STARTSLIP row.
                 ' With one row or none, the result is 0.
-                HoogsteSN = CShort(SL(1, 2))
+                HoogsteSN = CShort(lsf(1, 2))
                 For q = 1 To lsfLaatste
-                    If SL(q, 1) = "STARTSLIP" Then
-                        If CShort(SL(q, 2)) > HoogsteSN Then HoogsteSN = CShort(SL(q, 2))
+                    If lsf(q, 1) = "STARTSLIP" Then
+                        If CShort(lsf(q, 2)) > HoogsteSN Then HoogsteSN = CShort(lsf(q, 2))
                     End If
                 Next
             End If
@@ -142,7 +142,7 @@ Partial Public Class GeneralFunctions
             ' Only rows 0 to 149 are cleared here, while LeesBoeking clears up to row 150.
             For k = 0 To 149
                 For kk = 0 To Slipvelden
-                    lsf(k, kk) = ""
+                    SL(k, kk) = ""
                 Next
             Next
         Catch ex As Exception
@@ -688,18 +688,18 @@ Partial Public Class GeneralFunctions
             Dim in1x, cw, x1, Herhx As Integer
             in1x = 0 : Herhx = 0
             CurrentSlipRow = 0 : SlLaatste = 0
-            ' Rows 0 to 150 are cleared, so lsf needs at least 151 rows and Slipvelden
+            ' Rows 0 to 150 are cleared, so SL needs at least 151 rows and Slipvelden
             ' + 1 columns. A single slip of more than 150 rows runs past the array and ends in the
             ' catch.
             For x1 = 0 To 150
                 For cw = 0 To Slipvelden
-                    lsf(x1, cw) = ""
+                    SL(x1, cw) = ""
                 Next
             Next
             ' With one row or none there is nothing to book. "LEEG" in row 1 marks that, and
             ' BoeknEind is left as it was.
             If lsfLaatste <= 1 Then
-                lsf(1, 1) = "LEEG"
+                SL(1, 1) = "LEEG"
                 Exit Sub
             End If
             Do
@@ -707,20 +707,20 @@ Partial Public Class GeneralFunctions
                 SlLaatste = CurrentSlipRow
                 in1x = in1x + 1
                 For cw = 1 To Slipvelden
-                    lsf(CurrentSlipRow, cw) = SL(in1x, cw)
+                    SL(CurrentSlipRow, cw) = lsf(in1x, cw)
                 Next
                 ' Each EINDESLIP closes one booking. After every closing row the next slip is
                 ' written from row 1 again, so when slip Bnr (counted from 1) closes, rows 1 to
                 ' SlLaatste hold exactly that slip, including its EINDESLIP row.
-                If lsf(CurrentSlipRow, 1) = "EINDESLIP" Then
+                If SL(CurrentSlipRow, 1) = "EINDESLIP" Then
                     Herhx = Herhx + 1
                     If Herhx = Bnr Then Exit Do
                     CurrentSlipRow = 0
                 End If
             Loop Until in1x >= lsfLaatste
-            ' This is set once every row of SL has been read, including when slip Bnr ends
+            ' This is set once every row of lsf has been read, including when slip Bnr ends
             ' on the last row. It is never set back to False here. If there are fewer than Bnr
-            ' slips, lsf holds the rows after the last EINDESLIP.
+            ' slips, SL holds the rows after the last EINDESLIP.
             If in1x >= lsfLaatste Then
                 BoeknEind = True
             End If

@@ -758,7 +758,7 @@ Partial Public Class GeneralFunctions
             'clear the lsf file
             For row As Integer = 0 To 10000
                 For col As Integer = 0 To Slipvelden
-                    SL(row, col) = ""
+                    lsf(row, col) = ""
                 Next
             Next
 
@@ -768,7 +768,7 @@ Partial Public Class GeneralFunctions
             ' A missing file is marked with "LEEG" in row 1, sets lsfLaatste to 1 and returns
             ' False.
             If Not File.Exists(ErBnaam) Then
-                SL(1, 1) = "LEEG"
+                lsf(1, 1) = "LEEG"
                 lsfLaatste = 1
                 Return False
             Else
@@ -790,7 +790,7 @@ Partial Public Class GeneralFunctions
                                     bi = bi + 1
                                     ErBnaam = bi.ToString() & "= " & br.ToString()
                                     'get rid of apostrophes
-                                    SL(br, bi) = strCurrentField(bii).Replace("""", "")
+                                    lsf(br, bi) = strCurrentField(bii).Replace("""", "")
                                 Next
                                 bi = 0
                             Loop
@@ -809,8 +809,8 @@ Partial Public Class GeneralFunctions
                 End Using
             End If
             ' If() turns Nothing into "" before the test. A non-numeric column 9 in row 1 triggers
-            ' the serial repair. SL still holds the values read before that repair.
-            If Not IsNumeric(If(SL(1, 9), "")) Then
+            ' the serial repair. lsf still holds the values read before that repair.
+            If Not IsNumeric(If(lsf(1, 9), "")) Then
                 FixSlipsSerials(strLocWgNr, strLocEmpnr)
             End If
             Return True

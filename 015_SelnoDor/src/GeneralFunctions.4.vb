@@ -7,7 +7,7 @@ Partial Public Class GeneralFunctions
     Public Shared Function GetNextSlipSerial(slipsArray As String(,), requestedPeriod As Integer) As String
         Dim slipsUbound As Integer = slipsArray.GetUpperBound(0)
         Dim volgendeSerieNr As Integer = 0
-        ' A second bound of Slipvelden means 16 columns in the 1-based layout of SL, so
+        ' A second bound of Slipvelden means 16 columns in the 1-based layout of lsf, so
         ' marker, period and serial sit one column further right than in the 0-based array from
         ' GetSlips.
         Dim blnNewFile As Boolean = (slipsArray.GetUpperBound(1) = Slipvelden)
@@ -97,10 +97,10 @@ Partial Public Class GeneralFunctions
     End Sub
 
     Public Shared Sub SchrijfSlipFile(strLocWgNr As String, strLocEmpnr As String)
-        SaveSlips(SL, strLocWgNr, strLocEmpnr)
-        ' In the 1-based SL, (1, 9) is the serial of the first row. FixSlipsSerials runs
+        SaveSlips(lsf, strLocWgNr, strLocEmpnr)
+        ' In the 1-based lsf, (1, 9) is the serial of the first row. FixSlipsSerials runs
         ' only after the file is written.
-        If Not IsNumeric(If(SL(1, 9), "")) Then
+        If Not IsNumeric(If(lsf(1, 9), "")) Then
             FixSlipsSerials(strLocWgNr, strLocEmpnr)
         End If
     End Sub
@@ -323,11 +323,11 @@ Partial Public Class GeneralFunctions
             Dim periodenr As Integer = 0
             ' With one slip row or none, the period always counts as unique.
             If lsfLaatste > 1 Then
-                Dim fromper As Short = SL(1, 2)
+                Dim fromper As Short = lsf(1, 2)
                 For periodenr = 1 To lsfLaatste
                     ' A non-numeric period makes CShort raise, and the scan ends in the error
                     ' handler.
-                    If SL(periodenr, 1) = "STARTSLIP" AndAlso CShort(SL(periodenr, 2)) = Upernr Then
+                    If lsf(periodenr, 1) = "STARTSLIP" AndAlso CShort(lsf(periodenr, 2)) = Upernr Then
                         UniekePeriode = False
                     End If
                 Next

@@ -43,8 +43,8 @@ Partial Public Class GeneralFunctions
   Public Shared Emp(211) As String
   Public Shared sociaalInformatie As New sSociaalInformatie
   Public Shared olpInformatie As New sOlpInformatie
-  Public Shared SL(10000, 15) As String
-  Public Shared lsf(150, 15) As String
+  Public Shared lsf(10000, 15) As String
+  Public Shared SL(150, 15) As String
   Public Shared Wlk(4, 30) As String
   Public Shared OrigEDex(10000) As String
   Public Shared BpBp(1400, 7) As Double

@@ -1,70 +1,151 @@
 ''' <summary>
-''' A data folder with one RENLAVIO employer (001, Bouw) and one employee (0001) with a January
-''' booking that holds a RENLAVIO-PPA-B pension line, and helpers that drive the forms as a user.
+''' A data folder with one RENLAVIO employer (001, Bouw) and one employee (0001) with a January and
+''' a February booking that each hold a RENLAVIO-PPA-B pension line, and helpers that use the
+''' forms as a user does.
 ''' </summary>
 Public Module RenlavioTestData
     Public Const Wg As String = "001"
+    Public ReadOnly Sep As String = Path.DirectorySeparatorChar
+
+    ''' <summary>Closes every window without its closing questions, as when the program ends.</summary>
+    Public Sub Sluit()
+        For Each venster In Application.OpenForms.Cast(Of Form).ToList : venster.Dispose() : Next
+    End Sub
 
     Public Function MaakWerkgever() As String
+        Sluit()
         Dim map As String = MaakDataMap()
-        Dim instel() As String = File.ReadAllLines(map & "instel.kop")
-        instel(9) = """70""" : instel(12) = """/KNO255/"""          ' keuzeMenu Bouw as the menu sets it
-        File.WriteAllLines(map & "instel.kop", instel)
-        Dim lic() As String = File.ReadAllLines(map & "licgeg.kop")
-        lic(17) = map : lic(23) = "1234567"                         ' LicGeg(18) and LicGeg(24)
-        File.WriteAllLines(map & "licgeg.kop", lic)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")   ' dates are dd/MM/yyyy
+        ModLA.AlleVarLeeg() : ModLA.StartAlGedaan = False : ModLA.AllTheWay = False : ModLA.HIteller = 0 : ModLA.NULversie = False
+        Array.Clear(ModLA.RenlavioVolgnr, 0, ModLA.RenlavioVolgnr.Length) : DemoVersie = False : Gezien.Clear()
+        Zet("instel.kop", 10, """70""") : Zet("instel.kop", 13, """/KNO255/""")     ' keuzeMenu Bouw as the menu sets it; button colour
+        Zet("licgeg.kop", 18, map) : Zet("licgeg.kop", 24, "1234567")              ' submit folder, relation number
         File.WriteAllText(map & "DEXWG.KOP", Wg & " Bouwbedrijf Test" & vbCrLf)
         Directory.CreateDirectory(map & Wg)
-        Dim w As String = map & Wg & Path.DirectorySeparatorChar & Wg
-        Schrijf(w & "wg.dat", 950, {1, "Bouwbedrijf Test"}, {12, "123456789L01"}, {13, "003-000001234567"}, {14, "003"},
-                {36, map & "xml"}, {44, "SendSlipMethod=EmailWithPdf"}, {51, "J"}, {52, "RENLAVIO-PPA-B"}, {73, "2"})
-        File.WriteAllText(w & "emdex.dat", "0001 Jansen" & vbCrLf)
+        Dim w As String = Wg & Sep & Wg
+        Schrijf(w & "wg.dat", 950, {1, "Bouwbedrijf Test"}, {10, "wg@test.example"}, {12, "123456789L01"}, {13, "003-000001234567"},
+                {14, "003"}, {18, "38"}, {36, map}, {44, "SendSlipMethod=EmailWithPdf"}, {51, "J"}, {52, "RENLAVIO-PPA-B"}, {73, "2"})
+        File.WriteAllText(map & w & "emdex.dat", "0001 Jansen" & vbCrLf)
         Schrijf(w & "EM0001.dat", 211, {1, "Jansen"}, {2, "J."}, {3, "Dorpsstraat"}, {4, "12"}, {5, "1234 AB"}, {6, "Utrecht"},
                 {7, "NEDERLAND"}, {9, "111222333"}, {10, "15/03/1980"}, {11, "1M"}, {14, "01/01/2020"}, {37, "1"}, {40, "1"},
                 {41, "0;0;0;0;0;0;0;0;0"}, {42, "0"}, {43, "17;100;;;;;;0;0;0;0"}, {70, "15"}, {94, "0"}, {95, "0"})
-        Dim lk(99) As String
-        For i = 0 To 99 : lk(i) = "Loon;1;" & (100 + i) & ";0;0;Loon;0;2" : Next
-        File.WriteAllLines(w & "LK.dat", lk)
-        File.WriteAllLines(w & "RESER.DAT", Enumerable.Repeat("", 270))
-        Dim slip(20) As String
-        For i = 1 To 19 : slip(i) = New String(";"c, 14) : Next
-        slip(0) = "STARTSLIP;1;31/01/2024;;;;;;1;;;;;;"
-        slip(1) = ";;Maand;;;;;;;;;;;;"
-        slip(5) = ";;;;3000;;;;;;;;;;"                               ' SL(6,5): wage
-        slip(17) = ";15/03/1980;;;;;;;;;;;;;"                        ' SL(18,2): birth date
-        slip(18) = ";1111;;;;;;;;;;;;;"                              ' SL(19,2): wage flags
-        slip(19) = "210;3000;-50.00;;;01/01/2024;;23;160;2500;;;;;RENLAVIO-PPA-B"
-        File.WriteAllLines(w & "SL0001.dat", slip.Concat({"EINDESLIP;;;;;;;;;;;;;;"}))
+        File.WriteAllLines(map & w & "LK.dat", Enumerable.Range(100, 100).Select(Function(c) "Loon;1;" & c & ";0;0;Loon;0;2"))
+        File.WriteAllLines(map & w & "RESER.DAT", Enumerable.Repeat("", 270))
+        Dim slips As New List(Of String)
+        For Each datum In {"31/01/2024", "29/02/2024"}                 ' a January and a February booking
+            Dim slip = Enumerable.Repeat(New String(";"c, 14), 21).ToArray
+            slip(0) = "STARTSLIP;" & CInt(Mid(datum, 4, 2)) & ";" & datum & ";;;;;;1;;;;;;"
+            slip(1) = ";;Maand;;;;;;;;;;;;"
+            slip(5) = ";;;;3000;;;;;;;;;;"                              ' SL(6,5): wage
+            slip(16) = ";;;;0*0*0*0*0*0*0;;;;;;;;;;"                    ' SL(17,5): premium bases
+            slip(17) = ";15/03/1980;;;;;;;;;;;;;"                       ' SL(18,2): birth date
+            slip(18) = ";1111;;;;;;;;;;;;;"                             ' SL(19,2): wage flags
+            slip(19) = "201;3000;-50.00;;;01/01/2024;;23;160;2500;;;;;RENLAVIO-PPA-B"   ' pension line of WG block 1
+            slip(20) = "EINDESLIP;;;;;;;;;;;;;;"
+            slips.AddRange(slip)
+        Next
+        File.WriteAllLines(map & w & "SL0001.dat", slips)
         GeneralFunctions.instellingen.ReadFile()
         Return map
     End Function
 
-    ''' <summary>Writes a file of n lines with the given (line number, value) pairs, the rest empty.</summary>
+    ''' <summary>Writes a file of n lines holding the given (line number, value) pairs.</summary>
     Private Sub Schrijf(bestand As String, n As Integer, ParamArray velden()() As Object)
-        Dim regels(n - 1) As String
-        For Each v In velden : regels(CInt(v(0)) - 1) = CStr(v(1)) : Next
-        File.WriteAllLines(bestand, regels.Select(Function(r) If(r, "")))
+        File.WriteAllLines(Pad & bestand, Enumerable.Repeat("", n))
+        For Each v In velden : Zet(bestand, CInt(v(0)), CStr(v(1))) : Next
+    End Sub
+
+    ''' <summary>Sets line n (from 1) of a file in the data folder.</summary>
+    Public Sub Zet(bestand As String, n As Integer, waarde As String)
+        Dim regels = File.ReadAllLines(Pad & bestand)
+        regels(n - 1) = waarde
+        File.WriteAllLines(Pad & bestand, regels)
     End Sub
 
     ''' <summary>
-    ''' Processes window messages until the condition holds or 60 seconds have passed. The newest
-    ''' window is activated, as a window manager does (Xvfb has none).
+    ''' Runs actie and answers each modal window as it opens: an input or file dialog gets the next
+    ''' answer typed and confirmed, a message box gets the button named by the next answer or is
+    ''' closed. Gezien keeps the title and text of each.
+    ''' </summary>
+    Public Sub MetAntwoorden(actie As Action, ParamArray antwoorden() As String)
+        Dim rij As New Queue(Of String)(antwoorden)
+        Dim klok As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler klok.Tick,
+            Sub()
+                For Each venster In Application.OpenForms.Cast(Of Form).Where(Function(v) v.Modal).ToList
+                    Dim tekst = venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Gezien.Add(venster.Text & ": " & If(tekst?.GetValue(venster), ""))
+                    Dim invoer = If(Alle(venster).OfType(Of TextBox).FirstOrDefault, Alle(venster).LastOrDefault(Function(c) c.GetType Is GetType(ComboBox)))
+                    Dim knop = Alle(venster).OfType(Of Button).FirstOrDefault(Function(b) rij.Count > 0 AndAlso b.Text.Replace("&", "") = rij.Peek)
+                    If invoer IsNot Nothing AndAlso rij.Count > 0 Then
+                        invoer.Text = rij.Dequeue()
+                        If venster.AcceptButton IsNot Nothing Then venster.AcceptButton.PerformClick() Else venster.Close()
+                    ElseIf knop IsNot Nothing Then
+                        rij.Dequeue() : knop.PerformClick()
+                    Else
+                        venster.Close()
+                    End If
+                Next
+            End Sub
+        klok.Start()
+        Try
+            actie()
+        Finally
+            klok.Dispose()
+        End Try
+    End Sub
+
+    Private Function Alle(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
+    End Function
+
+    Private ReadOnly Geactiveerd As New HashSet(Of Form)
+
+    ''' <summary>
+    ''' Processes window messages until the condition holds or 60 seconds have passed. Each new
+    ''' window gets its Activated event once, as a window manager gives it (Xvfb has none).
     ''' </summary>
     Public Function Wacht(klaar As Func(Of Boolean)) As Boolean
         Dim tot As Date = Now.AddSeconds(60)
         Do Until klaar() OrElse Now > tot
             Dim nieuwste = Application.OpenForms.Cast(Of Form).LastOrDefault
-            If nieuwste IsNot Nothing AndAlso nieuwste.Visible AndAlso Form.ActiveForm IsNot nieuwste Then nieuwste.Activate()
+            If nieuwste IsNot Nothing AndAlso nieuwste.Visible AndAlso Geactiveerd.Add(nieuwste) Then
+                GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(nieuwste, {EventArgs.Empty})
+            End If
             Application.DoEvents() : Threading.Thread.Sleep(5)
         Loop
         Return klaar()
     End Function
 
     Public Function Open(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).LastOrDefault
+        Return Application.OpenForms.OfType(Of T).LastOrDefault(Function(f) f.Visible)
     End Function
 
-    Public Sub Klik(form As Form, knop As String)
-        CType(form.Controls.Find(knop, True)(0), Button).PerformClick()
-    End Sub
+    Public Function Start() As Frm0WgKies
+        Dim hoofd As New Frm0WgKies : hoofd.Show() : Wacht(Function() hoofd.Visible)
+        Return hoofd
+    End Function
+
+    ''' <summary>Starts employer 001, picks January and runs the whole return (Snel) to the print screen.</summary>
+    Public Function MaakAangifte(Optional voor As Action(Of Frm1Tijdvak) = Nothing) As Frm6PrLA
+        Start().CmdOpen.PerformClick()
+        Wacht(Function() Open(Of Frm1Tijdvak)() IsNot Nothing)
+        Dim tv = Open(Of Frm1Tijdvak)()
+        tv.lstTV.SelectedIndex = 1
+        voor?.Invoke(tv)
+        tv.CmdSnel.PerformClick()
+        Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing)
+        Return Open(Of Frm6PrLA)()
+    End Function
+
+    ''' <summary>The cell texts of the print table whose first cell is kop.</summary>
+    Public Function Tabel(prla As Frm6PrLA, kop As String) As String()()
+        Dim t = prla.CP.Body.Children.OfType(Of C1.C1Preview.RenderTable).First(Function(r) r.Cells(0, 0).Text = kop)
+        Dim rijen As New List(Of String())
+        Do
+            Dim rij = Enumerable.Range(0, t.Cols.Count).Select(Function(c) If(t.Cells(rijen.Count, c).Text, "")).ToArray
+            If rij.All(Function(s) s = "") Then Return rijen.ToArray
+            rijen.Add(rij)
+        Loop
+    End Function
 End Module
