@@ -11,6 +11,6 @@ mkdir -p "$view"
 mountpoint -q "$view" || /usr/bin/python3 stubs/ciview/ciview.py program "$view"
 exe=${1:-selnodor2024}
 shift || true
-export MONO_IOMAP=all
+export MONO_IOMAP=all LANG=nl_NL.UTF-8
 cd "$view"
 if [ -n "${DISPLAY:-}" ]; then exec mono "$exe.exe" "$@"; else exec xvfb-run -a mono "$exe.exe" "$@"; fi

@@ -58,7 +58,7 @@ Partial Public Class frm_WerkNemer
     ''' Not declared WithEvents, so no Handles clause can name it. A handler for it has to be
     ''' attached with AddHandler and detached with RemoveHandler.
     ''' </summary>
-    Private navigationToolTip As System.Windows.Forms.ToolTip
+    Private navigationToolTip As New System.Windows.Forms.ToolTip
     ' ======================================================================
 #Region " Globale constanten, declaraties en subs "
     ''' <summary>

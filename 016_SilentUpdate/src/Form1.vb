@@ -311,7 +311,7 @@ Public Class Form1
     End Sub
 
     Private Sub StartLogisal()
-        Process.Start($"{_logisalAppPath}{_logisalAppName}")
+        Process.Start($"{_logisalAppPath}selnodor{_currentVersion}.exe")
     End Sub
 #End Region
 

@@ -194,7 +194,7 @@ Public Class Frm_05KeuzePer
 
                 ' InputBox returns "" both for an empty entry and for Cancel, so Cancel carries on
                 ' with period 1.
-                Dim InvoerWaarde As String = InputBox(Oude, "Journaalpost toekennen aan een periode", "1", -1, -1)
+                Dim InvoerWaarde As String = Interaction.InputBox(Oude, "Journaalpost toekennen aan een periode", "1", -1, -1)
                 Me.Refresh()
                 If InvoerWaarde = "" Then InvoerWaarde = "1"
 
@@ -285,7 +285,7 @@ Public Class Frm_05KeuzePer
             ErBnaam = ""
             ' OpenForms.Item returns Nothing when frm_05WgKies is not open; the resulting
             ' exception is reported by ErPres.
-            If quitingApplication = False Then Application.OpenForms.Item("frm_05WgKies").Visible = True    'reset to visible
+            If quitingApplication = False Then Application.OpenForms.Item("Frm_05WgKies").Visible = True    'reset to visible
         Catch ex As Exception
             ErModule = "Journaal(DN) - FrmWgKeuzePer - Frm_05KeuzePer_FormClosing"
             ErPres()

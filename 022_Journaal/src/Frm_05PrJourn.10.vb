@@ -15,7 +15,7 @@ Partial Public Class Frm_05PrJourn
                 MessBody = "Geef boekstuknummer "
                 MessKop = "Exact Online"
                 InpBoxDefault = CashBoekStnr
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw Is "" Then
                     InpBoxAntw = InpBoxDefault
                 End If

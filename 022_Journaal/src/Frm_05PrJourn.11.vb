@@ -35,7 +35,7 @@ Partial Public Class Frm_05PrJourn
                 MessBody = "Geef boekstuknummer "
                 MessKop = "Exact Globe"
                 InpBoxDefault = Oude
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw Is "" Then InpBoxAntw = InpBoxDefault
                 ExOnBkstNr = InpBoxAntw
                 BoekStNr = ExOnBkstNr
@@ -390,7 +390,7 @@ Partial Public Class Frm_05PrJourn
                 MessBody = "Geef boekstuknummer "
                 MessKop = "Exact Online"
                 InpBoxDefault = Oude
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw Is "" Then InpBoxAntw = InpBoxDefault
                 ' If the answer is still empty, both selection forms are closed and End stops the
                 ' whole application at once. Nothing after this line runs, including the rest of

@@ -43,7 +43,7 @@ Partial Public Class Frm_05PrJourn
             GeneralFunctions.Fase = 6
             ' The account is cut to BHP(3) characters. A non-numeric BHP(3) throws, and ExpRegel
             ' is then left as it was.
-            xEenRegel = xEenRegel + Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
+            xEenRegel = xEenRegel + Strings.Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
             xEenRegel = xEenRegel + vbTab
 
             GeneralFunctions.Fase = 14
@@ -128,7 +128,7 @@ Partial Public Class Frm_05PrJourn
             End If
 
             GeneralFunctions.Fase = 6
-            xEenRegel = xEenRegel + Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
+            xEenRegel = xEenRegel + Strings.Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
             xEenRegel = xEenRegel + vbTab
 
             GeneralFunctions.Fase = 15
@@ -168,13 +168,13 @@ Partial Public Class Frm_05PrJourn
             GeneralFunctions.Oude = PerList(xPerPr)
             ' Takes characters 1-2, 4-5 and the last two of the PerList entry, so a "dd-mm-yyyy"
             ' entry becomes "ddmmyy".
-            GeneralFunctions.Oude = Left(GeneralFunctions.Oude, 2) + Mid(GeneralFunctions.Oude, 4, 2) + Right(GeneralFunctions.Oude, 2)
+            GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 2) + Mid(GeneralFunctions.Oude, 4, 2) + Strings.Right(GeneralFunctions.Oude, 2)
             xEenRegel = xEenRegel + GeneralFunctions.Oude
 
             GeneralFunctions.Oude = "000000" + xY.ToString
             ' Keeps the rightmost six digits: 42 becomes "000042", and a seven-digit number loses
             ' its first digit.
-            GeneralFunctions.Oude = Right(GeneralFunctions.Oude, 6)
+            GeneralFunctions.Oude = Strings.Right(GeneralFunctions.Oude, 6)
             xEenRegel = xEenRegel + GeneralFunctions.Oude
 
             xEenRegel = xEenRegel + "000"
@@ -182,7 +182,7 @@ Partial Public Class Frm_05PrJourn
             ' The amount is written unsigned and left-padded to 9. The sign goes only into the C/D
             ' flag below. Anything Bedrag returns beyond 9 characters is cut from the left.
             GeneralFunctions.Getal = Math.Abs(Aa(xY, xT, xPerPr)) : GeneralFunctions.Oude = "000000000" + Bedrag(GeneralFunctions.Getal)
-            GeneralFunctions.Oude = Right(GeneralFunctions.Oude, 9)
+            GeneralFunctions.Oude = Strings.Right(GeneralFunctions.Oude, 9)
             xEenRegel = xEenRegel + GeneralFunctions.Oude
 
             GeneralFunctions.Oude = " "
@@ -202,12 +202,12 @@ Partial Public Class Frm_05PrJourn
             ' Pads with spaces and then cuts, so the description is exactly 10 characters, whether
             ' short or long.
             GeneralFunctions.Oude = GeneralFunctions.Oude + Space(10)
-            GeneralFunctions.Oude = Left(GeneralFunctions.Oude, 10)
+            GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 10)
             xEenRegel = xEenRegel + GeneralFunctions.Oude
 
-            GeneralFunctions.Oude = "00000000000" + Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
+            GeneralFunctions.Oude = "00000000000" + Strings.Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
             ' The account is first cut to BHP(3) characters, then zero-filled on the left to 11.
-            GeneralFunctions.Oude = Right(GeneralFunctions.Oude, 11)
+            GeneralFunctions.Oude = Strings.Right(GeneralFunctions.Oude, 11)
             xEenRegel = xEenRegel + GeneralFunctions.Oude
 
             ' Zero counts as debit: only a negative amount gives "C".
@@ -222,7 +222,7 @@ Partial Public Class Frm_05PrJourn
 
             GeneralFunctions.Oude = "00" + xPerPr.ToString
             ' Two-digit period: 3 becomes "03", and 123 becomes "23".
-            GeneralFunctions.Oude = Right(GeneralFunctions.Oude, 2)
+            GeneralFunctions.Oude = Strings.Right(GeneralFunctions.Oude, 2)
             xEenRegel = xEenRegel + GeneralFunctions.Oude
 
             ' These spaces only fill out the width; a change in their count moves every later
@@ -256,7 +256,7 @@ Partial Public Class Frm_05PrJourn
             xEenRegel = xEenRegel + ","
 
             ' Only the last four characters of ditJaar are used.
-            xEenRegel = xEenRegel + Right(GeneralFunctions.ditJaar.ToString, 4)
+            xEenRegel = xEenRegel + Strings.Right(GeneralFunctions.ditJaar.ToString, 4)
             xEenRegel = xEenRegel + ","
 
             GeneralFunctions.Oude = xPerPr.ToString
@@ -267,7 +267,7 @@ Partial Public Class Frm_05PrJourn
             xEenRegel = xEenRegel + ","
             xEenRegel = xEenRegel + ","
 
-            xEenRegel = xEenRegel + Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
+            xEenRegel = xEenRegel + Strings.Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
             xEenRegel = xEenRegel + ","
             xEenRegel = xEenRegel + ","
 
@@ -289,9 +289,9 @@ Partial Public Class Frm_05PrJourn
             GeneralFunctions.Oude = PerList(xPerPr)
             ' Day and month are zero-filled to two characters so the layouts below keep a fixed
             ' length.
-            Dim xD As String = Left(GeneralFunctions.Oude, 2) : If Len(xD) = 1 Then xD = "0" + xD
+            Dim xD As String = Strings.Left(GeneralFunctions.Oude, 2) : If Len(xD) = 1 Then xD = "0" + xD
             Dim xM As String = Mid(GeneralFunctions.Oude, 4, 2) : If Len(xM) = 1 Then xM = "0" + xM
-            Dim xJ As String = Right(GeneralFunctions.Oude, 4)
+            Dim xJ As String = Strings.Right(GeneralFunctions.Oude, 4)
 
             ' Codes 0-7 pick the date layout. Any other value writes nothing here, so Oude keeps
             ' the unchanged PerList entry from above.
@@ -300,15 +300,15 @@ Partial Public Class Frm_05PrJourn
             ElseIf GeneralFunctions.BHP(8) = "1" Then
                 GeneralFunctions.Oude = xJ + xM + xD
             ElseIf GeneralFunctions.BHP(8) = "2" Then
-                GeneralFunctions.Oude = xD + xM + Right(xJ, 2)
+                GeneralFunctions.Oude = xD + xM + Strings.Right(xJ, 2)
             ElseIf GeneralFunctions.BHP(8) = "3" Then
-                GeneralFunctions.Oude = Right(xJ, 2) + xM + xD
+                GeneralFunctions.Oude = Strings.Right(xJ, 2) + xM + xD
             ElseIf GeneralFunctions.BHP(8) = "4" Then
                 GeneralFunctions.Oude = xD + xM
             ElseIf GeneralFunctions.BHP(8) = "5" Then
                 GeneralFunctions.Oude = xM + xD
             ElseIf GeneralFunctions.BHP(8) = "6" Then
-                GeneralFunctions.Oude = xD + "-" + xM + "-" + Right(xJ, 2)
+                GeneralFunctions.Oude = xD + "-" + xM + "-" + Strings.Right(xJ, 2)
             ElseIf GeneralFunctions.BHP(8) = "7" Then
                 GeneralFunctions.Oude = xD + "-" + xM + "-" + xJ
             End If
@@ -395,13 +395,13 @@ Partial Public Class Frm_05PrJourn
             ' Journal number zero-filled to five digits after "BN": 42 gives "BN00042". Only the
             ' last five digits are kept.
             GeneralFunctions.Oude = "00000" + JRNlaatste.ToString
-            GeneralFunctions.Oude = Right(GeneralFunctions.Oude, 5)
+            GeneralFunctions.Oude = Strings.Right(GeneralFunctions.Oude, 5)
             xEenRegel = xEenRegel + "BN" + GeneralFunctions.Oude + ";"
 
             xEenRegel += "0;" ' Altijd nul te laten, importeren in boekhouding!
 
             GeneralFunctions.Fase = 6
-            xEenRegel = xEenRegel + Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
+            xEenRegel = xEenRegel + Strings.Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
             xEenRegel = xEenRegel + ";"
 
             GeneralFunctions.Fase = 14
@@ -449,7 +449,7 @@ Partial Public Class Frm_05PrJourn
             GeneralFunctions.Fase = 0 : GeneralFunctions.ErBnaam = "" : Dim xEenRegel As String = ""
 
             GeneralFunctions.Fase = 3
-            xEenRegel = xEenRegel + Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
+            xEenRegel = xEenRegel + Strings.Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
             xEenRegel = xEenRegel + vbTab
 
             GeneralFunctions.Fase = 16
@@ -546,11 +546,11 @@ Partial Public Class Frm_05PrJourn
             GeneralFunctions.Oude = PerList(xPerPr)
             ' Reads day, month and four-digit year by position, producing "dd-mm-yyyy" from a
             ' PerList entry in that layout.
-            GeneralFunctions.Oude = Left(GeneralFunctions.Oude, 2) + "-" + Mid(GeneralFunctions.Oude, 4, 2) + "-" + Right(GeneralFunctions.Oude, 4)
+            GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 2) + "-" + Mid(GeneralFunctions.Oude, 4, 2) + "-" + Strings.Right(GeneralFunctions.Oude, 4)
             xEenRegel = xEenRegel + GeneralFunctions.Oude
             xEenRegel = xEenRegel + ";"
 
-            xEenRegel = xEenRegel + Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
+            xEenRegel = xEenRegel + Strings.Left(grt(xT), Convert.ToInt32(GeneralFunctions.BHP(3)))
             xEenRegel = xEenRegel + ";"
 
             GeneralFunctions.Getal = Aa(xY, xT, xPerPr)

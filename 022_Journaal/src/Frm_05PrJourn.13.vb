@@ -15,7 +15,7 @@ Partial Public Class Frm_05PrJourn
             Dim Regel As String
             ' The line starts with the last 4 characters of ditJaar, then the period as 2 digits
             ' with leading zeros (3 becomes "03").
-            Regel = Right(ditJaar.ToString, 4)
+            Regel = Strings.Right(ditJaar.ToString, 4)
             Oude = xPerPr.ToString
             Do While Len(Oude) < 2
                 Oude = "0" & Oude
@@ -24,11 +24,11 @@ Partial Public Class Frm_05PrJourn
             Oude = PerList(xPerPr)
             ' Assumes PerList holds day, month and year at positions 1-2, 4-5 and 7-10. This
             ' reorders it to year, month, day without separators.
-            Oude = Right(Oude, 4) & Mid(Oude, 4, 2) & Left(Oude, 2)
+            Oude = Strings.Right(Oude, 4) & Mid(Oude, 4, 2) & Strings.Left(Oude, 2)
             Regel = Regel & Oude
             ' The account is cut to BHP(3) characters but not padded. A non-numeric BHP(3) makes
             ' Convert.ToInt32 throw, which ends up in the Catch.
-            Regel = Regel & Left(grt(xT), Convert.ToInt32(BHP(3)))
+            Regel = Regel & Strings.Left(grt(xT), Convert.ToInt32(BHP(3)))
             Oude = xY.ToString
             Do While Len(Oude) < 2
                 Oude = "0" & Oude
@@ -43,8 +43,8 @@ Partial Public Class Frm_05PrJourn
             Oude = Bedrag(Getal)
 
             Dim DC As String
-            If Right(Oude, 1) = "-" Then
-                Oude = Left(Oude, Len(Oude) - 1)
+            If Strings.Right(Oude, 1) = "-" Then
+                Oude = Strings.Left(Oude, Len(Oude) - 1)
                 DC = "C"
             Else
                 DC = "D"
@@ -71,7 +71,7 @@ Partial Public Class Frm_05PrJourn
                 Oude = BHP(6)
             End If
 
-            If Len(Oude) > 25 Then Oude = Left(Oude, 25)
+            If Len(Oude) > 25 Then Oude = Strings.Left(Oude, 25)
 
             Do While Len(Oude) < 25
                 Oude = Oude & " "
@@ -112,13 +112,13 @@ Partial Public Class Frm_05PrJourn
             ' Forces the journal code to 2 characters: one character gets a leading space, and
             ' longer codes keep their last two. An empty code stays empty.
             If Len(Oude) = 1 Then Oude = " " & Oude
-            If Len(Oude) > 2 Then Oude = Right(Oude, 2)
+            If Len(Oude) > 2 Then Oude = Strings.Right(Oude, 2)
             Regel = Oude
 
             '-------------------------------------------------------------------
             Oude = PerList(xPerPr)
             ' Reorders to day, month, year using the same position assumptions as in XXFIS2000.
-            Oude = Left(Oude, 2) + Mid(Oude, 4, 2) + Right(Oude, 4)
+            Oude = Strings.Left(Oude, 2) + Mid(Oude, 4, 2) + Strings.Right(Oude, 4)
             Regel = Regel & Oude
 
 
@@ -127,14 +127,14 @@ Partial Public Class Frm_05PrJourn
             ' Right-aligns JRNlaatste in 7 characters. For example, 123 becomes four spaces
             ' followed by "123". Values over 7 digits lose their leading digits.
             Oude = "      " & Oude
-            Oude = Right(Oude, 7)
+            Oude = Strings.Right(Oude, 7)
             Regel = Regel & Oude
 
             '-------------------------------------------------------------------
-            Oude = Left(grt(xT), Convert.ToInt32(BHP(3)))
+            Oude = Strings.Left(grt(xT), Convert.ToInt32(BHP(3)))
             ' The account is cut to BHP(3) characters, then padded or cut to exactly 10.
             Oude = Oude & Space(10)
-            Oude = Left(Oude, 10)
+            Oude = Strings.Left(Oude, 10)
             Regel = Regel & Oude
 
             '-------------------------------------------------------------------
@@ -149,7 +149,7 @@ Partial Public Class Frm_05PrJourn
                 Oude = BHP(6)
             End If
 
-            If Len(Oude) > 22 Then Oude = Left(Oude, 22)
+            If Len(Oude) > 22 Then Oude = Strings.Left(Oude, 22)
 
             Do While Len(Oude) < 22
                 Oude = Oude & " "
@@ -167,8 +167,8 @@ Partial Public Class Frm_05PrJourn
             Oude = Bedrag(Getal)
 
             Dim DC As String
-            If Right(Oude, 1) = "-" Then
-                Oude = Left(Oude, Len(Oude) - 1)
+            If Strings.Right(Oude, 1) = "-" Then
+                Oude = Strings.Left(Oude, Len(Oude) - 1)
                 DC = "C"
             Else
                 DC = "D"
@@ -177,7 +177,7 @@ Partial Public Class Frm_05PrJourn
             ' Right-aligns the amount in 12 characters with spaces. Longer amounts lose their
             ' leading characters.
             Oude = Space(12) & Oude
-            Oude = Right(Oude, 12)
+            Oude = Strings.Right(Oude, 12)
             Regel = Regel & DC
             Regel = Regel & Oude
 
@@ -229,10 +229,10 @@ Partial Public Class Frm_05PrJourn
                 ' When BHP(7) is 0, the account gets "." plus xY as 3 digits; 7 becomes "007".
                 ' Values above 999 keep only their last three digits.
                 Oude = "000" & IntegerToString(xY)
-                Oude = Right(Oude, 3)
-                Oude = Left(grt(xT), Convert.ToInt32(BHP(3))) & "." & Oude
+                Oude = Strings.Right(Oude, 3)
+                Oude = Strings.Left(grt(xT), Convert.ToInt32(BHP(3))) & "." & Oude
             Else
-                Oude = Left(grt(xT), Convert.ToInt32(BHP(3)))
+                Oude = Strings.Left(grt(xT), Convert.ToInt32(BHP(3)))
             End If
             Regel = Regel & Chr(34) & Oude & Chr(34)
 
@@ -313,7 +313,7 @@ Partial Public Class Frm_05PrJourn
             ' Keeps the last 8 digits and zero-pads to 8, so the field always has exactly 8
             ' characters.
             Do While Len(Oude) > 8
-                Oude = Right(Oude, 8)
+                Oude = Strings.Right(Oude, 8)
             Loop
             Do While Len(Oude) < 8
                 Oude = "0" & Oude
@@ -333,7 +333,7 @@ Partial Public Class Frm_05PrJourn
             '-------------------------------------------------------------------
             Oude = xPerPr.ToString
             Do While Len(Oude) > 4
-                Oude = Right(Oude, 4)
+                Oude = Strings.Right(Oude, 4)
             Loop
             Do While Len(Oude) < 4
                 Oude = "0" & Oude
@@ -341,11 +341,11 @@ Partial Public Class Frm_05PrJourn
             Regel = Regel & Oude & ","
 
             '-------------------------------------------------------------------
-            Oude = Left(grt(xT), Convert.ToInt32(BHP(3)))
+            Oude = Strings.Left(grt(xT), Convert.ToInt32(BHP(3)))
             ' The account is cut to BHP(3), then right-aligned with spaces in exactly 8
             ' characters.
             Do While Len(Oude) > 8
-                Oude = Right(Oude, 8)
+                Oude = Strings.Right(Oude, 8)
             Loop
             Do While Len(Oude) < 8
                 Oude = " " & Oude
@@ -359,7 +359,7 @@ Partial Public Class Frm_05PrJourn
 
             Oude = xY.ToString
             Do While Len(Oude) > 8
-                Oude = Right(Oude, 8)
+                Oude = Strings.Right(Oude, 8)
             Loop
             Do While Len(Oude) < 8
                 Oude = "0" & Oude
@@ -378,7 +378,7 @@ Partial Public Class Frm_05PrJourn
                 Oude = BHP(6)
             End If
 
-            If Len(Oude) > 30 Then Oude = Left(Oude, 30)
+            If Len(Oude) > 30 Then Oude = Strings.Left(Oude, 30)
 
             Do While Len(Oude) < 30
                 Oude = Oude & " "
@@ -403,7 +403,7 @@ Partial Public Class Frm_05PrJourn
             ' Exactly 12 zero-padded digits. The "+" is always correct because the amount was made
             ' non-negative above.
             Do While Len(Oude) > 12
-                Oude = Right(Oude, 12)
+                Oude = Strings.Right(Oude, 12)
             Loop
             Do While Len(Oude) < 12
                 Oude = "0" & Oude
@@ -444,7 +444,7 @@ Partial Public Class Frm_05PrJourn
                 MessBody = "Geef Transactienummer "
                 MessKop = "Multivers"
                 InpBoxDefault = Oude
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw Is "" Then InpBoxAntw = InpBoxDefault
                 ExOnBkstNr = InpBoxAntw
                 '------------------------------------------------------------------
@@ -484,7 +484,7 @@ Partial Public Class Frm_05PrJourn
 
             Oude = PerList(xPerPr)
             ' The booking year is the last 4 characters of the period date.
-            Oude = Right(Oude, 4)
+            Oude = Strings.Right(Oude, 4)
             Regel = Regel & Oude & ";"
 
 
@@ -505,7 +505,7 @@ Partial Public Class Frm_05PrJourn
             '-------------------------------------------------------------------
             Fase = 6
 
-            Regel = Regel & Left(grt(xT), Convert.ToInt32(BHP(3)))
+            Regel = Regel & Strings.Left(grt(xT), Convert.ToInt32(BHP(3)))
             Regel = Regel & ";"
             '-------------------------------------------------------------------
             Fase = 10

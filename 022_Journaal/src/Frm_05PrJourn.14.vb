@@ -16,7 +16,7 @@ Partial Public Class Frm_05PrJourn
             hExpStr = ""
             Fase = 1 : Oude = "0" : hExpStr = hExpStr & Oude & (";")
             iBsrtr = BHP(8) : Oude = DatumConversie(PerList(xPerPr), iBsrtr) : hExpStr = hExpStr & Oude & (";")
-            Oude = PerList(xPerPr) : Oude = Right(Oude, 4) : hExpStr = hExpStr & Oude & (";")
+            Oude = PerList(xPerPr) : Oude = Strings.Right(Oude, 4) : hExpStr = hExpStr & Oude & (";")
             hExpStr = hExpStr & ExOnBkstNr & (";")
 
             ' Zero counts as debit. A debit puts the amount in the fourth of these four columns
@@ -40,7 +40,7 @@ Partial Public Class Frm_05PrJourn
             Oude = "" : hExpStr = hExpStr & Oude & (";")
             Oude = "" : hExpStr = hExpStr & Oude & (";")
 
-            hExpStr = hExpStr & Left(grt(xT), BHP(3)) & (";")    ' grb
+            hExpStr = hExpStr & Strings.Left(grt(xT), BHP(3)) & (";")    ' grb
 
             ' Any nonzero BHP(7) leaves the cost-unit column empty, while XXTWinfield blanks it
             ' only for 1.
@@ -94,7 +94,7 @@ Partial Public Class Frm_05PrJourn
                 Oude = BHP(10)
                 ' Keeps the last two characters and zero-pads to exactly two, so "7" becomes "07"
                 ' and "123" becomes "23".
-                If Len(Oude) > 2 Then Oude = Right(Oude, 2)
+                If Len(Oude) > 2 Then Oude = Strings.Right(Oude, 2)
                 While Len(Oude) < 2 : Oude = "0" & Oude : End While
                 hExpStr = hExpStr & Oude
                 hExpStr = hExpStr & "3"
@@ -102,11 +102,11 @@ Partial Public Class Frm_05PrJourn
                 hExpStr = hExpStr & "Journaal                 "
                 ' PerList entries are read by position: characters 1-2, 4-5 and the last four,
                 ' which drops the separators.
-                Oude = PerList(xPerPr) : Oude = Left(Oude, 2) & Mid(Oude, 4, 2) & Right(Oude, 4)
+                Oude = PerList(xPerPr) : Oude = Strings.Left(Oude, 2) & Mid(Oude, 4, 2) & Strings.Right(Oude, 4)
                 hExpStr = hExpStr & Oude
 
                 Oude = xPerPr.ToString
-                If Len(Oude) > 2 Then Oude = Right(Oude, 2)
+                If Len(Oude) > 2 Then Oude = Strings.Right(Oude, 2)
                 While Len(Oude) < 2 : Oude = "0" & Oude : End While
                 hExpStr = hExpStr & Oude
                 hExpStr = hExpStr & ("003 EUR " & Space(40))
@@ -122,7 +122,7 @@ Partial Public Class Frm_05PrJourn
             hExpStr = "2"
             ' The account is cut to BHP(3) characters, then right-aligned to six with zeros, so
             ' "4000" gives "004000". More than six characters keeps the last six.
-            Oude = Right("00000000000" & Left(grt(xT), BHP(3)), 6)
+            Oude = Strings.Right("00000000000" & Strings.Left(grt(xT), BHP(3)), 6)
             hExpStr = hExpStr & Oude
             hExpStr = hExpStr & Space(7)
             hExpStr = hExpStr & "+"
@@ -131,7 +131,7 @@ Partial Public Class Frm_05PrJourn
             Getal = Math.Abs(Aa(xY, xT, xPerPr))
             ' Right-aligned to ten with zeros. A longer amount text keeps only its last ten
             ' characters.
-            Oude = Right("000000000" & Bedrag(Getal), 10)
+            Oude = Strings.Right("000000000" & Bedrag(Getal), 10)
             hExpStr = hExpStr & Oude
             If Aa(xY, xT, xPerPr) < 0 Then
                 Oude = ("C")
@@ -152,15 +152,15 @@ Partial Public Class Frm_05PrJourn
             End If
             ' Padded or cut to exactly 25 characters so the fields after it stay at fixed
             ' positions.
-            Oude = Oude & Space(25) : Oude = Left(Oude, 25)
+            Oude = Oude & Space(25) : Oude = Strings.Left(Oude, 25)
             hExpStr = hExpStr & Oude
 
-            Oude = PerList(xPerPr) : Oude = Left(Oude, 2) & Mid(Oude, 4, 2) & Right(Oude, 4)
+            Oude = PerList(xPerPr) : Oude = Strings.Left(Oude, 2) & Mid(Oude, 4, 2) & Strings.Right(Oude, 4)
             hExpStr = hExpStr & Oude
 
             Oude = JRNlaatste.ToString
             ' Keeps the last four digits of the journal number, zero-padded.
-            If Len(Oude) > 4 Then Oude = Right(Oude, 4)
+            If Len(Oude) > 4 Then Oude = Strings.Right(Oude, 4)
             While Len(Oude) < 4 : Oude = "0" & Oude : End While
             hExpStr = hExpStr & Oude
 
@@ -172,12 +172,12 @@ Partial Public Class Frm_05PrJourn
 
             If CInt(BHP(7)) = 0 Then
                 hExpStr = "6"
-                Oude = Right("00000000000" & IntegerToString(xY), 6)
+                Oude = Strings.Right("00000000000" & IntegerToString(xY), 6)
                 hExpStr = hExpStr & Oude
                 hExpStr = hExpStr & "00"
                 hExpStr = hExpStr & "+"
                 Getal = Math.Abs(Aa(xY, xT, xPerPr))
-                Oude = Right("000000000" & Bedrag(Getal), 10)
+                Oude = Strings.Right("000000000" & Bedrag(Getal), 10)
                 hExpStr = hExpStr & Oude
                 hExpStr = hExpStr & Space(78)
 
@@ -242,12 +242,12 @@ Partial Public Class Frm_05PrJourn
 
             ' Reorders the PerList positions to the last four, then characters 4-5, then
             ' characters 1-2, with no separators.
-            Fase = 10 : Oude = PerList(xPerPr) : Oude = Right(Oude, 4) & Mid(Oude, 4, 2) & Left(Oude, 2) : hExpStr = hExpStr & Oude & (Dim_Scheid)
+            Fase = 10 : Oude = PerList(xPerPr) : Oude = Strings.Right(Oude, 4) & Mid(Oude, 4, 2) & Strings.Left(Oude, 2) : hExpStr = hExpStr & Oude & (Dim_Scheid)
             ' The period is not padded, so period 3 gives the year followed by "/3".
             Fase = 12 : Oude = xPerPr.ToString : Oude = ditJaar.ToString & "/" & Oude : hExpStr = hExpStr & Oude & (Dim_Scheid)
             Fase = 2 : Oude = JRNlaatste.ToString : hExpStr = hExpStr & Oude & (Dim_Scheid)
 
-            Fase = 6 : hExpStr = hExpStr & Left(grt(xT), BHP(3)) : hExpStr = hExpStr & (Dim_Scheid)
+            Fase = 6 : hExpStr = hExpStr & Strings.Left(grt(xT), BHP(3)) : hExpStr = hExpStr & (Dim_Scheid)
             Fase = 8
             Oude = xY.ToString
             If CInt(BHP(7)) = 1 Then
@@ -309,27 +309,27 @@ Partial Public Class Frm_05PrJourn
             hExpStr = ""
 
             Oude = BHP(10)
-            If Len(Oude) > 2 Then Oude = Right(Oude, 2)
+            If Len(Oude) > 2 Then Oude = Strings.Right(Oude, 2)
             While Len(Oude) < 2 : Oude = "0" & Oude : End While
             hExpStr = Oude
 
             hExpStr = hExpStr & ditJaar.ToString
 
             Oude = xPerPr.ToString
-            If Len(Oude) > 2 Then Oude = Right(Oude, 2)
+            If Len(Oude) > 2 Then Oude = Strings.Right(Oude, 2)
             While Len(Oude) < 2 : Oude = "0" & Oude : End While
             hExpStr = hExpStr & Oude
 
             Oude = JRNlaatste.ToString
-            If Len(Oude) > 7 Then Oude = Right(Oude, 7)
+            If Len(Oude) > 7 Then Oude = Strings.Right(Oude, 7)
             While Len(Oude) < 7 : Oude = "0" & Oude : End While
             hExpStr = hExpStr & Oude
 
             ' Unlike the other fixed-width layouts, the date keeps its dashes here, giving 10
             ' characters.
-            Oude = PerList(xPerPr) : Oude = Left(Oude, 2) & "-" & Mid(Oude, 4, 2) & "-" & Right(Oude, 4) : hExpStr = hExpStr & Oude
+            Oude = PerList(xPerPr) : Oude = Strings.Left(Oude, 2) & "-" & Mid(Oude, 4, 2) & "-" & Strings.Right(Oude, 4) : hExpStr = hExpStr & Oude
 
-            Oude = Right("00000000000" & Left(grt(xT), BHP(3)), 6)
+            Oude = Strings.Right("00000000000" & Strings.Left(grt(xT), BHP(3)), 6)
 
             ' The six-character account gets a leading zero, which makes a seven-character field.
             Oude = "0" & Oude
@@ -343,7 +343,7 @@ Partial Public Class Frm_05PrJourn
 
             Getal = Math.Abs(Aa(xY, xT, xPerPr))
             ' The amount is right-aligned to 12 with zeros, and only its magnitude is written.
-            Oude = Right("00000000000" & Bedrag(Getal), 12)
+            Oude = Strings.Right("00000000000" & Bedrag(Getal), 12)
             hExpStr = hExpStr & Oude
 
             If BHP(6) = "0" Or BHP(6) = "" Then
@@ -357,7 +357,7 @@ Partial Public Class Frm_05PrJourn
             End If
 
             ' The description is padded or cut to exactly 35 characters.
-            Oude = Oude & Space(35) : Oude = Left(Oude, 35) : hExpStr = hExpStr & Oude
+            Oude = Oude & Space(35) : Oude = Strings.Left(Oude, 35) : hExpStr = hExpStr & Oude
 
             hExpStr = hExpStr & Space(10)
 
@@ -388,7 +388,7 @@ Partial Public Class Frm_05PrJourn
 
             Fase = 4 : hExpStr = hExpStr & "LogiSal;"
 
-            Fase = 6 : hExpStr = hExpStr & Left(grt(xT), BHP(3)) : hExpStr = hExpStr & (";")
+            Fase = 6 : hExpStr = hExpStr & Strings.Left(grt(xT), BHP(3)) : hExpStr = hExpStr & (";")
             Getal = Aa(xY, xT, xPerPr)
             Dim hDebCred As String
             If Getal < 0 Then hDebCred = "C" Else hDebCred = "D"

@@ -151,7 +151,7 @@ Volgperiodeexp:
                 MessBody = Oude
                 MessKop = "LogiSal Omschrijving"
                 InpBoxDefault = ""
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw = "" Then InpBoxAntw = InpBoxDefault
                 BHP(6) = InpBoxAntw
                 Bhp6Was2 = True

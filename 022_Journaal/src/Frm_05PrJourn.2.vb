@@ -42,7 +42,7 @@ Partial Public Class Frm_05PrJourn
                 If VanForm = "JournaalKeuzePeriode" Then
                     ' OpenForms returns Nothing when that form is not open. The property access
                     ' then throws, and the handler below catches it.
-                    Application.OpenForms("frm_05KeuzePer").Visible = True
+                    Application.OpenForms("Frm_05KeuzePer").Visible = True
                 ElseIf VanForm = "JournaalHistorie" Then
                     Application.OpenForms("frm_05Hist").Visible = True
                 End If

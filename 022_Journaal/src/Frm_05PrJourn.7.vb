@@ -70,7 +70,7 @@ Partial Public Class Frm_05PrJourn
                 MessBody = Oude
                 MessKop = "Journaalpost toekennen aan een periode"
                 InpBoxDefault = "1"
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw Is "" Then
                     InpBoxAntw = InpBoxDefault
                 End If

@@ -25,7 +25,7 @@ Partial Public Class Frm_05PrJourn
             Case "GROTE BEER" : XXExact(xPerPr, xT, xY)
             Case "EXACT-GLOBE" : XXEXACTGLOBE(xPerPr, xT, xY)
             Case "EXACT-ONLINE" : XXExactOnline(xPerPr, xT, xY)
-            Case "HULST COMPUTER SYSTEMS" : XXHulstCS(xPerPr, xT, xY)
+            Case "HULST COMPUTER SYSTEMS" : XXBriverenCS(xPerPr, xT, xY)
             Case "INFORMER" : XXInformer(xPerPr, xT, xY)
             Case "INFORMER ONLINE" : XXInformerOnline(xPerPr, xT, xY)
             Case "INTERCHAIN" : XXInterchain(xPerPr, xT, xY)
@@ -172,7 +172,7 @@ Partial Public Class Frm_05PrJourn
                 Oude = ConvertDateToString(DDtm, 1)
             End If
             ' Yuki gets date format 1 in quotes, unlike format 2 for the other packages.
-            ExpRegel &= Chr$(34) & Oude & Chr$(34) & ";"
+            ExpRegel &= Chr(34) & Oude & Chr(34) & ";"
             Fase = 6
             If BHP(6) = "0" Or BHP(6) = "" Then
                 Fase = 1025 : Oude = MaakOmschrijving(grt(xT))
@@ -181,8 +181,8 @@ Partial Public Class Frm_05PrJourn
             Else
                 Fase = 1031 : Oude = BHP(6)
             End If
-            ExpRegel &= Chr$(34) & Oude & Chr$(34) & ";" ' Omschrijving
-            Fase = 8 : ExpRegel &= Chr$(34) & Strings.Left(grt(xT), Convert.ToInt32(BHP(3))) & Chr$(34) & ";" ' Grootboek (TekstPakket)
+            ExpRegel &= Chr(34) & Oude & Chr(34) & ";" ' Omschrijving
+            Fase = 8 : ExpRegel &= Chr(34) & Strings.Left(grt(xT), Convert.ToInt32(BHP(3))) & Chr(34) & ";" ' Grootboek (TekstPakket)
             Fase = 10 : Getal = Aa(xY, xT, xPerPr) : Oude = Bedrag(Getal)
             ExpRegel &= Oude.Replace(",", ".") & ";" ' Bedrag
 

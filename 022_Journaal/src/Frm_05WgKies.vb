@@ -132,7 +132,7 @@ Public Class Frm_05WgKies
             ' list.
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = werkgever.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, "")
+                    listWerkGevers = If(werkgever.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, ""), New List(Of SelnoDor.objListWerkGever))
                     myListWerkGevers = listWerkGevers
                 Else
                     myListWerkGevers = listWerkGevers

@@ -33,7 +33,7 @@ Module LogiSalStartGeneral
                 End If
             End If
             Fase = 9
-            Dim frmSplash As New frm_LogiSalSplash
+            Dim frmSplash As New frm_SelnoDorSplash
             frmSplash.Show()
             Fase = 11
             Dim frmPrintSlip As New frm_01PrintSlipFile
@@ -183,7 +183,7 @@ Module LogiSalStartGeneral
         Try
             Fase = 850
             ErBnaam = ""
-            If Not GetVersionFile("https://updates.example/lsu" + ditJaar.ToString + ".txt") Then Return False
+            If Not GetVersionFile(My.Settings.UpdateAdres + "lsu" + ditJaar.ToString + ".txt") Then Return False
             Dim update As String = LeesUpdateFile()
             If update.Substring(0, 4) = instellingen.boekJaar Then instellingen.versieNummerInternet = update
             Dim updateYYY As String = update.Substring(9, 4)

@@ -105,7 +105,7 @@ Friend Class RepositoryFondsenUpdate
         Dim assemblyVersionYear As String = GetAssemblyVersionYear()
         ' The path segment comes from GetAssemblyVersionYear, the same value used for the CSV
         ' and readme addresses.
-        Dim infoUrl As String = $"https://updates.example/fondsenlijst/{assemblyVersionYear}/fondsenSettings.php"
+        Dim infoUrl As String = $"{My.Settings.UpdateAdres}fondsenlijst/{assemblyVersionYear}/fondsenSettings.php"
         Try
             Using client As New HttpClient()
                 ' The protocol setting is process-wide and applies to connections opened after
@@ -292,7 +292,7 @@ Friend Class RepositoryFondsenUpdate
 
     Private Function DownloadUpdateFile() As Boolean
         Dim assemblyVersionYear As String = GetAssemblyVersionYear()
-        Dim updateUrl As String = $"https://updates.example/fondsenlijst/{assemblyVersionYear}/fondsen.csv"
+        Dim updateUrl As String = $"{My.Settings.UpdateAdres}fondsenlijst/{assemblyVersionYear}/fondsen.csv"
         Try
             If File.Exists(_UpdateFilePath) Then
                 File.Delete(_UpdateFilePath)

@@ -88,7 +88,7 @@ Partial Public Class frm_HoofdMenu
                 Fase = 89
                 WC.Credentials = Net.CredentialCache.DefaultCredentials
                 Fase = 91
-                WC.DownloadFile("https://updates.example/" & Versiebestand, Pad & chkLAversie)
+                WC.DownloadFile(My.Settings.UpdateAdres & Versiebestand, Pad & chkLAversie)
 
             Catch ex As Exception
                 MessageBox.Show("Downloaden " & ModNaam & "  is NIET gelukt." & Environment.NewLine &
@@ -132,7 +132,7 @@ Partial Public Class frm_HoofdMenu
                     Fase = 89
                     WC.Credentials = Net.CredentialCache.DefaultCredentials
                     Fase = 91
-                    WC.DownloadFile("https://updates.example/" & Nieuweversie, Controlebestand)
+                    WC.DownloadFile(My.Settings.UpdateAdres & Nieuweversie, Controlebestand)
 
                 Catch ex As Exception
                     MessageBox.Show("Downloaden " & Nieuweversie & " is NIET gelukt." & Environment.NewLine &

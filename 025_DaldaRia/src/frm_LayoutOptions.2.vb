@@ -21,7 +21,7 @@ Partial Public Class frm_LayoutOptions
             ErPres()
         End Try
     End Sub
-    Private Sub frm_LayoutOptions_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frm_LayoutOptions_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Fase = 870 : ErBnaam = ""
             layOutFromLayoutOptions = False
@@ -32,7 +32,7 @@ Partial Public Class frm_LayoutOptions
             ErPres()
         End Try
     End Sub
-    Private Sub frm_LayoutOptions_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_LayoutOptions_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
             Fase = 871 : ErBnaam = ""
             If e.KeyCode = Keys.Return Then
@@ -46,7 +46,7 @@ Partial Public Class frm_LayoutOptions
             ErPres()
         End Try
     End Sub
-    Private Sub frm_LayoutOptions_Load(sender As Object, e As EventArgs)
+    Private Sub frm_LayoutOptions_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Fase = 872 : ErBnaam = ""
             Text = "Layout salarisspecificatie instellen " + ditJaar.ToString

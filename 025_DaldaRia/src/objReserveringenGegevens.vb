@@ -21,7 +21,7 @@ Public Class RepositoryDownloadSilentUpdate
     Private Function DownloadUpdate() As Boolean
         Dim remoteVersion As String = GetAssemblyVersionYear()
 
-        Dim remoteFilePath = $"https://updates.example/silentupdate/{remoteVersion}/SilentUpdate.exe"
+        Dim remoteFilePath = $"{My.Settings.UpdateAdres}silentupdate/{remoteVersion}/SilentUpdate.exe"
         Dim tempFilePath = $"{_localFilePath}_tmp"
         Try
             If File.Exists(tempFilePath) Then
@@ -72,7 +72,7 @@ Public Class RepositoryDownloadSilentUpdate
     Private Function GetRemoteVersion() As Integer
         Dim remoteVersion = ""
         Dim yearFromAssembly = GetAssemblyVersionYear()
-        Dim remoteFilePath = $"https://updates.example/silentupdate/{yearFromAssembly}/SilentUpdate_version.txt"
+        Dim remoteFilePath = $"{My.Settings.UpdateAdres}silentupdate/{yearFromAssembly}/SilentUpdate_version.txt"
         Try
             Using myClient = New HttpClient()
                 Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12

@@ -45,7 +45,7 @@ Public Class Frm0WgKies
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
                     'Load list of objects with WG and Naam (not Stamgegegevens) and store in class variable 
-                    listWerkGevers = werkGeverDetail.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(werkGeverDetail.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     value = listWerkGevers
                 Else
                     value = listWerkGevers

@@ -305,7 +305,7 @@ Partial Public Class Frm6PrLA
 
     Private Sub btnSepa_Click(sender As Object, e As EventArgs) Handles btnSepa.Click
         Try
-            Dim IBAN As String = AddCharToString(Wg(11), " ", 34, StartPosition.ToEnd).Trim()
+            Dim IBAN As String = AddCharToString(Wg(11), " ", 34, GeneralFunctions.StartPosition.ToEnd).Trim()
             If Not CheckIban(IBAN, True) Then
                 MessageBox.Show("Het IBAN van de werkgever is niet geldig. U kunt geen Sepa-bestand maken.", applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub

@@ -27,8 +27,9 @@ Public Class Frm0WgKies
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
                     ' If the file yields no employers, the cache stays empty and the next call
-                    ' reads the file again.
-                    listWerkGevers = oneWerkGever.ReadFile(instellingen, gebruiker, UitvoerderFondscode)
+                    ' reads the file again. An empty employer index gives Nothing, which is kept
+                    ' as an empty list.
+                    listWerkGevers = If(oneWerkGever.ReadFile(instellingen, gebruiker, UitvoerderFondscode), New List(Of objListWerkGever))
                     actListWerkGevers = listWerkGevers
                 Else
                     actListWerkGevers = listWerkGevers

@@ -465,7 +465,7 @@ Public Class Frm4Afzender
         End Try
     End Sub
 
-    Private Sub MebLBnr_Enter(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MebLBnr_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles MebLBnrOud.Enter
         Try
             Me.BeginInvoke(New Action(Sub()
                                           MebLBnrOud.SelectAll()
@@ -474,7 +474,7 @@ Public Class Frm4Afzender
             Err.Clear()
         End Try
     End Sub
-    Private Sub MebLBnr_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MebLBnr_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles MebLBnrOud.LostFocus
         Try
             Fout = 0
             Dim sofiP As String

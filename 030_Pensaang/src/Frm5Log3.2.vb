@@ -45,10 +45,10 @@ Partial Public Class Frm5Log3 : Inherits System.Windows.Forms.Form
             Dim KlantNummerKort As String
             ' LogiKlantnr needs at least one character; its first one is dropped.
             KlantNummerKort = LogiKlantnr.Substring(1)
-            Oude = "K" & KlantNummerKort & "W" & WgNr & "J" & Right(Jaar, 2) & "T" & XOpslagVolgNr & "L" & PuntenWeg(WG(12))
+            Oude = "K" & KlantNummerKort & "W" & WgNr & "J" & Strings.Right(Jaar, 2) & "T" & XOpslagVolgNr & "L" & PuntenWeg(WG(12))
             '==================================================================================================================================================================
 
-            If Len(Oude) > 32 Then Oude = Left(Oude, 32)
+            If Len(Oude) > 32 Then Oude = Strings.Left(Oude, 32)
             X = vbTab : X = X & vbTab
             X = X & "<IdBer>" & Oude & "</IdBer>"
             myStreamWriter.WriteLine(X)
@@ -88,7 +88,7 @@ Partial Public Class Frm5Log3 : Inherits System.Windows.Forms.Form
             Fase = 26
 
             Oude = Oude & "-" & My.Application.Info.Version.ToString()
-            If Len(Oude) > 35 Then Oude = Left(Oude, 35)
+            If Len(Oude) > 35 Then Oude = Strings.Left(Oude, 35)
             X = X & "<GebrSwPakket>" & Oude & "</GebrSwPakket>"
             myStreamWriter.WriteLine(X)
             CheckIso8859()
@@ -122,7 +122,7 @@ Partial Public Class Frm5Log3 : Inherits System.Windows.Forms.Form
 
                 Refresh()
             Else
-                If Left(Oude, 5) = "00000" Then
+                If Strings.Left(Oude, 5) = "00000" Then
                     LTe = "FATAAL: LBNUMMER WERKGEVER IS FOUT:" & Oude
 
                     If Not LaSerie Then
@@ -155,7 +155,7 @@ Partial Public Class Frm5Log3 : Inherits System.Windows.Forms.Form
             If Len(Oude2) > 2 Then
                 Oude = Oude2
             End If
-            If Len(Oude) > 200 Then Oude = Left(Oude, 200)
+            If Len(Oude) > 200 Then Oude = Strings.Left(Oude, 200)
             X = X & "<NmIP>" & Oude & "</NmIP>"
             X = TekenCheck(X, 200)
             myStreamWriter.WriteLine(X)
@@ -163,7 +163,7 @@ Partial Public Class Frm5Log3 : Inherits System.Windows.Forms.Form
             ' Left-pad with zeros and keep the last 7 characters, e.g. "123" gives "0000123".
             ' Longer numbers lose their leading characters.
             Oude = "00000000" & Trim(WG(33))
-            Oude = Right(Oude, 7)
+            Oude = Strings.Right(Oude, 7)
 
             X = vbTab : X = X & vbTab
 
@@ -193,7 +193,7 @@ Partial Public Class Frm5Log3 : Inherits System.Windows.Forms.Form
 
                 ' DatAanvTv is expected as dd-mm-yyyy with a one-character separator, e.g.
                 ' "15/03/2020" becomes "2020-03-15".
-                Oude = Right(DatAanvTv, 4) & "-" & Mid(DatAanvTv, 4, 2) & "-" & Left(DatAanvTv, 2)
+                Oude = Strings.Right(DatAanvTv, 4) & "-" & Mid(DatAanvTv, 4, 2) & "-" & Strings.Left(DatAanvTv, 2)
                 X = vbTab : X = X & vbTab
                 X = X & vbTab
                 X = X & "<DatAanvTv>" & Oude & "</DatAanvTv>"
@@ -201,7 +201,7 @@ Partial Public Class Frm5Log3 : Inherits System.Windows.Forms.Form
                 CheckIso8859()
                 Fase = 42
 
-                Oude = Right(DatEindTv, 4) & "-" & Mid(DatEindTv, 4, 2) & "-" & Left(DatEindTv, 2)
+                Oude = Strings.Right(DatEindTv, 4) & "-" & Mid(DatEindTv, 4, 2) & "-" & Strings.Left(DatEindTv, 2)
                 X = vbTab : X = X & vbTab
                 X = X & vbTab
                 X = X & "<DatEindTv>" & Oude & "</DatEindTv>"
@@ -211,7 +211,7 @@ Partial Public Class Frm5Log3 : Inherits System.Windows.Forms.Form
                 ErZijnEmps = False
                 For I = 1 To EmpLaatste
                     EmpT = I
-                    EmpNr = Left(EmpDex(EmpT), 4)
+                    EmpNr = Strings.Left(EmpDex(EmpT), 4)
 
 
                     Fase = 4202

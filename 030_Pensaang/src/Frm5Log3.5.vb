@@ -87,11 +87,11 @@ Partial Public Class Frm5Log3
                                 ' allowed; a zero leaves that side open. With "19501990", births
                                 ' from 1950 up to 1989 qualify.
                                 If Len(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 14)) = 8 Then
-                                    stu = Left(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 14), 4)
+                                    stu = Strings.Left(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 14), 4)
                                     If Val(stu) = 0 Then stu = "0000"
-                                    stm = Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 14), 4)
+                                    stm = Strings.Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 14), 4)
                                     If Val(stm) = 0 Then stm = "9999"
-                                    If Val(Right(SelnoDor.GeneralFunctions.Emp(10), 4)) < Val(stu) Or Val(Right(SelnoDor.GeneralFunctions.Emp(10), 4)) >= Val(stm) Then SelnoDor.GeneralFunctions.Fout = 1
+                                    If Val(Strings.Right(SelnoDor.GeneralFunctions.Emp(10), 4)) < Val(stu) Or Val(Strings.Right(SelnoDor.GeneralFunctions.Emp(10), 4)) >= Val(stm) Then SelnoDor.GeneralFunctions.Fout = 1
                                 End If
                                 SelnoDor.GeneralFunctions.Fase = 180
                                 BAow = False
@@ -104,16 +104,16 @@ Partial Public Class Frm5Log3
                                 If Len(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13)) = 4 Then
                                     'pensioenleeftijd in AG
                                     SelnoDor.GeneralFunctions.Fase = 181
-                                    If Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2) = "AG" And Aower Then
+                                    If Strings.Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2) = "AG" And Aower Then
                                         SelnoDor.GeneralFunctions.Fout = 1
-                                    ElseIf Not Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2) = "AG" And SelnoDor.GeneralFunctions.Leeftijd >= Val(Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2)) Then
+                                    ElseIf Not Strings.Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2) = "AG" And SelnoDor.GeneralFunctions.Leeftijd >= Val(Strings.Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2)) Then
                                         SelnoDor.GeneralFunctions.Fout = 1
                                         If Gr > 0 Then
                                             BAow = True
                                         Else
                                             BAow = False
                                         End If
-                                    ElseIf (Not Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2) = "AG" And l = Val(Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2))) Then
+                                    ElseIf (Not Strings.Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2) = "AG" And l = Val(Strings.Right(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2))) Then
                                         ' This applies only to periods not starting on day 01, to
                                         ' schemes with "B" as the second character of field 15,
                                         ' and to a birth month equal to the period's end month.
@@ -122,7 +122,7 @@ Partial Public Class Frm5Log3
                                                 If SelnoDor.GeneralFunctions.Emp(10).Substring(3, 2) = LaTV(GTV, 1).Substring(3, 2) Then BAow = True
                                             End If
                                         End If
-                                    ElseIf (SelnoDor.GeneralFunctions.Leeftijd < Val(Left(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2))) Then
+                                    ElseIf (SelnoDor.GeneralFunctions.Leeftijd < Val(Strings.Left(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2))) Then
                                         SelnoDor.GeneralFunctions.Fout = 1
                                     End If
                                 End If   '.......................
@@ -131,7 +131,7 @@ Partial Public Class Frm5Log3
                                 If Not LaTV(GTV, 0).Substring(0, 2) = "01" Then
                                     If Len(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13)) >= 4 Then
                                         If Mid(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 15), 2, 1) = "B" Then
-                                            If l = Val(Left(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2)) Then
+                                            If l = Val(Strings.Left(SelnoDor.GeneralFunctions.WG(Nr * 30 + 20 + 13), 2)) Then
                                                 If SelnoDor.GeneralFunctions.Emp(10).Substring(3, 2) = LaTV(GTV, 1).Substring(3, 2) Then
                                                     AowHJMMOW = True
                                                 End If
@@ -182,15 +182,15 @@ Partial Public Class Frm5Log3
                         If SelnoDor.GeneralFunctions.Getal < 0 Then BPeriode = False
                     End If
                     If BPeriode Then
-                        SelnoDor.GeneralFunctions.Oude = Right(Did(EN, GTV), 4) & "-" & Mid(Did(EN, GTV), 4, 2) & "-" & Left(Did(EN, GTV), 2)
+                        SelnoDor.GeneralFunctions.Oude = Strings.Right(Did(EN, GTV), 4) & "-" & Mid(Did(EN, GTV), 4, 2) & "-" & Strings.Left(Did(EN, GTV), 2)
                         Datman = SelnoDor.GeneralFunctions.CDatum(Did(EN, GTV), "00/00/0000")
                     Else
-                        SelnoDor.GeneralFunctions.Oude = Right(LaTV(GTV, 0), 4) & "-" & Mid(LaTV(GTV, 0), 4, 2) & "-" & Left(LaTV(GTV, 0), 2)
+                        SelnoDor.GeneralFunctions.Oude = Strings.Right(LaTV(GTV, 0), 4) & "-" & Mid(LaTV(GTV, 0), 4, 2) & "-" & Strings.Left(LaTV(GTV, 0), 2)
                         Datman = SelnoDor.GeneralFunctions.CDatum(LaTV(GTV, 0), "00/00/0000")
                     End If
                     ' This needs LaTV(GTV + 1). It overrides the start date chosen above with the
                     ' first of the next period's month.
-                    If AowHJMMOW Then SelnoDor.GeneralFunctions.Oude = Right(LaTV(GTV + 1, 0), 4) & "-" & Mid(LaTV(GTV + 1, 0), 4, 2) & "-01"
+                    If AowHJMMOW Then SelnoDor.GeneralFunctions.Oude = Strings.Right(LaTV(GTV + 1, 0), 4) & "-" & Mid(LaTV(GTV + 1, 0), 4, 2) & "-01"
                     X = vbTab + vbTab + vbTab + vbTab + vbTab + vbTab
                     X = X & "<DatAanv>" & SelnoDor.GeneralFunctions.Oude & "</DatAanv>"
                     myStreamWriter.WriteLine(X)
@@ -201,15 +201,15 @@ Partial Public Class Frm5Log3
                         ' The end date is DuitD only when it falls before the period end and on or
                         ' after the chosen start date; otherwise it is the period end.
                         If DateDiff(DateInterval.Day, SelnoDor.GeneralFunctions.CDatum(DuitD(EN, GTV), "00/00/0000"), SelnoDor.GeneralFunctions.CDatum(LaTV(GTV, 1), "00/00/0000")) > 0 And DateDiff(DateInterval.Day, SelnoDor.GeneralFunctions.CDatum(DuitD(EN, GTV), "00/00/0000"), Datman) <= 0 Then
-                            SelnoDor.GeneralFunctions.Oude = Right(DuitD(EN, GTV), 4) & "-" & Mid(DuitD(EN, GTV), 4, 2) & "-" & Left(DuitD(EN, GTV), 2)
+                            SelnoDor.GeneralFunctions.Oude = Strings.Right(DuitD(EN, GTV), 4) & "-" & Mid(DuitD(EN, GTV), 4, 2) & "-" & Strings.Left(DuitD(EN, GTV), 2)
                         Else
-                            SelnoDor.GeneralFunctions.Oude = Right(LaTV(GTV, 1), 4) & "-" & Mid(LaTV(GTV, 1), 4, 2) & "-" & Left(LaTV(GTV, 1), 2)
+                            SelnoDor.GeneralFunctions.Oude = Strings.Right(LaTV(GTV, 1), 4) & "-" & Mid(LaTV(GTV, 1), 4, 2) & "-" & Strings.Left(LaTV(GTV, 1), 2)
                         End If
                     ElseIf BAow Then
                         SelnoDor.GeneralFunctions.Fase = 210
                         ' BAow ends the product on the last day of the month in which the previous
                         ' period ends, so this needs LaTV(GTV - 1).
-                        SelnoDor.GeneralFunctions.Oude = Right(LaTV(GTV - 1, 1), 4) & "-" & Mid(LaTV(GTV - 1, 1), 4, 2) & "-"
+                        SelnoDor.GeneralFunctions.Oude = Strings.Right(LaTV(GTV - 1, 1), 4) & "-" & Mid(LaTV(GTV - 1, 1), 4, 2) & "-"
                         If SelnoDor.GeneralFunctions.Oude.Substring(5, 2) = "04" Or SelnoDor.GeneralFunctions.Oude.Substring(5, 2) = "06" Or SelnoDor.GeneralFunctions.Oude.Substring(5, 2) = "09" Or SelnoDor.GeneralFunctions.Oude.Substring(5, 2) = "11" Then
                             SelnoDor.GeneralFunctions.Oude = SelnoDor.GeneralFunctions.Oude & "30"
                         ElseIf SelnoDor.GeneralFunctions.Oude.Substring(5, 2) = "02" Then
@@ -226,7 +226,7 @@ Partial Public Class Frm5Log3
                         End If
                     Else
                         SelnoDor.GeneralFunctions.Fase = 213
-                        SelnoDor.GeneralFunctions.Oude = Right(LaTV(GTV, 1), 4) & "-" & Mid(LaTV(GTV, 1), 4, 2) & "-" & Left(LaTV(GTV, 1), 2)
+                        SelnoDor.GeneralFunctions.Oude = Strings.Right(LaTV(GTV, 1), 4) & "-" & Mid(LaTV(GTV, 1), 4, 2) & "-" & Strings.Left(LaTV(GTV, 1), 2)
                     End If
                     SelnoDor.GeneralFunctions.Fase = 220
                     X = vbTab + vbTab + vbTab + vbTab + vbTab + vbTab

@@ -1245,7 +1245,7 @@ Public Class Frm6PrLA
                     Oude = "Geef pad en naam van het programma dat u gestart wilt hebben."
                     Oude += vbCr
                     Oude += "Zie ook menu INSTELLINGEN > Gegevens licentiehouder."
-                    ProgrammaPad = InputBox(Oude, "LogiPoort aangifte LH naar belastingdienst", "C:\Program Files\LoonSOMBapi\LoonSOMBapi.exe")
+                    ProgrammaPad = Interaction.InputBox(Oude, "LogiPoort aangifte LH naar belastingdienst", "C:\Program Files\LoonSOMBapi\LoonSOMBapi.exe")
                     If Not ProgrammaPad = "" Then
                         MessKop = "Opslaan"
                         MessBody = "Wilt u dit bewaren?"

@@ -77,6 +77,8 @@ Module ModLA
     Public PAvoorHIBIN As Boolean
     Public PAvoorSYA As Boolean
     Public PAvoorCENTRIC As Boolean
+    Public PAvoorQUAVATIX As Boolean
+    Public PAvoorSELLETRA As Boolean
 
     Public InpBoxDefault As String
     Public InpBoxAntw As String
@@ -191,6 +193,7 @@ Module ModLA
 
     Public DIDEmp(9999) As String
     Public DUDEmp(9999) As String
+    Public Dmiud(12) As Boolean
     Public Did(9999, 13) As String
     Public DuitD(9999, 13) As String
 
@@ -449,7 +452,7 @@ Module ModLA
                 ' Any answer other than 2 to 6 falls through to PAvoorSYA, including the empty
                 ' string InputBox returns on Cancel. The block below then maps that flag to the
                 ' CENTRIC codes.
-                InpBoxAntw = InputBox(MessBody, MessKop)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop)
                 If InpBoxAntw = "5" Then
                     PAvoorHIBIN = True
                 ElseIf InpBoxAntw = "4" Then

@@ -37,10 +37,10 @@ Public Class FrmReservering
                     ' CumSn; all other types show the money value ResC.
                     If Val(ResStam(I, 9)) = 16 Or Val(ResStam(I, 9)) = 17 Or Val(ResStam(I, 9)) = 18 Then
                         ' snipperuren
-                        FG4.Rows.Add(IntegerToString(I), ResStam(I, 2), "E", DoubleToDecs(CumSn(I), 2), ResStam(I, 15), ResPay(I), "")
+                        FG4.Rows.Add(IntegerToString(I), ResStam(I, 2), "E", DoubleToDecs(CumSn(I), 2), ResStam(I, 15), ResPay(I))
                     Else
                         ' geld
-                        FG4.Rows.Add(IntegerToString(I), ResStam(I, 2), "E", DoubleToDecs(ResC(I), 2), ResStam(I, 15), ResPay(I), "")
+                        FG4.Rows.Add(IntegerToString(I), ResStam(I, 2), "E", DoubleToDecs(ResC(I), 2), ResStam(I, 15), ResPay(I))
                     End If
                 End If
             Next

@@ -59,7 +59,7 @@ Partial Public Class FrmSlipZien
             End If
             ' The program to start depends on ditJaar, so each year uses its own executable under
             ' Pad.
-            ws.ErBnaam = ws.Pad & "logisal" & ws.ditJaar.ToString & ".exe"
+            ws.ErBnaam = ws.Pad & "selnodor" & ws.ditJaar.ToString & ".exe"
             Process.Start(ws.ErBnaam, arguments)
             Me.Close()
         Catch ex As Exception
@@ -460,7 +460,7 @@ Partial Public Class FrmSlipZien
                 arguments = "BoekenEnPrinten " & ws.WgNr & " " & ws.EmpNr & " " & _
                     instellingen.SlipIDPrinten & " " & instellingen.layOutCode & " sup"
             End If
-            ws.ErBnaam = ws.Pad & "logisal" & ws.ditJaar.ToString & ".exe"
+            ws.ErBnaam = ws.Pad & "selnodor" & ws.ditJaar.ToString & ".exe"
             Process.Start(ws.ErBnaam, arguments)
             NaProforma = True
             'zet de gegevens van de laatste lsf-record terug

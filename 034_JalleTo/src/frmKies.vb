@@ -236,7 +236,7 @@ Public Class frmKies
       lst_WerkGevers.Items.Clear()
       If listWerkGeversFromSearch Is Nothing Then
         If listWerkGevers.Count = 0 Then
-          listWerkGevers = objWerkGever.ReadFile(instellingen, gebruiker, "")
+          listWerkGevers = If(objWerkGever.ReadFile(instellingen, gebruiker, ""), New List(Of SelnoDor.objListWerkGever))
           sortedList = listWerkGevers
         Else
           sortedList = listWerkGevers

@@ -194,7 +194,7 @@ Partial Public Class FrmSlipZien
             Call CloseForm("FrmEmolu")
             Call CloseForm("FrmReservering")
             Call CloseForm("FrmBulk")
-            Application.OpenForms("FrmKies").Visible = True
+            Application.OpenForms("frmKies").Visible = True
             frmKies.BringToFront()
             quitingApplication = False
             Me.Close()

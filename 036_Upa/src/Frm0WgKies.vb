@@ -30,7 +30,7 @@ Public Class Frm0WgKies
                 ' The file is read only while the cache is empty, so a file with no employers is
                 ' read again on every refill.
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = objList.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, ModLA.UitvoerderFondscode)
+                    listWerkGevers = If(objList.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, ModLA.UitvoerderFondscode), New List(Of SelnoDor.objListWerkGever))
                     listOfWerkGevers = listWerkGevers
                 Else
                     listOfWerkGevers = listWerkGevers
@@ -41,7 +41,7 @@ Public Class Frm0WgKies
 
             objList.Sorteer(listOfWerkGevers, OptNr0.Checked)
 
-            For Each wg In listOfWerkGevers
+            For Each wg As SelnoDor.objListWerkGever In listOfWerkGevers
                 nummerInList += 1
                 lst_Werkgevers.Items.Add(wg.nummer & " " & wg.naam)
                 'bepaal index van laatste geopende werkgever

@@ -79,8 +79,8 @@ Public Class Frm1Tijdvak
                 ' declared outside the loop.
                 If Val(q) > 39 And Val(q) < 55 Then strMndken = " (4w)"
                 q = q & strMndken & " "
-                n = InStr(XLHs(i), "T")
-                ' Takes the four characters after the first "T" in the line.
+                n = InStr(InStr(XLHs(i), "TKP") + 2, XLHs(i), "T")
+                ' Takes the four characters after the first "T" in the line, past a "TKP".
                 q = q & " T=" & Mid(XLHs(i), n + 1, 4)
                 lstReeds.Items.Add(q)
             Next

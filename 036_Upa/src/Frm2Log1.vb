@@ -36,6 +36,276 @@ Public Class Frm2Log1
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Collects the figures of the chosen period and the periods before it: per employee the codes
+    ''' in DivCod and the employment dates, and per payslip through Optellen the wages, hours and the
+    ''' pension amounts per product; then the totals in slot 0 that Frm3Log2 and Frm5Log3 read.
+    ''' </summary>
+    Public Sub Log1Actief()
+        Dim K, EN, TN, Tv, Wn, Prod, BoekingNr As Integer
+        Try
+            ErIsEenVerz = False
+            Pft = 0
+            Fase = 2
+            Oude = "Het maken van een UPA bestaat uit verschillende stadia." & vbCr
+            Oude &= "Eerst worden alle slips doorgelopen en geteld naar tijdvakken. Als dat klaar is klikt u op Volgende." & vbCr
+            Oude &= "Kijk voor u VOLGENDE doet altijd eerst naar de regels met hoofdletters in het logboek."
+            label3.Text = Oude
+
+            Fase = 3
+            DatAanvTv = LaTV(AangifteTijdvak, 0)
+            DatEindTv = LaTV(AangifteTijdvak, 1)
+            LL.Items.Add("Gekozen tijdvak = " & DatAanvTv & " tm " & DatEindTv)
+
+            Fase = 6
+            ' EmpDex keeps only the four-digit numbers of the employees that take part; anonymous
+            ' ones and those marked to be left out are dropped.
+            LeesEmpDex()
+            Dim Houden As Integer = 0
+            For K = 1 To EmpLaatste
+                EmpNr = Strings.Left(EmpDex(K), 4)
+                LeesEmpStam()
+                If Mid(Emp(58), 12, 1) = "1" AndAlso (Trim(Emp(2)) = "" Or Trim(Emp(6)) = "") Then
+                    LL.Items.Add("Overgeslagen Anoniem " & EmpNr)
+                ElseIf sociaalInformatie.nietMeenemenOlp = 1 Then
+                    LL.Items.Add("Staat op uitzonderen " & EmpNr)
+                Else
+                    Houden += 1
+                    EmpDex(Houden) = EmpNr
+                End If
+            Next
+            For K = Houden + 1 To EmpLaatste
+                EmpDex(K) = ""
+            Next
+            EmpLaatste = Houden
+
+            Fase = 7
+            ' PA, ddPa and PaGeteld are indexed by position EmpT in EmpDex.
+            ReDim PA(150, 6, EmpLaatste, 12)
+            ReDim ddPa(150, 1, EmpLaatste, 12)
+            ReDim PaGeteld(150, EmpLaatste, 12)
+            PB1.Minimum = 0
+            PB1.Maximum = EmpLaatste + 3
+            PB1.Value = 1
+            TellerNul()
+
+            Fase = 10
+            ' Product codes of the reservations are added once each, so PensiAatjes can find them.
+            LeesReserveringen(WgNr)
+            For K = 1 To 9
+                If Len(Trim(ResStam(K, 25))) > 4 AndAlso Array.IndexOf(ProductCode, Trim(ResStam(K, 25)), 1, PCodelaatste) < 0 Then
+                    PCodelaatste += 1
+                    ProductCode(PCodelaatste) = Trim(ResStam(K, 25))
+                    LL.Items.Add("Uit Reserv: " & ProductCode(PCodelaatste))
+                End If
+            Next
+
+            For EmpT = 1 To EmpLaatste
+                Fase = 20
+                If PB1.Value < PB1.Maximum Then PB1.Value += 1
+                EmpNr = EmpDex(EmpT)
+                EN = ConvertToInt32(EmpNr)
+                employeeNo = EN
+                Dim GeenSlips As Boolean = Not LeesSlipFile(WgNr, EmpNr)
+                LeesEmpStam()
+                GebdatEmp(EN) = Emp(10)
+                DIDEmp(EN) = Emp(14)
+                If IsDatum(Emp(19)) Then DUDEmp(EN) = Emp(19)
+                SofiDex(EN) = PuntenWeg(Emp(9)) & " E" & EmpNr
+
+                Fase = 30
+                ' Age is measured at the end of the period, or at the leaving date when earlier.
+                Dim DatPeil As String = DatEindTv
+                If IsDatum(Emp(19)) AndAlso CDatum(Emp(19), "00/00/0000") < CDatum(DatPeil, "00/00/0000") Then DatPeil = Emp(19)
+                Leeftijd = LeeftijdEindMaand(Emp(10), DatPeil)
+                LftInMnd = AgeInMnd(CDatum(Emp(10), "00/00/0000"), CDatum(DatPeil, "00/00/0000"))
+                DezeEmpIsUitDienst = (IsDatum(Emp(19)) AndAlso CDatum(Emp(19), "00/00/0000") < CDatum(DatAanvTv, "00/00/0000")) _
+                    OrElse (IsDatum(Emp(14)) AndAlso CDatum(Emp(14), "00/00/0000") > CDatum(DatEindTv, "00/00/0000"))
+
+                Fase = 40
+                ' DivCod, by position: 1 Emp(60), 2-4 the wage tax table, 5-7 the WAO, WW and ZVW
+                ' insurance, 8 the Zvw letter, 9 the lower-wage code, 10 Emp(67), padded to 17;
+                ' 18-21 the NumIV, padded to 28; 29-30 the kind of employment, 31 the contract
+                ' duration, 32 a written contract, 33 on call.
+                TN = AangifteTijdvak
+                LbTabZoeken()
+                Dim Dc As String = If(Val(Emp(60)) = 1, "J", "N") & Oude
+                Dc &= VerzekerdJN(Deelname("WNSWAOBASIS*", True))
+                Dc &= VerzekerdJN(Deelname("WNSWE*", True))
+                Dc &= VerzekerdJN(Mid(Emp(58), 5, 1) = "1")
+                Oude2 = If(Deelname("WNSZVW*", False), "K", "A")
+                If Val(Emp(72)) = 1 Or Val(Emp(78)) = 1 Then
+                    Oude2 = "H"
+                ElseIf Val(Emp(76)) = 1 Or Val(Emp(79)) = 1 Then
+                    Oude2 = "G"
+                End If
+                If Deelname("WNSZVWV*", False) Then Oude2 = If(Oude2 = "K", "N", "M")
+                Dc &= Oude2
+                Dc &= Mid("OSZ-", If(sociaalInformatie.codeLagerLoon >= 1 And sociaalInformatie.codeLagerLoon <= 3, sociaalInformatie.codeLagerLoon, 4), 1)
+                Dc &= If(Emp(67) = "N", "N", "J")
+                Dc = Strings.Left(Dc & New String("N"c, 17), 17)
+                Dc &= Strings.Right("0000" & Trim(Emp(37)), 4)
+                Dc = Strings.Left(Dc & "0" & Emp(80) & New String("0"c, 28), 28)
+                Dc &= AardArbeidsverhouding(Emp(40)) & sociaalInformatie.contractDuur.ToString & sociaalInformatie.SchriftelijkeAO.ToString
+                Dc &= If(sociaalInformatie.invloedVerzekeringsPlicht = 4 Or sociaalInformatie.invloedVerzekeringsPlicht = 5, "1", "0")
+                For Tv = 0 To TN
+                    DivCod(1, EN, Tv) = Dc
+                Next
+                If IsDatum(Emp(14)) Then datumInDienst(EN, TN) = Emp(14)
+                If IsDatum(Emp(19)) Then datumUitDienst(EN, TN) = Emp(19)
+
+                Fase = 50
+                If GeenSlips Then
+                    LL.Items.Add(EmpNr & " Geen slips")
+                Else
+                    BoekingNr = 0
+                    Do Until BoeknEind
+                        BoekingNr += 1
+                        LeesBoeking(BoekingNr)
+                        If SL(1, 1) = "LEEG" Then Exit Do
+                        If Strings.Right(SL(1, 3), 4) <> Jaar Then
+                            MessageBox.Show("Slips van werknemer " & EmpNr & " zijn niet van dit boekjaar. Aangifte wordt beeindigd.", "Verkeerde jaar", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            QuitApplication()
+                            Exit Sub
+                        End If
+                        ' The slip is added to the period whose dates hold its date.
+                        For Tv = 0 To 12
+                            If IsDatum(LaTV(Tv, 0)) AndAlso CDatum(SL(1, 3), "00/00/0000") >= CDatum(LaTV(Tv, 0), "00/00/0000") _
+                                AndAlso CDatum(SL(1, 3), "00/00/0000") <= CDatum(LaTV(Tv, 1), "00/00/0000") Then
+                                TN = Tv
+                                Exit For
+                            End If
+                        Next
+                        tijdvakNo = TN
+                        datumInDienst(EN, TN) = If(IsDatum(SL(10, 1)), SL(10, 1), Emp(14))
+                        If Not IsDatum(datumUitDienst(EN, TN)) Then datumUitDienst(EN, TN) = Emp(19)
+                        TelGrondslagen()
+                        Optellen(EN, TN)
+                    Loop
+                End If
+                LL.SelectedIndex = LL.Items.Count - 1
+            Next
+
+            Fase = 60
+            LL.Items.Add("Totalen tellen")
+            For Tv = 0 To 12
+                For Wn = 1 To 9999
+                    LnLbPh(1, 0, Tv) += LnLbPh(1, Wn, Tv)
+                    LnSV(1, 0, Tv) += LnSV(1, Wn, Tv)
+                    LnTabBB(1, 0, Tv) += LnTabBB(1, Wn, Tv)
+                    VakBsl(1, 0, Tv) += VakBsl(1, Wn, Tv)
+                    Reisk(1, 0, Tv) += Reisk(1, Wn, Tv)
+                    AantSV(1, 0, Tv) += AantSV(1, Wn, Tv)
+                    AantVerlU(1, 0, Tv) += AantVerlU(1, Wn, Tv)
+                    IngLbPh(1, 0, Tv) += IngLbPh(1, Wn, Tv)
+                    BijdrZvw(1, 0, Tv) += BijdrZvw(1, Wn, Tv)
+                    WghZvw(1, 0, Tv) += WghZvw(1, Wn, Tv)
+                Next
+            Next
+            For Tv = 0 To AangifteTijdvak
+                For Prod = 1 To PCodelaatste
+                    For Wn = 1 To EmpLaatste
+                        PA(Prod, 1, 0, Tv) += PA(Prod, 1, Wn, Tv)
+                        PA(Prod, 2, 0, Tv) += PA(Prod, 2, Wn, Tv)
+                        PA(Prod, 3, 0, Tv) += AfrondXDec(PA(Prod, 3, Wn, Tv), 2)
+                    Next
+                Next
+                TotTeBet(1, Tv) = Int(IngLbPh(1, 0, Tv)) + Int(BijdrZvw(1, 0, Tv)) + Int(WghZvw(1, 0, Tv))
+            Next
+
+            Fase = 410
+            PB1.Value = PB1.Maximum
+            LL.Items.Add("Klaar. Klik op volgende. ")
+            LL.SelectedIndex = LL.Items.Count - 1
+            cmdOK.Enabled = True
+            cmdX.Enabled = True
+            If AllTheWay Then cmdOK_Click(Me, Nothing)
+        Catch ex As Exception
+            ErModule = "UPA - FrmLog1 - SubLog1Actief"
+            ErPres()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' True when the employee takes part in the employer's block kenmerk: character n of Emp(94)
+    ''' for block n (WG(20 + 30n) on). With eersteActieve the first block not marked "N" decides,
+    ''' otherwise the last block marked "J".
+    ''' </summary>
+    Private Function Deelname(kenmerk As String, eersteActieve As Boolean) As Boolean
+        Dim N As Integer = 0
+        Dim Actief As Boolean = True
+        For D As Integer = 50 To 920 Step 30
+            If WG(D + 2) = kenmerk Then
+                If eersteActieve Then
+                    N = (D - 20) \ 30
+                    Actief = WG(D + 1) <> "N"
+                    If Actief Then Exit For
+                ElseIf WG(D + 1) = "J" Then
+                    N = (D - 20) \ 30
+                End If
+            End If
+        Next
+        Return Actief AndAlso N > 0 AndAlso Mid(Emp(94), N, 1) = "1"
+    End Function
+
+    ''' <summary>
+    ''' "J" for an insured employee below AOW age whose Emp(70) is not 17; a "J" for an employee in
+    ''' service sets ErIsEenVerz.
+    ''' </summary>
+    Private Function VerzekerdJN(verzekerd As Boolean) As String
+        If Not verzekerd Or LftInMnd >= AowInMnts Or Val(Emp(70)) = 17 Then Return "N"
+        If Not DezeEmpIsUitDienst Then ErIsEenVerz = True
+        Return "J"
+    End Function
+
+    ''' <summary>
+    ''' Adds one payslip (SL) to period TN of employee EN: the wages by the flags of SL(19, 2), the
+    ''' rows 20 up to EINDESLIP by the flags of their wage code in LK(4, code - 100), the hours,
+    ''' and through PensiAatjes the pension amounts.
+    ''' </summary>
+    Private Sub Optellen(EN As Integer, TN As Integer)
+        Try
+            Fase = 2
+            If Strings.Left(SL(19, 2), 1) = "1" Then
+                LnLbPh(1, EN, TN) += Val(SL(6, 5)) + Val(SL(8, 5))
+                LnTabBB(1, EN, TN) += Val(SL(8, 5))
+            End If
+            If Mid(SL(19, 2), 2, 1) = "1" Then LnSV(1, EN, TN) += Val(SL(6, 5)) + Val(SL(8, 5))
+            Fase = 8
+            Dim i As Integer = 19
+            Do Until UCase(SL(i + 1, 1)) = "EINDESLIP"
+                i += 1
+                Dim Code As Double = Val(SL(i, 1))
+                Dim Bedrag As Double = Val(SL(i, 3))
+                If Code >= 100 And Code < 200 Then
+                    Dim Lk4 As String = LK(4, ConvertToInt32(Code) - 100)
+                    If Mid(Lk4, 17, 1) = "J" Then VakBsl(1, EN, TN) += Bedrag
+                    If Mid(Lk4, 20, 1) = "J" Then Reisk(1, EN, TN) += Bedrag
+                    If Mid(Lk4, 23, 1) = "T" Then ORT(1, EN, TN) += Bedrag
+                    If (Mid(Lk4, 5, 1) = "1" And Mid(Lk4, 10, 1) = "1" And Mid(Lk4, 28, 1) <> "E") Or Mid(Lk4, 28, 1) = "F" Then LnInGld(1, EN, TN) += Bedrag
+                    If Mid(Lk4, 30, 1) = "2" And Val(Emp(70)) >= 11 And Val(Emp(70)) <= 15 Then LnOwrk(1, EN, TN) += Bedrag
+                ElseIf Code = 951 Then
+                    OpgRchtVakbsl(1, EN, TN) += Bedrag
+                ElseIf Code = 410 Or Code = 411 Then
+                    IngLbPh(1, EN, TN) -= Bedrag
+                ElseIf Code >= 200 And Code < 400 And InStr(SL(i, 5), "WNSZVWV*") > 0 Then
+                    BijdrZvw(1, EN, TN) -= Bedrag
+                ElseIf Code >= 700 And Code < 900 And InStr(SL(i, 5), "WNSZVW*") > 0 Then
+                    WghZvw(1, EN, TN) += Bedrag
+                End If
+            Loop
+            Fase = 58
+            AantSV(1, EN, TN) += Val(SL(3, 3))
+            AantVerlU(1, EN, TN) += Val(SL(5, 4))
+            UrenInclOU(EN, TN) += Val(SL(5, 4))
+            UrenExclOU(EN, TN) += Val(SL(15, 2))
+            PensiAatjes()
+        Catch ex As Exception
+            ErModule = "UPA - FrmLog1 - SubOptellen"
+            ErPres()
+        End Try
+    End Sub
+
     '******************************************************************************************************************
     Public Sub LbTabZoeken()
         Try

@@ -61,7 +61,7 @@ Public Class Frm3Log2
             ' 0 to 12 is flagged. Otherwise End stops the whole application.
             If JaarCorr Then
                 Oude = "n"
-                For x = 0 To 12
+                For x As Integer = 0 To 12
                     If TeKorrigerenTV(x) > 0 Then
                         Oude = "j"
                     End If

@@ -46,6 +46,7 @@ Partial Class Frm4Afzender
         Me.MebLBnrOud = New System.Windows.Forms.MaskedTextBox()
         Me.chkViaLis = New System.Windows.Forms.CheckBox()
         Me.lblAGHLis = New System.Windows.Forms.Label()
+        Me.BuddyInzender = New System.Windows.Forms.Label()
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Frame1.SuspendLayout()
@@ -286,12 +287,18 @@ Partial Class Frm4Afzender
     "Mail adres is upa@agh.nl"
         Me.lblAGHLis.Visible = False
         '
+        'BuddyInzender
+        '
+        Me.BuddyInzender.Name = "BuddyInzender"
+        Me.BuddyInzender.Visible = False
+        '
         'Frm4Afzender
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(631, 462)
+        Me.Controls.Add(Me.BuddyInzender)
         Me.Controls.Add(Me.lblAGHLis)
         Me.Controls.Add(Me.chkViaLis)
         Me.Controls.Add(Me.MebLBnrOud)
@@ -340,4 +347,5 @@ Partial Class Frm4Afzender
     Friend WithEvents lblVolgnr As System.Windows.Forms.Label
     Friend WithEvents chkViaLis As System.Windows.Forms.CheckBox
     Friend WithEvents lblAGHLis As System.Windows.Forms.Label
+    Friend WithEvents BuddyInzender As System.Windows.Forms.Label
 End Class

@@ -299,10 +299,10 @@ Public Class Frm4Afzender
 
                 ' Truncated to 35 characters for the contact and 25 for the phone number.
                 If Len(xContPers) > 35 Then
-                    xContPers = Left(xContPers, 35)
+                    xContPers = Strings.Left(xContPers, 35)
                 End If
                 If Len(xTelnr) > 25 Then
-                    xTelnr = Left(xTelnr, 25)
+                    xTelnr = Strings.Left(xTelnr, 25)
                 End If
 
                 Fase = 300
@@ -349,7 +349,7 @@ Public Class Frm4Afzender
                 OudeMap = CurDir()
                 Fout = 0
                 Oude = LicGeg(18)
-                If Right(Oude, 1) <> "\" Then
+                If Strings.Right(Oude, 1) <> "\" Then
                     Oude &= "\"
                 End If
                 Fase = 21001
@@ -427,14 +427,14 @@ Public Class Frm4Afzender
             ' Drops the first character of LogiKlantnr.
             Dim Volg As String = LogiKlantnr.Substring(1)
             If UitvoerderKenmerk = "PZW" Then
-                Oude = "PFZWK" & Volg & "W" & WgNr & "J" & Right(Jaar, 2) & "P" & TijdvakcodeDezeAangifte & "T" & XOpslagVolgNr
+                Oude = "PFZWK" & Volg & "W" & WgNr & "J" & Strings.Right(Jaar, 2) & "P" & TijdvakcodeDezeAangifte & "T" & XOpslagVolgNr
             Else
-                Oude = UitvoerderKenmerk & "K" & Volg & "W" & WgNr & "J" & Right(Jaar, 2) & "P" & TijdvakcodeDezeAangifte & "T" & XOpslagVolgNr
+                Oude = UitvoerderKenmerk & "K" & Volg & "W" & WgNr & "J" & Strings.Right(Jaar, 2) & "P" & TijdvakcodeDezeAangifte & "T" & XOpslagVolgNr
             End If
 
             ' Only the reference part is truncated; the other parts of the name keep their length.
             If Len(Oude) > 32 Then
-                Oude = Left(Oude, 32)
+                Oude = Strings.Left(Oude, 32)
             End If
 
             ldg &= Oude & "_"

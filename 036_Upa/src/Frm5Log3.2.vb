@@ -39,9 +39,9 @@ Partial Public Class Frm5Log3
                 Oude = Emp(37)
             Else
                 Oude = Trim(Emp(37))
-                If Len(Oude) > 4 Then Oude = Right(Oude, 4)
-                While Left(Oude, 1) = "0" And Len(Oude) > 1
-                    Oude = Right(Oude, Len(Oude) - 1)
+                If Len(Oude) > 4 Then Oude = Strings.Right(Oude, 4)
+                While Strings.Left(Oude, 1) = "0" And Len(Oude) > 1
+                    Oude = Strings.Right(Oude, Len(Oude) - 1)
 
                 End While
             End If
@@ -88,7 +88,7 @@ Partial Public Class Frm5Log3
 
             ' The staff number joins WgNr, "EM" and EmpDex(EmpT), cut to 35 characters.
             Oude = WgNr + "EM" + EmpDex(EmpT)
-            If Len(Oude) > 35 Then Oude = Left(Oude, 35)
+            If Len(Oude) > 35 Then Oude = Strings.Left(Oude, 35)
 
             X = vbTab + vbTab + vbTab + vbTab + vbTab
 
@@ -132,11 +132,11 @@ Partial Public Class Frm5Log3
 
                     ' An 8-digit number gets its leading zero back. "12345678" becomes
                     ' "012345678".
-                    If Len(Oude) = 8 And Left(Oude, 1) <> "0" Then Oude = "0" + Oude
+                    If Len(Oude) = 8 And Strings.Left(Oude, 1) <> "0" Then Oude = "0" + Oude
                     ' Appending "000" makes an empty or very short number compare as "000". Empty,
                     ' "0" and "00" are rejected without calling sofiCheck, as is any number
                     ' starting with three zeros.
-                    If Left(Oude + "000", 3) = "000" Then
+                    If Strings.Left(Oude + "000", 3) = "000" Then
                         Fout = 1
                     Else
                         sofiCheck(Oude)
@@ -190,8 +190,8 @@ Partial Public Class Frm5Log3
                     '                                       14/05/2019 Cor 2019.03.02
                     Oude = SofiLeeg(Oude)
 
-                    If Len(Oude) = 8 And Left(Oude, 1) <> "0" Then Oude = "0" + Oude
-                    If Left(Oude + "000", 3) = "000" Then
+                    If Len(Oude) = 8 And Strings.Left(Oude, 1) <> "0" Then Oude = "0" + Oude
+                    If Strings.Left(Oude + "000", 3) = "000" Then
                         Fout = 1
                     Else
 
@@ -232,7 +232,7 @@ Partial Public Class Frm5Log3
                     While Len(Oude) < 10
                         Oude = Oude + Chr(32)
                     End While
-                    If Len(Oude) > 10 Then Oude = Left(Oude, 10)
+                    If Len(Oude) > 10 Then Oude = Strings.Left(Oude, 10)
 
                     Oude = PuntenWeg(Oude)
                     Oude = Trim(Oude)
@@ -253,7 +253,7 @@ Partial Public Class Frm5Log3
                     For a = 1 To Len(Oude)
                         If Mid(Oude, a, 1) <> "-" Then Oude2 = Oude2 + Mid(Oude, a, 1)
                     Next
-                    If Len(Oude2) > 6 Then Oude2 = Left(Oude2, 6)
+                    If Len(Oude2) > 6 Then Oude2 = Strings.Left(Oude2, 6)
 
                     If Len(Oude2) = 0 Then
                         LTe = "FOUT: Geen voorletters. " + Oude2
@@ -282,10 +282,10 @@ Partial Public Class Frm5Log3
                     ' The prefix is the part of Emp(2) after its first 10 characters. When Emp(39)
                     ' is longer than 25 characters, its tail after position 25 replaces that
                     ' prefix, even when the tail is blank and the prefix becomes empty.
-                    If Len(Emp(2)) > 10 Then Oude = Right(Emp(2), Len(Emp(2)) - 10)
+                    If Len(Emp(2)) > 10 Then Oude = Strings.Right(Emp(2), Len(Emp(2)) - 10)
                     If Len(Trim(Emp(39))) > 0 And Len(Emp(39)) > 25 Then
-                        If Trim(Right(Emp(39), Len(Emp(39)) - 25)) <> "" Then
-                            Oude = Trim(Right(Emp(39), Len(Emp(39)) - 25))
+                        If Trim(Strings.Right(Emp(39), Len(Emp(39)) - 25)) <> "" Then
+                            Oude = Trim(Strings.Right(Emp(39), Len(Emp(39)) - 25))
                         Else
                             Oude = ""
                         End If
@@ -295,7 +295,7 @@ Partial Public Class Frm5Log3
                     Oude = PuntenWeg(Oude)
                     Oude = Trim(Oude)
                     If Len(Oude) > 0 Then
-                        If Len(Oude) > 10 Then Oude = Left(Oude, 10)
+                        If Len(Oude) > 10 Then Oude = Strings.Left(Oude, 10)
 
                         X = vbTab + vbTab + vbTab + vbTab + vbTab + vbTab
 
@@ -316,17 +316,17 @@ Partial Public Class Frm5Log3
                     Oude = ""
                     ' This pads Emp(39) in the shared array itself, so later readers of Emp(39)
                     ' see at least 25 characters.
-                    If Len(Emp(39)) < 25 Then Emp(39) = Left(Emp(39) + Space(25), 25)
+                    If Len(Emp(39)) < 25 Then Emp(39) = Strings.Left(Emp(39) + Space(25), 25)
 
                     ' The surname is the first 25 characters of Emp(39), falling back to Emp(1).
                     ' An empty result is fatal, but an empty SignNm element is still written.
-                    If Trim(Left(Emp(39), 25)) <> "" Then
-                        Oude = Trim(Left(Emp(39), 25))
+                    If Trim(Strings.Left(Emp(39), 25)) <> "" Then
+                        Oude = Trim(Strings.Left(Emp(39), 25))
                     Else
                         Oude = Trim(Emp(1))
                     End If
 
-                    If Len(Oude) > 200 Then Oude = Left(Oude, 200)
+                    If Len(Oude) > 200 Then Oude = Strings.Left(Oude, 200)
                     If Len(Oude) = 0 Then
                         LTe = "FATAAL: GEEN NAAM "
                         LL.Items.Add(LTe)
@@ -351,7 +351,7 @@ Partial Public Class Frm5Log3
 
                     ' Emp(10) is read as dd/mm/yyyy and written as yyyy-mm-dd. "07/11/1985"
                     ' becomes "1985-11-07".
-                    Oude = Right(Emp(10), 4) + "-" + Mid(Emp(10), 4, 2) + "-" + Left(Emp(10), 2)
+                    Oude = Strings.Right(Emp(10), 4) + "-" + Mid(Emp(10), 4, 2) + "-" + Strings.Left(Emp(10), 2)
                     X += Oude
                     X += "</Gebdat>"
                     myStreamWriter.WriteLine(X)
@@ -409,7 +409,7 @@ Partial Public Class Frm5Log3
                         ' written.
                         Oude = Emp(3)   '                        '                                        335-460
                         If Len(Oude) > 24 Then
-                            Oude = Left(Oude, 24)
+                            Oude = Strings.Left(Oude, 24)
                             LTe = "<Str> te lang (max 24). " + Oude
                             LL.Items.Add(LTe)
                         End If
@@ -458,9 +458,9 @@ Partial Public Class Frm5Log3
                         Oude2 = ""        '                       408-427
 
                         If a > 1 Then
-                            Oude = Left(Emp(4), a - 1)
+                            Oude = Strings.Left(Emp(4), a - 1)
 
-                            Oude2 = Right(Emp(4), Len(Emp(4)) - a)
+                            Oude2 = Strings.Right(Emp(4), Len(Emp(4)) - a)
                         End If
 
                         Dim nummer As String
@@ -484,7 +484,7 @@ Partial Public Class Frm5Log3
                         ' value is the full digit string before it is cut.
                         If Len(Oude) > 5 Then
                             LTe = "<Huisnr> te lang (max 5). " + Oude
-                            Oude = Left(Oude, 5)
+                            Oude = Strings.Left(Oude, 5)
                             LL.Items.Add(LTe)
                         End If
                         Fase = 31
@@ -496,7 +496,7 @@ Partial Public Class Frm5Log3
                             '                                        '428-456
                             If Len(Emp(4)) > 0 Then
                                 Oude = Emp(4)
-                                If Len(Oude) > 35 Then Oude = Left(Oude, 35)
+                                If Len(Oude) > 35 Then Oude = Strings.Left(Oude, 35)
 
                                 X = vbTab + vbTab + vbTab + vbTab + vbTab + vbTab + vbTab
 
@@ -527,7 +527,7 @@ Partial Public Class Frm5Log3
                             Fase = 31              '                461-497
                             If Len(Oude2) > 4 Then
                                 LTe = "<HuisNrToev> te lang (max 4). " + Oude2
-                                Oude2 = Left(Oude2, 4)
+                                Oude2 = Strings.Left(Oude2, 4)
                                 LL.Items.Add(LTe)
                             End If
                             If Len(Oude2) > 0 Then
@@ -552,7 +552,7 @@ Partial Public Class Frm5Log3
                         ' checks below, so Asc never gets an empty string. A short code such as
                         ' "1234" becomes "1234  " and fails the letter check.
                         Oude2 = Oude2 + "      "
-                        Oude2 = Left(Oude2, 6)
+                        Oude2 = Strings.Left(Oude2, 6)
 
                         ' The postcode element is written before it is validated. A bad code is
                         ' reported as fatal, but it is still in the file.
@@ -568,7 +568,7 @@ Partial Public Class Frm5Log3
                         ' A valid code has no leading zero, four digits, then two letters A-Z
                         ' after upper-casing. "1234 ab" becomes "1234AB" and passes. "123 AB"
                         ' becomes "123AB " and fails.
-                        If Left(Oude2, 1) = "0" Then Fout = 1
+                        If Strings.Left(Oude2, 1) = "0" Then Fout = 1
 
                         For a = 1 To 4             '                 356-381 A
                             If Asc(Mid(Oude2, a, 1)) < 48 Or Asc(Mid(Oude2, a, 1)) > 57 Then Fout = 1
@@ -592,7 +592,7 @@ Partial Public Class Frm5Log3
                         Oude = Emp(6)   '                        '                                        468-490
 
                         ' A blank place is fatal, but an empty Woonpl element is still written.
-                        If Len(Oude) > 24 Then Oude = Left(Oude, 24)
+                        If Len(Oude) > 24 Then Oude = Strings.Left(Oude, 24)
                         If Len(Oude) = 0 Then
                             '                                        '416-424
                             LTe = "FATAAL: GEEN WOONPLAATS "
@@ -635,7 +635,7 @@ Partial Public Class Frm5Log3
 
                         Oude = Emp(3)   '                        '                                        335-460
                         If Len(Oude) > 24 Then
-                            Oude = Left(Oude, 24)
+                            Oude = Strings.Left(Oude, 24)
                             LTe = "<Str> te lang (max 24). " + Oude
                             LL.Items.Add(LTe)
                         End If
@@ -659,7 +659,7 @@ Partial Public Class Frm5Log3
                         ' The foreign house number is the whole Emp(4), without the number and
                         ' addition split.
                         If Len(Oude) > 9 Then
-                            Oude = Left(Oude, 9)
+                            Oude = Strings.Left(Oude, 9)
                             LTe = "<HuisNr> te lang (max 9). " + Oude
                             LL.Items.Add(LTe)
                         End If
@@ -676,7 +676,7 @@ Partial Public Class Frm5Log3
 
                         Oude = Emp(5)   '                        '                                        335-460
                         If Len(Oude) > 9 Then
-                            Oude = Left(Oude, 9)
+                            Oude = Strings.Left(Oude, 9)
                             LTe = "<Pc> te lang (max 9). " + Oude
                             LL.Items.Add(LTe)
                         End If
@@ -689,7 +689,7 @@ Partial Public Class Frm5Log3
                         Fase = 44
                         Oude = Emp(6)   '                        '                                        535-548
                         If Len(Oude) > 24 Then
-                            Oude = Left(Oude, 24)
+                            Oude = Strings.Left(Oude, 24)
                             LTe = "<Woonpl> te lang (max 24). " + Oude
                             LL.Items.Add(LTe)
                         End If
@@ -711,7 +711,7 @@ Partial Public Class Frm5Log3
                         CheckIso8859()
                         ' The two appended spaces make the code always two characters long, so an
                         ' empty Emp(7) becomes "  " and is reported as missing.
-                        Oude = UCase(Left(Emp(7) + "  ", 2))
+                        Oude = UCase(Strings.Left(Emp(7) + "  ", 2))
                         If Oude = "CS" Then
                             LTe = "FOUT <LandCd> " + Oude + " Servie en Montenegro gesplitst"
                             LL.Items.Add(LTe)
@@ -798,9 +798,9 @@ Partial Public Class Frm5Log3
             ' this test cannot set it back.
             If Getal < 0 Then BeginIV = False
             If BeginIV Then
-                Oude = Right(datumInDienst(employeeNo, Gtv), 4) + "-" + Mid(datumInDienst(employeeNo, Gtv), 4, 2) + "-" + Left(datumInDienst(employeeNo, Gtv), 2)
+                Oude = Strings.Right(datumInDienst(employeeNo, Gtv), 4) + "-" + Mid(datumInDienst(employeeNo, Gtv), 4, 2) + "-" + Strings.Left(datumInDienst(employeeNo, Gtv), 2)
             Else
-                Oude = Right(LaTV(Gtv, 0), 4) + "-" + Mid(LaTV(Gtv, 0), 4, 2) + "-" + Left(LaTV(Gtv, 0), 2)
+                Oude = Strings.Right(LaTV(Gtv, 0), 4) + "-" + Mid(LaTV(Gtv, 0), 4, 2) + "-" + Strings.Left(LaTV(Gtv, 0), 2)
             End If
             '                                               '520-538
             Fase = 56

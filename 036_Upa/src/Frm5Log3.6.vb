@@ -7,9 +7,9 @@ Partial Public Class Frm5Log3
     ''' <summary>
     ''' Per-scheme totals, read at indexes 1 to PCodelaatste.
     ''' </summary>
-    Dim PaProdloonTot() As Double
-    Dim PaGrondslagTot() As Double
-    Dim PaUrenTot() As Double
+    Dim PaProdloonTot(200) As Double
+    Dim PaGrondslagTot(200) As Double
+    Dim PaUrenTot(200) As Double
 
     Public Sub DoeEmpSector(Gtv As Integer)
         Try

@@ -104,7 +104,7 @@ Partial Public Class Frm5Log3
                 ' The fallback adds up codes whose LK entry starts with "1" and has "J" at
                 ' position 11 or 13. Codes already flagged at 12 or 14 are left out.
                 For i = 1 To WlkLaatste
-                    If Left$(LK(4, ConvertToInt32(Wlk(1, i)) - 100), 1) = "1" Then
+                    If Strings.Left(LK(4, ConvertToInt32(Wlk(1, i)) - 100), 1) = "1" Then
                         If Mid$(LK(4, ConvertToInt32(Wlk(1, i)) - 100), 12, 1) = "J" Or _
                             Mid$(LK(4, ConvertToInt32(Wlk(1, i)) - 100), 14, 1) = "J" Then
 

@@ -18,6 +18,11 @@ Partial Public Class Frm5Log3
     Private DatumEindVoorgaandeBoeking As String
     Private IPDatumEinde As String
     Private DitIsEenNihilAangifte As Boolean
+    Private IPDatumAanvang As String
+    Private Conditie1512 As Boolean
+    Private Conditie1513 As Boolean
+    Private Conditie1514 As Boolean
+    Private IVIDatumEinde As Boolean
 
     Public Sub Log3Actief()
 

@@ -733,6 +733,90 @@ Public Class Frm6PrLA
     End Sub
 
 
+    ''' <summary>
+    ''' One row per RegelingGegevens of each InkomstenverhoudingInitieel; an employee without one gets
+    ''' a row of its own. The last row totals the premiums, which TotTeBetPr keeps.
+    ''' </summary>
+    Private Sub PrintTabelPerWerknemer()
+        Try
+            ErBnaam = ""
+            Fase = 111
+            Dim Tb As New List(Of String())
+            Tb.Add({"Werknemer", "Regeling", "DatAanv", "DatEind", "RegLn", "Grondslag", "Premie", "Uren"})
+            TotTeBetPr = 0
+            Dim ZoekVanaf As Integer = TA1
+            Do
+                Fase = 161
+                Z1 = ZoekInX("<InkomstenverhoudingInitieel>", ZoekVanaf, TA2)
+                If Z1 = 0 Then Exit Do
+                Z2 = ZoekInX("</InkomstenverhoudingInitieel>", Z1, TA2)
+                If Z2 = 0 Then Z2 = TA2
+                Oude = ""
+                Z3 = ZoekInX("<PersNr>", Z1, Z2) : If Z3 > 0 Then Oude = Mid(Ber(Z3), P1, P2 - P1)
+                Z3 = ZoekInX("<SofiNr>", Z1, Z2) : If Z3 > 0 Then Oude &= "  " & Mid(Ber(Z3), P1, P2 - P1)
+                Dim Werknemer As String = Oude
+                Dim Rijen As Integer = 0
+                J2 = Z1
+                Do
+                    Fase = 201
+                    J1 = ZoekInX("<RegelingGegevens>", J2, Z2)
+                    If J1 = 0 Then Exit Do
+                    J2 = ZoekInX("</RegelingGegevens>", J1, Z2)
+                    If J2 = 0 Then J2 = Z2
+                    Dim Rij(7) As String
+                    If Rijen = 0 Then Rij(0) = Werknemer
+                    Z3 = ZoekInX("<RegKnmrk>", J1, J2) : If Z3 > 0 Then Rij(1) = Mid(Ber(Z3), P1, P2 - P1)
+                    Z3 = ZoekInX("<DatAanvRegGeg>", J1, J2) : If Z3 > 0 Then Rij(2) = Mid(Ber(Z3), P1, P2 - P1)
+                    Z3 = ZoekInX("<DatEindRegGeg>", J1, J2) : If Z3 > 0 Then Rij(3) = Mid(Ber(Z3), P1, P2 - P1)
+                    Z3 = ZoekInX("<RegLn>", J1, J2) : If Z3 > 0 Then Rij(4) = GeneralFunctions.FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False, False)
+                    Z3 = ZoekInX("<PremieGrslg>", J1, J2) : If Z3 > 0 Then Rij(5) = GeneralFunctions.FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False, False)
+                    Z3 = ZoekInX("<PremieTot>", J1, J2)
+                    If Z3 > 0 Then
+                        Rij(6) = GeneralFunctions.FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False, False)
+                        TotTeBetPr += Val(Mid(Ber(Z3), P1, P2 - P1))
+                    End If
+                    Z3 = ZoekInX("<AantVerlUPens>", J1, J2) : If Z3 > 0 Then Rij(7) = GeneralFunctions.FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 2, False, False, False)
+                    Tb.Add(Rij)
+                    Rijen += 1
+                    J2 += 1
+                Loop
+                If Rijen = 0 Then Tb.Add({Werknemer, "", "", "", "", "", "", ""})
+                ZoekVanaf = Z2 + 1
+            Loop
+            Tb.Add({"Totaal te betalen premies", "", "", "", "", "", GeneralFunctions.FormatNumber(TotTeBetPr, 2, False, False, False), ""})
+
+            Fase = 364
+            Dim myT As New C1.C1Preview.RenderTable(CP)
+            With myT
+                .BreakAfter = BreakEnum.Line
+                .X = "20mm"
+                .Y = "prev.bottom + 2mm"
+                .Style.Font = New System.Drawing.Font(CP.Style.Font.FontFamily, 7)
+                .Style.TextAlignVert = AlignVertEnum.Center
+                .Style.TextAlignHorz = AlignHorzEnum.Right
+                If Mid(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
+                .CellStyle.Padding.All = "1mm"
+                .RowSizingMode = TableSizingModeEnum.Auto
+                .Width = Unit.Auto
+                .Cols(0).Width = "35mm" : .Cols(1).Width = "25mm" : .Cols(2).Width = "18mm" : .Cols(3).Width = "18mm"
+                .Cols(4).Width = "18mm" : .Cols(5).Width = "18mm" : .Cols(6).Width = "18mm" : .Cols(7).Width = "12mm"
+                .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Left
+                .Style.GridLines.All = New LineDef("0.5pt", Color.Gray)
+                .RowGroups(0, 1).Header = TableHeaderEnum.Page
+                For Rij As Integer = 0 To Tb.Count - 1
+                    For Kol As Integer = 0 To 7
+                        .Cells(Rij, Kol).Text = Tb(Rij)(Kol)
+                    Next
+                Next
+            End With
+            CP.Body.Children.Add(myT)
+
+        Catch ex As Exception
+            ErModule = "UPA - Frm6PrLa - Sub PrintTabelPerWerknemer"
+            ErPres()
+        End Try
+    End Sub
+
     Private Sub PrintTabelIntrekkingen()
         Try
             Dim M As Integer

@@ -381,7 +381,7 @@ Module ModLA
 
                 MessKop = "LogiSal UPA"
                 InpBoxDefault = "5"
-                InpBoxAntw = InputBox(MessBody, MessKop)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop)
                 If InpBoxAntw = "3" Then
                     UpaVoorAGH = True   ' Appel
                 ElseIf InpBoxAntw = "2" Then ' PGB

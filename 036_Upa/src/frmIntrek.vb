@@ -38,7 +38,7 @@ Public Class frmIntrek
             ' The list is rebuilt from the shared array, so entries added in an earlier opening of
             ' the dialog show again.
             If HInwteller > 0 Then
-                For x = 1 To HInwteller
+                For x As Integer = 1 To HInwteller
                     lstI.Items.Add(HInw(x, 0) & " / " & HInw(x, 1) & " / " & HInw(x, 2))
                 Next
             End If

@@ -54,7 +54,7 @@ Public Class FrmNweWg
             Dim Resvnaam As String = "masreser.fix"
             If Strings.Left(WG(7), 3) = "LKB" Then Lknaam = Mid(WG(7), 4) : WG(7) = ""
             If Strings.Left(WG(9), 3) = "REV" Then Resvnaam = Mid(WG(9), 4) : WG(9) = ""
-            WG(1) = TekstControle(TxtNaam.Text, 50)
+            WG(1) = TxtNaam.Text.Trim
             KoppelLVPalles()
 
             Fase = 20
@@ -79,7 +79,7 @@ Public Class FrmNweWg
             'Index: nummer spatie naam
             Fase = 50
             WGDexlaatste += 1
-            WGdex(WGDexlaatste) = WgNr & " " & WG(1).Trim
+            WGdex(WGDexlaatste) = WgNr & " " & WG(1)
             WerkGeverSorteer(Val(instellingen.werkGeverVolgorde) = 0)
             SchrijfWgDex()
 

@@ -222,7 +222,7 @@ Public Class frmHerstel
                         Bnaam = Pad & WgNr & "\" & SlFile(Merk)
                         I = 0
                         Try
-                            Using SR As StreamReader = New StreamReader(ErBnaam)
+                            Using SR As StreamReader = New StreamReader(Bnaam)
                                 Do While Not SR.EndOfStream
                                     I += 1
                                     Oude = AanhalingstekensWeg(SR.ReadLine)

@@ -955,6 +955,8 @@ Namespace C1.C1Preview
         Public Property DefaultUnit As UnitTypeEnum = UnitTypeEnum.Mm
         Public Property FontHandling As FontHandling
         Friend Pages As List(Of Page)
+        ''' <summary>Raised after each layout, so a preview that shows the document follows it.</summary>
+        Friend Event PagesGenerated As EventHandler
 
         Public Sub New()
             Body = New RenderBody(Me)
@@ -969,6 +971,7 @@ Namespace C1.C1Preview
             Dim lay As New PageLayouter(Me)
             lay.Run()
             Pages = lay.Pages
+            RaiseEvent PagesGenerated(Me, EventArgs.Empty)
         End Sub
 
         Public Sub Reflow()

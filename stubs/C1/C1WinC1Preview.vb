@@ -51,12 +51,20 @@ Namespace C1.Win.C1Preview
                 Return _document
             End Get
             Set(ByVal value As Object)
+                Dim oud As C1PrintDocument = TryCast(_document, C1PrintDocument)
+                If oud IsNot Nothing Then RemoveHandler oud.PagesGenerated, AddressOf DocumentGenerated
                 _document = value
                 Dim doc As C1PrintDocument = TryCast(value, C1PrintDocument)
                 _pages = If(doc Is Nothing OrElse doc.Body.Children.Count = 0, Nothing, doc.PagesIn(Nothing))
+                If doc IsNot Nothing Then AddHandler doc.PagesGenerated, AddressOf DocumentGenerated
                 Relayout()
             End Set
         End Property
+
+        Private Sub DocumentGenerated(ByVal sender As Object, ByVal e As EventArgs)
+            _pages = DirectCast(sender, C1PrintDocument).Pages
+            Relayout()
+        End Sub
 
         Friend ReadOnly Property PageCount As Integer
             Get

@@ -102,4 +102,5 @@ class CaseInsensitiveView(Operations):
 
 
 if __name__ == '__main__':
-    FUSE(CaseInsensitiveView(sys.argv[1]), sys.argv[2], foreground=False, nothreads=True, allow_other=True)
+    FUSE(CaseInsensitiveView(sys.argv[1]), sys.argv[2], foreground=False, nothreads=True, allow_other=True,
+         attr_timeout=0, entry_timeout=0, negative_timeout=0)

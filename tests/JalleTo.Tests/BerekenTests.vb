@@ -33,15 +33,35 @@ Public Class BerekenTests
     <Fact>
     Public Sub Serieverwerken_BoektAlleWerknemersVanDeWerkgever()
         MetMeldingenDicht(Sub()
-                              Dim kies As New frmKies
+                              Dim kies = Kiesscherm()
                               kies.Show()
                               Klik(kies, "CmdB_Click_1")
                               Klik(Scherm(Of FrmBulk)(), "OptBulkKeuze0_Click")
                               Klik(Scherm(Of FrmBulk)(), "cmdBulk_Click")
-                              File.AppendAllText("/tmp/j34dbg.txt", "LL: " & String.Join(vbLf, CType(Scherm(Of FrmBulk)().Controls.Find("LL", True)(0), ListBox).Items.Cast(Of Object)) & vbLf)
                           End Sub)
-        File.AppendAllText("/tmp/j34dbg.txt", String.Join(vbLf, Gezien) & vbLf)
         Assert.Empty(Gezien)
         Assert.Contains(File.ReadAllLines(Pad & "001" & Path.DirectorySeparatorChar & "001SL0001.dat"), Function(r) r.StartsWith("100;;3000.00;"))
+    End Sub
+
+    <Fact>
+    Public Sub Reservering_UitkeringKomtAlsLoonregelMetVrijvalOpDeSlip()
+        ZetRegels("001/001RESER.DAT", 270, (1, "J"), (2, "Vakantiegeld"), (9, "1"), (10, "8"), (15, "101"))
+        ZetRegels("001/001LK.dat", 100, (2, "Vakantiegeld;1;01;1111111111" & New String("N"c, 19) & "000;0;Vakantiegeld;0;2"))
+        ZetRegels("001/001EM0001.dat", 211, (111, "JNN"))
+        MetMeldingenDicht(Sub()
+                              Dim kies = Kiesscherm()
+                              kies.Show()
+                              Klik(kies, "CmdBereken_Click")
+                              Dim reservering As New FrmReservering
+                              reservering.Show()
+                              reservering.Controls.Find("GVrijval", True)(0).Text = "500"
+                              Klik(reservering, "cmdUitv_Click")
+                              reservering.Close()
+                              Klik(Scherm(Of frmEmolu)(), "CmdReser_Click")
+                              Klik(Scherm(Of frmEmolu)(), "CmdBereken_Click")
+                          End Sub)
+        Assert.Equal({"Reservering: "}, Gezien)
+        Assert.Equal({"101", "500.00", "951"}, {SL(21, 1), SL(21, 3), SL(21, 5)})
+        Assert.Equal({"951", "3500", "280"}, {SL(22, 1), SL(22, 2), SL(22, 3)})
     End Sub
 End Class

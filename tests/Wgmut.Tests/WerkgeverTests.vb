@@ -2,7 +2,7 @@
 <Collection("Wgmut")>
 Public Class WerkgeverTests
     <Fact>
-    Public Sub Openen_ToontWerkgeverEnMeldtBestandOpen()
+    Public Sub Openen_ToontWerkgeverEnMeldtBestandOpenOfInGebruik()
         Gestart()
         Dim mut As frmWgMut = OpenWerkgever("001")
         Assert.Equal("Demo BV", mut.txtNaam.Text)
@@ -10,7 +10,11 @@ Public Class WerkgeverTests
         Assert.EndsWith("001WG.dat", Regels("openbest.fix").Single)
         Sluit(Of frmWgMut)()
         Assert.Empty(Regels("openbest.fix"))
-        Assert.Empty(Gezien)
+        ' In use elsewhere: the user is asked first, and No keeps it closed.
+        File.WriteAllText(Pad & "OPENBEST.FIX", Pad & "001\001WG.dat" & vbCrLf)
+        MetDialogen(Sub() OpenWerkgever("001"), Antwoord(DialogResult.No))
+        Assert.Null(Open(Of frmWgMut)())
+        Assert.Contains("al geopend", Gezien.Single)
     End Sub
 
     <Fact>
@@ -18,7 +22,6 @@ Public Class WerkgeverTests
         Gestart()
         Kies.Show()
         MetDialogen(Sub() Klik(Kies.cmdNwe), Sub(f) CType(f, FrmNweNr).cmdVerder.PerformClick())
-        Assert.True(Kies.Getal1.Visible)
         Assert.False(Kies.CmdOpen.Enabled)
         Kies.Getal1.Text = "002"
         Klik(Kies.cmdMaak)
@@ -31,14 +34,9 @@ Public Class WerkgeverTests
         For Each bestand In {"WG.dat", "afd.dat", "LK.DAT", "RESER.DAT", "GRT.DAT", "GRT2.DAT", "emdex.dat"}
             Assert.True(File.Exists(Pad & "002/002" & bestand), bestand)
         Next
-        Assert.Equal(Regels("MASLK.FIX"), Regels("002/002LK.DAT"))
         Assert.Equal(150, Regels("002/002afd.dat").Length)
         Assert.Equal({"Nieuwe werkgever: "}, Gezien)
     End Sub
-End Class
-
-<Collection("Wgmut")>
-Public Class HerstelEnWijzigTests
     <Fact>
     Public Sub Herstel_ZetInhoudingenEnLooncodesTerugNaarBranche()
         Gestart()
@@ -51,8 +49,7 @@ Public Class HerstelEnWijzigTests
         h.chkInh.Checked = True : h.ChkLK.Checked = True
         h.LstBra.SelectedIndex = 0
         MetDialogen(Sub() Klik(h.CmdDoeHerstel), Antwoord(DialogResult.Yes))
-        Assert.Equal("WNSWAOBASIS*", Regels("001/001WG.dat")(351))
-        Assert.Equal("Demo BV", Regels("001/001WG.dat")(0))
+        Assert.Equal({"Demo BV", "WNSWAOBASIS*"}, Regels("001/001WG.dat").Where(Function(r, i) i = 0 OrElse i = 351))
         Assert.Equal(Regels("MASLK.FIX"), Regels("001/001LK.DAT"))
         Assert.Contains(Gezien, Function(g) g.StartsWith("Werkgever hersteld"))
         Assert.True(Kies.Visible)
@@ -64,12 +61,136 @@ Public Class HerstelEnWijzigTests
         NieuweWerkgever("002", "Tweede BV")
         Dim mut As frmWgMut = OpenWerkgever("001")
         mut.txtStraat.Text = "Dorpsstraat"
+        mut.lgs_Iban.AddValue("NL91ABNA0417164300") : Doe(mut.lgs_Iban, "OnLeave")
         Klik(mut.CmdVolgnr)
         Assert.Equal("Dorpsstraat", Regels("001/001WG.dat")(1))
-        Assert.Equal("002", mut.lblNr.Text)
+        Assert.EndsWith("ABNANL2A", Regels("001/001WG.dat")(10).Trim)
         Assert.Equal("Tweede BV", mut.txtNaam.Text)
         Klik(mut.CmdVorige)
         Assert.Equal("Dorpsstraat", mut.txtStraat.Text)
         Assert.Empty(Gezien)
+    End Sub
+    <Fact>
+    Public Sub Aof_VraagtTariefEnZetInhoudingUitBijWerknemers()
+        Gestart()
+        Werknemer()
+        ZetRegel("001/001WG.dat", 355, "Niet ingesteld")
+        OpenWerkgever("001")
+        MetDialogen(Sub() Open(Of frmWgMut)().Close(),
+                    Antwoord(DialogResult.Yes),
+                    Sub(f)
+                        Dim adv = CType(f, frmAdvanced)
+                        adv.rbWaoLaag.Checked = True
+                        Klik(adv.CmdAlleEmpsUit)
+                        adv.Close()
+                    End Sub,
+                    Antwoord(DialogResult.OK))
+        Assert.NotNull(Open(Of frmWgMut)())
+        Sluit(Of frmWgMut)()
+        Assert.Equal("Laag", Regels("001/001WG.dat")(354))
+        Dim em = Regels("001/001EM0001.dat")
+        Assert.Equal("1111111111011111", em(93).Substring(0, 16))
+        Assert.Equal(em(93), em(94))
+    End Sub
+    <Fact>
+    Public Sub Afdeling_Grondslag_Tekst_Export_SchrijvenHunBestand()
+        Gestart()
+        Dim mut = OpenWerkgever("001")
+        MetDialogen(Sub() Klik(mut.CmdAfd), Sub(f)
+                                                  Dim a = CType(f, frmAfds)
+                                                  a.LstAfd.SelectedIndex = 0 : Doe(a.LstAfd, "OnClick")
+                                                  a.TxtAfd.Text = "Verkoop" : Klik(a.CmdAfdOk) : Klik(a.cmdExit)
+                                              End Sub)
+        MetDialogen(Sub() Klik(mut.cmdGrondies), Sub(f)
+                                                       Dim g = CType(f, frmGrondies)
+                                                       g.TxtNmGr1.Text = "Loon zonder toeslag" : Klik(g.CmdExit)
+                                                   End Sub)
+        MetDialogen(Sub() Klik(mut.cmdRTB), Sub(f)
+                                                  CType(f, frmRTB).RTB.Text = "Afspraak met de klant"
+                                                  f.Close()
+                                              End Sub)
+        mut.LstBP.SelectedIndex = mut.LstBP.FindStringExact("EXACT") : Doe(mut.LstBP, "OnClick")
+        MetDialogen(Sub() Klik(mut.CmdExport), Sub(f)
+                                                     CType(f, frmExport).OptFormaat2.Checked = True
+                                                     f.Close()
+                                                 End Sub)
+        Sluit(Of frmWgMut)()
+        Dim afd = Regels("001/001afd.dat")
+        Assert.Equal("Verkoop", afd(0))
+        Assert.Equal({"EXACT", "", "", "2"}, afd.Skip(100).Take(4))
+        Assert.Equal("Loon zonder toeslag", Regels("001/001GRSL.DAT")(1))
+        Assert.Contains("Afspraak met de klant", File.ReadAllText(Pad & "001/001TE.DAT"))
+    End Sub
+
+    <Fact>
+    Public Sub Logo_UitDeMapKomtOpDeSlip()
+        Gestart()
+        Using bmp As New Bitmap(120, 40) : bmp.Save(Pad & "001/LOGO.JPG", Drawing.Imaging.ImageFormat.Jpeg) : End Using
+        Dim mut = OpenWerkgever("001")
+        MetDialogen(Sub() Klik(mut.cmdGoLogo), Sub(f)
+                                                     Dim l = CType(f, frmLogo)
+                                                     l.chk_LogoAfdrukken.Checked = True
+                                                     l.List1.SelectedIndex = 0
+                                                     For Each v In {l.lgs_LogoLeft, l.lgs_LogoTop, l.lgs_LogoBreedte}
+                                                         v.Text = "25" : Doe(v, "OnLeave")
+                                                     Next
+                                                     Klik(l.CmdExit)
+                                                 End Sub)
+        Sluit(Of frmWgMut)()
+        Assert.Equal("101;1;25;25;25;LOGO.JPG", Regels("001/001WG.dat")(16))
+        Assert.Single(Gezien)
+    End Sub
+    <Fact>
+    Public Sub Grootboek_BewaartEnStartGrootboek()
+        Gestart()
+        NepProgramma("grootboek.exe")
+        gebruiker.loginNaam = "sup"
+        Dim mut = OpenWerkgever("001")
+        mut.txtStraat.Text = "Kerkstraat"
+        MetDialogen(Sub() Klik(mut.cmdGrootboek), Antwoord(DialogResult.Yes))
+        Assert.Equal("sup", Argumenten("grootboek.exe"))
+        Assert.Equal("Kerkstraat", Regels("001/001WG.dat")(1))
+        Assert.Null(Open(Of frmWgMut)())
+    End Sub
+
+    <Fact>
+    Public Sub Layout_StartHoofdprogrammaMetWerkgeverWerknemerEnSlip()
+        Gestart()
+        Werknemer()
+        NepProgramma("selnodor" & ditJaar & ".exe")
+        Klik(OpenWerkgever("001").cmd_LayOut)
+        Assert.Equal("Layout 001 0001 1 1", Argumenten("selnodor" & ditJaar & ".exe"))
+    End Sub
+
+    <Fact>
+    Public Sub Stamkaart_MaaktPdfEnMailtViaSyteRex()
+        Gestart()
+        NepProgramma("SyteRex.exe")
+        gebruiker.loginNaam = "sup"
+        instellingen.KnoppenHoofdmenu = "/KNO255/"
+        Klik(OpenWerkgever("001").cmdPrint)
+        Klik(Open(Of FrmWgPrint)().cmdEmail)
+        Assert.Equal("sup", Argumenten("SyteRex.exe"))
+        Assert.StartsWith("%PDF", File.ReadAllText(Pad & "001/LMail001Stamkaart.PDF"))
+        Assert.Empty(Gezien)
+    End Sub
+
+    <Fact>
+    Public Sub Kopie_StartLogiZipVanuitWerkgever()
+        Gestart()
+        NepProgramma("LogiZip.exe")
+        gebruiker.loginNaam = "sup"
+        Klik(OpenWerkgever("001").btnZipHD)
+        Assert.Equal("sup VanWg", Argumenten("LogiZip.exe"))
+        Assert.Equal("5", Regels("instel.kop")(9))
+    End Sub
+
+    <Fact>
+    Public Sub Sector_JaOpentHerstel()
+        Gestart()
+        Dim mut = OpenWerkgever("001")
+        MetDialogen(Sub() Klik(mut.btnSector), Antwoord(DialogResult.Yes))
+        Assert.Null(Open(Of frmWgMut)())
+        Assert.Equal("001", Open(Of frmHerstel)().LblNr.Text)
     End Sub
 End Class

@@ -60,9 +60,9 @@ Namespace StaticData
             Dim fileName As String = ""
             Dim lineNumber As Integer
 
-            ' Only AlgPercFix maps to a file; every other type returns "".
+            ' Only AlgPercFix and the fixed employer percentage map to a file; every other type returns "".
             Select Case fixType
-                Case Enums.FixTypes.AlgPercFix
+                Case Enums.FixTypes.AlgPercFix, Enums.FixTypes.WgVastPercentage
                     fileName = Pad & "algperc.fix"
                 Case Else
                     Return ""

@@ -19,10 +19,12 @@ Public Class Enums
     Public Enum FixTypes
         AlgPercFix = 1
         FondsenFix = 2
+        WgVastPercentage = 3
     End Enum
 
     Public Enum FixValueTypes
         WkoPercentage = 43
+        AofPercAlgeheel = 43
     End Enum
 
     Public Enum SlipValueTypes

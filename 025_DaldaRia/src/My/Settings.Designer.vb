@@ -43,6 +43,24 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://updates.example/")>  _
+        Public ReadOnly Property UpdateAdres() As String
+            Get
+                Return CType(Me("UpdateAdres"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://staffapp-service.example/")>  _
+        Public ReadOnly Property NorratecAdres() As String
+            Get
+                Return CType(Me("NorratecAdres"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

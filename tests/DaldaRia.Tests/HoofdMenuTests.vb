@@ -1,0 +1,114 @@
+Imports System.Globalization
+Imports System.Text
+
+Public Class HoofdMenuTests
+    Implements IDisposable
+    Private ReadOnly server As New LokaleServer
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
+        MaakDataMap()
+        instellingen.ReadFile()
+        Global.DaldaRia.My.MySettings.Default("UpdateAdres") = server.Adres
+        server.Bestanden("fondsenlijst/2024/fondsenSettings.php") = Encoding.UTF8.GetBytes("{""lastModifiedDate"":""2020-01-01"",""lastModifiedTime"":""00:00:00""}")
+    End Sub
+
+    Private Function OpenMenu() As frm_HoofdMenu
+        ' The daily update check (with its demo tip) ran today already.
+        instellingen.laatsteUpdateCheck = Date.Today.ToString("dd-MM-yyyy")
+        StartAltijd()
+        Starter()
+        gebruiker.loginNaam = "sup"
+        Dim menu As New frm_HoofdMenu
+        menu.Show()
+        Return menu
+    End Function
+
+    <Fact>
+    Public Sub Start_ShowsTheMenuWithLicenceHolderAndYear()
+        Using menu As frm_HoofdMenu = OpenMenu()
+            Assert.Contains("2024", menu.Text)
+            Assert.Contains("DEMONSTRATIE", menu.ToolStripStatusLabel1.Text)
+            Assert.Equal(ConvertToUncPath(Pad), My.Computer.Registry.CurrentUser.OpenSubKey("Logisal2024\Settings").GetValue("OpgestartIn"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuItems_StartTheirProgramWithTheLoginAndTheChoice()
+        For Each naam As String In {"WgMut.exe", "eindheffing.exe"}
+            LokaleServer.MaakOpnameProgramma(Pad.TrimEnd("/"c), naam)
+        Next
+        Using menu As frm_HoofdMenu = OpenMenu()
+            menu.btnWg.PerformClick()
+            Assert.Matches("WgMut\.exe""? sup", LokaleServer.Gestart(Pad))
+            File.Delete(Pad & "gestart.txt")
+            menu.AfdrachtverminderingNietLoongerelateerdToolStripMenuItem.PerformClick()
+            Assert.Matches("eindheffing\.exe""? sup", LokaleServer.Gestart(Pad))
+            Assert.Equal("21", New objInstellingen().keuzeMenu)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Renlavio_NewerVersionIsDownloadedOverTheExeBeforeItStarts()
+        Dim nieuw As String = LokaleServer.MaakOpnameProgramma(Pad.TrimEnd("/"c), "nieuw.exe")
+        File.WriteAllText(Pad & "RENLAVIO.exe", "oud")
+        server.Bestanden("renlavio2024.txt") = Encoding.ASCII.GetBytes("2024.2.0.0")
+        server.Bestanden("renlavio2024.nwe") = File.ReadAllBytes(nieuw)
+        Using menu As frm_HoofdMenu = OpenMenu(), meldingen As New MeldingenSluiter
+            menu.LPGAPGToolStripMenuItem.PerformClick()
+            Assert.Equal({"LogiSal Update"}, meldingen.Titels)
+            Assert.Equal(File.ReadAllBytes(nieuw), File.ReadAllBytes(Pad & "RENLAVIO.exe"))
+            Assert.Matches("RENLAVIO\.exe""? sup", LokaleServer.Gestart(Pad))
+            Assert.Equal("70", New objInstellingen().keuzeMenu)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCheck_FindsANewerVersionOnlyWhenItDiffers()
+        StartAltijd()
+        server.Bestanden("lsu2024.txt") = Encoding.ASCII.GetBytes("2024.1.0.0002")
+        Assert.True(IsNewVersionAvailable())
+        Assert.Equal("2024.1.0.0002", instellingen.versieNummerInternet)
+        server.Bestanden("lsu2024.txt") = Encoding.ASCII.GetBytes(instellingen.versieNummer)
+        Assert.False(IsNewVersionAvailable())
+    End Sub
+
+    <Fact>
+    Public Sub MultiUserLogin_ChecksTheNameInTheListAndThePasswordOfItsUserFile()
+        instellingen.multiUser = "199959"
+        Dim nieuw As New objUser With {.loginNaam = "ABC"}
+        nieuw.WriteFile(True)
+        Using edit As New frm_Gebruiker With {.SetGebruikersNaam = "ABC"}
+            edit.Show()
+            edit.txt_Wachtwoord.Text = "geheim7"
+            edit.cmd_Ok.PerformClick()
+        End Using
+        Users(1) = "ABC"
+        Using login As New frm_LoginUser
+            Assert.False(login.CheckLogin("ABC", "geheim"))
+            Assert.False(login.CheckLogin("XYZ", "geheim7"))
+            Assert.True(login.CheckLogin("abc", "geheim7"))
+        End Using
+        Assert.Equal("ABC", instellingen.currentUser)
+        Assert.Equal(Date.Today.ToShortDateString, gebruiker.ingelogdLaatst)
+    End Sub
+
+    <Fact>
+    Public Sub SingleUserLogin_RefusesAWrongPasswordAndAcceptsTheSettingsPassword()
+        instellingen.wachtWoord = "open"
+        Using login As New frm_Login, meldingen As New MeldingenSluiter
+            login.Show()
+            login.txt_Wachtwoord.Text = "fout"
+            login.cmd_Ok.PerformClick()
+            Assert.Equal({"LogiSal"}, meldingen.Titels)
+            Assert.Equal(DialogResult.None, login.DialogResult)
+            login.txt_Wachtwoord.Text = "open"
+            login.cmd_Ok.PerformClick()
+            Assert.Equal(DialogResult.OK, login.DialogResult)
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        server.Dispose()
+    End Sub
+End Class

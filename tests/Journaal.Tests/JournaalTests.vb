@@ -1,0 +1,152 @@
+''' <summary>The jobs of Journaal.exe, run from its main form on what a user enters, and the rules they rest on.</summary>
+Public Class JournaalTests
+    Private Shared ReadOnly JanuariJournaal As String()() = {
+        ({"Rekeningnr. en naam", "Algemeen", "", "", "", "", "(sub)Totaal"}),
+        ({"4000Lonen en salarissen", "3.000,00", "", "", "", "", "3.000,00"}),
+        ({"1600Te betalen netto lonen", "-2.500,00", "", "", "", "", "-2.500,00"}),
+        ({"1610Te betalen loonheffing", "-500,00", "", "", "", "", "-500,00"}),
+        ({"Totaal", "0,00", "", "", "", "", "0,00"})}
+
+    Private Shared Function Jrn() As String()
+        Return Directory.GetFiles(Pad & Wg, "*.JRN").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray
+    End Function
+
+    ''' <summary>A stand-in for an outside program that notes how it was started.</summary>
+    Private Shared Sub Programma(naam As String)
+        File.WriteAllText(Pad & naam, "#!/bin/sh" & vbLf & "echo ""$0 $@"" >> " & Pad & "gestart.txt" & vbLf)
+        Process.Start("chmod", "+x " & Pad & naam).WaitForExit()
+    End Sub
+
+    <Fact>
+    Public Sub Journaal_TeltDebetEnCreditPerGrootboekrekening()
+        MaakWerkgever()
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("1", "1"))
+        Assert.Empty(Gezien)
+        Assert.Equal(JanuariJournaal, Tabel(pj))
+    End Sub
+
+    <Fact>
+    Public Sub Analyse_ToontElkePostPerWerknemerEnLooncode()
+        MaakWerkgever()
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("2", "", Function(h) h.CmdAnalyse))
+        Assert.Empty(Gezien)
+        Assert.Equal({({"Rekeningnr. en naam", "looncode", "per", "afd", "werknemer", "bedrag", "telling"}),
+                      ({"1 = 4000Lonen en salarissen", "100", "2", "1", "0001", "3.100,00", "3.100,00"}),
+                      ({"4 = 1600Te betalen netto lonen", "100", "2", "1", "0001", "-3.100,00", ""}),
+                      ({"4 = 1600Te betalen netto lonen", "401", "2", "1", "0001", "500,00", "-2.600,00"}),
+                      ({"5 = 1610Te betalen loonheffing", "401", "2", "1", "0001", "-500,00", "-500,00"})}, Tabel(pj).Skip(8))
+    End Sub
+
+    <Fact>
+    Public Sub Boeken_SchrijftJrnDatHistorieHerdruktEnVerwijdert()
+        MaakWerkgever()
+        MetAntwoorden(Sub() Journaal("1", "2").CmdBoek.PerformClick())
+        Assert.Equal({"00100101.JRN", "00100102.JRN"}, Jrn())
+        Dim regels = File.ReadAllLines(Pad & Wg & Sep & "00100101.JRN")
+        Assert.Equal(1001, regels.Length)
+        Assert.StartsWith("1,""31/01/2024"",""", regels(0))
+        Assert.EndsWith(""",0,0,0,0,0,0,0", regels(0))
+        Assert.Equal("3000,0,0,0,0,0,0,0,0,0", regels(1))
+        Assert.StartsWith("-2500,", regels(31))
+        Sluit()
+        MetAntwoorden(Sub()
+                          Start().cmdHist.PerformClick()
+                          Wacht(Function() Open(Of frm_05Hist)() IsNot Nothing)
+                          Dim hist = Open(Of frm_05Hist)()
+                          Assert.StartsWith("Nr. 001 Periode 1 31/01/2024    Maakdd: ", hist.LstHist.Items(0).ToString)
+                          hist.LstHist.SelectedIndex = 0
+                          hist.CmdPrint.PerformClick()
+                          Wacht(Function() Open(Of Frm_05PrJourn)() IsNot Nothing)
+                          Assert.Equal(JanuariJournaal, Tabel(Open(Of Frm_05PrJourn)()))
+                          Open(Of Frm_05PrJourn)().cmd_Terug.PerformClick()
+                          Wacht(Function() Open(Of frm_05Hist)() IsNot Nothing)
+                          Open(Of frm_05Hist)().CmdDel.PerformClick()
+                      End Sub)
+        Assert.Equal({"00100102.JRN"}, Jrn())
+        Assert.Equal(1, Open(Of frm_05Hist)().LstHist.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Export_SchrijftRegelsVoorHetBoekhoudpakketEnBoekt()
+        MaakWerkgever()
+        MetAntwoorden(Sub() Journaal("1", "1").CmdExport.PerformClick(), Pad & "hulst.csv")
+        Assert.Equal({"2024,1,20240131,4000,1,0,3000.00,EUR,Lonen en salarissen"}, File.ReadAllLines(Pad & "hulst.csv").Take(1))
+        Assert.Equal({"00100101.JRN"}, Jrn())
+    End Sub
+
+    <Fact>
+    Public Sub Serie_BoektEnBewaartPdfPerWerkgeverUitHetScript()
+        MaakWerkgever()
+        MaakWerkgever("002", False)
+        File.WriteAllLines(Pad & "SCRIPT1.KOP", {"""Maandwerk""", """""", """""", """""", """001""", """002"""})
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub()
+                          Start().btnSerie.PerformClick()
+                          Wacht(Function() Open(Of frm_05Serie)() IsNot Nothing)
+                          Dim serie = Open(Of frm_05Serie)()
+                          Assert.Equal("Maandwerk", serie.OptBulkKeuze1.Text)
+                          serie.OptBulkKeuze1.Checked = True
+                          Assert.Equal({"001 Bedrijf 001", "002 Bedrijf 002"}, serie.LL.Items.Cast(Of String))
+                          serie.BtnOk.PerformClick()
+                          Wacht(Function() Open(Of Frm_05KeuzePer)() IsNot Nothing)
+                          Dim kp = Open(Of Frm_05KeuzePer)()
+                          kp.GPerVan.Text = "1" : kp.GPerTM.Text = "2"
+                          kp.CmdGo.PerformClick()
+                          Wacht(Function() Open(Of Frm_05PrJourn)() IsNot Nothing)
+                          pj = Open(Of Frm_05PrJourn)()
+                      End Sub)
+        Assert.Empty(Gezien)
+        Assert.StartsWith("%PDF", File.ReadAllText(Pad & "001journaalPvan1Ptm2.pdf"))
+        Assert.True(File.Exists(Pad & "002journaalPvan1Ptm2.pdf"))
+        Assert.Equal({"00100101.JRN", "00100102.JRN"}, Jrn())
+        Assert.Equal(3, pj.lstLog.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Terug_KeertViaPeriodekeuzeTerugNaarDeWerkgeverkeuze()
+        MaakWerkgever()
+        Dim hoofd As Frm_05WgKies = Nothing
+        MetAntwoorden(Sub()
+                          Dim pj = Journaal("1", "1")
+                          Console.WriteLine("a")
+                          pj.cmd_Terug.PerformClick()
+                          Console.WriteLine("b " & String.Join(";", Gezien))
+                          Wacht(Function() Open(Of Frm_05KeuzePer)() IsNot Nothing)
+                          Console.WriteLine("c")
+                          Open(Of Frm_05KeuzePer)().CmdTerug.PerformClick()
+                          hoofd = Open(Of Frm_05WgKies)()
+                      End Sub)
+        Assert.Empty(Gezien)
+        Assert.NotNull(hoofd)
+    End Sub
+
+    <Fact>
+    Public Sub Grootboek_StartHetGrootboekprogrammaMetDeLoginnaam()
+        MaakWerkgever()
+        Programma("Grootboek.exe")
+        Start().CmdGrootboek.PerformClick()
+        Assert.True(Wacht(Function() File.Exists(Pad & "gestart.txt")))
+        Assert.Contains("Grootboek.exe", File.ReadAllText(Pad & "gestart.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub Uitvoer_PdfMetWachtwoordEnPdfPerMailViaSyteRex()
+        MaakWerkgever()
+        Programma("SyteRex.exe")
+        MetAntwoorden(Sub()
+                          Dim pj = Journaal("1", "1")
+                          pj.cmd_PDF.PerformClick()
+                          pj.cmd_Email.PerformClick()
+                      End Sub, Pad & "journaal.pdf", "geheim", "")
+        Assert.Contains("/Encrypt", File.ReadAllText(Pad & "journaal.pdf"))
+        Dim mailPdf = Pad & Wg & "\LMail" & Wg & "Journaal.pdf"
+        Assert.StartsWith("%PDF", File.ReadAllText(mailPdf))
+        Dim mail = File.ReadAllLines(Pad & "Emeel.txt")
+        Assert.Equal("wg@test.example", mail(0))
+        Assert.Contains(mailPdf, mail)
+        Assert.True(Wacht(Function() File.Exists(Pad & "gestart.txt")))
+        Assert.Contains("SyteRex.exe", File.ReadAllText(Pad & "gestart.txt"))
+    End Sub
+End Class

@@ -1,0 +1,129 @@
+Imports System.Reflection
+
+''' <summary>
+''' Test help: a data folder with employer 001 and its employees, the programs the code starts,
+''' and answers to the dialogs the program shows while a test clicks through it.
+''' </summary>
+Public Module WerkNemerTestHulp
+    ''' <summary>The texts of the dialogs that were shown, in order.</summary>
+    Public Getoond As New List(Of String)
+    Private antwoorden As New Queue(Of Object)
+    Private WithEvents klok As Timer
+    Private behandeld As Form
+
+    Public Function MaakWerkgever() As String
+        Dim map As String = SelnoDorTestData.MaakDataMap()
+        instellingen.ReadFile()
+        File.WriteAllText(map & "DEXWG.KOP", """001 Proef BV""" & vbCrLf)
+        Directory.CreateDirectory(map & "001")
+        Regels("001wg.dat", 950, Function(i) If(i = 1, "Proef BV", ""))
+        Regels("001LK.DAT", 100, Function(i) String.Format("{0}"";""Looncode {0}"";""1"";""{1}"";""0"";""Looncode {0}"";""0"";""2", 99 + i, New String("0"c, 30)))
+        Regels("001RESER.DAT", 270, Function(i) "")
+        Regels("001Afd.dat", 150, Function(i) "")
+        File.WriteAllText(map & "001/001emdex.dat", "")
+        Return map
+    End Function
+
+    ''' <summary>An employee made from the master record, with a surname.</summary>
+    Public Sub MaakWerknemer(nr As String, naam As String)
+        Dim emp As String() = File.ReadAllLines(Pad & "masEmp.fix")
+        emp(0) = """" & naam & """"
+        File.WriteAllLines(Pad & "001/001EM" & nr & ".dat", emp)
+        File.Copy(Pad & "masRTB.fix", Pad & "001/001TE" & nr & ".dat")
+        File.WriteAllText(Pad & "001/001LK" & nr & ".dat", "")
+        File.AppendAllText(Pad & "001/001emdex.dat", """" & nr & " " & naam & """" & vbCrLf)
+    End Sub
+
+    Private Sub Regels(naam As String, aantal As Integer, regel As Func(Of Integer, String))
+        File.WriteAllLines(Pad & "001/" & naam, Enumerable.Range(1, aantal).Select(Function(i) """" & regel(i) & """"))
+    End Sub
+
+    ''' <summary>The chooser as the program starts it, on employer 001.</summary>
+    Public Function KiesScherm() As frm_KiesWerknemer
+        Dim kies As frm_KiesWerknemer = LS_WerkNemer.My.MyProject.Forms.frm_KiesWerknemer
+        kies.Show()
+        Return kies
+    End Function
+
+    ''' <summary>The employee form on employee nr, opened from the chooser.</summary>
+    Public Function OpenWerknemer(nr As String) As frm_WerkNemer
+        Dim kies As frm_KiesWerknemer = KiesScherm()
+        kies.txt_Zoek.Text = nr
+        kies.cmd_Openen.PerformClick()
+        Return Open(Of frm_WerkNemer)()
+    End Function
+
+    Public Function Open(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Single()
+    End Function
+
+    ''' <summary>A program the code starts (Pad &amp; naam); it writes its arguments to naam.args.</summary>
+    Public Function Programma(naam As String) As Func(Of String)
+        File.WriteAllText(Pad & naam, "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Pad & naam & ".args""" & vbLf)
+        Process.Start("chmod", "+x """ & Pad & naam & """").WaitForExit()
+        Return Function()
+                   For i As Integer = 1 To 100
+                       If File.Exists(Pad & naam & ".args") Then Return File.ReadAllText(Pad & naam & ".args").Trim
+                       Threading.Thread.Sleep(50)
+                   Next
+                   Return Nothing
+               End Function
+    End Function
+
+    ''' <summary>
+    ''' Answers the next modal dialogs in order: a text clicks the button with that text, an
+    ''' Action(Of Form) acts on the dialog itself; a dialog beyond them gets its first button.
+    ''' </summary>
+    Public Sub Antwoord(ParamArray keuzes As Object())
+        Getoond.Clear()
+        antwoorden = New Queue(Of Object)(keuzes)
+        If klok IsNot Nothing Then klok.Dispose()
+        klok = New Timer With {.Interval = 50}
+        klok.Start()
+    End Sub
+
+    ''' <summary>Fills the file dialog with this path and confirms it.</summary>
+    Public Function Bestand(pad As String) As Action(Of Form)
+        Return Sub(dialoog)
+                   Alle(Of ComboBox)(dialoog).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = pad
+                   Alle(Of Button)(dialoog).First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
+               End Sub
+    End Function
+
+    Private Sub klok_Tick(sender As Object, e As EventArgs) Handles klok.Tick
+        Dim dialoog As Form = Application.OpenForms.OfType(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        If dialoog Is Nothing OrElse dialoog Is behandeld Then Exit Sub
+        behandeld = dialoog
+        Dim tekst As FieldInfo = dialoog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Getoond.Add(If(tekst Is Nothing, dialoog.Text, CStr(tekst.GetValue(dialoog))))
+        Dim keuze As Object = If(antwoorden.Count > 0, antwoorden.Dequeue(), "")
+        If TypeOf keuze Is Action(Of Form) Then
+            dialoog.BeginInvoke(DirectCast(keuze, Action(Of Form)), dialoog)
+            Exit Sub
+        End If
+        Dim knoppen As List(Of Button) = Alle(Of Button)(dialoog)
+        Dim knop As Button = knoppen.FirstOrDefault(Function(b) b.Text.Replace("&", "") = CStr(keuze))
+        If knop Is Nothing Then knop = knoppen.First()
+        ' Clicked after this tick ends: a timer does not tick again while its handler runs.
+        dialoog.BeginInvoke(New Action(Sub()
+                                           dialoog.ActiveControl = knop
+                                           knop.PerformClick()
+                                       End Sub))
+    End Sub
+
+    Private Function Alle(Of T As Control)(c As Control) As List(Of T)
+        Dim lijst As New List(Of T)
+        For Each kind As Control In c.Controls
+            If TypeOf kind Is T Then lijst.Add(DirectCast(kind, T))
+            lijst.AddRange(Alle(Of T)(kind))
+        Next
+        Return lijst
+    End Function
+
+    ''' <summary>Closes the forms a test left open, without their closing checks.</summary>
+    Public Sub Opruimen()
+        For Each f As Form In Application.OpenForms.OfType(Of Form)().ToList()
+            f.Dispose()
+        Next
+    End Sub
+End Module

@@ -1,0 +1,161 @@
+Imports Loonaangifte
+
+''' <summary>
+''' The jobs of loonaangifte.exe, each run from its main form on the test employer as a user does.
+''' </summary>
+<Collection("Formulieren")>
+Public Class AangifteTests
+    Private Shared Function TempXml() As String
+        Return File.ReadAllText(Pad & Wg & Sep & "tempxml.tmp", Text.Encoding.GetEncoding("ISO-8859-1"))
+    End Function
+
+    <Fact>
+    Public Sub Aangifte_TeltDeLoonstrookEnSlaatXmlEnHistorieOp()
+        MaakWerkgever()
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        Dim xml = TempXml()
+        Assert.Contains("<DatAanvTv>2024-01-01</DatAanvTv>", xml)
+        Assert.Contains("<TotLnLbPh>3000</TotLnLbPh>", xml)
+        Assert.Contains("<IngLbPh>500.00</IngLbPh>", xml)
+        Assert.Contains("<PrAofLg>76.80</PrAofLg>", xml)
+        Assert.Contains("<PrAwfLg>79.20</PrAwfLg>", xml)
+        Assert.Contains("<TotPrlnAwfAnwLg>3000</TotPrlnAwfAnwLg>", xml)
+        Assert.Contains("<TotTeBet>655</TotTeBet>", xml)
+        Assert.Contains("<IndWAO>J</IndWAO>", xml)
+
+        MetAntwoorden(Sub() prla.cmdXml.PerformClick())
+        Dim opgeslagen = Directory.GetFiles(Pad, "LOGI*.xml").Single
+        Assert.Equal(xml, File.ReadAllText(opgeslagen, Text.Encoding.GetEncoding("ISO-8859-1")))
+        Assert.Single(Directory.GetFiles(Pad & Wg, "*.XLH"))
+    End Sub
+
+    <Fact>
+    Public Sub Afdrukken_PdfMetWachtwoordMailLisEnLogiPoort()
+        MaakWerkgever()
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        MetAntwoorden(Sub() prla.cmdPDF.PerformClick(), Pad & "la.pdf", "geheim")
+        Assert.Contains("/Encrypt", File.ReadAllText(Pad & "la.pdf"))
+
+        MetAntwoorden(Sub() prla.cmdEmail.PerformClick(), "")
+        Assert.True(File.Exists(Pad & Wg & Sep & "LMail001Loonaangifte.pdf"))
+
+        MetAntwoorden(Sub() prla.cmdLis.PerformClick())
+        Dim versleuteld = Directory.GetFiles(Pad & Wg, "lhcrypt.*").Single
+        Assert.DoesNotContain("<Loonaangifte", File.ReadAllText(versleuteld))
+
+        MetAntwoorden(Sub() prla.cmdXmlLP.PerformClick(), "Nee")
+        Assert.Single(Directory.GetFiles(Pad & "lp", "*.xml"))
+
+        MetAntwoorden(Sub() prla.cmdWebLA.PerformClick())
+        Assert.NotNull(Open(Of FrmPrWebLA)())
+    End Sub
+
+    <Fact>
+    Public Sub Sepa_BetaalbestandVanWerkgeverAanBelastingdienst()
+        MaakWerkgever()
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        Dim datum = Date.Today.AddDays(3).ToString("dd-MM-yyyy")
+        MetAntwoorden(Sub() prla.btnSepa.PerformClick(), datum, "", "")
+        Dim sepa = File.ReadAllText(Directory.GetFiles(Pad, "SEPA001loonaangifte*.XML").Single)
+        Assert.Contains("<InstdAmt Ccy=""EUR"">655.00</InstdAmt>", sepa)
+        Assert.Contains("<IBAN>NL91ABNA0417164300</IBAN>", sepa)
+        Assert.Contains("<IBAN>NL86INGB0002445588</IBAN>", sepa)
+        Assert.Contains("<ReqdExctnDt>" & Date.Today.AddDays(3).ToString("yyyy-MM-dd") & "</ReqdExctnDt>", sepa)
+    End Sub
+
+    <Fact>
+    Public Sub Jaarloonopgaaf_XmlVoorHetHeleJaar()
+        MaakWerkgever()
+        MetAntwoorden(Sub()
+                          Start().cmdJop.PerformClick()
+                          Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing)
+                      End Sub, "Ja")
+        Dim xml = TempXml()
+        Assert.Contains("Jaarloonopgaaf/2024/01", xml)
+        Assert.Contains("<LnLbPh>3000.00</LnLbPh>", xml)
+    End Sub
+
+    <Fact>
+    Public Sub Cumulatief_JaaroverzichtVanDeIngediendeAangiften()
+        MaakWerkgever()
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        MetAntwoorden(Sub() prla.cmdXml.PerformClick())
+        prla.Close()
+        MetAntwoorden(Sub()
+                          Start().CumLA.PerformClick()
+                          Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing)
+                      End Sub)
+        Assert.True(ModLA.CumulatiefLA)
+        Assert.Equal(500.0, IngLbPh(0, 1, 0))
+        Assert.NotNull(Open(Of Frm6PrLA)())
+    End Sub
+
+    <Fact>
+    Public Sub Serie_AangifteXmlPerWerkgeverInDeMap()
+        MaakWerkgever()
+        File.WriteAllLines(Pad & "SCRIPT1.KOP", {"Alle werkgevers", "", "", "", Wg})
+        Dim serie As FrmLaSerie = Nothing
+        MetAntwoorden(Sub()
+                          Start().CmdLaSerie.PerformClick()
+                          Wacht(Function() Open(Of FrmLaSerie)() IsNot Nothing)
+                          serie = Open(Of FrmLaSerie)()
+                          serie.lblOpslag.Text = Pad & "lp"
+                          serie.lstTV.SelectedIndex = 1
+                          serie.cmdOK.PerformClick()
+                      End Sub)
+        Dim xml = File.ReadAllText(Directory.GetFiles(Pad & "lp", "*.XML").Single)
+        Assert.Contains("<TotLnLbPh>3000</TotLnLbPh>", xml)
+        Assert.Single(Directory.GetFiles(Pad & Wg, "*.XLH"))
+    End Sub
+
+    <Fact>
+    Public Sub Historie_ToontHeropentEnVerwijdert()
+        MaakWerkgever()
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        MetAntwoorden(Sub() prla.cmdXml.PerformClick())
+        prla.Close()
+        Dim hist As FrmHist = Nothing
+        MetAntwoorden(Sub()
+                          Start().CmdHist1.PerformClick()
+                          Wacht(Function() Open(Of FrmHist)() IsNot Nothing)
+                          hist = Open(Of FrmHist)()
+                      End Sub)
+        Assert.Equal(1, hist.lstHist.Items.Count)
+        MetAntwoorden(Sub()
+                          hist.cmdZien.PerformClick()
+                          Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing)
+                      End Sub)
+        Assert.True(ModLA.VanHist)
+        Open(Of Frm6PrLA)().Close()
+        Dim xlh = Directory.GetFiles(Pad & Wg, "*.XLH").Single
+        MetAntwoorden(Sub() hist.CmdWeg.PerformClick(), "Ja")
+        Assert.False(File.Exists(xlh))
+        Assert.True(File.Exists(xlh & ".KIL"))
+    End Sub
+
+    <Fact>
+    Public Sub TussentijdseCijfers_VoorlopigePdfEnMail()
+        MaakWerkgever()
+        Dim pr1 As FrmPr1 = Nothing
+        MetAntwoorden(Sub()
+                          Start().CmdOpen.PerformClick()
+                          Wacht(Function() Open(Of Frm1Tijdvak)() IsNot Nothing)
+                          Dim tv = Open(Of Frm1Tijdvak)()
+                          tv.lstTV.SelectedIndex = 1
+                          tv.cmdOK.PerformClick()
+                          Wacht(Function() Open(Of Frm2Log1)() IsNot Nothing AndAlso Open(Of Frm2Log1)().cmdTusPrint.Enabled)
+                          Open(Of Frm2Log1)().cmdTusPrint.PerformClick()
+                          Wacht(Function() Open(Of FrmPr1)() IsNot Nothing)
+                          pr1 = Open(Of FrmPr1)()
+                      End Sub)
+        MetAntwoorden(Sub() pr1.cmdPDF.PerformClick(), Pad & "voorlopig.pdf")
+        Assert.StartsWith("%PDF", File.ReadAllText(Pad & "voorlopig.pdf"))
+        MetAntwoorden(Sub() pr1.cmdEmail.PerformClick())
+        Assert.True(File.Exists(Pad & Wg & Sep & "LMail001CijfersLA.pdf"))
+    End Sub
+End Class
