@@ -86,7 +86,7 @@ Public Class frmWgKies
             lst_WerkGevers.Items.Clear()
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = werkgever.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(werkgever.ReadFile(instellingen, gebruiker, ""), New List(Of SelnoDor.objListWerkGever))
                     list = listWerkGevers
                 Else
                     list = listWerkGevers
@@ -527,7 +527,7 @@ Public Class frmWgKies
             ' WgNr. WgNr is therefore set again after the loop. Fase and ErBnaam record the
             ' current item for ErPres. The comparison is numeric, so "7" matches "007".
             Dim i As Integer, NogBestaat As Integer = 0 : i = -1
-            Do
+            Do Until i = lst_WerkGevers.Items.Count - 1
                 i += 1
                 Fase = i
                 lst_WerkGevers.SelectedIndex = i
@@ -535,7 +535,7 @@ Public Class frmWgKies
                 If Val(WerkGeverNummer) = Val(Microsoft.VisualBasic.Left(lst_WerkGevers.Text, 3)) Then
                     NogBestaat = 1
                 End If
-            Loop Until i = lst_WerkGevers.Items.Count - 1
+            Loop
 
             Fase = 317 : ErBnaam = "nummer bestaat"
             If NogBestaat = 1 Then

@@ -19,22 +19,22 @@ Public Class WerkgeverTests
 
     <Fact>
     Public Sub Nieuw_NummerVragenEnAanmaken()
-        Gestart()
+        Gestart(metWerkgever:=False)
         Kies.Show()
         MetDialogen(Sub() Klik(Kies.cmdNwe), Sub(f) CType(f, FrmNweNr).cmdVerder.PerformClick())
         Assert.False(Kies.CmdOpen.Enabled)
-        Kies.Getal1.Text = "002"
+        Kies.Getal1.Text = "001"
         Klik(Kies.cmdMaak)
         Dim nwe As FrmNweWg = Open(Of FrmNweWg)()
         nwe.TxtNaam.Text = "Nieuw BV"
         nwe.LstBra.SelectedIndex = 0
         Klik(nwe.CmdMaak)
-        Assert.Equal({"001 Demo BV", "002 Nieuw BV"}, Regels("DEXWG.KOP"))
-        Assert.Equal("002", Open(Of frmWgMut)().lblNr.Text)
+        Assert.Equal({"001 Nieuw BV"}, Regels("DEXWG.KOP"))
+        Assert.Equal("001", Open(Of frmWgMut)().lblNr.Text)
         For Each bestand In {"WG.dat", "afd.dat", "LK.DAT", "RESER.DAT", "GRT.DAT", "GRT2.DAT", "emdex.dat"}
-            Assert.True(File.Exists(Pad & "002/002" & bestand), bestand)
+            Assert.True(File.Exists(Pad & "001/001" & bestand), bestand)
         Next
-        Assert.Equal(150, Regels("002/002afd.dat").Length)
+        Assert.Equal(150, Regels("001/001afd.dat").Length)
         Assert.Equal({"Nieuwe werkgever: "}, Gezien)
     End Sub
     <Fact>

@@ -5,7 +5,7 @@
 Public Module WgmutTestData
     Private Const Verborgen As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance
 
-    Public Sub Gestart()
+    Public Sub Gestart(Optional metWerkgever As Boolean = True)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList : f.Dispose() : Next
         Gezien.Clear()
         Bewaak()
@@ -14,7 +14,7 @@ Public Module WgmutTestData
         StartAltijd()
         StartDezeModule()
         StarterAlGedaan = True
-        NieuweWerkgever("001", "Demo BV")
+        If metWerkgever Then NieuweWerkgever("001", "Demo BV")
     End Sub
 
     ''' <summary>The new-employer form as a user fills it: name, first template, Aanmaken; then frmWgMut is closed.</summary>
