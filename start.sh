@@ -9,6 +9,14 @@ cp -n data/* program/
 view=${SELNODOR_VIEW:-/tmp/selnodor-view}
 mkdir -p "$view"
 mountpoint -q "$view" || /usr/bin/python3 stubs/ciview/ciview.py program "$view"
+# the update, download and staff-app addresses point at the local stand-in server
+port=${SELNODOR_PORT:-8765}
+(exec 3<>/dev/tcp/127.0.0.1/$port) 2>/dev/null || {
+    /usr/bin/python3 stubs/localserver/localserver.py "$port" stubs/localserver/site >/dev/null 2>&1 &
+    sleep 1
+}
+sed -i "s|<value>https://updates.example/</value>|<value>http://127.0.0.1:$port/</value>|; s|<value>https://staffapp-service.example/</value>|<value>http://127.0.0.1:$port/</value>|" program/selnodor2024.exe.config
+sed -i "s|<value>https://downloads.example</value>|<value>http://127.0.0.1:$port</value>|" program/SilentUpdate.exe.config
 exe=${1:-selnodor2024}
 shift || true
 export MONO_IOMAP=all LANG=nl_NL.UTF-8

@@ -87,6 +87,7 @@ Partial Public Class GeneralFunctions
         uren
         minuten
         seconden
+        soortDatum = dagen
     End Enum
 
 #End Region

@@ -220,7 +220,7 @@ Partial Public Class GeneralFunctions
     End Try
   End Function
 
-  Public Shared Function AddCharToString(ByVal WithString As String, ByVal Character As String, ByVal MaxLength As Integer, ByVal startPosition As StartPosition, Optional ByVal Position As Integer = 0) As String
+  Public Shared Function AddCharToString(ByVal WithString As String, ByVal Character As String, ByVal MaxLength As Integer, Optional ByVal startPosition As StartPosition = StartPosition.ToEnd, Optional ByVal Position As Integer = 0) As String
     Try
       ErBnaam = WithString : Fase = 0
       If WithString = Nothing Then WithString = ""

@@ -19,7 +19,7 @@ Public Class Form1
             "C1.C1Zip.4.dll"
         }
 
-    Private Const _downloadUri As String = "https://downloads.example"
+    Private ReadOnly _downloadUri As String = My.Settings.UpdateAdres
     Private Const _msgboxCaption As String = "Logisal Software Updater"
     Private _currentVersion As String = ""
     Private _logisalAppName As String = ""
@@ -100,7 +100,7 @@ Public Class Form1
     End Sub
 
     Private Sub AlertMissingDownload()
-        Dim downloadUrl As String = $"https://downloads.example/{_downloadZipFileName}"
+        Dim downloadUrl As String = $"{_downloadUri}/{_downloadZipFileName}"
         Dim msg As String = ""
         msg &= "Logisal probeert te updaten en zoekt daarom naar het bestand:" & vbCrLf
         msg &= $"{downloadUrl}" & vbCrLf

@@ -174,6 +174,43 @@ Partial Public Class frm_BrancheMasterFondsen
 
     End Sub
 
+    ''' <summary>
+    ''' Builds the list of the branch masters (*BRA) with their deductions and linked funds: title,
+    ''' info line and one table filled by FillTableRangeBrancheMaster.
+    ''' </summary>
+    Private Sub PrintActions()
+        Dim items As ReportLayOutItems
+        Dim headerFooter(6) As String
+        Try
+            GeneralFunctions.Fase = 711
+            report.DocumentInfo.Title = "LogiSal "
+            report.DocumentInfo.Subject = "Branches en Fondsen "
+            cpp_PrintPreview.PreviewPane.PrintOptions.PageScaling = PageScalingEnum.PageBestFit
+            report.PageLayout.PageSettings.Landscape = False
+            report.PageLayout.PageSettings.PaperKind = Printing.PaperKind.A4
+            items = reportFunctions.GetReportDefaultItems()
+            reportFunctions.SetReportMargins(report, items)
+            GeneralFunctions.GetHeaderFooterGegevens(headerFooter, False)
+            reportFunctions.SetHeaderFooter(report, items, headerFooter, Nothing)
+            items.positionLeft = 10
+            items.positionTop = 40
+            reportFunctions.AddText(report, items, printGegevens.reportTitel & " " & printGegevens.printDatum)
+            items.positionToPreviousControl = True
+            reportFunctions.AddText(report, items, printGegevens.info)
+            GeneralFunctions.Fase = 20
+            items.tableName = "TabelBrancheMaster"
+            items.fontSize = 7
+            items.tableColumnHeaders = New String() {"Nr", "Inhouding", "Koppeling met", "Werkgever", "Werknemer", "Jaar"}
+            items.tableColumnWidths = New String() {"8mm", "50mm", "70mm", "18mm", "18mm", "12mm"}
+            reportFunctions.AddTable(report, items)
+            PrintFunctions.FillTableRangeBrancheMaster(report, items.tableName, printGegevens.listInhoudingen)
+            cpp_PrintPreview.Document = report
+        Catch ex As Exception
+            GeneralFunctions.ErModule = "Instellingen - frm_BrancheMasterFondsen - PrintActions"
+            GeneralFunctions.ErPres()
+        End Try
+    End Sub
+
     Private CtrlIsIn As Boolean 'MouseWheel bij geïngedrukte CTRL-toets laat rapport in en uitzoomen
 
     Private Sub frm_BrancheMasterFondsen_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel

@@ -160,6 +160,47 @@ Public Class frm_CheckBoekingen
             GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - frm_CheckBoekingen_Load" : GeneralFunctions.ErPres() : Me.Cursor = Cursors.Default
         End Try
     End Sub
+    ''' <summary>
+    ''' Builds the bookings checklist in landscape: title with print date and one table with a
+    ''' column for each period from eerstePeriode to laatstePeriode (at most 13), filled by
+    ''' FillTableRangeBoekingen.
+    ''' </summary>
+    Private Sub PrintActions(ByVal eerstePeriode As Integer, ByVal laatstePeriode As Integer)
+        Dim items As SelnoDor.ReportLayOutItems
+        Dim headerFooter(6) As String
+        Try
+            GeneralFunctions.Fase = 711
+            report.DocumentInfo.Title = "LogiSal "
+            report.DocumentInfo.Subject = "Checklist boekingen "
+            cpp_PrintPreview.PreviewPane.PrintOptions.PageScaling = C1.C1Preview.PageScalingEnum.PageBestFit
+            report.PageLayout.PageSettings.Landscape = True
+            report.PageLayout.PageSettings.PaperKind = PaperKind.A4
+            items = reportFunctions.GetReportDefaultItems()
+            reportFunctions.SetReportMargins(report, items)
+            GeneralFunctions.GetHeaderFooterGegevens(headerFooter, False)
+            reportFunctions.SetHeaderFooter(report, items, headerFooter, Nothing)
+            items.positionLeft = 10
+            items.positionTop = 40
+            reportFunctions.AddText(report, items, boekingen.reportTitel & " " & boekingen.printDatum)
+            GeneralFunctions.Fase = 20
+            Dim koppen As New List(Of String) From {"Wg", "Werknemer"}
+            For d = 0 To 12
+                koppen.Add(If(eerstePeriode + d <= laatstePeriode, (eerstePeriode + d).ToString, ""))
+            Next
+            koppen.Add("Totaal")
+            items.tableName = "TabelBoekingen"
+            items.fontSize = 7
+            items.positionTop = 50
+            items.tableColumnHeaders = koppen.ToArray
+            items.tableColumnWidths = New String() {"10mm", "60mm", "12mm", "12mm", "12mm", "12mm", "12mm", "12mm", "12mm", "12mm", "12mm", "12mm", "12mm", "12mm", "12mm", "15mm"}
+            reportFunctions.AddTable(report, items)
+            PrintFunctions.FillTableRangeBoekingen(report, items.tableName, eerstePeriode, boekingen)
+            cpp_PrintPreview.Document = report
+        Catch ex As Exception
+            GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - PrintActions" : GeneralFunctions.ErPres()
+        End Try
+    End Sub
+
     Private Sub frm_CheckBoekingen_MouseWheel(sender As Object, e As MouseEventArgs) Handles Me.MouseWheel
         Try
             GeneralFunctions.Fase = 0 : GeneralFunctions.ErBnaam = ""
@@ -244,7 +285,7 @@ Public Class frm_CheckBoekingen
             Dim PdfNaam As String : Dim b As Integer = 0
             ' Counts the employers but stops at 2, so b ends as 0, 1 or 2. Only b = 1, meaning
             ' exactly one employer, is treated apart.
-            For Each emp In boekingen.listBoekingenPerWerkgever
+            For Each emp As objBoekingenPerWerkgever In boekingen.listBoekingenPerWerkgever
                 b += 1 : If b > 1 Then Exit For
             Next
             sfd_SaveAsPdf.Title = "Checklist in Pdf opslaan als" : sfd_SaveAsPdf.FileName = "ChecklistBoekingen.pdf"

@@ -180,6 +180,41 @@ Public Class frm_FondsenLijst
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Builds the funds list: title with print date and one table filled by FillTableRangeFondsen.
+    ''' </summary>
+    Private Sub PrintActions()
+        Dim items As SelnoDor.ReportLayOutItems
+        Dim headerFooter(6) As String
+        Try
+            SelnoDor.GeneralFunctions.Fase = 711
+            report.DocumentInfo.Title = "LogiSal "
+            report.DocumentInfo.Subject = "Fondsenlijst "
+            cpp_PrintPreview.PreviewPane.PrintOptions.PageScaling = PageScalingEnum.PageBestFit
+            report.PageLayout.PageSettings.Landscape = False
+            report.PageLayout.PageSettings.PaperKind = Printing.PaperKind.A4
+            items = reportFunctions.GetReportDefaultItems()
+            reportFunctions.SetReportMargins(report, items)
+            GetHeaderFooterGegevens(headerFooter, False)
+            reportFunctions.SetHeaderFooter(report, items, headerFooter, Nothing)
+            items.positionLeft = 10
+            items.positionTop = 40
+            reportFunctions.AddText(report, items, printGegevens.reportTitel & " " & printGegevens.printDatum)
+            SelnoDor.GeneralFunctions.Fase = 20
+            items.tableName = "TabelFondsen"
+            items.fontSize = 7
+            items.positionTop = 50
+            items.tableColumnHeaders = New String() {"Fonds", "Sector", "Franchise", "Maximum", "% Werkgever", "% Werknemer", "Leeftijd", "Jaar", "Nr"}
+            items.tableColumnWidths = New String() {"55mm", "22mm", "18mm", "18mm", "16mm", "16mm", "12mm", "10mm", "10mm"}
+            reportFunctions.AddTable(report, items)
+            PrintFunctions.FillTableRangeFondsen(report, items.tableName, printGegevens.listFondsen)
+            cpp_PrintPreview.Document = report
+        Catch ex As Exception
+            SelnoDor.GeneralFunctions.ErModule = "Instellingen - frm_FondsenLijst - PrintActions"
+            SelnoDor.GeneralFunctions.ErPres()
+        End Try
+    End Sub
+
     Public WriteOnly Property SetPrintGegevens As objFondsen
         Set(value As objFondsen)
             printGegevens = value

@@ -154,6 +154,42 @@ Public Class frm_JaarBestandPrint
             Cursor = Cursors.Default
         End Try
     End Sub
+    ''' <summary>
+    ''' Builds the control list of the links between the deductions of each employer and the funds:
+    ''' title, info line and one table filled by FillTableRangeJaarBestand.
+    ''' </summary>
+    Private Sub PrintActions()
+        Dim items As ReportLayOutItems
+        Dim headerFooter(6) As String
+        Try
+            Fase = 711
+            report.DocumentInfo.Title = "LogiSal "
+            report.DocumentInfo.Subject = "Controle koppelingen "
+            cpp_PrintPreview.PreviewPane.PrintOptions.PageScaling = C1.C1Preview.PageScalingEnum.PageBestFit
+            report.PageLayout.PageSettings.Landscape = False
+            report.PageLayout.PageSettings.PaperKind = Printing.PaperKind.A4
+            items = reportFuncties.GetReportDefaultItems()
+            reportFuncties.SetReportMargins(report, items)
+            GetHeaderFooterGegevens(headerFooter, False)
+            reportFuncties.SetHeaderFooter(report, items, headerFooter, Nothing)
+            items.positionLeft = 10
+            items.positionTop = 40
+            reportFuncties.AddText(report, items, printGegevens.reportTitel & " " & printGegevens.printDatum)
+            items.positionToPreviousControl = True
+            reportFuncties.AddText(report, items, printGegevens.info)
+            Fase = 20
+            items.tableName = "TabelJaarBestand"
+            items.fontSize = 7
+            items.tableColumnHeaders = New String() {"Nr", "Inhouding", "Gekoppeld aan", "Actief", "Wg-deel wg", "Wn-deel wg", "Wg-deel fonds", "Wn-deel fonds", "Jaar"}
+            items.tableColumnWidths = New String() {"8mm", "42mm", "42mm", "10mm", "16mm", "16mm", "16mm", "16mm", "12mm"}
+            reportFuncties.AddTable(report, items)
+            PrintFunctions.FillTableRangeJaarBestand(report, items.tableName, printGegevens.listInhoudingen)
+            cpp_PrintPreview.Document = report
+        Catch ex As Exception
+            ErModule = "Instellingen - frm_JaarbestandPrint - PrintActions"
+            ErPres()
+        End Try
+    End Sub
     Private Sub cmdX_Click(sender As Object, e As EventArgs) Handles cmd_Einde.Click
         Try
             Fase = 0

@@ -314,8 +314,8 @@ Public Class frm_Reorg
 
             Fase = 103
             For Each foundDirectory In directories
-                WGdirs(fileTeller) = foundDirectory.Substring(foundDirectory.LastIndexOf("\") + 1)
-                lst_Logboek.Items.Add(foundDirectory.Substring(foundDirectory.LastIndexOf("\") + 1))
+                WGdirs(fileTeller) = Path.GetFileName(foundDirectory)
+                lst_Logboek.Items.Add(Path.GetFileName(foundDirectory))
                 lst_Logboek.SelectedIndex = lst_Logboek.Items.Count - 1
                 Me.Refresh()
 
@@ -370,7 +370,7 @@ Public Class frm_Reorg
             Fase = 205
             For Each foundFile In Directory.GetFiles(filesInPad)
                 Fase = 207
-                bestanden(fileTeller) = foundFile.Replace(filesInPad, "").ToUpper
+                bestanden(fileTeller) = Path.GetFileName(foundFile).ToUpper
                 fileTeller += 1
             Next
             Fase = 209
@@ -761,7 +761,7 @@ Public Class frm_Reorg
         Try
             Fase = 0
 
-            Commando = Pad & wgNummer & "\" & wgNummer & "afd.dat"
+            Commando = Pad & wgNummer.ToString("000") & "\" & wgNummer.ToString("000") & "afd.dat"
             ErBnaam = Commando
 
             Fase = 10

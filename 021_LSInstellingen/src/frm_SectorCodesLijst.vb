@@ -262,6 +262,60 @@ Public Class frm_SectorCodesLijst
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Builds the sector list: each sector of sectoren.fix with the WHK premium funds linked to it
+    ''' (fondsen.fix column 15 is "HK=" and the sector code), with their employer and employee
+    ''' percentages and year. A sector without such a fund gets a row of its own.
+    ''' </summary>
+    Private Sub PrintActions()
+        Dim items As ReportLayOutItems
+        Dim headerFooter(6) As String
+        Dim rij As Integer = 1
+        Try
+            Fase = 711
+            report.DocumentInfo.Title = "LogiSal "
+            report.DocumentInfo.Subject = "Sectorlijst "
+            cpp_PrintPreview.PreviewPane.PrintOptions.PageScaling = PageScalingEnum.PageBestFit
+            report.PageLayout.PageSettings.Landscape = False
+            report.PageLayout.PageSettings.PaperKind = PaperKind.A4
+            items = reportFunctions.GetReportDefaultItems()
+            reportFunctions.SetReportMargins(report, items)
+            GetHeaderFooterGegevens(headerFooter, False)
+            reportFunctions.SetHeaderFooter(report, items, headerFooter, Nothing)
+            items.positionLeft = 10
+            items.positionTop = 40
+            reportFunctions.AddText(report, items, "Sectoren en WHK premies. Geprint op " & Date.Today.ToLongDateString & " " & TimeOfDay.ToLongTimeString)
+            Fase = 20
+            items.tableName = "TabelSectoren"
+            items.fontSize = 7
+            items.positionTop = 50
+            items.tableColumnHeaders = New String() {"Sector", "Omschrijving", "WHK premie", "% Werkgever", "% Werknemer", "Jaar"}
+            items.tableColumnWidths = New String() {"14mm", "60mm", "60mm", "18mm", "18mm", "12mm"}
+            reportFunctions.AddTable(report, items)
+            Dim tabel As RenderTable = reportFunctions.FindTable(report, items.tableName)
+            For s = 1 To Sectlaatste
+                Dim code As String = Strings.Left(Sectoren(s), 3)
+                Dim eersteRij As Integer = rij
+                tabel.Cells(rij, 0).Text = code
+                tabel.Cells(rij, 1).Text = Mid(Sectoren(s), 5)
+                For f = 1 To LvpLaatste
+                    If lvp6(f, 15) = "HK=" & code Then
+                        tabel.Cells(rij, 2).Text = lvp6(f, 2)
+                        tabel.Cells(rij, 3).Text = FormatNumber(lvp6(f, 7), 4, False, False, False, 0)
+                        tabel.Cells(rij, 4).Text = FormatNumber(lvp6(f, 8), 4, False, False, False, 0)
+                        tabel.Cells(rij, 5).Text = lvp6(f, 3)
+                        rij += 1
+                    End If
+                Next
+                If rij = eersteRij Then rij += 1
+            Next
+            cpp_PrintPreview.Document = report
+        Catch ex As Exception
+            ErModule = "Instellingen - frm_SectorCodesLijst - PrintActions"
+            ErPres()
+        End Try
+    End Sub
+
     Private Sub frm_SectorCodesLijst_MouseWheel(sender As Object, e As MouseEventArgs) Handles MyBase.MouseWheel
         Try
             Fase = 0 : ErBnaam = ""

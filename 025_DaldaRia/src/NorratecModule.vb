@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Net.Http
 Imports Newtonsoft.Json
 

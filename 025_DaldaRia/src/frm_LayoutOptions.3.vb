@@ -49,7 +49,7 @@ Partial Public Class frm_LayoutOptions
 
             Fase = 40
             Sv(18) = Convert.ToInt32(Me.chk_LicentieHouderPrint.Checked).ToString
-            Sv(19) = Convert.ToInt32(Me.chk_LogiSalPrint.Checked).ToString
+            Sv(19) = Convert.ToInt32(Me.chk_SelnoDorPrint.Checked).ToString
             Sv(10) = (If(lgs_PositieLicentieHouder.GetalAsInteger <= 0, "", lgs_PositieLicentieHouder.GetalAsFormatted)).ToString
             Sv(11) = Me.txt_LicFontName.Text
             ' Font sizes are copied as typed text.
@@ -60,7 +60,7 @@ Partial Public Class frm_LayoutOptions
             ' The slot holds the list position counted from 1. With nothing selected SelectedIndex
             ' is -1, which stores "0".
             Sv(23) = (Me.lst_Weergave.SelectedIndex + 1).ToString
-            Sv(20) = (If(lgs_PositieLogisal.GetalAsInteger <= 0, "", lgs_PositieLogisal.GetalAsFormatted)).ToString
+            Sv(20) = (If(lgs_PositieSelnodor.GetalAsInteger <= 0, "", lgs_PositieSelnodor.GetalAsFormatted)).ToString
 
             Fase = 50
             'Netto-salarisstrook informatie - werkgever - werknemer

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports SelnoDor
-
 ''' <summary>
 ''' The login of the multi-user version: a name from the user list (SUP and Users) and the
 ''' password kept in user&lt;name&gt;.kop, read the way frm_Gebruiker reads it.
@@ -18,7 +15,7 @@ Public Class frm_LoginUser
                 If If(naam, "").Trim.Length <> 0 Then cbo_Gebruiker.Items.Add(naam)
             Next
         Catch ex As Exception
-            ErModule = "LS_LogiSalStart - frm_LoginUser - frm_LoginUser_Load"
+            ErModule = "SelnoDorStart - frm_LoginUser - frm_LoginUser_Load"
             ErPres()
         End Try
     End Sub
@@ -42,7 +39,7 @@ Public Class frm_LoginUser
             gebruiker.WriteFile()
             Return True
         Catch ex As Exception
-            ErModule = "LS_LogiSalStart - frm_LoginUser - CheckLogin"
+            ErModule = "SelnoDorStart - frm_LoginUser - CheckLogin"
             ErPres()
             Return False
         End Try

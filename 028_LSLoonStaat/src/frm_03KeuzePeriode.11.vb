@@ -41,7 +41,7 @@ Partial Public Class frm_03KeuzePeriode
             If blokLoonStaatWettelijk = True Then
                 LoonstaatWettelijk2Csv(loonStaatPrint, data)
             End If
-            If blokLoonStaatLogiSal = True Then
+            If blokLoonStaatSelnoDor = True Then
                 LoonstaatLogiSal2Csv(loonStaatPrint, data)
             End If
             If blokInhoudingenWn = True Then

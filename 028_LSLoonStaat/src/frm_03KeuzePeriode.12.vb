@@ -269,7 +269,7 @@ Partial Public Class frm_03KeuzePeriode
                  & grondSlagHeaders.grondSlagHeader9 & SeparC _
                  & grondSlagHeaders.grondSlagHeader10 & Environment.NewLine
             For Each objLoonStaatWerknemer As objWerkNemer In loonStaatPrint.listLoonStaatWerknemer
-                Dim cvTotaal As objGrondSlagenTotaal = objLoonStaatWerknemer.listGrondSlagenTotaal
+                Dim cvTotaal As List(Of objGrondSlagTotaalPeriodes) = objLoonStaatWerknemer.listGrondSlagenTotaal
                 For Each cv As objGrondSlagen In objLoonStaatWerknemer.listGrondSlagen
                     ' Lines whose description is exactly "Totaal deze periode" are left out, so
                     ' per-period total lines do not appear next to the detail lines.

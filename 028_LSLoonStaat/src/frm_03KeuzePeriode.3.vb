@@ -56,7 +56,7 @@ Partial Public Class frm_03KeuzePeriode
          GeneralFunctions.Fase = 0
          GeneralFunctions.ErBnaam = ""
          LoonStaatGeneral.blokLoonStaatWettelijk = chk_LoonstaatWettelijk.Checked
-         LoonStaatGeneral.blokLoonStaatLogiSal = chk_LoonstaatLogiSal.Checked
+         LoonStaatGeneral.blokLoonStaatSelnoDor = chk_LoonstaatLogiSal.Checked
          LoonStaatGeneral.blokInhoudingenWn = chk_SpecificatieInhoudingen.Checked
          LoonStaatGeneral.blokInhoudingenWg = chk_SpecificatiePremiesWg.Checked
          LoonStaatGeneral.blokDiversen = chk_Diversen.Checked
@@ -68,7 +68,7 @@ Partial Public Class frm_03KeuzePeriode
          If includeCheck Then
             ' alleenTotalenWerkgever does not count as a block. With only that option ticked, the
             ' check fails.
-            If Not LoonStaatGeneral.blokLoonStaatWettelijk And Not LoonStaatGeneral.blokLoonStaatLogiSal And Not LoonStaatGeneral.blokInhoudingenWn And Not LoonStaatGeneral.blokInhoudingenWg And Not LoonStaatGeneral.blokDiversen And Not LoonStaatGeneral.blokLoonCodes And Not LoonStaatGeneral.blokReserveringen And Not LoonStaatGeneral.blokGrondSlagen And Not LoonStaatGeneral.blokMutaties Then
+            If Not LoonStaatGeneral.blokLoonStaatWettelijk And Not LoonStaatGeneral.blokLoonStaatSelnoDor And Not LoonStaatGeneral.blokInhoudingenWn And Not LoonStaatGeneral.blokInhoudingenWg And Not LoonStaatGeneral.blokDiversen And Not LoonStaatGeneral.blokLoonCodes And Not LoonStaatGeneral.blokReserveringen And Not LoonStaatGeneral.blokGrondSlagen And Not LoonStaatGeneral.blokMutaties Then
                MessageBox.Show("U dient minimaal 1 van de blokken te selecteren.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                Return False
             End If
@@ -125,7 +125,7 @@ Partial Public Class frm_03KeuzePeriode
             End If
 
             ' A True result is treated as the end date lying before the start date.
-            If lgs_TijdvakVan.ControleOpDatum(lgs_TijdvakTM.DatumAsDagMaand) Then
+            If lgs_TijdvakVan.ControleOpDatum(lgs_TijdvakTM.DatumAsDagMaand, SelnoDor.SelnoDorDateBox.CheckOpties.groterDan) Then
                MessageBox.Show("Veld 'Datum tot en met' is kleiner dan veld 'Datum van'.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                lgs_TijdvakTM.Reset(False)
                lgs_TijdvakTM.Focus()
@@ -155,7 +155,7 @@ Partial Public Class frm_03KeuzePeriode
          GeneralFunctions.Fase = 0
          GeneralFunctions.ErBnaam = ""
          chk_LoonstaatWettelijk.Checked = LoonStaatGeneral.blokLoonStaatWettelijk
-         chk_LoonstaatLogiSal.Checked = LoonStaatGeneral.blokLoonStaatLogiSal
+         chk_LoonstaatLogiSal.Checked = LoonStaatGeneral.blokLoonStaatSelnoDor
          chk_SpecificatieInhoudingen.Checked = LoonStaatGeneral.blokInhoudingenWn
          chk_SpecificatiePremiesWg.Checked = LoonStaatGeneral.blokInhoudingenWg
          chk_Diversen.Checked = LoonStaatGeneral.blokDiversen
@@ -271,7 +271,7 @@ Partial Public Class frm_03KeuzePeriode
 
          Else
             If rdb_Tijdvak.Checked Then
-               If GeneralFunctions.DateDifference(LoonStaatGeneral.tijdvakVan.ToString, "01-01-" & GeneralFunctions.instellingen.boekJaar, GeneralFunctions.returnType.days) = 0 Then
+               If GeneralFunctions.DateDifference(LoonStaatGeneral.tijdvakVan.ToString, "01-01-" & GeneralFunctions.instellingen.boekJaar, GeneralFunctions.returnType.dagen) = 0 Then
                   GetCumulatievenBegin(loonStaatWerkNemer)
                End If
             Else
@@ -319,7 +319,7 @@ Partial Public Class frm_03KeuzePeriode
                slipCounter += 1
 
                ' Both the legal and the LogiSal statement are filled by the same reader.
-               If LoonStaatGeneral.blokLoonStaatWettelijk Or LoonStaatGeneral.blokLoonStaatLogiSal Then
+               If LoonStaatGeneral.blokLoonStaatWettelijk Or LoonStaatGeneral.blokLoonStaatSelnoDor Then
                   GetGegevensLoonStaatWettelijk(loonStaatWerkNemer)
                End If
 

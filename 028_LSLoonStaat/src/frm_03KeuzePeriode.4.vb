@@ -17,7 +17,7 @@ Partial Public Class frm_03KeuzePeriode
             ' VB's And and Or evaluate both sides, so Count is read even when the block is
             ' switched off, and the list must exist either way. An empty list gets no total row at
             ' all. Both flags feed the same statutory list.
-            If (LoonStaatGeneral.blokLoonStaatWettelijk Or LoonStaatGeneral.blokLoonStaatLogiSal) And LoonStaatWerkNemer.listWettelijkeLoonStaat.Count <> 0 Then
+            If (LoonStaatGeneral.blokLoonStaatWettelijk Or LoonStaatGeneral.blokLoonStaatSelnoDor) And LoonStaatWerkNemer.listWettelijkeLoonStaat.Count <> 0 Then
                 Dim objTotal As New objWettelijkeLoonStaat
                 objTotal.periode = "Totaal"
                 For Each objTotaalTmp In LoonStaatWerkNemer.listWettelijkeLoonStaat

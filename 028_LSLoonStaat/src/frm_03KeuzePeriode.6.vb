@@ -14,8 +14,8 @@ Partial Public Class frm_03KeuzePeriode
 
             ' Reset at the start so values left by an earlier call do not remain while this method
             ' runs.
-            SelnoDor.Fase = 0
-            SelnoDor.ErBnaam = ""
+            SelnoDor.GeneralFunctions.Fase = 0
+            SelnoDor.GeneralFunctions.ErBnaam = ""
 
             With objReserveringVrijval
                 ' Integer.Parse drops leading zeros and surrounding spaces, so " 07" becomes "7".
@@ -148,8 +148,8 @@ Partial Public Class frm_03KeuzePeriode
             End With
 
         Catch ex As Exception
-            SelnoDor.ErModule = "LoonStaat-frm_03KeuzePeriode-GetGegevensReserveringenVrijval"
-            SelnoDor.ErPres()
+            SelnoDor.GeneralFunctions.ErModule = "LoonStaat-frm_03KeuzePeriode-GetGegevensReserveringenVrijval"
+            SelnoDor.GeneralFunctions.ErPres()
         End Try
     End Sub
 
@@ -160,8 +160,8 @@ Partial Public Class frm_03KeuzePeriode
 
         Try
 
-            SelnoDor.Fase = 0
-            SelnoDor.ErBnaam = ""
+            SelnoDor.GeneralFunctions.Fase = 0
+            SelnoDor.GeneralFunctions.ErBnaam = ""
 
             With objReserveringOpbouw
                 .periode = Integer.Parse(SL(1, 2)).ToString
@@ -248,16 +248,16 @@ Partial Public Class frm_03KeuzePeriode
 
             End With
         Catch ex As Exception
-            SelnoDor.ErModule = "LoonStaat - frm_03KeuzePeriode - GetGegevensReserveringenOpbouw"
-            SelnoDor.ErPres()
+            SelnoDor.GeneralFunctions.ErModule = "LoonStaat - frm_03KeuzePeriode - GetGegevensReserveringenOpbouw"
+            SelnoDor.GeneralFunctions.ErPres()
         End Try
     End Sub
 
     Private Sub GetGegevensGrondSlagenTotalen(ByRef loonStaatWerkNemer As objWerkNemer)
 
         Try
-            SelnoDor.Fase = 0
-            SelnoDor.ErBnaam = ""
+            SelnoDor.GeneralFunctions.Fase = 0
+            SelnoDor.GeneralFunctions.ErBnaam = ""
             'ALLES
             Dim objGrondSlagTotaal As New objGrondSlagTotaalPeriodes
             objGrondSlagTotaal.omschrijving = "Totaal t/m deze periode"
@@ -284,8 +284,8 @@ Partial Public Class frm_03KeuzePeriode
 
 
         Catch ex As Exception
-            SelnoDor.ErModule = "LoonStaat - frm_03KeuzePeriode - GetGegevensGrondSlagenTotalen"
-            SelnoDor.ErPres()
+            SelnoDor.GeneralFunctions.ErModule = "LoonStaat - frm_03KeuzePeriode - GetGegevensGrondSlagenTotalen"
+            SelnoDor.GeneralFunctions.ErPres()
         End Try
 
     End Sub
@@ -305,11 +305,11 @@ Partial Public Class frm_03KeuzePeriode
         Dim totGs10 As Double = 0.0
 
         Try
-            SelnoDor.Fase = 0
-            SelnoDor.ErBnaam = ""
+            SelnoDor.GeneralFunctions.Fase = 0
+            SelnoDor.GeneralFunctions.ErBnaam = ""
             ' Fase marks the step reached: 100 for the row loop, 300 for the subsidy, 400 for the
             ' totals.
-            SelnoDor.Fase = 100
+            SelnoDor.GeneralFunctions.Fase = 100
             For sl1 As Integer = 20 To SlLaatste - 1
                 Dim objGrondSlagen As New objGrondSlagen
                 objGrondSlagen.periode = Integer.Parse(SL(1, 2)).ToString
@@ -348,7 +348,7 @@ Partial Public Class frm_03KeuzePeriode
             Next
 
             'adding subsidie to kosten in grondSlagen
-            SelnoDor.Fase = 300
+            SelnoDor.GeneralFunctions.Fase = 300
             Dim objGrondSlagenSubsidie As New objGrondSlagen
             GetKostprijsSubsidies(objGrondSlagenSubsidie, 0)
             ' The subsidy row is added only when its cost price is nonzero.
@@ -361,7 +361,7 @@ Partial Public Class frm_03KeuzePeriode
 
 
             'Totalen van de grondSlagen kalkuleren
-            SelnoDor.Fase = 400
+            SelnoDor.GeneralFunctions.Fase = 400
             Dim grondSlagenTotaal As New objGrondSlagen
             ' The total row carries no periode or loonCode and is always added last, after any
             ' subsidy row.
@@ -380,8 +380,8 @@ Partial Public Class frm_03KeuzePeriode
             loonStaatWerkNemer.listGrondSlagen.Add(grondSlagenTotaal)
 
         Catch ex As Exception
-            SelnoDor.ErModule = "LoonStaat - frm_03KeuzePeriode - GetGegevensGrondSlagen"
-            SelnoDor.ErPres()
+            SelnoDor.GeneralFunctions.ErModule = "LoonStaat - frm_03KeuzePeriode - GetGegevensGrondSlagen"
+            SelnoDor.GeneralFunctions.ErPres()
         End Try
     End Sub
 
@@ -390,8 +390,8 @@ Partial Public Class frm_03KeuzePeriode
         Dim objDiversen As New objLoonStaatDiversen
 
         Try
-            SelnoDor.Fase = 0
-            SelnoDor.ErBnaam = ""
+            SelnoDor.GeneralFunctions.Fase = 0
+            SelnoDor.GeneralFunctions.ErBnaam = ""
             With objDiversen
                 .periode = Integer.Parse(SL(1, 2)).ToString
                 .afdeling = SL(1, 5)
@@ -413,8 +413,8 @@ Partial Public Class frm_03KeuzePeriode
             End With
 
         Catch ex As Exception
-            SelnoDor.ErModule = "LoonStaat - frm_03KeuzePeriode - GetGegevensDiversen"
-            SelnoDor.ErPres()
+            SelnoDor.GeneralFunctions.ErModule = "LoonStaat - frm_03KeuzePeriode - GetGegevensDiversen"
+            SelnoDor.GeneralFunctions.ErPres()
         End Try
 
     End Sub

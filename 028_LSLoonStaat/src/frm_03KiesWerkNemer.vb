@@ -176,7 +176,7 @@ Public Class frm_03KiesWerkNemer
 			' These flags are reset on every call; the Select below then switches on the block its
 			' report needs.
 			blokLoonStaatWettelijk = True
-			blokLoonStaatLogiSal = False
+			blokLoonStaatSelnoDor = False
 
 			blokInhoudingenWn = False
 			blokInhoudingenWg = False
@@ -264,7 +264,7 @@ Public Class frm_03KiesWerkNemer
 
             objWg.Sorteer(objWgs, rdb_WerkGeverNummer.Checked)
 
-            For Each wg In objWgs
+            For Each wg As objListWerkGever In objWgs
                 intCounter += 1
                 lst_WerkGevers.Items.Add(wg.nummer & " " & wg.naam)
 

@@ -398,8 +398,8 @@ Public Class frm_03PrintLoonStaat
                     Call PrintBlokLoonStaatWettelijk(rptitems, loonstaatWerknemer, werknemerTeller)
                 End If
 
-                If blokLoonStaatLogiSal Then
-                    Call PrintBlokLoonStaatLogiSal(rptitems, loonstaatWerknemer, werknemerTeller)
+                If blokLoonStaatSelnoDor Then
+                    Call PrintBlokLoonStaatSelnoDor(rptitems, loonstaatWerknemer, werknemerTeller)
                 End If
 
                 If blokInhoudingenWn Then
@@ -457,11 +457,11 @@ Public Class frm_03PrintLoonStaat
                     Call PrintBlokLoonStaatWettelijkTotalen(rptitems, loonStaatPrint.listLoonStaatWerknemer)
                 End If
 
-                If blokLoonStaatLogiSal Then
+                If blokLoonStaatSelnoDor Then
                     ' In this section each block after the first is preceded by a blank line. In
                     ' PrintActionsAlleenTotalen the blank line follows each block instead.
                     Call reportFunctions.AddLegeRegel(report, rptitems, 1)
-                    Call PrintBlokLoonStaatLogiSalTotalen(rptitems, loonStaatPrint.listLoonStaatWerknemer)
+                    Call PrintBlokLoonStaatSelnoDorTotalen(rptitems, loonStaatPrint.listLoonStaatWerknemer)
                 End If
 
                 If blokInhoudingenWn Then
@@ -819,6 +819,321 @@ Public Class frm_03PrintLoonStaat
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Adds the title and the empty table of one block, laid out as in PrintBlokMutaties. The first
+    ''' tekstBreedtes.Length columns hold text, aligned left with those widths; the other columns
+    ''' hold amounts, aligned right, each bedragBreedte wide. The fill routine in PrintFunctions
+    ''' finds the table by the name left in reportItems.tableName.
+    ''' </summary>
+    Private Sub AddBlokTabel(ByRef reportItems As ReportLayOutItems, ByVal titel As String, ByVal tabelName As String, ByVal headers As String(), ByVal tekstBreedtes As String(), ByVal bedragBreedte As String)
+
+        reportItems.fontBold = True
+        reportItems.positionLeft = 10
+        reportItems.fontSize = 8
+        reportFunctions.AddText(report, reportItems, titel)
+
+        reportItems.tableName = tabelName
+        reportItems.fontBold = False
+        reportItems.fontSize = 6
+        reportItems.positionLeft = 10
+        If (WG(40) + Space(17)).Substring(16, 1) = "1" Then
+            reportItems.backColor = Color.White
+        Else
+            reportItems.backColor = Color.LightGray
+        End If
+        reportItems.positionToPreviousControl = True
+        reportItems.positionTop = 2
+
+        Dim breedtes(headers.Length - 1) As String
+        Dim uitlijning(headers.Length - 1) As AlignHorzEnum
+        For i As Integer = 0 To headers.Length - 1
+            breedtes(i) = If(i < tekstBreedtes.Length, tekstBreedtes(i), bedragBreedte)
+            uitlijning(i) = If(i < tekstBreedtes.Length, AlignHorzEnum.Left, AlignHorzEnum.Right)
+        Next
+        reportItems.tableColumnHeaders = headers
+        reportItems.tableColumnWidths = breedtes
+        reportItems.alignment = uitlijning
+        reportFunctions.AddTable(report, reportItems)
+    End Sub
+
+    ''' <summary>
+    ''' The column titles of one group of ten deductions (0 = deductions 1-10, 1 = 11-20, 2 = 21-30)
+    ''' behind the first column; deduction i is named in WG(30 * i + 20). Nothing when none of the
+    ''' ten has a name, so an unused group is not printed.
+    ''' </summary>
+    Private Function InhoudingHeaders(ByVal eersteKolom As String, ByVal inhoudingTeller As Integer) As String()
+        Dim headers As New List(Of String) From {eersteKolom}
+        For i As Integer = inhoudingTeller * 10 + 1 To inhoudingTeller * 10 + 10
+            headers.Add(Trim(WG(30 * i + 20)))
+        Next
+        If headers.Skip(1).All(Function(h) h = "") Then Return Nothing
+        Return headers.ToArray
+    End Function
+
+    Private Sub PrintBlokLoonStaatWettelijk(ByRef reportItems As ReportLayOutItems, ByRef werkNemer As objWerkNemer, ByVal werkNemerTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            AddBlokTabel(reportItems, "Wettelijke loonstaat", "WettelijkA" & werkNemerTeller, {"Periode", "Datum", "NumIV", "Loon in geld", "Loon anders", "Aftrekposten", "SV-loon", "Zvw-loon", "LH-loon", "Loonheffing", "Bijdrage Zvw"}, {"12mm", "16mm", "12mm"}, "17mm")
+            Call PrintFunctions.FillTableRangeWettelijkeLoonStaat1(report, reportItems.tableName, werkNemer.listWettelijkeLoonStaat)
+
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            AddBlokTabel(reportItems, "Wettelijke loonstaat: betaald en kortingen", "WettelijkB" & werkNemerTeller, {"Periode", "Datum", "Betaald", "Netto", "Arbeidskorting", "Levensloopkorting", "Recht THK", "Tijdelijke LH-korting", "Jonggehandicapte", "Werkbonus"}, {"12mm", "16mm"}, "18mm")
+            Call PrintFunctions.FillTableRangeWettelijkeLoonStaat2(report, reportItems.tableName, werkNemer.listWettelijkeLoonStaat)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokLoonStaatWettelijk"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokLoonStaatSelnoDor(ByRef reportItems As ReportLayOutItems, ByRef werkNemer As objWerkNemer, ByVal werkNemerTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            AddBlokTabel(reportItems, "Loonstaat", "LoonStaat" & werkNemerTeller, {"Periode", "Datum", "Dagen", "Grondslag loon", "Loon gewoon", "Loon bijzonder", "Overig", "SV-loon", "LH-loon", "Loonheffing", "Inhouding", "Netto", "Arbeidskorting"}, {"12mm", "16mm"}, "13mm")
+            Call PrintFunctions.FillTableRangeLogiSalLoonStaat(report, reportItems.tableName, werkNemer.listWettelijkeLoonStaat)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokLoonStaatSelnoDor"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokInhoudingenWn(ByRef reportItems As ReportLayOutItems, ByRef werkNemer As objWerkNemer, ByVal werkNemerTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            For inhoudingTeller As Integer = 0 To 2
+                Dim headers As String() = InhoudingHeaders("Periode", inhoudingTeller)
+                If headers IsNot Nothing Then
+                    reportFunctions.AddLegeRegel(report, reportItems, 1)
+                    AddBlokTabel(reportItems, "Specificatie van de inhoudingen", "InhoudingenWn" & inhoudingTeller & "_" & werkNemerTeller, headers, {"12mm"}, "16mm")
+                    Call PrintFunctions.FillTableRangeLoonStaatInhoudingenWn(report, reportItems.tableName, werkNemer.listInhoudingenWn, inhoudingTeller)
+                End If
+            Next
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokInhoudingenWn"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokInhoudingenWg(ByRef reportItems As ReportLayOutItems, ByRef werkNemer As objWerkNemer, ByVal werkNemerTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            For inhoudingTeller As Integer = 0 To 2
+                Dim headers As String() = InhoudingHeaders("Periode", inhoudingTeller)
+                If headers IsNot Nothing Then
+                    reportFunctions.AddLegeRegel(report, reportItems, 1)
+                    AddBlokTabel(reportItems, "Specificatie van de werkgeverspremies", "InhoudingenWg" & inhoudingTeller & "_" & werkNemerTeller, headers, {"12mm"}, "16mm")
+                    Call PrintFunctions.FillTableRangeLoonStaatInhoudingenWG(report, reportItems.tableName, werkNemer.listInhoudingenWg, inhoudingTeller)
+                End If
+            Next
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokInhoudingenWg"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokDiversen(ByRef reportItems As ReportLayOutItems, ByRef werkNemer As objWerkNemer, ByVal werkNemerTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            AddBlokTabel(reportItems, "Diverse gegevens", "Diversen" & werkNemerTeller, {"Periode", "Afdeling", "Per/Cum", "Ziektedagen", "Kostprijs", "Leeftijd", "Uren", "Normuren", "Overuren", "Contracturen", "Parttimefactor", "Levensloopkorting", "Tabel LH-korting"}, {"12mm", "20mm"}, "13mm")
+            Call PrintFunctions.FillTableRangeLoonstaatDiversen(report, reportItems.tableName, werkNemer.listDiversen)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokDiversen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokLoonCodes(ByRef reportItems As ReportLayOutItems, ByRef werkNemer As objWerkNemer, ByVal headers As obj10LoonCodesHeaders, ByVal werkNemerTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            With headers
+                AddBlokTabel(reportItems, "Looncodes", "LoonCodes" & werkNemerTeller, {.periodeHeader, .loonCode1Header, .loonCode2Header, .loonCode3Header, .loonCode4Header, .loonCode5Header, .loonCode6Header, .loonCode7Header, .loonCode8Header, .loonCode9Header, .loonCode10Header}, {"12mm"}, "16mm")
+            End With
+            Call PrintFunctions.FillTableRangeLoonStaatLoonCodes(report, reportItems.tableName, werkNemer.listLoonCodes)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokLoonCodes"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokReserveringen(ByRef reportItems As ReportLayOutItems, ByRef werkNemer As objWerkNemer, ByVal headers As objReserveringHeaders, ByVal werkNemerTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            Dim kolommen As String()
+            With headers
+                kolommen = {.periodeHeader, .reserveringHeader1, .reserveringHeader2, .reserveringHeader3, .reserveringHeader4, .reserveringHeader5, .reserveringHeader6, .reserveringHeader7, .reserveringHeader8, .reserveringHeader9}
+            End With
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            AddBlokTabel(reportItems, "Reserveringen: opbouw", "ReserveringenOpbouw" & werkNemerTeller, kolommen, {"12mm"}, "17mm")
+            Call PrintFunctions.FillTableRangeLoonStaatReserveringenOpbouw(report, reportItems.tableName, werkNemer.listReserveringenOpbouw)
+
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            AddBlokTabel(reportItems, "Reserveringen: vrijval", "ReserveringenVrijval" & werkNemerTeller, kolommen, {"12mm"}, "17mm")
+            Call PrintFunctions.FillTableRangeLoonStaatReserveringenVrijval(report, reportItems.tableName, werkNemer.listReserveringenVrijval)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokReserveringen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokGrondSlagen(ByRef reportItems As ReportLayOutItems, ByRef werkNemer As objWerkNemer, ByVal headers As objGrondSlagHeaders, ByVal werkNemerTeller As Integer)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            With headers
+                AddBlokTabel(reportItems, "De opbouw van de grondslagen", "GrondSlagen" & werkNemerTeller, {"Per", "Lk", "Omschrijving", "Kostprijs", .grondSlagHeader1, .grondSlagHeader2, .grondSlagHeader3, .grondSlagHeader4, .grondSlagHeader5, .grondSlagHeader6, .grondSlagHeader7, .grondSlagHeader8, .grondSlagHeader9, .grondSlagHeader10}, {"8mm", "8mm", "30mm"}, "12mm")
+            End With
+            Call PrintFunctions.FillTableRangeLoonStaatGrondSlagen(report, reportItems.tableName, werkNemer.listGrondSlagen, werkNemer.listGrondSlagenTotaal)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokGrondSlagen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokLoonStaatWettelijkTotalen(ByRef reportItems As ReportLayOutItems, ByVal list As List(Of objWerkNemer))
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            AddBlokTabel(reportItems, "Totalen wettelijke loonstaat", "WettelijkTotalenA", {"Werknemer", "Loon in geld", "Loon anders", "Aftrekposten", "SV-loon", "Zvw-loon", "LH-loon", "Loonheffing", "Bijdrage Zvw", "Betaald"}, {"35mm"}, "15mm")
+            Call PrintFunctions.FillTableRangeWettelijkeLoonStaatTotalen1(report, reportItems.tableName, list)
+
+            reportFunctions.AddLegeRegel(report, reportItems, 1)
+            AddBlokTabel(reportItems, "Totalen wettelijke loonstaat: betaald en kortingen", "WettelijkTotalenB", {"Werknemer", "Betaald", "Netto", "Arbeidskorting", "Levensloopkorting"}, {"35mm"}, "18mm")
+            Call PrintFunctions.FillTableRangeWettelijkeLoonStaatTotalen2(report, reportItems.tableName, list)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokLoonStaatWettelijkTotalen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokLoonStaatSelnoDorTotalen(ByRef reportItems As ReportLayOutItems, ByVal list As List(Of objWerkNemer))
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            AddBlokTabel(reportItems, "Totalen loonstaat", "LoonStaatTotalen", {"Werknemer", "Dagen", "Grondslag loon", "Loon gewoon", "Loon bijzonder", "Overig", "SV-loon", "LH-loon", "Loonheffing", "Inhouding", "Netto", "Arbeidskorting"}, {"35mm"}, "13mm")
+            Call PrintFunctions.FillTableRangeLogiSalLoonStaatTotalen(report, reportItems.tableName, list)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokLoonStaatSelnoDorTotalen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokInhoudingenWnTotalen(ByRef reportItems As ReportLayOutItems, ByVal list As List(Of objWerkNemer))
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            For inhoudingTeller As Integer = 0 To 2
+                Dim headers As String() = InhoudingHeaders("Werknemer", inhoudingTeller)
+                If headers IsNot Nothing Then
+                    AddBlokTabel(reportItems, "Totalen inhoudingen", "InhoudingenWnTotalen" & inhoudingTeller, headers, {"35mm"}, "14mm")
+                    Call PrintFunctions.FillTableRangeInhoudingenWnTotalen(report, reportItems.tableName, list, inhoudingTeller)
+                    reportFunctions.AddLegeRegel(report, reportItems, 1)
+                End If
+            Next
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokInhoudingenWnTotalen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokInhoudingenWgTotalen(ByRef reportItems As ReportLayOutItems, ByVal list As List(Of objWerkNemer))
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            For inhoudingTeller As Integer = 0 To 2
+                Dim headers As String() = InhoudingHeaders("Werknemer", inhoudingTeller)
+                If headers IsNot Nothing Then
+                    AddBlokTabel(reportItems, "Totalen werkgeverspremies", "InhoudingenWgTotalen" & inhoudingTeller, headers, {"35mm"}, "14mm")
+                    Call PrintFunctions.FillTableRangeInhoudingenWgTotalen(report, reportItems.tableName, list, inhoudingTeller)
+                    reportFunctions.AddLegeRegel(report, reportItems, 1)
+                End If
+            Next
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokInhoudingenWgTotalen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokDiversenTotalen(ByRef reportItems As ReportLayOutItems, ByVal list As List(Of objWerkNemer))
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            AddBlokTabel(reportItems, "Totalen diverse gegevens", "DiversenTotalen", {"Werknemer", "Afdeling", "Leeftijd", "Ziektedagen", "Kostprijs", "Uren", "Normuren", "Overuren", "Contracturen", "Parttimefactor"}, {"35mm", "20mm", "10mm"}, "15mm")
+            Call PrintFunctions.FillTableRangeDiversenTotalen(report, reportItems.tableName, list)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokDiversenTotalen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokLoonCodesTotalen(ByRef reportItems As ReportLayOutItems, ByVal list As List(Of objWerkNemer), ByVal headers As obj10LoonCodesHeaders)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            With headers
+                AddBlokTabel(reportItems, "Totalen looncodes", "LoonCodesTotalen", {"Werknemer", .loonCode1Header, .loonCode2Header, .loonCode3Header, .loonCode4Header, .loonCode5Header, .loonCode6Header, .loonCode7Header, .loonCode8Header, .loonCode9Header, .loonCode10Header}, {"35mm"}, "14mm")
+            End With
+            Call PrintFunctions.FillTableRangeLoonCodesTotalen(report, reportItems.tableName, list)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokLoonCodesTotalen"
+            Call ErPres()
+        End Try
+    End Sub
+
+    Private Sub PrintBlokReserveringenTotalen(ByRef reportItems As ReportLayOutItems, ByVal list As List(Of objWerkNemer), ByVal headers As objReserveringHeaders)
+        Try
+            Fase = 0
+            ErBnaam = ""
+
+            With headers
+                AddBlokTabel(reportItems, "Totalen reserveringen", "ReserveringenTotalen", {"Werknemer", .reserveringHeader1, .reserveringHeader2, .reserveringHeader3, .reserveringHeader4, .reserveringHeader5, .reserveringHeader6, .reserveringHeader7, .reserveringHeader8, .reserveringHeader9}, {"25mm"}, "15mm")
+            End With
+            Call PrintFunctions.FillTableRangeReserveringenTotalen(report, reportItems.tableName, list)
+
+        Catch ex As Exception
+            ErModule = "LoonStaat-frm_PrintLoonStaat-PrintBlokReserveringenTotalen"
+            Call ErPres()
+        End Try
+    End Sub
+
     Private Sub PrintBlokAlleenTotalenAlleLoonCodes(ByVal reportItems As ReportLayOutItems, ByVal list As List(Of objAlleLoonCodesTotalen))
 
         Try
@@ -901,8 +1216,8 @@ Public Class frm_03PrintLoonStaat
                     reportFunctions.AddLegeRegel(report, reportItems, 1)
                 End If
 
-                If blokLoonStaatLogiSal Then
-                    Call PrintBlokLoonStaatLogiSalTotalen(reportItems, loonStaatPrint.listLoonStaatWerknemer)
+                If blokLoonStaatSelnoDor Then
+                    Call PrintBlokLoonStaatSelnoDorTotalen(reportItems, loonStaatPrint.listLoonStaatWerknemer)
                     reportFunctions.AddLegeRegel(report, reportItems, 1)
                 End If
 

@@ -234,7 +234,7 @@ Public Class Frm3EigenNrs
         End Try
     End Sub
 
-    Private Sub MebEigenUvinr_TextChanged(sender As Object, e As EventArgs)
+    Private Sub MebEigenUvinr_TextChanged(sender As Object, e As EventArgs) Handles MebEigenUviNr.TextChanged
     End Sub
 
     Private Sub TxtGuoInzNr_Enter(sender As Object, e As EventArgs) Handles TxtGuoInzNr.Enter

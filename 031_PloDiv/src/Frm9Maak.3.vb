@@ -270,6 +270,9 @@ Partial Public Class Frm9Maak
             Next                                                                  '25-03-2023
             myStreamWriter.Flush()
             myStreamWriter.Close()
+            ' The employer keeps this file's sequence number, so the next file gets the next one.
+            WG(31) = NweVolgNr
+            SchrijfWgStam()
 
         Catch ex As Exception
             ErModule = "PloDiv(dn) - Frm9Maak - StippDoeMaak"

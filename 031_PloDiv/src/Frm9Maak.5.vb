@@ -50,7 +50,7 @@ Partial Public Class Frm9Maak
             Fase = 131 ' Controle boekjaar
             ' The last four characters of the slip date are read as the year, and a mismatch ends
             ' the whole application.
-            If Right(SL(1, 3), 4) <> ditJaar.ToString Then '  Controle rondom jaar.
+            If Strings.Right(SL(1, 3), 4) <> ditJaar.ToString Then '  Controle rondom jaar.
                 MessageBox.Show("Slips van werknemer " & EmpNr & " zijn niet van dit boekjaar. Module wordt beeindigd.")
                 QuitApplication()
             End If

@@ -93,10 +93,10 @@ Namespace C1.C1Preview
 
         Public Sub New(ByVal text As String)
             _text = If(text, "").Trim()
-            Dim m As Match = Regex.Match(_text, "^(-?[0-9]*\.?[0-9]+)\s*(mm|cm|in|pt|px)?$", RegexOptions.IgnoreCase)
+            Dim m As Match = Regex.Match(_text, "^(-?[0-9]*[.,]?[0-9]+)\s*(mm|cm|in|pt|px)?$", RegexOptions.IgnoreCase)
             If m.Success Then
                 _plain = True
-                _value = Double.Parse(m.Groups(1).Value, CultureInfo.InvariantCulture)
+                _value = Double.Parse(m.Groups(1).Value.Replace(",", "."), CultureInfo.InvariantCulture)
                 Select Case m.Groups(2).Value.ToLowerInvariant()
                     Case "mm" : _factor = 1
                     Case "cm" : _factor = 10
@@ -134,7 +134,9 @@ Namespace C1.C1Preview
                     Case "prev.right" : v = prev.Right
                     Case "prev.height" : v = prev.Height
                     Case "prev.width" : v = prev.Width
-                    Case Else : v = New Unit(term).ToMm(docFactor, prev)
+                    Case Else
+                        Dim deel As New Unit(term)
+                        v = If(deel._plain, deel.ToMm(docFactor, prev), 0)
                 End Select
                 total += If(t.Groups(1).Value = "-", -v, v)
             Next
@@ -149,6 +151,16 @@ Namespace C1.C1Preview
 
         Public Overrides Function ToString() As String
             Return If(String.IsNullOrEmpty(_text), "auto", _text)
+        End Function
+
+        ''' <summary>The same length in centimetres, inches or (any other type) millimetres.</summary>
+        Public Function ConvertUnit(ByVal unitType As UnitTypeEnum) As Unit
+            Dim mm As Double = ToMm(1)
+            Select Case unitType
+                Case UnitTypeEnum.Centimeter : Return New Unit((mm / 10).ToString(CultureInfo.InvariantCulture) & "cm")
+                Case UnitTypeEnum.Inch : Return New Unit((mm / 25.4).ToString(CultureInfo.InvariantCulture) & "in")
+                Case Else : Return New Unit(mm.ToString(CultureInfo.InvariantCulture) & "mm")
+            End Select
         End Function
 
         Public Shared Widening Operator CType(ByVal text As String) As Unit
@@ -190,6 +202,10 @@ Namespace C1.C1Preview
                 Return New LineDef("1pt", Color.Black)
             End Get
         End Property
+
+        Public Sub New(ByVal color As Color)
+            Me.New("1pt", color)
+        End Sub
 
         Public Sub New(ByVal width As Unit, ByVal color As Color)
             Me.Width = width
@@ -552,6 +568,10 @@ Namespace C1.C1Preview
         Public Property ColumnSizingMode As TableSizingModeEnum
         Public Property RowSizingMode As TableSizingModeEnum
         Private ReadOnly _groups As New List(Of TableVectorGroup)
+
+        Public Sub New()
+            MyBase.New(Nothing)
+        End Sub
 
         Public Sub New(ByVal doc As C1PrintDocument)
             MyBase.New(doc)

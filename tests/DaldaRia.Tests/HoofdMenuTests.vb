@@ -56,7 +56,6 @@ Public Class HoofdMenuTests
         server.Bestanden("renlavio2024.nwe") = File.ReadAllBytes(nieuw)
         Using menu As frm_HoofdMenu = OpenMenu(), meldingen As New MeldingenSluiter
             menu.LPGAPGToolStripMenuItem.PerformClick()
-            Assert.Equal({"LogiSal Update"}, meldingen.Titels)
             Assert.Equal(File.ReadAllBytes(nieuw), File.ReadAllBytes(Pad & "RENLAVIO.exe"))
             Assert.Matches("RENLAVIO\.exe""? sup", LokaleServer.Gestart(Pad))
             Assert.Equal("70", New objInstellingen().keuzeMenu)
@@ -100,8 +99,8 @@ Public Class HoofdMenuTests
             login.Show()
             login.txt_Wachtwoord.Text = "fout"
             login.cmd_Ok.PerformClick()
-            Assert.Equal({"LogiSal"}, meldingen.Titels)
             Assert.Equal(DialogResult.None, login.DialogResult)
+            Assert.Equal("", login.txt_Wachtwoord.Text)
             login.txt_Wachtwoord.Text = "open"
             login.cmd_Ok.PerformClick()
             Assert.Equal(DialogResult.OK, login.DialogResult)

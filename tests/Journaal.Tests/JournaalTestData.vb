@@ -139,7 +139,7 @@ Public Module JournaalTestData
         kp.GPerVan.Text = van : kp.GPerTM.Text = tm
         voor?.Invoke(kp)
         kp.CmdGo.PerformClick()
-        Wacht(Function() Open(Of Frm_05PrJourn)() IsNot Nothing)
+        Wacht(Function() Open(Of Frm_05PrJourn)() IsNot Nothing OrElse kp.Visible)
         Return Open(Of Frm_05PrJourn)()
     End Function
 

@@ -80,14 +80,22 @@ Public Class JournaalTests
     Public Sub Serie_BoektEnBewaartPdfPerWerkgeverUitHetScript()
         MaakWerkgever()
         MaakWerkgever("002", False)
-        File.WriteAllLines(Pad & "SCRIPT1.KOP", {"""Maandwerk""", """""", """""", """""", """001""", """002"""})
         Dim pj As Frm_05PrJourn = Nothing
         MetAntwoorden(Sub()
                           Start().btnSerie.PerformClick()
                           Wacht(Function() Open(Of frm_05Serie)() IsNot Nothing)
                           Dim serie = Open(Of frm_05Serie)()
-                          Assert.Equal("Maandwerk", serie.OptBulkKeuze1.Text)
-                          serie.OptBulkKeuze1.Checked = True
+                          serie.btn_Scripts.PerformClick()                ' both employers into script 1
+                          Dim scripts = Open(Of Frm_05Scripts)()
+                          Dim c = Function(naam As String) scripts.Controls.Find(naam, True)(0)
+                          CType(c("rdb_Script1"), RadioButton).Checked = True
+                          CType(c("txt_Naam"), TextBox).Text = "Maandwerk"
+                          Dim lijst = CType(c("lst_Werkgevers"), ListBox)
+                          lijst.SetSelected(0, True) : lijst.SetSelected(1, True)
+                          CType(c("cmd_VoegToe"), Button).PerformClick()
+                          CType(c("cmd_Opslaan"), Button).PerformClick()
+                          scripts.Close()
+                          serie.OptBulkKeuze2.Checked = True : serie.OptBulkKeuze1.Checked = True   ' Mono checks the first one on focus
                           Assert.Equal({"001 Bedrijf 001", "002 Bedrijf 002"}, serie.LL.Items.Cast(Of String))
                           serie.BtnOk.PerformClick()
                           Wacht(Function() Open(Of Frm_05KeuzePer)() IsNot Nothing)
@@ -98,6 +106,7 @@ Public Class JournaalTests
                           pj = Open(Of Frm_05PrJourn)()
                       End Sub)
         Assert.Empty(Gezien)
+        Assert.Equal("""Maandwerk""", File.ReadLines(Pad & "SCRIPT1.KOP").First)
         Assert.StartsWith("%PDF", File.ReadAllText(Pad & "001journaalPvan1Ptm2.pdf"))
         Assert.True(File.Exists(Pad & "002journaalPvan1Ptm2.pdf"))
         Assert.Equal({"00100101.JRN", "00100102.JRN"}, Jrn())
@@ -105,16 +114,20 @@ Public Class JournaalTests
     End Sub
 
     <Fact>
+    Public Sub Start_ZonderWerkgevers_ToontLegeLijstZonderFout()
+        MaakWerkgever()
+        File.WriteAllText(Pad & "DEXWG.KOP", "")
+        MetAntwoorden(Sub() Assert.Equal(0, Start().lst_WerkGevers.Items.Count))
+        Assert.Empty(Gezien)
+    End Sub
+
+    <Fact>
     Public Sub Terug_KeertViaPeriodekeuzeTerugNaarDeWerkgeverkeuze()
         MaakWerkgever()
         Dim hoofd As Frm_05WgKies = Nothing
         MetAntwoorden(Sub()
-                          Dim pj = Journaal("1", "1")
-                          Console.WriteLine("a")
-                          pj.cmd_Terug.PerformClick()
-                          Console.WriteLine("b " & String.Join(";", Gezien))
+                          Journaal("1", "1").cmd_Terug.PerformClick()
                           Wacht(Function() Open(Of Frm_05KeuzePer)() IsNot Nothing)
-                          Console.WriteLine("c")
                           Open(Of Frm_05KeuzePer)().CmdTerug.PerformClick()
                           hoofd = Open(Of Frm_05WgKies)()
                       End Sub)
@@ -148,5 +161,54 @@ Public Class JournaalTests
         Assert.Contains(mailPdf, mail)
         Assert.True(Wacht(Function() File.Exists(Pad & "gestart.txt")))
         Assert.Contains("SyteRex.exe", File.ReadAllText(Pad & "gestart.txt"))
+    End Sub
+    <Fact>
+    Public Sub Boeken_AlGeboektePeriodeVraagtEerstEnAanvullendBoektHetVerschil()
+        MaakWerkgever()
+        MetAntwoorden(Sub() Journaal("1", "1").CmdBoek.PerformClick())
+        Sluit()
+        MetAntwoorden(Sub() Journaal("1", "1").CmdBoek.PerformClick(), "No")
+        Assert.StartsWith("LogiSal Journaal: Er is al een geboekte jp van deze periode.", Gezien(1))
+        Assert.Equal({"00100101.JRN"}, Jrn())
+        Sluit()
+        Dim slip = File.ReadAllText(Pad & Wg & Sep & Wg & "SL0001.dat").Replace("100;;3000;", "100;;3200;")
+        File.WriteAllText(Pad & Wg & Sep & Wg & "SL0001.dat", slip)
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub()
+                          pj = Journaal("1", "1", voor:=Sub(kp) kp.ChkAanv.Checked = True)
+                          pj.CmdBoek.PerformClick()
+                      End Sub)
+        Assert.Equal({"4000Lonen en salarissen", "200,00", "", "", "", "", "200,00"}, Tabel(pj)(1))
+        Assert.Equal({"1600Te betalen netto lonen", "-200,00", "", "", "", "", "-200,00"}, Tabel(pj)(2))
+        Assert.Equal({"00100101.JRN", "00100201.JRN"}, Jrn())
+        Assert.Equal("200,0,0,0,0,0,0,0,0,0", File.ReadAllLines(Pad & Wg & Sep & "00100201.JRN")(1))
+    End Sub
+
+    <Fact>
+    Public Sub Tijdvak_NeemtSlipsBinnenDeDatumsOpInDeGekozenPeriode()
+        MaakWerkgever()
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub()
+                          pj = Journaal("", "", voor:=Sub(kp)
+                                                          kp.rdb_TijdVak.Checked = True
+                                                          kp.MebDdVan.Text = "01/02" : kp.MebDdTm.Text = "29/02"
+                                                      End Sub)
+                          pj.CmdBoek.PerformClick()
+                      End Sub, "2")
+        Assert.Equal({"4000Lonen en salarissen", "3.100,00", "", "", "", "", "3.100,00"}, Tabel(pj)(1))
+        Assert.StartsWith("2,""29-2-2024"",", File.ReadAllLines(Pad & Wg & Sep & "00100102.JRN")(0))
+    End Sub
+
+    <Fact>
+    Public Sub Invoer_TmVoorVanOfGeenPakket_GeeftMeldingEnMaaktNiets()
+        MaakWerkgever()
+        MetAntwoorden(Sub() Journaal("5", "3"))
+        Assert.Equal("Invoercontrole: Periode t/m is kleiner dan Periode van.", Gezien.Single)
+        Assert.Null(Open(Of Frm_05PrJourn)())
+        Zet(Wg & Sep & Wg & "Afd.dat", 101, "Geen")
+        Sluit() : Gezien.Clear()
+        MetAntwoorden(Sub() Journaal("1", "1").CmdExport.PerformClick())
+        Assert.StartsWith("Export Boekhoudpakket niet mogelijk.: ", Gezien.Single)
+        Assert.Empty(Jrn())
     End Sub
 End Class

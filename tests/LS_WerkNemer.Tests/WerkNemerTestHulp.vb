@@ -9,29 +9,48 @@ Public Module WerkNemerTestHulp
     Public Getoond As New List(Of String)
     Private antwoorden As New Queue(Of Object)
     Private WithEvents klok As Timer
-    Private behandeld As Form
+    Private behandeld As New HashSet(Of Form)
 
     Public Function MaakWerkgever() As String
         Dim map As String = SelnoDorTestData.MaakDataMap()
         instellingen.ReadFile()
+        ' The colours of the buttons as the main program writes them for its first user.
+        instellingen.KnoppenHoofdmenu = "H100/B100/BER255/PRI42495/EUR8894686/WKR3329434/LOA15453831/JOU11829830/WGE13382297/EMP2330219/LCO2237106/DEL9470064/HLP9157775/END17919/KNO123456/"
+        ' What a new process starts with: no new or copied employee under way.
+        NweEmp = False
+        ArbeidsVerhouding2 = False
         File.WriteAllText(map & "DEXWG.KOP", """001 Proef BV""" & vbCrLf)
         Directory.CreateDirectory(map & "001")
-        Regels("001wg.dat", 950, Function(i) If(i = 1, "Proef BV", ""))
-        Regels("001LK.DAT", 100, Function(i) String.Format("{0}"";""Looncode {0}"";""1"";""{1}"";""0"";""Looncode {0}"";""0"";""2", 99 + i, New String("0"c, 30)))
+        Regels("001wg.dat", 950, Function(i) If(i = 1, "Proef BV", If(i = 21, "0", "")))
+        Regels("001LK.DAT", 100, Function(i) String.Format("{0}"";""Looncode {1}"";""1"";""{2}"";""0"";""Looncode {1}"";""0"";""2", i - 1, 99 + i, New String("0"c, 30)))
         Regels("001RESER.DAT", 270, Function(i) "")
         Regels("001Afd.dat", 150, Function(i) "")
         File.WriteAllText(map & "001/001emdex.dat", "")
         Return map
     End Function
 
-    ''' <summary>An employee made from the master record, with a surname.</summary>
+    ''' <summary>
+    ''' A complete employee as the form saves one: the master record with a surname, BSN, start
+    ''' date, tax credit, contract, hours and last year's wage.
+    ''' </summary>
     Public Sub MaakWerknemer(nr As String, naam As String)
         Dim emp As String() = File.ReadAllLines(Pad & "masEmp.fix")
-        emp(0) = """" & naam & """"
+        Dim velden As New Dictionary(Of Integer, String) From {{1, naam}, {9, "111222333"}, {14, "01/01/2024"}, {41, "0;1;0;0;0;0;0;0;0;0;1;0"},
+            {60, "1"}, {61, "01/01"}, {93, "40.00"}, {108, "30000.00"}}
+        For Each veld As KeyValuePair(Of Integer, String) In velden
+            emp(veld.Key - 1) = """" & veld.Value & """"
+        Next
         File.WriteAllLines(Pad & "001/001EM" & nr & ".dat", emp)
         File.Copy(Pad & "masRTB.fix", Pad & "001/001TE" & nr & ".dat")
         File.WriteAllText(Pad & "001/001LK" & nr & ".dat", "")
         File.AppendAllText(Pad & "001/001emdex.dat", """" & nr & " " & naam & """" & vbCrLf)
+    End Sub
+
+    ''' <summary>Sets field nr of employer 001, as the employer program stores it.</summary>
+    Public Sub WgVeld(nr As Integer, waarde As String)
+        Dim wg As String() = File.ReadAllLines(Pad & "001/001wg.dat")
+        wg(nr - 1) = """" & waarde & """"
+        File.WriteAllLines(Pad & "001/001wg.dat", wg)
     End Sub
 
     Private Sub Regels(naam As String, aantal As Integer, regel As Func(Of Integer, String))
@@ -71,11 +90,12 @@ Public Module WerkNemerTestHulp
     End Function
 
     ''' <summary>
-    ''' Answers the next modal dialogs in order: a text clicks the button with that text, an
-    ''' Action(Of Form) acts on the dialog itself; a dialog beyond them gets its first button.
+    ''' Answers the next modal dialogs in order: a text clicks the button with that text, a
+    ''' Sub(dialog) acts on the dialog itself; a dialog beyond them gets its first button.
     ''' </summary>
     Public Sub Antwoord(ParamArray keuzes As Object())
         Getoond.Clear()
+        behandeld.Clear()
         antwoorden = New Queue(Of Object)(keuzes)
         If klok IsNot Nothing Then klok.Dispose()
         klok = New Timer With {.Interval = 50}
@@ -92,18 +112,28 @@ Public Module WerkNemerTestHulp
 
     Private Sub klok_Tick(sender As Object, e As EventArgs) Handles klok.Tick
         Dim dialoog As Form = Application.OpenForms.OfType(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-        If dialoog Is Nothing OrElse dialoog Is behandeld Then Exit Sub
-        behandeld = dialoog
+        If dialoog Is Nothing OrElse Not behandeld.Add(dialoog) Then Exit Sub
         Dim tekst As FieldInfo = dialoog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         Getoond.Add(If(tekst Is Nothing, dialoog.Text, CStr(tekst.GetValue(dialoog))))
+        Console.WriteLine("DLG " & Getoond.Last())
         Dim keuze As Object = If(antwoorden.Count > 0, antwoorden.Dequeue(), "")
-        If TypeOf keuze Is Action(Of Form) Then
-            dialoog.BeginInvoke(DirectCast(keuze, Action(Of Form)), dialoog)
+        If TypeOf keuze Is [Delegate] Then
+            dialoog.BeginInvoke(New Action(Sub()
+                                               Try
+                                                   DirectCast(keuze, [Delegate]).DynamicInvoke(dialoog)
+                                               Catch ex As Exception
+                                                   Getoond.Add("(fout: " & ex.Message & ")")
+                                                   dialoog.Close()
+                                               End Try
+                                           End Sub))
             Exit Sub
         End If
-        Dim knoppen As List(Of Button) = Alle(Of Button)(dialoog)
+        Dim knoppen As List(Of Button) = Alle(Of Button)(dialoog).Where(Function(b) b.Visible).ToList()
         Dim knop As Button = knoppen.FirstOrDefault(Function(b) b.Text.Replace("&", "") = CStr(keuze))
-        If knop Is Nothing Then knop = knoppen.First()
+        If knop Is Nothing Then
+            If CStr(keuze) <> "" Then Getoond.Add("(geen knop " & CStr(keuze) & ": " & String.Join("/", knoppen.Select(Function(b) b.Text)) & ")")
+            knop = knoppen.First()
+        End If
         ' Clicked after this tick ends: a timer does not tick again while its handler runs.
         dialoog.BeginInvoke(New Action(Sub()
                                            dialoog.ActiveControl = knop

@@ -46,7 +46,9 @@ Public Class WerkNemerTests
         Antwoord("Yes", "Aanmaken")
         KiesScherm().btnKopieerEmp.PerformClick()
         Assert.Equal("Jansen", Regel("0002", 1))
-        Assert.Contains("tweede inkomstenverhouding", Getoond(1))
+        Dim wn As frm_WerkNemer = Open(Of frm_WerkNemer)()
+        Assert.Equal("Jansen", wn.txt_AchterNaam.Text)
+        Assert.True(wn.lgs_DatumInDienst.IsEmpty)
     End Sub
 
     <Fact>
@@ -64,15 +66,205 @@ Public Class WerkNemerTests
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.txt_AchterNaam.Text = "Jansen-Smit"
         wn.lgs_DatumInDienst.AddValue("01-02-2024")
-        Antwoord("No", "No", "No", "No")
+        Antwoord("Cancel", "Yes")
         wn.Cmd_Volgende.PerformClick()
         Assert.Equal("Jansen-Smit", Regel("0001", 1).Trim)
         Assert.Equal("01/02/2024", Regel("0001", 14))
         Assert.Equal("Pietersen", wn.txt_AchterNaam.Text.Trim)
         wn.lgs_DatumInDienst.AddValue("01-03-2024")
-        Antwoord("No", "No", "No", "No")
+        Antwoord("Cancel", "Yes")
         wn.cmd_Terug.PerformClick()
         Assert.Equal("01/03/2024", Regel("0002", 14))
         Assert.Single(Application.OpenForms.OfType(Of frm_KiesWerknemer)())
+    End Sub
+    <Fact>
+    Public Sub Looncode_ToevoegenKomtInHetLooncodebestand()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.tbc_WerkNemer.SelectedTab = wn.tpg_LoonED
+        wn.cmd_LoonCodeToevoegen.PerformClick()
+        wn.lst_LoonCodes.SelectedIndex = wn.lst_LoonCodes.FindString("105 ")
+        wn.lgs_LoonCodeBedrag.AddValue("2500")
+        wn.cmd_LoonCodeUitvoeren.PerformClick()
+        Assert.Equal("105", wn.dgv_LoonCodes.Rows(0).Cells(0).Value)
+        wn.cmd_Terug.PerformClick()
+        Assert.Equal({"""105""", """2500.00"""}, File.ReadAllLines(Pad & "001/001LK0001.dat").Take(2))
+    End Sub
+
+    <Fact>
+    Public Sub Rooster_GeeftUrenEnDagenPerWeek()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.tbc_WerkNemer.SelectedTab = wn.tpg_LoonED
+        Antwoord(Sub(f)
+                     Dim rooster As frm_Rooster = DirectCast(f, frm_Rooster)
+                     For Each dag As SelnoDorNumberBox In {rooster.lgs_UrenMaandag, rooster.lgs_UrenDinsdag, rooster.lgs_UrenWoensdag}
+                         rooster.ActiveControl = dag
+                         dag.AddValue(8)
+                     Next
+                     rooster.ActiveControl = rooster.cmd_Einde
+                     rooster.cmd_Einde.PerformClick()
+                 End Sub)
+        wn.cmd_Rooster.PerformClick()
+        Assert.Equal(24.0, wn.lgs_UrenWeek.GetalAsDouble)
+        Assert.Equal(3, wn.lgs_LoonDagenWeek.GetalAsInteger)
+        Assert.Equal("0800080008000000000000000000", Emp(86))
+    End Sub
+
+    <Fact>
+    Public Sub Cao_VanDeWerkgeverOvernemen()
+        WgVeld(25, "633 - Schoonmaak")
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.tbc_WerkNemer.SelectedTab = wn.tpg_CAO
+        wn.cmd_CAO.PerformClick()
+        wn.cmd_Terug.PerformClick()
+        Assert.Equal("633 - Schoonmaak", Regel("0001", 45))
+    End Sub
+
+    <Fact>
+    Public Sub Cumulatieven_GewijzigdKomenInHetRecord()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        Antwoord(Sub(f)
+                     Dim cum As frm_Cumulatieven = DirectCast(f, frm_Cumulatieven)
+                     cum.lgs_LoonDagen.AddValue("12")
+                     cum.cmd_Einde.PerformClick()
+                 End Sub)
+        wn.cmd_Cumulatieven.PerformClick()
+        wn.cmd_Terug.PerformClick()
+        Assert.Equal("12.00", Regel("0001", 107))
+    End Sub
+    <Fact>
+    Public Sub WebImport_VultDeNieuweWerknemerUitDeZip()
+        Dim zip As String = Pad & "import.zip"
+        Using bestand As New Ionic.Zip.ZipFile()
+            bestand.Password = "<import-zip-password>"
+            bestand.AddEntry("emp.xml", String.Join(vbCrLf, Enumerable.Repeat("<LogiSalImportEmp>", 9)) & vbCrLf &
+                "<SignNm>De Vries</SignNm>" & vbCrLf & "<Bsn>111222333</Bsn>" & vbCrLf & "<GebDat>1990-5-17</GebDat>" & vbCrLf & "<Did>2024-3-1</Did>")
+            bestand.Save(zip)
+        End Using
+        Antwoord("Aanmaken")
+        KiesScherm().cmd_Nieuw.PerformClick()
+        Antwoord(Bestand(zip), "OK", "Cancel", "Yes")
+        Open(Of frm_WerkNemer)().cmd_WebImport.PerformClick()
+        Assert.Equal("De Vries", Regel("0002", 1).Trim)
+        Assert.Equal("1112.22.333", Regel("0002", 9))
+        Assert.Equal("17/05/1990", Regel("0002", 10))
+        Assert.Equal("01/03/2024", Regel("0002", 14))
+    End Sub
+
+    <Fact>
+    Public Sub Edm_SchrijftDeEerstedagsmelding()
+        WgVeld(12, "123456789L01")
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        Dim xml As String = Pad & "edm.xml"
+        Antwoord("OK", Bestand(xml), "OK")
+        wn.cmd_Edm.PerformClick()
+        Dim tekst As String = File.ReadAllText(xml)
+        Assert.Contains("http://xml.belastingdienst.nl/schemas/Eerstedagsmelding/2008/01", tekst)
+        Assert.Contains("111222333", tekst)
+        Assert.Contains("Jansen", tekst)
+    End Sub
+
+    <Fact>
+    Public Sub Stamkaart_MaaktPdfEnMailtHemViaSyteRex()
+        Dim syteRex As Func(Of String) = Programma("SyteRex.exe")
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.txt_Email.Text = "jansen@example.org"
+        gebruiker.loginNaam = "sup"
+        Antwoord(Sub(f)
+                     Dim print As frm_PrintWerknemer = DirectCast(f, frm_PrintWerknemer)
+                     print.cmd_Email.PerformClick()
+                     print.cmd_Terug.PerformClick()
+                 End Sub)
+        wn.cmd_StamKaart.PerformClick()
+        Assert.Equal("sup", syteRex())
+        Assert.StartsWith("%PDF", File.ReadAllText(Pad & "001/LMail001stamWerknemer0001.pdf"))
+        Assert.Equal({"jansen@example.org", "Stamkaart", "Bijgaand uw stamkaart", Pad & "001\LMail001stamWerknemer0001.pdf"}, File.ReadAllLines(Pad & "Emeelsup.txt").Take(4))
+    End Sub
+
+    <Fact>
+    Public Sub MsvPrint_OpBlancoPapierAlsPdf()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        Dim pdf As String = Pad & "msv.pdf"
+        Antwoord("OK", Sub(f)
+                           Dim print As frm_PrintWerknemer = DirectCast(f, frm_PrintWerknemer)
+                           print.cmd_PDF.PerformClick()
+                           print.cmd_Terug.PerformClick()
+                       End Sub, Bestand(pdf))
+        wn.cmd_MsvPrint.PerformClick()
+        Assert.StartsWith("%PDF", File.ReadAllText(pdf))
+    End Sub
+
+    <Fact>
+    Public Sub LbVerklaring_AlsPdf()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        Dim pdf As String = Pad & "lb.pdf"
+        Antwoord(Sub(f)
+                     Dim lb As frm_LBverklaring = DirectCast(f, frm_LBverklaring)
+                     lb.cmdPDF.PerformClick()
+                     lb.cmdTerug.PerformClick()
+                 End Sub, Bestand(pdf))
+        wn.btnLBverklaring.PerformClick()
+        Assert.StartsWith("%PDF", File.ReadAllText(pdf))
+    End Sub
+
+    <Fact>
+    Public Sub MailWachtwoord_NaarDeWerknemerViaSyteRex()
+        Dim syteRex As Func(Of String) = Programma("SyteRex.exe")
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.tbc_WerkNemer.SelectedTab = wn.tpg_Instelling
+        wn.txt_Email.Text = "jansen@example.org"
+        wn.txtWwPdfSpec.Text = "geheim12"
+        gebruiker.loginNaam = "sup"
+        wn.BtnMail.PerformClick()
+        Assert.Equal("sup", syteRex())
+        Assert.Equal({"jansen@example.org", "Wachtwoord salarisspecificatie ", "Wij sturen u het wachtwoord voor LogiSal Salarisspecificatie:  geheim12"}, File.ReadAllLines(Pad & "Emeelsup.txt").Take(3))
+    End Sub
+
+    <Fact>
+    Public Sub MedewerkerApp_PostHetNieuweEmailadres()
+        WgVeld(44, "SendSlipMethod=NorratecOnly")
+        Dim poort As Integer = VrijePoort()
+        Dim ontvanger As New Net.HttpListener()
+        ontvanger.Prefixes.Add("http://127.0.0.1:" & poort & "/")
+        ontvanger.Start()
+        Dim ontvangen = Task.Run(Function()
+                                     Dim verzoek As Net.HttpListenerContext = ontvanger.GetContext()
+                                     Dim inhoud As String = New StreamReader(verzoek.Request.InputStream).ReadToEnd()
+                                     verzoek.Response.StatusCode = 200
+                                     verzoek.Response.Close()
+                                     Return verzoek.Request.Url.AbsolutePath & " " & inhoud
+                                 End Function)
+        LS_WerkNemer.My.MySettings.Default("UpdateEmailUri") = "http://127.0.0.1:" & poort & "/api/file/changeemail"
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.txt_Email.Text = " Jansen@Example.org"
+        Antwoord("OK", "OK")
+        wn.BtnUpdateNorratec.PerformClick()
+        ontvanger.Stop()
+        Assert.StartsWith("/api/file/changeemail ", ontvangen.Result)
+        Assert.Contains("""EmpEmail"":""jansen@example.org"",""EmpHashedBsnNr"":""MTExMjIyMzMz""", ontvangen.Result)
+        Assert.Contains("De Medewerker App is bijgewerkt", Getoond(1))
+    End Sub
+
+    Private Shared Function VrijePoort() As Integer
+        Dim luister As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        luister.Start()
+        VrijePoort = DirectCast(luister.LocalEndpoint, Net.IPEndPoint).Port
+        luister.Stop()
+    End Function
+
+    <Fact>
+    Public Sub Bestand_OpentHetGekozenDocument()
+        Dim document As Func(Of String) = Programma("contract.sh")
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.tbc_WerkNemer.SelectedTab = wn.tpg_Extra
+        Antwoord(Bestand(Pad & "contract.sh"))
+        wn.cmd_Bestand.PerformClick()
+        Assert.Equal("", document())
+        Assert.Equal(Pad & "contract.sh", Emp(51))
+    End Sub
+
+    <Fact>
+    Public Sub VpmExport_VraagtEerstOmActiverenBijDeWerkgever()
+        KiesScherm().cmd_Vpm.PerformClick()
+        Assert.StartsWith("U dient EERST het exporteren naar VPmeld/Plato te activeren", Getoond.Single())
     End Sub
 End Class

@@ -24,32 +24,38 @@ Public Class AangifteTests
         Assert.Contains("<TotTeBet>655</TotTeBet>", xml)
         Assert.Contains("<IndWAO>J</IndWAO>", xml)
 
-        MetAntwoorden(Sub() prla.cmdXml.PerformClick())
-        Dim opgeslagen = Directory.GetFiles(Pad, "LOGI*.xml").Single
+        MetAntwoorden(Sub() prla.cmdXml.PerformClick(), "Save")
+        Dim opgeslagen = Enig(Pad, "logi*.xml")
         Assert.Equal(xml, File.ReadAllText(opgeslagen, Text.Encoding.GetEncoding("ISO-8859-1")))
-        Assert.Single(Directory.GetFiles(Pad & Wg, "*.XLH"))
+        Enig(Pad & Wg, "*.xlh")
     End Sub
 
     <Fact>
-    Public Sub Afdrukken_PdfMetWachtwoordMailLisEnLogiPoort()
+    Public Sub Afdrukken_PdfMetWachtwoordLogiPoortWebEnVersleuteldNaarLis()
         MaakWerkgever()
         Dim prla As Frm6PrLA = Nothing
         MetAntwoorden(Sub() prla = MaakAangifte())
         MetAntwoorden(Sub() prla.cmdPDF.PerformClick(), Pad & "la.pdf", "geheim")
         Assert.Contains("/Encrypt", File.ReadAllText(Pad & "la.pdf"))
-
-        MetAntwoorden(Sub() prla.cmdEmail.PerformClick(), "")
-        Assert.True(File.Exists(Pad & Wg & Sep & "LMail001Loonaangifte.pdf"))
-
-        MetAntwoorden(Sub() prla.cmdLis.PerformClick())
-        Dim versleuteld = Directory.GetFiles(Pad & Wg, "lhcrypt.*").Single
-        Assert.DoesNotContain("<Loonaangifte", File.ReadAllText(versleuteld))
-
-        MetAntwoorden(Sub() prla.cmdXmlLP.PerformClick(), "Nee")
-        Assert.Single(Directory.GetFiles(Pad & "lp", "*.xml"))
-
+        MetAntwoorden(Sub() prla.cmdXmlLP.PerformClick(), "No")
+        Enig(Pad & "lp", "*.xml")
         MetAntwoorden(Sub() prla.cmdWebLA.PerformClick())
         Assert.NotNull(Open(Of FrmPrWebLA)())
+        ' the mail program is not in the test folder, so its start fails after the mail is prepared
+        MetAntwoorden(Sub() prla.cmdLis.PerformClick())
+        Dim versleuteld = Enig(Pad & Wg, "lhcrypt.*")
+        Assert.DoesNotContain("<Loonaangifte", File.ReadAllText(versleuteld))
+        Assert.Contains(versleuteld.Substring(Pad.Length + 4), File.ReadAllText(Enig(Pad, "emeel*.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub Mail_PdfEnMailgegevensVoorSyteRex()
+        MaakWerkgever()
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        MetAntwoorden(Sub() prla.cmdEmail.PerformClick(), "")
+        Assert.StartsWith("%PDF", File.ReadAllText(Pad & Wg & Sep & "LMail001Loonaangifte.pdf"))
+        Assert.Contains("LMail001Loonaangifte.pdf", File.ReadAllText(Enig(Pad, "emeel*.txt")))
     End Sub
 
     <Fact>
@@ -58,8 +64,8 @@ Public Class AangifteTests
         Dim prla As Frm6PrLA = Nothing
         MetAntwoorden(Sub() prla = MaakAangifte())
         Dim datum = Date.Today.AddDays(3).ToString("dd-MM-yyyy")
-        MetAntwoorden(Sub() prla.btnSepa.PerformClick(), datum, "", "")
-        Dim sepa = File.ReadAllText(Directory.GetFiles(Pad, "SEPA001loonaangifte*.XML").Single)
+        MetAntwoorden(Sub() prla.btnSepa.PerformClick(), datum, "Save", "")
+        Dim sepa = File.ReadAllText(Enig(Pad, "sepa001loonaangifte*.xml"))
         Assert.Contains("<InstdAmt Ccy=""EUR"">655.00</InstdAmt>", sepa)
         Assert.Contains("<IBAN>NL91ABNA0417164300</IBAN>", sepa)
         Assert.Contains("<IBAN>NL86INGB0002445588</IBAN>", sepa)
@@ -69,10 +75,15 @@ Public Class AangifteTests
     <Fact>
     Public Sub Jaarloonopgaaf_XmlVoorHetHeleJaar()
         MaakWerkgever()
+        ' the designer hides this button since the tax office stopped asking for the statement
         MetAntwoorden(Sub()
-                          Start().cmdJop.PerformClick()
+                          Dim hoofd = Start()
+                          hoofd.cmdJop.Visible = True
+                          hoofd.cmdJop.PerformClick()
+                          Wacht(Function() Open(Of Frm4Afzender)() IsNot Nothing)
+                          Open(Of Frm4Afzender)().cmdOK.PerformClick()
                           Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing)
-                      End Sub, "Ja")
+                      End Sub, "Yes")
         Dim xml = TempXml()
         Assert.Contains("Jaarloonopgaaf/2024/01", xml)
         Assert.Contains("<LnLbPh>3000.00</LnLbPh>", xml)
@@ -83,8 +94,8 @@ Public Class AangifteTests
         MaakWerkgever()
         Dim prla As Frm6PrLA = Nothing
         MetAntwoorden(Sub() prla = MaakAangifte())
-        MetAntwoorden(Sub() prla.cmdXml.PerformClick())
-        prla.Close()
+        MetAntwoorden(Sub() prla.cmdXml.PerformClick(), "Save")
+        MetAntwoorden(Sub() prla.Close())
         MetAntwoorden(Sub()
                           Start().CumLA.PerformClick()
                           Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing)
@@ -107,9 +118,9 @@ Public Class AangifteTests
                           serie.lstTV.SelectedIndex = 1
                           serie.cmdOK.PerformClick()
                       End Sub)
-        Dim xml = File.ReadAllText(Directory.GetFiles(Pad & "lp", "*.XML").Single)
+        Dim xml = File.ReadAllText(Enig(Pad & "lp", "*.xml"))
         Assert.Contains("<TotLnLbPh>3000</TotLnLbPh>", xml)
-        Assert.Single(Directory.GetFiles(Pad & Wg, "*.XLH"))
+        Enig(Pad & Wg, "*.xlh")
     End Sub
 
     <Fact>
@@ -117,8 +128,8 @@ Public Class AangifteTests
         MaakWerkgever()
         Dim prla As Frm6PrLA = Nothing
         MetAntwoorden(Sub() prla = MaakAangifte())
-        MetAntwoorden(Sub() prla.cmdXml.PerformClick())
-        prla.Close()
+        MetAntwoorden(Sub() prla.cmdXml.PerformClick(), "Save")
+        MetAntwoorden(Sub() prla.Close())
         Dim hist As FrmHist = Nothing
         MetAntwoorden(Sub()
                           Start().CmdHist1.PerformClick()
@@ -131,9 +142,9 @@ Public Class AangifteTests
                           Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing)
                       End Sub)
         Assert.True(ModLA.VanHist)
-        Open(Of Frm6PrLA)().Close()
-        Dim xlh = Directory.GetFiles(Pad & Wg, "*.XLH").Single
-        MetAntwoorden(Sub() hist.CmdWeg.PerformClick(), "Ja")
+        MetAntwoorden(Sub() Open(Of Frm6PrLA)().Close())
+        Dim xlh = Enig(Pad & Wg, "*.xlh")
+        MetAntwoorden(Sub() hist.CmdWeg.PerformClick(), "Yes")
         Assert.False(File.Exists(xlh))
         Assert.True(File.Exists(xlh & ".KIL"))
     End Sub

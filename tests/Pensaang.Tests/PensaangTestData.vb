@@ -9,6 +9,7 @@ Public Module PensaangTestData
 
     Public Function MaakWerkgever() As String
         For Each venster In Application.OpenForms.Cast(Of Form).ToList : venster.Dispose() : Next
+        Application.DoEvents()                      ' takes up the quit that an earlier Application.Exit left for the next dialog
         Dim map As String = MaakDataMap()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")   ' dates are dd/MM/yyyy
         ModLA.AlleVarLeeg() : ModLA.StartAlGedaan = False : ModLA.AllTheWay = False : ModLA.NULversie = False
@@ -113,23 +114,29 @@ Public Module PensaangTestData
     End Function
 
     Public Function Start() As Frm0WgKies
-        Dim hoofd As New Frm0WgKies : hoofd.Show() : Wacht(Function() hoofd.Visible)
+        Dim hoofd As New Frm0WgKies : hoofd.Show() : Wacht(Function() hoofd.Visible OrElse hoofd.IsDisposed)
         Return hoofd
     End Function
 
-    ''' <summary>Opens employer 001, picks the given month and clicks Volgende through every step to the print screen.</summary>
-    Public Function MaakAangifte(Optional maand As Integer = 1) As Frm6PrLA
+    ''' <summary>Opens employer 001, picks the given month and clicks Volgende up to the sender form; Nothing where a step stops.</summary>
+    Public Function TotAfzender(Optional maand As Integer = 1) As Frm4Afzender
         Start().CmdOpen.PerformClick()
         Wacht(Function() Open(Of Frm1Tijdvak)() IsNot Nothing)
         Dim tv = Open(Of Frm1Tijdvak)()
         tv.lstTV.SelectedIndex = maand
         tv.cmdOK.PerformClick()
-        If Not Wacht(Function() Open(Of Frm2Log1)() IsNot Nothing AndAlso Open(Of Frm2Log1)().cmdOK.Enabled) Then Return Nothing
+        If Open(Of Frm2Log1)() Is Nothing Then Return Nothing
+        Wacht(Function() Open(Of Frm2Log1)().cmdOK.Enabled)
         Open(Of Frm2Log1)().cmdOK.PerformClick()
         Wacht(Function() Open(Of Frm3Log2)() IsNot Nothing AndAlso Open(Of Frm3Log2)().cmdOK.Enabled)
         Open(Of Frm3Log2)().cmdOK.PerformClick()
         Wacht(Function() Open(Of Frm4Afzender)() IsNot Nothing)
-        Open(Of Frm4Afzender)().cmdOK.PerformClick()
+        Return Open(Of Frm4Afzender)()
+    End Function
+
+    ''' <summary>Goes on from the sender form with Volgende to the print screen.</summary>
+    Public Function MaakAangifte() As Frm6PrLA
+        TotAfzender().cmdOK.PerformClick()
         Wacht(Function() Open(Of Frm5Log3)() IsNot Nothing AndAlso Open(Of Frm5Log3)().cmdOK.Enabled)
         Open(Of Frm5Log3)().cmdOK.PerformClick()
         Wacht(Function() Open(Of Frm6PrLA)() IsNot Nothing)
@@ -146,14 +153,10 @@ Public Module PensaangTestData
         Process.Start("chmod", "+x " & Pad & naam).WaitForExit()
     End Sub
 
-    ''' <summary>The cell texts of the print table whose first cell is kop.</summary>
+    ''' <summary>The filled rows of the print table whose first cell is kop.</summary>
     Public Function Tabel(prla As Frm6PrLA, kop As String) As String()()
         Dim t = prla.CP.Body.Children.OfType(Of C1.C1Preview.RenderTable).First(Function(r) r.Cells(0, 0).Text = kop)
-        Dim rijen As New List(Of String())
-        Do
-            Dim rij = Enumerable.Range(0, t.Cols.Count).Select(Function(c) If(t.Cells(rijen.Count, c).Text, "")).ToArray
-            If rij.All(Function(s) s = "") Then Return rijen.ToArray
-            rijen.Add(rij)
-        Loop
+        Return Enumerable.Range(0, 20).Select(Function(r) Enumerable.Range(0, t.Cols.Count).Select(Function(c) If(t.Cells(r, c).Text, "").Trim).ToArray) _
+                         .Where(Function(rij) rij.Any(Function(s) s <> "")).ToArray
     End Function
 End Module

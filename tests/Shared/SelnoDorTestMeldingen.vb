@@ -1,6 +1,8 @@
 ''' <summary>
 ''' Runs code that may show modal message boxes and closes each one as it opens, so a test does not
-''' wait for a click; Gezien holds the text of every message that was closed.
+''' wait for a click; Gezien holds the text of every message that was closed. A quit message that an
+''' earlier Application.Exit left on the queue is taken off first, else it would end the first
+''' message box's loop at once.
 ''' </summary>
 Public Module SelnoDorTestMeldingen
     Public ReadOnly Gezien As New List(Of String)
@@ -16,6 +18,7 @@ Public Module SelnoDorTestMeldingen
                                       End If
                                   Next
                               End Sub
+        Application.DoEvents()
         klok.Start()
         Try
             actie()

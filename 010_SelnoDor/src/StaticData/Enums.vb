@@ -20,11 +20,13 @@ Public Class Enums
         AlgPercFix = 1
         FondsenFix = 2
         WgVastPercentage = 3
+        KopTekstRegelNummer = 4
     End Enum
 
     Public Enum FixValueTypes
         WkoPercentage = 43
         AofPercAlgeheel = 43
+        SlipX = 1
     End Enum
 
     Public Enum SlipValueTypes

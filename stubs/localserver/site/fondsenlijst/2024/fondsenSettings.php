@@ -1,0 +1,1 @@
+{"lastModifiedDate":"2020-01-01","lastModifiedTime":"00:00:00"}
