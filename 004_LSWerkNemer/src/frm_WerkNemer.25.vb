@@ -395,7 +395,7 @@ Public Module NorratecModule
         Try
             Using httpClient As New Net.Http.HttpClient()
                 ' Result blocks the calling UI thread until the service answers.
-                Return ConvertEmailReponseToObject(httpClient.PostAsync(My.Settings.UpdateEmailUri, formContent).Result)
+                Return ConvertEmailReponseToObject(httpClient.PostAsync(My.Settings.NorratecAdres & "api/file/changeemail", formContent).Result)
             End Using
         Catch ex As Exception
             If SelnoDor.GeneralFunctions.IsDeveloper Then Throw ex

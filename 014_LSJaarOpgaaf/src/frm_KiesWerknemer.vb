@@ -134,7 +134,7 @@ Public Class frm_KiesWerknemer
         ' list.
         If Me.listWerkGevers.Count = 0 Then
           Me.listWerkGevers =
-            listWerkGevers.ReadFile(instellingen, gebruiker, "")
+            If(listWerkGevers.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
           useList = Me.listWerkGevers
         Else
           useList = Me.listWerkGevers

@@ -574,14 +574,14 @@ Public Class frm_Print
                 ' Row 1 is always filled. Rows 2 and 3 only appear when their JaNee value is set.
                 ' For a String, "= Nothing" is also True for "", so an empty value skips the row
                 ' as well.
-                reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting1JaNee, 1)
+                reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting1JaNee, 1, 0)
                 reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting1Vanaf, 1, 1)
                 If Not (item.loonHeffingskorting2JaNee = Nothing) Then
-                    reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting2JaNee, 2)
+                    reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting2JaNee, 2, 0)
                     reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting2Vanaf, 2, 1)
                 End If
                 If Not (item.loonHeffingskorting3JaNee = Nothing) Then
-                    reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting3JaNee, 3)
+                    reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting3JaNee, 3, 0)
                     reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting3Vanaf, 3, 1)
                 End If
 
@@ -796,14 +796,14 @@ Public Class frm_Print
                 reportItems.tableColumnHeaders = {"Loonheffingskorting", "Vanaf"} 'ophalen voor en zonder eerste Kopregel
                 reportItems.alignment = {C1.C1Preview.AlignHorzEnum.Right, C1.C1Preview.AlignHorzEnum.Left}
                 reportFunctions.AddTable(report, reportItems)
-                reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting1JaNee, 1)
+                reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting1JaNee, 1, 0)
                 reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting1Vanaf, 1, 1)
                 If Not (item.loonHeffingskorting2JaNee = Nothing) Then
-                    reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting2JaNee, 2)
+                    reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting2JaNee, 2, 0)
                     reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting2Vanaf, 2, 1)
                 End If
                 If Not (item.loonHeffingskorting3JaNee = Nothing) Then
-                    reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting3JaNee, 3)
+                    reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting3JaNee, 3, 0)
                     reportFunctions.FillTableCell(report, tableName, item.loonHeffingskorting3Vanaf, 3, 1)
                 End If
 
@@ -2011,8 +2011,8 @@ Public Class frm_Print
             NorratecResponseListToLog(norratecResponse.EmployerLoonhefNr, jrOpgaaf)
         End If
 
-        If norratecResponse.LogisalKlantNr IsNot Nothing Then
-            NorratecResponseListToLog(norratecResponse.LogisalKlantNr, jrOpgaaf)
+        If norratecResponse.SelnodorKlantNr IsNot Nothing Then
+            NorratecResponseListToLog(norratecResponse.SelnodorKlantNr, jrOpgaaf)
         End If
 
         If norratecResponse.DocPeriod IsNot Nothing Then

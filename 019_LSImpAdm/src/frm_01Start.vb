@@ -173,7 +173,7 @@ Public Class frm_01Start
                     input = ImpAdmGeneral.importSettings.huidigJaar.ToString
                     ' InputBox returns "" on Cancel, so the default of huidigJaar is meant to be
                     ' used.
-                    resultaat = InputBox(boodschap, "Jaar van import", input)
+                    resultaat = Interaction.InputBox(boodschap, "Jaar van import", input)
                     If resultaat Is "" Then resultaat = input
                     ' A non-numeric entry makes CInt throw, which ends in the outer handler and
                     ' leaves the wizard on this form.

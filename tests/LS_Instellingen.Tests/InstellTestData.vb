@@ -24,7 +24,7 @@ Public Module InstellTestData
         File.WriteAllText(map & W & "emdex.dat", "0001 Jansen, J." & vbCrLf & "0002 Pietersen, P." & vbCrLf)
         For Each nr In {"0001", "0002"}
             Dim em = Enumerable.Repeat("", 211).ToArray
-            em(0) = If(nr = "0001", "Jansen", "Pietersen") : em(1) = "J." : em(9) = "15/03/1980" : em(210) = "01/03/2024"
+            em(0) = If(nr = "0001", "Jansen", "Pietersen") : em(29) = Left(em(0), 1) & "." : em(9) = "15/03/1980" : em(210) = "01/03/2024"
             File.WriteAllLines(map & W & "EM" & nr & ".dat", em)
         Next
         File.WriteAllLines(map & W & "SL0001.dat", {"STARTSLIP;1;31/01/2024;;;;;;1;;;;;;", "EINDESLIP;;;;;;;;;;;;;;",
@@ -40,9 +40,9 @@ Public Module InstellTestData
         File.WriteAllLines(Pad & bestand, regels)
     End Sub
 
-    ''' <summary>A step of a run: once a visible form of type T is open, actie is done on it.</summary>
-    Public Function Stap(Of T As Form)(actie As Action(Of T)) As KeyValuePair(Of Func(Of Boolean), Action)
-        Return New KeyValuePair(Of Func(Of Boolean), Action)(Function() Open(Of T)() IsNot Nothing, Sub() actie(Open(Of T)()))
+    ''' <summary>A step of a run: once a visible form of type T is open (and als holds), actie is done on it.</summary>
+    Public Function Stap(Of T As Form)(actie As Action(Of T), Optional als As Func(Of Boolean) = Nothing) As KeyValuePair(Of Func(Of Boolean), Action)
+        Return New KeyValuePair(Of Func(Of Boolean), Action)(Function() Open(Of T)() IsNot Nothing AndAlso (als Is Nothing OrElse als()), Sub() actie(Open(Of T)()))
     End Function
 
     Public Function Open(Of T As Form)() As T
@@ -57,7 +57,7 @@ Public Module InstellTestData
     ''' </summary>
     Public Sub Draai(keuze As String, stappen As KeyValuePair(Of Func(Of Boolean), Action)(), ParamArray antwoorden() As String)
         Dim rij As New Queue(Of String)(antwoorden)
-        Dim volgende As Integer, bezig As Integer, einde As Date = Now.AddSeconds(60)
+        Dim volgende As Integer, bezig As Integer, einde As Date = Now.AddSeconds(60), fout As Exception = Nothing
         Dim klok As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler klok.Tick,
             Sub()
@@ -70,16 +70,25 @@ Public Module InstellTestData
                         rij.Dequeue() : knop.PerformClick()
                     ElseIf invoer IsNot Nothing AndAlso rij.Count > 0 Then
                         invoer.Text = rij.Dequeue()
-                        If venster.AcceptButton IsNot Nothing Then venster.AcceptButton.PerformClick() Else Alle(venster).OfType(Of Button).First.PerformClick()
+                        If venster.AcceptButton IsNot Nothing Then venster.AcceptButton.PerformClick() Else Alle(venster).OfType(Of Button).First(Function(b) b.Text.Replace("&", "").ToUpper = "OK").PerformClick()
                     Else
                         venster.Close()
                     End If
                     Return
                 Next
-                If volgende < stappen.Length AndAlso stappen(volgende).Key.Invoke() Then
+                Dim eigenDialogen = Application.OpenForms.Cast(Of Form).Count(Function(v) v.Modal)
+                If volgende < stappen.Length AndAlso bezig <= eigenDialogen AndAlso stappen(volgende).Key.Invoke() Then
+                    ' the step runs from the message queue, so the timer keeps answering its dialogs
+                    Dim actie = stappen(volgende).Value
                     volgende += 1 : bezig += 1
-                    stappen(volgende - 1).Value.Invoke()
-                    bezig -= 1
+                    Application.OpenForms(0).BeginInvoke(Sub()
+                                                             Try
+                                                                 actie()
+                                                             Catch ex As Exception
+                                                                 fout = ex
+                                                             End Try
+                                                             bezig -= 1
+                                                         End Sub)
                 ElseIf (volgende = stappen.Length AndAlso bezig = 0) OrElse Now > einde Then
                     klok.Stop() : Sluit() : Application.Exit()
                 End If
@@ -93,6 +102,7 @@ Public Module InstellTestData
         Finally
             klok.Dispose() : Sluit()
         End Try
+        If fout IsNot Nothing Then Throw fout
         Assert.True(volgende = stappen.Length AndAlso Now <= einde, "stap " & volgende & " niet bereikt")
     End Sub
 
@@ -101,7 +111,7 @@ Public Module InstellTestData
         For Each venster In Application.OpenForms.Cast(Of Form).ToList : venster.Dispose() : Next
     End Sub
 
-    Private Function Alle(c As Control) As IEnumerable(Of Control)
+    Public Function Alle(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
     End Function
 

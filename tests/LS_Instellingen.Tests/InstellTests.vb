@@ -9,7 +9,7 @@ Public Class InstellTests
     Public Sub Doorkoppelen_SchrijftFondsgegevensInDeWerkgever()
         MaakWerkgever()
         Draai("3", {Stap(Of frm_JaarBestand)(Sub(f) f.cmd_Start.PerformClick())}, "OK")
-        Dim wg = File.ReadAllLines(Pad & W & "wg.dat")
+        Dim wg = File.ReadAllLines(Pad & W & "wg.dat").Select(Function(r) r.Replace("""", "")).ToArray
         Assert.Equal({"15.5", "8.25"}, {wg(54), wg(55)})                       ' WG(55), WG(56): the fund's percentages
         Assert.Equal({"P", "21", "PGBP", "1"}, {wg(61), wg(62), wg(64), wg(70)})
         Assert.StartsWith("JJ", wg(52))

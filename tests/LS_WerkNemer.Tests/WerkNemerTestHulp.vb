@@ -16,8 +16,8 @@ Public Module WerkNemerTestHulp
         instellingen.ReadFile()
         ' The colours of the buttons as the main program writes them for its first user.
         instellingen.KnoppenHoofdmenu = "H100/B100/BER255/PRI42495/EUR8894686/WKR3329434/LOA15453831/JOU11829830/WGE13382297/EMP2330219/LCO2237106/DEL9470064/HLP9157775/END17919/KNO123456/"
-        ' What a new process starts with: no new or copied employee under way.
-        NweEmp = False
+        ' As a new process: the chooser runs StartAltijd and Starter again, no copy is under way.
+        StarterAlGedaan = False
         ArbeidsVerhouding2 = False
         File.WriteAllText(map & "DEXWG.KOP", """001 Proef BV""" & vbCrLf)
         Directory.CreateDirectory(map & "001")
@@ -76,19 +76,6 @@ Public Module WerkNemerTestHulp
         Return Application.OpenForms.OfType(Of T)().Single()
     End Function
 
-    ''' <summary>A program the code starts (Pad &amp; naam); it writes its arguments to naam.args.</summary>
-    Public Function Programma(naam As String) As Func(Of String)
-        File.WriteAllText(Pad & naam, "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Pad & naam & ".args""" & vbLf)
-        Process.Start("chmod", "+x """ & Pad & naam & """").WaitForExit()
-        Return Function()
-                   For i As Integer = 1 To 100
-                       If File.Exists(Pad & naam & ".args") Then Return File.ReadAllText(Pad & naam & ".args").Trim
-                       Threading.Thread.Sleep(50)
-                   Next
-                   Return Nothing
-               End Function
-    End Function
-
     ''' <summary>
     ''' Answers the next modal dialogs in order: a text clicks the button with that text, a
     ''' Sub(dialog) acts on the dialog itself; a dialog beyond them gets its first button.
@@ -115,7 +102,6 @@ Public Module WerkNemerTestHulp
         If dialoog Is Nothing OrElse Not behandeld.Add(dialoog) Then Exit Sub
         Dim tekst As FieldInfo = dialoog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         Getoond.Add(If(tekst Is Nothing, dialoog.Text, CStr(tekst.GetValue(dialoog))))
-        Console.WriteLine("DLG " & Getoond.Last())
         Dim keuze As Object = If(antwoorden.Count > 0, antwoorden.Dequeue(), "")
         If TypeOf keuze Is [Delegate] Then
             dialoog.BeginInvoke(New Action(Sub()

@@ -9,7 +9,6 @@ Public Class WerkNemerTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Console.WriteLine(String.Join(" | ", Getoond))
         Opruimen()
     End Sub
 
@@ -53,11 +52,11 @@ Public Class WerkNemerTests
 
     <Fact>
     Public Sub Export_StartPrintWerkNemerGegevensMetDeLogin()
-        Dim args As Func(Of String) = Programma("PrintWerkNemerGegevens.exe")
+        LokaleServer.MaakOpnameProgramma(Pad, "PrintWerkNemerGegevens.exe")
         Dim kies As frm_KiesWerknemer = KiesScherm()
         gebruiker.loginNaam = "sup"
         kies.cmd_Export.PerformClick()
-        Assert.Equal("sup FromWerknemer", args())
+        Assert.EndsWith("PrintWerkNemerGegevens.exe sup FromWerknemer" & vbLf, LokaleServer.Gestart(Pad))
     End Sub
 
     <Fact>
@@ -66,13 +65,13 @@ Public Class WerkNemerTests
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.txt_AchterNaam.Text = "Jansen-Smit"
         wn.lgs_DatumInDienst.AddValue("01-02-2024")
-        Antwoord("Cancel", "Yes")
+        Antwoord("Cancel")
         wn.Cmd_Volgende.PerformClick()
         Assert.Equal("Jansen-Smit", Regel("0001", 1).Trim)
         Assert.Equal("01/02/2024", Regel("0001", 14))
         Assert.Equal("Pietersen", wn.txt_AchterNaam.Text.Trim)
         wn.lgs_DatumInDienst.AddValue("01-03-2024")
-        Antwoord("Cancel", "Yes")
+        Antwoord("Cancel")
         wn.cmd_Terug.PerformClick()
         Assert.Equal("01/03/2024", Regel("0002", 14))
         Assert.Single(Application.OpenForms.OfType(Of frm_KiesWerknemer)())
@@ -159,23 +158,24 @@ Public Class WerkNemerTests
         wn.cmd_Edm.PerformClick()
         Dim tekst As String = File.ReadAllText(xml)
         Assert.Contains("http://xml.belastingdienst.nl/schemas/Eerstedagsmelding/2008/01", tekst)
-        Assert.Contains("111222333", tekst)
-        Assert.Contains("Jansen", tekst)
+        Assert.Contains("<LhNr>123456789L01</LhNr>", tekst)
+        Assert.Contains("<SofiNr>111222333</SofiNr>", tekst)
+        Assert.Contains("<SignNm>JANSEN</SignNm>", tekst)
     End Sub
 
     <Fact>
     Public Sub Stamkaart_MaaktPdfEnMailtHemViaSyteRex()
-        Dim syteRex As Func(Of String) = Programma("SyteRex.exe")
+        LokaleServer.MaakOpnameProgramma(Pad, "SyteRex.exe")
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.txt_Email.Text = "jansen@example.org"
         gebruiker.loginNaam = "sup"
         Antwoord(Sub(f)
                      Dim print As frm_PrintWerknemer = DirectCast(f, frm_PrintWerknemer)
                      print.cmd_Email.PerformClick()
-                     print.cmd_Terug.PerformClick()
+                     print.Close()
                  End Sub)
         wn.cmd_StamKaart.PerformClick()
-        Assert.Equal("sup", syteRex())
+        Assert.EndsWith("SyteRex.exe sup" & vbLf, LokaleServer.Gestart(Pad))
         Assert.StartsWith("%PDF", File.ReadAllText(Pad & "001/LMail001stamWerknemer0001.pdf"))
         Assert.Equal({"jansen@example.org", "Stamkaart", "Bijgaand uw stamkaart", Pad & "001\LMail001stamWerknemer0001.pdf"}, File.ReadAllLines(Pad & "Emeelsup.txt").Take(4))
     End Sub
@@ -187,7 +187,7 @@ Public Class WerkNemerTests
         Antwoord("OK", Sub(f)
                            Dim print As frm_PrintWerknemer = DirectCast(f, frm_PrintWerknemer)
                            print.cmd_PDF.PerformClick()
-                           print.cmd_Terug.PerformClick()
+                           print.Close()
                        End Sub, Bestand(pdf))
         wn.cmd_MsvPrint.PerformClick()
         Assert.StartsWith("%PDF", File.ReadAllText(pdf))
@@ -200,7 +200,7 @@ Public Class WerkNemerTests
         Antwoord(Sub(f)
                      Dim lb As frm_LBverklaring = DirectCast(f, frm_LBverklaring)
                      lb.cmdPDF.PerformClick()
-                     lb.cmdTerug.PerformClick()
+                     lb.Close()
                  End Sub, Bestand(pdf))
         wn.btnLBverklaring.PerformClick()
         Assert.StartsWith("%PDF", File.ReadAllText(pdf))
@@ -208,58 +208,42 @@ Public Class WerkNemerTests
 
     <Fact>
     Public Sub MailWachtwoord_NaarDeWerknemerViaSyteRex()
-        Dim syteRex As Func(Of String) = Programma("SyteRex.exe")
+        LokaleServer.MaakOpnameProgramma(Pad, "SyteRex.exe")
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.tbc_WerkNemer.SelectedTab = wn.tpg_Instelling
         wn.txt_Email.Text = "jansen@example.org"
         wn.txtWwPdfSpec.Text = "geheim12"
         gebruiker.loginNaam = "sup"
         wn.BtnMail.PerformClick()
-        Assert.Equal("sup", syteRex())
+        Assert.EndsWith("SyteRex.exe sup" & vbLf, LokaleServer.Gestart(Pad))
         Assert.Equal({"jansen@example.org", "Wachtwoord salarisspecificatie ", "Wij sturen u het wachtwoord voor LogiSal Salarisspecificatie:  geheim12"}, File.ReadAllLines(Pad & "Emeelsup.txt").Take(3))
     End Sub
 
-    <Fact>
-    Public Sub MedewerkerApp_PostHetNieuweEmailadres()
+    <Theory>
+    <InlineData(200, "De Medewerker App is bijgewerkt en er is een activatie-mail gestuurd naar het opgegeven e-mailadres.")>
+    <InlineData(404, "Er is iets fout gegaan bij het updaten van het e-mailadres in de Medewerker app." & vbCrLf & vbCrLf & "Deze werknemer is niet gevonden in de Medewerker App.")>
+    Public Sub MedewerkerApp_PostHetNieuweEmailadres(code As Integer, melding As String)
         WgVeld(44, "SendSlipMethod=NorratecOnly")
-        Dim poort As Integer = VrijePoort()
-        Dim ontvanger As New Net.HttpListener()
-        ontvanger.Prefixes.Add("http://127.0.0.1:" & poort & "/")
-        ontvanger.Start()
-        Dim ontvangen = Task.Run(Function()
-                                     Dim verzoek As Net.HttpListenerContext = ontvanger.GetContext()
-                                     Dim inhoud As String = New StreamReader(verzoek.Request.InputStream).ReadToEnd()
-                                     verzoek.Response.StatusCode = 200
-                                     verzoek.Response.Close()
-                                     Return verzoek.Request.Url.AbsolutePath & " " & inhoud
-                                 End Function)
-        LS_WerkNemer.My.MySettings.Default("UpdateEmailUri") = "http://127.0.0.1:" & poort & "/api/file/changeemail"
-        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
-        wn.txt_Email.Text = " Jansen@Example.org"
-        Antwoord("OK", "OK")
-        wn.BtnUpdateNorratec.PerformClick()
-        ontvanger.Stop()
-        Assert.StartsWith("/api/file/changeemail ", ontvangen.Result)
-        Assert.Contains("""EmpEmail"":""jansen@example.org"",""EmpHashedBsnNr"":""MTExMjIyMzMz""", ontvangen.Result)
-        Assert.Contains("De Medewerker App is bijgewerkt", Getoond(1))
+        Using server As New LokaleServer With {.AntwoordCode = code}
+            LS_WerkNemer.My.MySettings.Default("NorratecAdres") = server.Adres
+            Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+            wn.txt_Email.Text = " Jansen@Example.org"
+            Antwoord("OK", "OK")
+            wn.BtnUpdateNorratec.PerformClick()
+            Assert.Contains("{""EmpEmail"":""jansen@example.org"",""EmpHashedBsnNr"":""MTExMi4yMi4zMzM="",""LogisalKlantNr"":""" & LogiKlantnr & """}", server.Posts.Single())
+            Assert.StartsWith(melding, Getoond(1))
+        End Using
     End Sub
-
-    Private Shared Function VrijePoort() As Integer
-        Dim luister As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        luister.Start()
-        VrijePoort = DirectCast(luister.LocalEndpoint, Net.IPEndPoint).Port
-        luister.Stop()
-    End Function
 
     <Fact>
     Public Sub Bestand_OpentHetGekozenDocument()
-        Dim document As Func(Of String) = Programma("contract.sh")
+        Dim document As String = LokaleServer.MaakOpnameProgramma(Pad, "contract.exe")
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.tbc_WerkNemer.SelectedTab = wn.tpg_Extra
-        Antwoord(Bestand(Pad & "contract.sh"))
+        Antwoord(Bestand(document))
         wn.cmd_Bestand.PerformClick()
-        Assert.Equal("", document())
-        Assert.Equal(Pad & "contract.sh", Emp(51))
+        Assert.EndsWith("contract.exe" & vbLf, LokaleServer.Gestart(Pad))
+        Assert.Equal(document, Emp(51))
     End Sub
 
     <Fact>

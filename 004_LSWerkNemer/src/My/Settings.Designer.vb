@@ -4,7 +4,8 @@ Option Explicit On
 Namespace My
 
     ' The program's settings: the address of the staff-app service that takes a changed e-mail
-    ' address (NorratecModule), by default the one the code names.
+    ' address (NorratecModule), by default the one the code names; the .exe.config can point it
+    ' elsewhere.
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
@@ -18,10 +19,10 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
-         Global.System.Configuration.DefaultSettingValueAttribute("https://staffapp-service.example/api/file/changeemail")>
-        Public ReadOnly Property UpdateEmailUri() As String
+         Global.System.Configuration.DefaultSettingValueAttribute("https://staffapp-service.example/")>
+        Public ReadOnly Property NorratecAdres() As String
             Get
-                Return CType(Me("UpdateEmailUri"), String)
+                Return CType(Me("NorratecAdres"), String)
             End Get
         End Property
     End Class
