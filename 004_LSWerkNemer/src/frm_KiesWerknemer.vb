@@ -115,7 +115,7 @@ Public Class frm_KiesWerknemer
             lst_WerkGevers.Items.Clear()
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = werkGever.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(werkGever.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     searchList = listWerkGevers
                 Else
                     searchList = listWerkGevers

@@ -121,11 +121,11 @@ Public Class frm_KiesWerkGever
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
 
-                    listWerkGevers = objListWerkGever.ReadFile(
+                    listWerkGevers = If(objListWerkGever.ReadFile(
                     GeneralFunctions.instellingen,
                     GeneralFunctions.gebruiker,
                     ""
-                    )
+                    ), New List(Of objListWerkGever))
                     use = listWerkGevers
                 Else
                     use = listWerkGevers

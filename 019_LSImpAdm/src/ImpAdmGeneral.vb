@@ -157,7 +157,7 @@ Module ImpAdmGeneral
                     ReDim Preserve folders(i)
                     ' Without the root, only the last path segment is kept, with an optional
                     ' trailing backslash, e.g. C:\Data\0123 gives 0123\.
-                    folders(i) = folder.Substring(folder.LastIndexOf("\") + 1) + If(backSlashAtEnd, "\", "")
+                    folders(i) = Path.GetFileName(folder) + If(backSlashAtEnd, "\", "")
                     i = i + 1
                 Next folder
             End If

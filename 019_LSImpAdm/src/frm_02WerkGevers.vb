@@ -56,7 +56,7 @@ Public Class frm_02WerkGevers
                 If Directory.GetFiles(subfolders(i), "*wg.dat").Length > 0 Then
                     Dim administratie As New objAdministratie
                     ' The number is the last path segment, so C:\bron\1234 gives 1234.
-                    administratie.nummer = subfolders(i).Substring(subfolders(i).LastIndexOf("\") + 1)
+                    administratie.nummer = Path.GetFileName(subfolders(i))
                     administratie.directory = subfolders(i)
 
                     WgNr = administratie.nummer

@@ -165,4 +165,20 @@ Public Class frm_06Confirm
 
     End Sub
 
+    Private Sub cmd_Help_Click(sender As Object, e As EventArgs) Handles cmd_Help.Click
+
+        Try
+            Fase = 925
+            ErBnaam = ""
+
+            Help.ShowHelp(Me, "https://support.example/kennisbank/" & ImpAdmGeneral.localHelp)
+
+        Catch ex As Exception
+            ErModule = "LS_ImpAdm - frm_06Confirm - cmd_Help_Click"
+            ErPres()
+
+        End Try
+
+    End Sub
+
 End Class

@@ -190,7 +190,7 @@ Public Class frm_KiesWerkgever
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
 
-                    listWerkGevers = werkGever.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(werkGever.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     listWerkGevers_ = listWerkGevers
 
                 Else

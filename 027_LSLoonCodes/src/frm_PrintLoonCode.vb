@@ -347,7 +347,7 @@ Public Class frm_PrintLoonCode
 
             ' rij starts at 1 below the header, one row per code. An empty list leaves only the
             ' header row.
-            For Each loonCode As objLoonCode In loonCodesPrint.listLoonCodes()
+            For Each loonCode As objLoonCode In loonCodesPrint.listLoonCodes
                 table.Cells(rij, 0).Text = loonCode.code
                 table.Cells(rij, 1).Text = loonCode.omschrijving
                 table.Cells(rij, 2).Text = loonCode.debet

@@ -3,17 +3,7 @@
 ''' the employee form (its SelnoDor boxes) and the save that they block.
 ''' </summary>
 Public Class RegelTests
-    Implements IDisposable
-
-    Public Sub New()
-        MaakWerkgever()
-        MaakWerknemer("0001", "Jansen")
-        Antwoord()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Opruimen()
-    End Sub
+    Inherits WerkNemerTest
 
     <Theory>
     <InlineData(49, "U maakt nu werknemer 50", True)>

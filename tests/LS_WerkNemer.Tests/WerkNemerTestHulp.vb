@@ -1,17 +1,17 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Test help: a data folder with employer 001 and its employees, the programs the code starts,
-''' and answers to the dialogs the program shows while a test clicks through it.
+''' Test help: a data folder with employer 001 and its employees, and answers to the dialogs the
+''' program shows while a test clicks through it.
 ''' </summary>
 Public Module WerkNemerTestHulp
     ''' <summary>The texts of the dialogs that were shown, in order.</summary>
     Public Getoond As New List(Of String)
     Private antwoorden As New Queue(Of Object)
     Private WithEvents klok As Timer
-    Private behandeld As New HashSet(Of Form)
+    Private ReadOnly behandeld As New HashSet(Of Form)
 
-    Public Function MaakWerkgever() As String
+    Public Sub MaakWerkgever()
         Dim map As String = SelnoDorTestData.MaakDataMap()
         instellingen.ReadFile()
         ' The colours of the buttons as the main program writes them for its first user.
@@ -26,31 +26,27 @@ Public Module WerkNemerTestHulp
         Regels("001RESER.DAT", 270, Function(i) "")
         Regels("001Afd.dat", 150, Function(i) "")
         File.WriteAllText(map & "001/001emdex.dat", "")
-        Return map
-    End Function
+    End Sub
 
     ''' <summary>
     ''' A complete employee as the form saves one: the master record with a surname, BSN, start
     ''' date, tax credit, contract, hours and last year's wage.
     ''' </summary>
     Public Sub MaakWerknemer(nr As String, naam As String)
-        Dim emp As String() = File.ReadAllLines(Pad & "masEmp.fix")
-        Dim velden As New Dictionary(Of Integer, String) From {{1, naam}, {9, "111222333"}, {14, "01/01/2024"}, {41, "0;1;0;0;0;0;0;0;0;0;1;0"},
-            {60, "1"}, {61, "01/01"}, {93, "40.00"}, {108, "30000.00"}}
-        For Each veld As KeyValuePair(Of Integer, String) In velden
-            emp(veld.Key - 1) = """" & veld.Value & """"
+        File.Copy(Pad & "masEmp.fix", Pad & "001/001EM" & nr & ".dat")
+        For Each v In {(1, naam), (9, "111222333"), (14, "01/01/2024"), (41, "0;1;0;0;0;0;0;0;0;0;1;0"), (60, "1"), (61, "01/01"), (93, "40.00"), (108, "30000.00")}
+            Veld("001EM" & nr & ".dat", v.Item1, v.Item2)
         Next
-        File.WriteAllLines(Pad & "001/001EM" & nr & ".dat", emp)
         File.Copy(Pad & "masRTB.fix", Pad & "001/001TE" & nr & ".dat")
         File.WriteAllText(Pad & "001/001LK" & nr & ".dat", "")
         File.AppendAllText(Pad & "001/001emdex.dat", """" & nr & " " & naam & """" & vbCrLf)
     End Sub
 
-    ''' <summary>Sets field nr of employer 001, as the employer program stores it.</summary>
-    Public Sub WgVeld(nr As Integer, waarde As String)
-        Dim wg As String() = File.ReadAllLines(Pad & "001/001wg.dat")
-        wg(nr - 1) = """" & waarde & """"
-        File.WriteAllLines(Pad & "001/001wg.dat", wg)
+    ''' <summary>Sets field nr of a record of employer 001 (001wg.dat, 001EM0001.dat ...).</summary>
+    Public Sub Veld(bestand As String, nr As Integer, waarde As String)
+        Dim regels As String() = File.ReadAllLines(Pad & "001/" & bestand)
+        regels(nr - 1) = """" & waarde & """"
+        File.WriteAllLines(Pad & "001/" & bestand, regels)
     End Sub
 
     Private Sub Regels(naam As String, aantal As Integer, regel As Func(Of Integer, String))
@@ -93,7 +89,7 @@ Public Module WerkNemerTestHulp
     Public Function Bestand(pad As String) As Action(Of Form)
         Return Sub(dialoog)
                    Alle(Of ComboBox)(dialoog).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = pad
-                   Alle(Of Button)(dialoog).First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
+                   Klik(dialoog, "Open", "Save")
                End Sub
     End Function
 
@@ -103,28 +99,23 @@ Public Module WerkNemerTestHulp
         Dim tekst As FieldInfo = dialoog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         Getoond.Add(If(tekst Is Nothing, dialoog.Text, CStr(tekst.GetValue(dialoog))))
         Dim keuze As Object = If(antwoorden.Count > 0, antwoorden.Dequeue(), "")
-        If TypeOf keuze Is [Delegate] Then
-            dialoog.BeginInvoke(New Action(Sub()
-                                               Try
-                                                   DirectCast(keuze, [Delegate]).DynamicInvoke(dialoog)
-                                               Catch ex As Exception
-                                                   Getoond.Add("(fout: " & ex.Message & ")")
-                                                   dialoog.Close()
-                                               End Try
-                                           End Sub))
-            Exit Sub
-        End If
-        Dim knoppen As List(Of Button) = Alle(Of Button)(dialoog).Where(Function(b) b.Visible).ToList()
-        Dim knop As Button = knoppen.FirstOrDefault(Function(b) b.Text.Replace("&", "") = CStr(keuze))
-        If knop Is Nothing Then
-            If CStr(keuze) <> "" Then Getoond.Add("(geen knop " & CStr(keuze) & ": " & String.Join("/", knoppen.Select(Function(b) b.Text)) & ")")
-            knop = knoppen.First()
-        End If
-        ' Clicked after this tick ends: a timer does not tick again while its handler runs.
+        Dim actie As [Delegate] = If(TryCast(keuze, [Delegate]), New Action(Of Form)(Sub(d) Klik(d, CStr(keuze))))
+        ' Run after this tick ends: a timer does not tick again while its handler runs.
         dialoog.BeginInvoke(New Action(Sub()
-                                           dialoog.ActiveControl = knop
-                                           knop.PerformClick()
+                                           Try
+                                               actie.DynamicInvoke(dialoog)
+                                           Catch ex As Exception
+                                               Getoond.Add("(fout: " & ex.InnerException.Message & ")")
+                                               dialoog.Close()
+                                           End Try
                                        End Sub))
+    End Sub
+
+    Private Sub Klik(dialoog As Form, ParamArray teksten As String())
+        Dim knoppen As List(Of Button) = Alle(Of Button)(dialoog).Where(Function(b) b.Visible).ToList()
+        Dim knop As Button = If(knoppen.FirstOrDefault(Function(b) teksten.Contains(b.Text.Replace("&", ""))), knoppen.First())
+        dialoog.ActiveControl = knop
+        knop.PerformClick()
     End Sub
 
     Private Function Alle(Of T As Control)(c As Control) As List(Of T)
@@ -135,11 +126,24 @@ Public Module WerkNemerTestHulp
         Next
         Return lijst
     End Function
+End Module
 
-    ''' <summary>Closes the forms a test left open, without their closing checks.</summary>
-    Public Sub Opruimen()
+''' <summary>
+''' A test on a fresh data folder with employer 001 and employee 0001 (Jansen); the forms it leaves
+''' open are closed after it, without their closing checks.
+''' </summary>
+Public MustInherit Class WerkNemerTest
+    Implements IDisposable
+
+    Protected Sub New()
+        MaakWerkgever()
+        MaakWerknemer("0001", "Jansen")
+        Antwoord()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.OfType(Of Form)().ToList()
             f.Dispose()
         Next
     End Sub
-End Module
+End Class

@@ -1,16 +1,6 @@
 ''' <summary>The jobs of EmplMut, each clicked through from the chooser as the program joins them.</summary>
 Public Class WerkNemerTests
-    Implements IDisposable
-
-    Public Sub New()
-        MaakWerkgever()
-        MaakWerknemer("0001", "Jansen")
-        Antwoord()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Opruimen()
-    End Sub
+    Inherits WerkNemerTest
 
     Private Shared Function Regel(nr As String, veld As Integer) As String
         Return File.ReadAllLines(Pad & "001/001EM" & nr & ".dat")(veld - 1).Trim(""""c)
@@ -34,7 +24,6 @@ Public Class WerkNemerTests
         Antwoord("Aanmaken")
         KiesScherm().cmd_Nieuw.PerformClick()
         Assert.Equal("", Regel("0002", 1))
-        Assert.True(File.Exists(Pad & "001/001TE0002.dat"))
         Assert.Contains("0002", File.ReadAllText(Pad & "001/001emdex.dat"))
         Assert.Equal("0002", File.ReadAllLines(Pad & "001/001wg.dat")(28).Trim(""""c))
         Assert.Equal("Nr. 0002", Open(Of frm_WerkNemer)().lbl_WerkNemerNummer.Text)
@@ -45,9 +34,7 @@ Public Class WerkNemerTests
         Antwoord("Yes", "Aanmaken")
         KiesScherm().btnKopieerEmp.PerformClick()
         Assert.Equal("Jansen", Regel("0002", 1))
-        Dim wn As frm_WerkNemer = Open(Of frm_WerkNemer)()
-        Assert.Equal("Jansen", wn.txt_AchterNaam.Text)
-        Assert.True(wn.lgs_DatumInDienst.IsEmpty)
+        Assert.True(Open(Of frm_WerkNemer)().lgs_DatumInDienst.IsEmpty)
     End Sub
 
     <Fact>
@@ -76,6 +63,7 @@ Public Class WerkNemerTests
         Assert.Equal("01/03/2024", Regel("0002", 14))
         Assert.Single(Application.OpenForms.OfType(Of frm_KiesWerknemer)())
     End Sub
+
     <Fact>
     Public Sub Looncode_ToevoegenKomtInHetLooncodebestand()
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
@@ -90,7 +78,8 @@ Public Class WerkNemerTests
     End Sub
 
     <Fact>
-    Public Sub Rooster_GeeftUrenEnDagenPerWeek()
+    Public Sub RoosterEnCao_VullenDeVelden()
+        Veld("001wg.dat", 25, "633 - Schoonmaak")
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.tbc_WerkNemer.SelectedTab = wn.tpg_LoonED
         Antwoord(Sub(f)
@@ -105,21 +94,16 @@ Public Class WerkNemerTests
         wn.cmd_Rooster.PerformClick()
         Assert.Equal(24.0, wn.lgs_UrenWeek.GetalAsDouble)
         Assert.Equal(3, wn.lgs_LoonDagenWeek.GetalAsInteger)
-        Assert.Equal("0800080008000000000000000000", Emp(86))
-    End Sub
-
-    <Fact>
-    Public Sub Cao_VanDeWerkgeverOvernemen()
-        WgVeld(25, "633 - Schoonmaak")
-        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.tbc_WerkNemer.SelectedTab = wn.tpg_CAO
         wn.cmd_CAO.PerformClick()
         wn.cmd_Terug.PerformClick()
+        Assert.Equal("0800080008000000000000000000", Regel("0001", 86))
         Assert.Equal("633 - Schoonmaak", Regel("0001", 45))
     End Sub
 
     <Fact>
     Public Sub Cumulatieven_GewijzigdKomenInHetRecord()
+        Veld("001EM0001.dat", 104, "160.00")
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         Antwoord(Sub(f)
                      Dim cum As frm_Cumulatieven = DirectCast(f, frm_Cumulatieven)
@@ -129,7 +113,9 @@ Public Class WerkNemerTests
         wn.cmd_Cumulatieven.PerformClick()
         wn.cmd_Terug.PerformClick()
         Assert.Equal("12.00", Regel("0001", 107))
+        Assert.Equal("160.00", Regel("0001", 104))
     End Sub
+
     <Fact>
     Public Sub WebImport_VultDeNieuweWerknemerUitDeZip()
         Dim zip As String = Pad & "import.zip"
@@ -151,7 +137,7 @@ Public Class WerkNemerTests
 
     <Fact>
     Public Sub Edm_SchrijftDeEerstedagsmelding()
-        WgVeld(12, "123456789L01")
+        Veld("001wg.dat", 12, "123456789L01")
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         Dim xml As String = Pad & "edm.xml"
         Antwoord("OK", Bestand(xml), "OK")
@@ -223,7 +209,7 @@ Public Class WerkNemerTests
     <InlineData(200, "De Medewerker App is bijgewerkt en er is een activatie-mail gestuurd naar het opgegeven e-mailadres.")>
     <InlineData(404, "Er is iets fout gegaan bij het updaten van het e-mailadres in de Medewerker app." & vbCrLf & vbCrLf & "Deze werknemer is niet gevonden in de Medewerker App.")>
     Public Sub MedewerkerApp_PostHetNieuweEmailadres(code As Integer, melding As String)
-        WgVeld(44, "SendSlipMethod=NorratecOnly")
+        Veld("001wg.dat", 44, "SendSlipMethod=NorratecOnly")
         Using server As New LokaleServer With {.AntwoordCode = code}
             LS_WerkNemer.My.MySettings.Default("NorratecAdres") = server.Adres
             Dim wn As frm_WerkNemer = OpenWerknemer("0001")

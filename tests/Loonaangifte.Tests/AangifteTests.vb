@@ -40,9 +40,10 @@ Public Class AangifteTests
         MetAntwoorden(Sub() prla.cmdXmlLP.PerformClick(), "No")
         Enig(Pad & "lp", "*.xml")
         MetAntwoorden(Sub() prla.cmdWebLA.PerformClick())
-        Assert.NotNull(Open(Of FrmPrWebLA)())
+        MetAntwoorden(Sub() Open(Of FrmPrWebLA)().Close())
         ' the mail program is not in the test folder, so its start fails after the mail is prepared
         MetAntwoorden(Sub() prla.cmdLis.PerformClick())
+        Console.WriteLine("NA LIS")
         Dim versleuteld = Enig(Pad & Wg, "lhcrypt.*")
         Assert.DoesNotContain("<Loonaangifte", File.ReadAllText(versleuteld))
         Assert.Contains(versleuteld.Substring(Pad.Length + 4), File.ReadAllText(Enig(Pad, "emeel*.txt")))
@@ -125,6 +126,7 @@ Public Class AangifteTests
 
     <Fact>
     Public Sub Historie_ToontHeropentEnVerwijdert()
+        Console.WriteLine("HISTORIE")
         MaakWerkgever()
         Dim prla As Frm6PrLA = Nothing
         MetAntwoorden(Sub() prla = MaakAangifte())
