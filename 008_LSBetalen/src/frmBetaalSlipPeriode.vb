@@ -324,7 +324,7 @@ Public Class frmBetaalSlipPeriode
                 If WG(40).Substring(39, 1) = "1" Then
                     If WG(39).Trim = "" Then versleutel = False Else versleutel = True
                 Else
-                    Dim nieuwewachtwoord As New frmPdfWachtwoord
+                    Dim nieuwewachtwoord As New frm_PdfWachtwoord
                     Fase = 12
                     nieuwewachtwoord.lblVraag.Text = "Wilt u het bestand zippen en versleutelen met een wachtwoord?"
                     nieuwewachtwoord.txtWw.Text = WG(39).Trim
@@ -480,7 +480,7 @@ Public Class frmBetaalSlipPeriode
 
                 ' A True result from ControleOpDatum is treated as the end date being before the
                 ' start date.
-                If lgs_ProductieTijdvakVan.ControleOpDatum(lgs_ProductieTijdvakTM.DatumAsDate) Then
+                If lgs_ProductieTijdvakVan.ControleOpDatum(lgs_ProductieTijdvakTM.DatumAsDate, SelnoDorDateBox.CheckOpties.groterDan) Then
                     MessageBox.Show("Datum t/m kan niet kleiner zijn dan datum start.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                     lgs_ProductieTijdvakTM.Select()
                     Return False
@@ -499,7 +499,7 @@ Public Class frmBetaalSlipPeriode
                     Return False
                 End If
 
-                If lgs_TijdVakVan.ControleOpDatum(lgs_TijdvakTM.DatumAsDate) Then
+                If lgs_TijdVakVan.ControleOpDatum(lgs_TijdvakTM.DatumAsDate, SelnoDorDateBox.CheckOpties.groterDan) Then
                     MessageBox.Show("Datum t/m kan niet kleiner zijn dan datum start.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                     lgs_TijdvakTM.Select()
                     Return False
@@ -515,7 +515,7 @@ Public Class frmBetaalSlipPeriode
 
 
             If chk_SepaBestand.Checked Then
-                If WG(11).Length < 34 Then AddCharToString(WG(11), " ", 34, GeneralFunctions.StartPosition.left)
+                If WG(11).Length < 34 Then WG(11) = AddCharToString(WG(11), " ", 34, GeneralFunctions.StartPosition.ToEnd)
 
                 If CheckIban(WG(11).Substring(0, 34)) = False Then
                     MessageBox.Show("IBAN werkgever fout. Er kan geen bestand gemaakt worden.", "SEPA controle", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -1420,7 +1420,7 @@ Public Class frmBetaalSlipPeriode
 
                         nieuw.omschrijving = SepaBetaalInfo & " periode " & nieuw.periode
 
-                        ClieOfSepa(kasStaatGegevens, nieuw, AddCharToString(nieuw.iban, " ", 44, GeneralFunctions.StartPosition.left, 0), maakSepaBestand)
+                        ClieOfSepa(kasStaatGegevens, nieuw, AddCharToString(nieuw.iban, " ", 44, GeneralFunctions.StartPosition.ToEnd, 0), maakSepaBestand)
 
                     End If
                 End If
@@ -1467,7 +1467,7 @@ Public Class frmBetaalSlipPeriode
                         nieuw.naam = "St.Tijdspaarfonds"
                         ' IBAN padded to 35 with the BIC after it, then padded to 44, the same
                         ' fixed layout as the bank lines passed to ClieOfSepa.
-                        iban = AddCharToString(ResStam(vakgfondsCode, 24), " ", 35, GeneralFunctions.StartPosition.left, 0) & ResStam(vakgfondsCode, 26)
+                        iban = AddCharToString(ResStam(vakgfondsCode, 24), " ", 35, GeneralFunctions.StartPosition.ToEnd, 0) & ResStam(vakgfondsCode, 26)
                         If sectorBouw = False Then
                             nieuw.naam = "Vakantiefonds"
                             nieuw.iban = ResStam(vakgfondsCode, 24)
@@ -1486,7 +1486,7 @@ Public Class frmBetaalSlipPeriode
                         nieuw.bedrag = Getal.ToString
                         kasStaatGegevens.nettoTotaal += Getal
                         Dim loonBestand As String = ""
-                        iban = AddCharToString(iban, " ", 44, GeneralFunctions.StartPosition.left, 0)
+                        iban = AddCharToString(iban, " ", 44, GeneralFunctions.StartPosition.ToEnd, 0)
                         ClieOfSepa(kasStaatGegevens, nieuw, iban, maakSepaBestand)
 
                         If Emp(49).Trim.Length <> 0 Then
@@ -2129,7 +2129,7 @@ Public Class frmBetaalSlipPeriode
 
                 ' Only the first 34 characters, the IBAN part of WG(11), are checked. Unchecking
                 ' the box again fires this handler, which disables the SEPA controls.
-                Dim testIban As String = AddCharToString(WG(11), " ", 34, GeneralFunctions.StartPosition.left).Trim()
+                Dim testIban As String = AddCharToString(WG(11), " ", 34, GeneralFunctions.StartPosition.ToEnd).Trim()
 
                 If CheckIban(testIban) = False Then
                     MessageBox.Show("Het IBAN van de werkgever is niet geldig. U kunt geen Sepa-bestand maken.",

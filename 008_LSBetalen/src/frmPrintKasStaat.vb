@@ -348,8 +348,7 @@ Public Class frmPrintKasStaat
             ' that Trim below cannot fail.
             If kasStaatPrintOpties.sepaBestandsNaam = Nothing Then kasStaatPrintOpties.sepaBestandsNaam = ""
             If kasStaatPrintOpties.sepaBestandsNaam.Trim <> "" Then
-                Dim indexLastBackSlash As Integer = kasStaatPrintOpties.sepaBestandsNaam.LastIndexOf("\")
-                Dim bestandsNaam As String = kasStaatPrintOpties.sepaBestandsNaam.Substring(indexLastBackSlash + 1)
+                Dim bestandsNaam As String = System.IO.Path.GetFileName(kasStaatPrintOpties.sepaBestandsNaam)
                 ' The SEPA file is copied into the employer folder with "cc" in front of its file
                 ' name, overwriting an earlier copy. Example: "D:\x\sepa.xml" becomes Pad & WgNr &
                 ' "\ccsepa.xml".
@@ -384,7 +383,7 @@ Public Class frmPrintKasStaat
             Else
                 ' The dialog is prefilled with the stored password. A password typed here is used
                 ' for this export even when it is not saved.
-                Dim fPdfPw As New frmPdfWachtwoord
+                Dim fPdfPw As New frm_PdfWachtwoord
                 SelnoDor.GeneralFunctions.Fase = 12
                 fPdfPw.txtWw.Text = SelnoDor.GeneralFunctions.WG(39).Trim
                 fPdfPw.ShowDialog()
@@ -503,7 +502,7 @@ Public Class frmPrintKasStaat
                         heeftPw = True
                     End If
                 Else
-                    Dim fPdfPw As New frmPdfWachtwoord
+                    Dim fPdfPw As New frm_PdfWachtwoord
                     SelnoDor.GeneralFunctions.Fase = 12
                     fPdfPw.txtWw.Text = SelnoDor.GeneralFunctions.WG(39).Trim
                     fPdfPw.ShowDialog()

@@ -24,6 +24,7 @@ Public Class objMailGegevens
         MailPdfAlleWerkNemers = SeriePrintenKostPrijs
         listPrintenKostprijs = SeriePrintenKostPrijs
         listLA = SerieLoonAangiftes
+        enkeleLaS = SerieLoonAangiftes
         listJO = SerieJaarOpgaves
         AltijdWeer = EnkeleMail
         Attachment = EnkeleMail
@@ -54,7 +55,6 @@ Public Class objMailGegevens
         bePDFverbruik = EnkeleMail
         bestaand = EnkeleMail
         email = EnkeleMail
-        enkeleLaS = EnkeleMail
         enmVerzendAutomatisch = EnkeleMail
         gmail_com = EnkeleMail
         instellingen = EnkeleMail

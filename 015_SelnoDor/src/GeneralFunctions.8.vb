@@ -8,9 +8,9 @@ Partial Public Class GeneralFunctions
         Left = ToStart
         Links = ToStart
         Begin = ToStart
-        LeftChar = ToStart
         addbeginmeth = ToStart
         Right = ToEnd
+        LeftChar = ToEnd
         rechts = ToEnd
         Achteraan = ToEnd
         addendmeth = ToEnd

@@ -129,6 +129,7 @@ Partial Public Class Frm2Log1
         For Each A As Double(,,) In {PrlnAwfAnwHg, PrlnAwfAnwHz, PrlnAwfAnwUit, WrknBijdrAut}
             Array.Clear(A, 0, A.Length)
         Next
+        SofIVlaatste = 0
         For W As Integer = 1 To EmpLaatste
             Fase = 20
             If PB1.Value < PB1.Maximum Then PB1.Value += 1

@@ -880,7 +880,7 @@ Public Class frm_03PrintLoonStaat
             Call PrintFunctions.FillTableRangeWettelijkeLoonStaat1(report, reportItems.tableName, werkNemer.listWettelijkeLoonStaat)
 
             reportFunctions.AddLegeRegel(report, reportItems, 1)
-            AddBlokTabel(reportItems, "Wettelijke loonstaat: betaald en kortingen", "WettelijkB" & werkNemerTeller, {"Periode", "Datum", "Betaald", "Netto", "Arbeidskorting", "Levensloopkorting", "Recht THK", "Tijdelijke LH-korting", "Jonggehandicapte", "Werkbonus"}, {"12mm", "16mm"}, "18mm")
+            AddBlokTabel(reportItems, "Wettelijke loonstaat: betaald en kortingen", "WettelijkB" & werkNemerTeller, {"Periode", "Datum", "Betaald", "Netto", "Arb.korting", "LLV-korting", "Recht THK", "Tijd. LH-korting", "Jonggehand.", "Werkbonus"}, {"12mm", "16mm"}, "18mm")
             Call PrintFunctions.FillTableRangeWettelijkeLoonStaat2(report, reportItems.tableName, werkNemer.listWettelijkeLoonStaat)
 
         Catch ex As Exception
@@ -895,7 +895,7 @@ Public Class frm_03PrintLoonStaat
             ErBnaam = ""
 
             reportFunctions.AddLegeRegel(report, reportItems, 1)
-            AddBlokTabel(reportItems, "Loonstaat", "LoonStaat" & werkNemerTeller, {"Periode", "Datum", "Dagen", "Grondslag loon", "Loon gewoon", "Loon bijzonder", "Overig", "SV-loon", "LH-loon", "Loonheffing", "Inhouding", "Netto", "Arbeidskorting"}, {"12mm", "16mm"}, "13mm")
+            AddBlokTabel(reportItems, "Loonstaat", "LoonStaat" & werkNemerTeller, {"Periode", "Datum", "Dagen", "Grondslag loon", "Loon gewoon", "Loon bijzonder", "Overig", "SV-loon", "LH-loon", "Loonheffing", "Inhouding", "Netto", "Arb.korting"}, {"12mm", "16mm"}, "13mm")
             Call PrintFunctions.FillTableRangeLogiSalLoonStaat(report, reportItems.tableName, werkNemer.listWettelijkeLoonStaat)
 
         Catch ex As Exception
@@ -950,7 +950,7 @@ Public Class frm_03PrintLoonStaat
             ErBnaam = ""
 
             reportFunctions.AddLegeRegel(report, reportItems, 1)
-            AddBlokTabel(reportItems, "Diverse gegevens", "Diversen" & werkNemerTeller, {"Periode", "Afdeling", "Per/Cum", "Ziektedagen", "Kostprijs", "Leeftijd", "Uren", "Normuren", "Overuren", "Contracturen", "Parttimefactor", "Levensloopkorting", "Tabel LH-korting"}, {"12mm", "20mm"}, "13mm")
+            AddBlokTabel(reportItems, "Diverse gegevens", "Diversen" & werkNemerTeller, {"Periode", "Afdeling", "Per/Cum", "Ziektedagen", "Kostprijs", "Leeftijd", "Uren", "Normuren", "Overuren", "Contracturen", "Parttimefactor", "LLV-korting", "Tabel LH-korting"}, {"12mm", "20mm"}, "13mm")
             Call PrintFunctions.FillTableRangeLoonstaatDiversen(report, reportItems.tableName, werkNemer.listDiversen)
 
         Catch ex As Exception
@@ -1025,7 +1025,7 @@ Public Class frm_03PrintLoonStaat
             Call PrintFunctions.FillTableRangeWettelijkeLoonStaatTotalen1(report, reportItems.tableName, list)
 
             reportFunctions.AddLegeRegel(report, reportItems, 1)
-            AddBlokTabel(reportItems, "Totalen wettelijke loonstaat: betaald en kortingen", "WettelijkTotalenB", {"Werknemer", "Betaald", "Netto", "Arbeidskorting", "Levensloopkorting"}, {"35mm"}, "18mm")
+            AddBlokTabel(reportItems, "Totalen wettelijke loonstaat: betaald en kortingen", "WettelijkTotalenB", {"Werknemer", "Betaald", "Netto", "Arb.korting", "LLV-korting"}, {"35mm"}, "18mm")
             Call PrintFunctions.FillTableRangeWettelijkeLoonStaatTotalen2(report, reportItems.tableName, list)
 
         Catch ex As Exception
@@ -1039,7 +1039,7 @@ Public Class frm_03PrintLoonStaat
             Fase = 0
             ErBnaam = ""
 
-            AddBlokTabel(reportItems, "Totalen loonstaat", "LoonStaatTotalen", {"Werknemer", "Dagen", "Grondslag loon", "Loon gewoon", "Loon bijzonder", "Overig", "SV-loon", "LH-loon", "Loonheffing", "Inhouding", "Netto", "Arbeidskorting"}, {"35mm"}, "13mm")
+            AddBlokTabel(reportItems, "Totalen loonstaat", "LoonStaatTotalen", {"Werknemer", "Dagen", "Grondslag loon", "Loon gewoon", "Loon bijzonder", "Overig", "SV-loon", "LH-loon", "Loonheffing", "Inhouding", "Netto", "Arb.korting"}, {"35mm"}, "13mm")
             Call PrintFunctions.FillTableRangeLogiSalLoonStaatTotalen(report, reportItems.tableName, list)
 
         Catch ex As Exception

@@ -103,7 +103,7 @@ Public Module InstellTestData
             klok.Dispose() : Sluit()
         End Try
         If fout IsNot Nothing Then Throw fout
-        Assert.True(volgende = stappen.Length AndAlso Now <= einde, "stap " & volgende & " niet bereikt")
+        Assert.True(volgende = stappen.Length AndAlso Now <= einde, "stap " & volgende & " niet bereikt: " & String.Join(" | ", Gezien))
     End Sub
 
     ''' <summary>Closes every window without its closing events, as the program ending does.</summary>
@@ -115,13 +115,13 @@ Public Module InstellTestData
         Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
     End Function
 
-    ''' <summary>The cell texts of the report table whose first header cell is kop.</summary>
+    ''' <summary>The cell texts of the report table whose first header cell is kop, up to two empty rows.</summary>
     Public Function Tabel(document As C1.C1Preview.C1PrintDocument, kop As String) As String()()
         Dim t = document.Body.Children.OfType(Of C1.C1Preview.RenderTable).First(Function(r) r.Cells(0, 0).Text = kop)
         Dim rijen As New List(Of String())
         Do
             Dim rij = Enumerable.Range(0, t.Cols.Count).Select(Function(c) If(t.Cells(rijen.Count, c).Text, "")).ToArray
-            If rij.All(Function(s) s = "") Then Return rijen.ToArray
+            If rij.All(Function(s) s = "") AndAlso Enumerable.Range(0, t.Cols.Count).All(Function(c) If(t.Cells(rijen.Count + 1, c).Text, "") = "") Then Return rijen.ToArray
             rijen.Add(rij)
         Loop
     End Function

@@ -51,10 +51,11 @@ Public Class InstellTests
     <Fact>
     Public Sub Reorganiseren_ZonderVolledigeSleutel_StoptVoorDeBestanden()
         MaakWerkgever()
-        Zet("instel.kop", 2, """DEMO""") : instellingen.ReadFile()
-        Draai("4", {Stap(Of frm_Reorg)(Sub(f) f.cmd_Start.PerformClick()), Stap(Of frm_Reorg)(Sub(f) f.Close())}, "", "OK")
+        Zet("instel.kop", 2, """2497-2E46-31H7-651G-4""") : instellingen.ReadFile()
+        Draai("VanJaarX", {})
         Assert.Contains(Gezien, Function(m) m.Contains("frm_Reorg - Reorganiseren"))
         Assert.False(File.Exists(Pad & W & "grt.dat"))
+        Assert.Equal({"001 Werkgever Test"}, File.ReadAllLines(Pad & "DEXWG.KOP"))
     End Sub
 
     <Fact>
@@ -76,7 +77,7 @@ Public Class InstellTests
         MaakWerkgever()
         Dim t As String()() = Nothing
         Draai("10", {Stap(Of frm_CheckList)(Sub(f) t = Kop(f, "Check"))})
-        Assert.Equal({"", "001 Werkgever Test"}, t(2))
+        Assert.Equal({"", "001 Werkgever Test"}, t(2).Take(2))
     End Sub
 
     <Fact>

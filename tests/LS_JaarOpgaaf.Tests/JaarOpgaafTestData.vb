@@ -18,7 +18,7 @@ Public Module JaarOpgaafTestData
         instellingen.ReadFile()
         gebruiker.loginNaam = ""
         StarterAlGedaan = False : quitingApplication = False
-        alleWerkNemers = False : alleenZonderEmail = False : NulOverslaan = False
+        alleWerkNemers = False : alleenZonderEmail = False : NulOverslaan = False : listJaarOpgaveGegevens.Clear()
         File.WriteAllText(map & "DEXWG.KOP", """001 Proef BV""" & vbCrLf)
         Directory.CreateDirectory(map & "001")
         Regels("001/001wg.dat", 950, {1, "Proef BV"}, {2, "Kerkweg"}, {3, "1"}, {4, "1000 AA"}, {5, "Amsterdam"}, {10, "wg@example.org"},

@@ -13,7 +13,8 @@ Public Module LoonStaatTestData
         For Each venster In Application.OpenForms.Cast(Of Form).ToList : venster.Dispose() : Next
         Dim map As String = MaakDataMap()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")   ' dates are dd/MM/yyyy
-        StarterAlGedaan = False : Gezien.Clear() : LoonStaatGeneral.listLoonCodesSelected.Clear() : LoonStaatGeneral.quitingApplication = False
+        StarterAlGedaan = False : Gezien.Clear() : listLoonCodesSelected.Clear() : LoonStaatGeneral.quitingApplication = False
+        alleenMutaties = False : alleenBoekingenPerLoonCode = False : alleenDiverseGegevens = False : alleenReserveringen = False
         Zet("instel.kop", 13, """/KNO255/""")                                                 ' button colour
         File.WriteAllText(map & "DEXWG.KOP", Wg & " Werkgever Test" & vbCrLf)
         Directory.CreateDirectory(map & Wg)
@@ -76,7 +77,7 @@ Public Module LoonStaatTestData
                     If TypeOf venster Is frm_03LoonCodes Then CType(venster, frm_03LoonCodes).cmd_Ok.PerformClick() : Continue For
                     Dim tekst = venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     Gezien.Add(venster.Text & ": " & If(tekst?.GetValue(venster), ""))
-                    Dim invoer = Alle(venster).OfType(Of TextBox).FirstOrDefault
+                    Dim invoer = If(Alle(venster).OfType(Of TextBox).FirstOrDefault, Alle(venster).LastOrDefault(Function(c) c.GetType Is GetType(ComboBox)))
                     If invoer IsNot Nothing AndAlso rij.Count > 0 Then
                         invoer.Text = rij.Dequeue()
                         If venster.AcceptButton IsNot Nothing Then venster.AcceptButton.PerformClick() Else venster.Close()
@@ -115,10 +116,18 @@ Public Module LoonStaatTestData
     ''' runner's command line holds no list number, so a list (73-76) is chosen as SetParameters
     ''' does for it.
     ''' </summary>
-    Public Function KiesPeriode(alleWerkNemers As Boolean, Optional lijst As Action = Nothing) As frm_03KeuzePeriode
+    Public Function KiesPeriode(alleWerkNemers As Boolean, Optional lijst As String = "") As frm_03KeuzePeriode
         Dim hoofd = LS_LoonStaat.My.MyProject.Forms.frm_03KiesWerkNemer
         hoofd.Show() : Wacht(Function() hoofd.Visible)
-        lijst?.Invoke()
+        If lijst <> "" Then
+            blokLoonStaatWettelijk = False : OnthoudArgument = lijst
+            Select Case lijst
+                Case "73" : alleenMutaties = True : blokMutaties = True
+                Case "74" : alleenBoekingenPerLoonCode = True : blokLoonCodes = True
+                Case "75" : alleenDiverseGegevens = True : blokDiversen = True
+                Case "76" : alleenReserveringen = True : blokReserveringen = True
+            End Select
+        End If
         If alleWerkNemers Then hoofd.cmd_MeerWerkNemers.PerformClick() Else hoofd.cmd_EenWerkNemer.PerformClick()
         Wacht(Function() Open(Of frm_03KeuzePeriode)() IsNot Nothing)
         Return Open(Of frm_03KeuzePeriode)()
@@ -127,7 +136,6 @@ Public Module LoonStaatTestData
     ''' <summary>Clicks Printen and returns the preview's document.</summary>
     Public Function Print(kp As frm_03KeuzePeriode) As C1.C1Preview.C1PrintDocument
         kp.cmd_Printen.PerformClick()
-        Wacht(Function() Open(Of frm_03PrintLoonStaat)() IsNot Nothing)
         Return CType(Open(Of frm_03PrintLoonStaat)()?.cpp_PrintPreview.Document, C1.C1Preview.C1PrintDocument)
     End Function
 

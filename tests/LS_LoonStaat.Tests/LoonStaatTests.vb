@@ -1,22 +1,149 @@
 Imports LS_LoonStaat
+Imports C1.C1Preview
 
 ''' <summary>The jobs of loonstaat.exe, run from its main form on what a user enters, and the rules they rest on.</summary>
 Public Class LoonStaatTests
 
-    <Fact>
-    Public Sub Loonstaat_EenWerknemer_AlleBlokken()
-        MaakWerkgever()
-        Dim doc As C1.C1Preview.C1PrintDocument = Nothing
+    ''' <summary>Runs the period screen through the user's choices to the print preview.</summary>
+    Private Shared Function Loonstaat(alleWerkNemers As Boolean, lijst As String, keuze As Action(Of frm_03KeuzePeriode), ParamArray antwoorden() As String) As C1PrintDocument
+        Dim doc As C1PrintDocument = Nothing
         MetAntwoorden(Sub()
-                          Dim kp = KiesPeriode(False)
-                          For Each c In kp.grp_Blokken.Controls.OfType(Of CheckBox) : c.Checked = True : Next
+                          Dim kp = KiesPeriode(alleWerkNemers, lijst)
+                          keuze?.Invoke(kp)
                           doc = Print(kp)
-                      End Sub)
-        For Each g In Gezien : Console.WriteLine(g) : Next
+                      End Sub, antwoorden)
+        Return doc
+    End Function
+
+    Private Shared Function Tabellen(doc As C1PrintDocument) As String()
+        Return doc.Body.Children.OfType(Of RenderTable).Select(Function(t) t.Name).ToArray
+    End Function
+
+    Private Shared Sub AlleBlokken(kp As frm_03KeuzePeriode)
+        For Each c In kp.grp_Blokken.Controls.OfType(Of CheckBox) : c.Checked = True : Next
+    End Sub
+
+    <Fact>
+    Public Sub Loonstaat_EenWerknemer_DrukktElkGekozenBlokAf()
+        MaakWerkgever()
+        Dim doc = Loonstaat(False, "", AddressOf AlleBlokken)
         Assert.Empty(Gezien)
-        For Each t In doc.Body.Children.OfType(Of C1.C1Preview.RenderTable)
-            Console.WriteLine(t.Name)
-            For Each r In Tabel(doc, t.Name) : Console.WriteLine("  " & String.Join("|", r)) : Next
+        Assert.Equal({"Begin", "1", "2", "Totaal"}, Tabel(doc, "WettelijkA1").Skip(1).Select(Function(r) r(0)))
+        Assert.Equal({"1", "31/01/2024", "1", "3.000,00"}, Tabel(doc, "WettelijkA1")(2).Take(4))
+        Assert.Equal("5.000,00", Tabel(doc, "WettelijkB1")(4)(3))
+        Assert.Equal({"Totaal", "", "42", "6.000,00"}, Tabel(doc, "LoonStaat1")(4).Take(4))
+        Assert.Equal("-100,00", Tabel(doc, "LoonStaat1")(4)(10))
+        Assert.Equal({"Periode", "Pensioen"}, Tabel(doc, "InhoudingenWn0_1")(0).Take(2))
+        Assert.Equal({"Totaal", "-100,00"}, Tabel(doc, "InhoudingenWn0_1")(4).Take(2))
+        Assert.Equal({"Totaal", "160,00"}, Tabel(doc, "InhoudingenWg0_1")(4).Take(2))
+        Assert.DoesNotContain("InhoudingenWn1_1", Tabellen(doc))                  ' deductions 11-20 have no name
+        Assert.Equal({"1", "Afd A"}, Tabel(doc, "Diversen1")(2).Take(2))
+        Assert.Equal({"Per", "101 Salaris", "102 Overwerk"}, Tabel(doc, "LoonCodes1")(0).Take(3))
+        Assert.Equal({"Totaal", "6.000,00"}, Tabel(doc, "LoonCodes1").Last.Take(2))
+        Assert.Equal({"Totaal", "240,00"}, Tabel(doc, "ReserveringenOpbouw1").Last.Take(2))
+        Assert.Contains(Tabel(doc, "GrondSlagen1"), Function(r) r(2) = "Totaal t/m deze periode" AndAlso r(4) = "6.000,00")
+        Assert.Equal({"2", "29/02/2024", "101", "Salaris", "3.000,00", "160,00"}, Tabel(doc, "Mutaties1")(4))
+    End Sub
+
+    <Fact>
+    Public Sub Loonstaat_AlleWerknemers_PerWerknemerEnTotalen()
+        MaakWerkgever()
+        Dim doc = Loonstaat(True, "", Sub(kp) kp.chk_SpecificatieInhoudingen.Checked = True)
+        Assert.Equal({"WettelijkA1", "WettelijkB1", "InhoudingenWn0_1", "WettelijkA2", "WettelijkB2", "InhoudingenWn0_2",
+                      "WettelijkTotalenA", "WettelijkTotalenB", "InhoudingenWnTotalen0"}, Tabellen(doc))
+        Assert.Equal({"0001 Jansen", "6.000,00"}, Tabel(doc, "WettelijkTotalenA")(1).Take(2))
+        Assert.Equal({"Totaal", "6.000,00"}, Tabel(doc, "WettelijkTotalenA")(4).Take(2))
+        Assert.Equal({"Totaal", "-100,00"}, Tabel(doc, "InhoudingenWnTotalen0")(4).Take(2))
+
+        MaakWerkgever()                                                          ' only the list of totals
+        doc = Loonstaat(True, "", Sub(kp) kp.chk_TotaalLijst.Checked = True)
+        Assert.Equal({"WettelijkTotalenA", "WettelijkTotalenB"}, Tabellen(doc))
+    End Sub
+
+    <Theory>
+    <InlineData("73", "Mutaties1", 1, "1|31/01/2024|101|Salaris|3.000,00|160,00")>
+    <InlineData("74", "LoonCodes1", 3, "1|3.000,00|")>
+    <InlineData("75", "Diversen1", 2, "1|Afd A|")>
+    <InlineData("76", "ReserveringenOpbouw1 ReserveringenVrijval1", 2, "1|120,00|")>
+    Public Sub Lijst_VanuitHetMenu_DruktAlleenDatBlok(lijst As String, namen As String, rij As Integer, begin As String)
+        MaakWerkgever()
+        Dim blokken As Boolean = True
+        Dim doc = Loonstaat(False, lijst, Sub(kp) blokken = kp.grp_Blokken.Visible)
+        Assert.False(blokken)
+        Assert.Equal(namen.Split(" "c), Tabellen(doc))
+        Assert.StartsWith(begin, String.Join("|", Tabel(doc, Tabellen(doc)(0))(rij)))
+    End Sub
+
+    <Fact>
+    Public Sub Csv_VanDeBlokkenVoorAlleWerknemers()
+        MaakWerkgever()
+        Loonstaat(True, "", Sub(kp) kp.chk_AsciiBestand.Checked = True, Pad & "loonstaat.csv")
+        Dim regels = File.ReadAllLines(Pad & "loonstaat.csv")
+        Assert.StartsWith("Werknemer;Loon in geld;", regels(0))
+        Assert.StartsWith("0001;6000;", regels(1))
+        Assert.StartsWith("Totalen;6000;", regels(3))
+    End Sub
+
+    <Fact>
+    Public Sub Uitvoer_PdfMetWachtwoordEnPerMailViaSyteRex()
+        MaakWerkgever()
+        File.WriteAllText(Pad & "SyteRex.exe", "#!/bin/sh" & vbLf & "echo ""$0"" > " & Pad & "gestart.txt" & vbLf)
+        Process.Start("chmod", "+x " & Pad & "SyteRex.exe").WaitForExit()
+        Loonstaat(False, "", Nothing)
+        MetAntwoorden(Sub()
+                          Open(Of frm_03PrintLoonStaat)().cmd_PDF.PerformClick()
+                          Open(Of frm_03PrintLoonStaat)().cmd_Email.PerformClick()
+                      End Sub, Pad & "loonstaat.pdf", "geheim", "")
+        Assert.Contains("/Encrypt", File.ReadAllText(Pad & "loonstaat.pdf"))
+        Dim mailPdf = Pad & Wg & "\LMail" & Wg & "Loonstaat.pdf"
+        Assert.StartsWith("%PDF", File.ReadAllText(mailPdf))
+        Dim mail = File.ReadAllLines(Pad & "Emeel.txt")
+        Assert.Equal({"wg@test.example", "Loonstaat"}, mail.Take(2))
+        Assert.Contains(mailPdf, mail)
+        Assert.True(Wacht(Function() File.Exists(Pad & "gestart.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub Periode_EnTijdvak_BeperkenDeSlipsEnWordenGecontroleerd()
+        MaakWerkgever()
+        Dim doc = Loonstaat(False, "", Sub(kp)
+                                          kp.chk_AllePeriodes.Checked = False
+                                          kp.lgs_PeriodeVan.AddValue(2)
+                                      End Sub)
+        Assert.Equal({"2", "Totaal"}, Tabel(doc, "WettelijkA1").Skip(1).Select(Function(r) r(0)))
+
+        MaakWerkgever()
+        doc = Loonstaat(False, "", Sub(kp)
+                                     kp.chk_AllePeriodes.Checked = False
+                                     kp.rdb_Tijdvak.Checked = True
+                                     kp.lgs_TijdvakTM.AddValue("31/01")
+                                 End Sub)
+        Assert.Equal({"Begin", "1", "Totaal"}, Tabel(doc, "WettelijkA1").Skip(1).Select(Function(r) r(0)))
+
+        For Each onjuist In {Sub(kp As frm_03KeuzePeriode) kp.lgs_PeriodeVan.AddValue(13),
+                          Sub(kp As frm_03KeuzePeriode)
+                              kp.rdb_Tijdvak.Checked = True
+                              kp.lgs_TijdvakVan.AddValue("01/02")
+                              kp.lgs_TijdvakTM.AddValue("31/01")
+                          End Sub}
+            MaakWerkgever()
+            Assert.Null(Loonstaat(False, "", Sub(kp)
+                                               kp.chk_AllePeriodes.Checked = False
+                                               onjuist(kp)
+                                           End Sub))
+            Assert.Contains("kleiner dan veld", Gezien.Single)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Fouten_GeenBlokOfGeenSlips_GeenPrint()
+        MaakWerkgever()
+        Assert.Null(Loonstaat(False, "", Sub(kp) kp.chk_LoonstaatWettelijk.Checked = False))
+        Assert.Contains("minimaal 1 van de blokken", Gezien.Single)
+
+        MaakWerkgever()
+        File.Delete(Pad & Wg & Sep & Wg & "SL0001.dat")
+        Assert.Null(Loonstaat(False, "", Nothing))
+        Assert.Contains("Voor deze werknemer zijn geen slips.", Gezien.Single)
     End Sub
 End Class

@@ -5,10 +5,6 @@ Imports Loonaangifte
 ''' </summary>
 <Collection("Formulieren")>
 Public Class AangifteTests
-    Private Shared Function TempXml() As String
-        Return File.ReadAllText(Pad & Wg & Sep & "tempxml.tmp", Text.Encoding.GetEncoding("ISO-8859-1"))
-    End Function
-
     <Fact>
     Public Sub Aangifte_TeltDeLoonstrookEnSlaatXmlEnHistorieOp()
         MaakWerkgever()
@@ -43,7 +39,6 @@ Public Class AangifteTests
         MetAntwoorden(Sub() Open(Of FrmPrWebLA)().Close())
         ' the mail program is not in the test folder, so its start fails after the mail is prepared
         MetAntwoorden(Sub() prla.cmdLis.PerformClick())
-        Console.WriteLine("NA LIS")
         Dim versleuteld = Enig(Pad & Wg, "lhcrypt.*")
         Assert.DoesNotContain("<Loonaangifte", File.ReadAllText(versleuteld))
         Assert.Contains(versleuteld.Substring(Pad.Length + 4), File.ReadAllText(Enig(Pad, "emeel*.txt")))
@@ -126,7 +121,6 @@ Public Class AangifteTests
 
     <Fact>
     Public Sub Historie_ToontHeropentEnVerwijdert()
-        Console.WriteLine("HISTORIE")
         MaakWerkgever()
         Dim prla As Frm6PrLA = Nothing
         MetAntwoorden(Sub() prla = MaakAangifte())
@@ -156,13 +150,7 @@ Public Class AangifteTests
         MaakWerkgever()
         Dim pr1 As FrmPr1 = Nothing
         MetAntwoorden(Sub()
-                          Start().CmdOpen.PerformClick()
-                          Wacht(Function() Open(Of Frm1Tijdvak)() IsNot Nothing)
-                          Dim tv = Open(Of Frm1Tijdvak)()
-                          tv.lstTV.SelectedIndex = 1
-                          tv.cmdOK.PerformClick()
-                          Wacht(Function() Open(Of Frm2Log1)() IsNot Nothing AndAlso Open(Of Frm2Log1)().cmdTusPrint.Enabled)
-                          Open(Of Frm2Log1)().cmdTusPrint.PerformClick()
+                          TelSlips().cmdTusPrint.PerformClick()
                           Wacht(Function() Open(Of FrmPr1)() IsNot Nothing)
                           pr1 = Open(Of FrmPr1)()
                       End Sub)

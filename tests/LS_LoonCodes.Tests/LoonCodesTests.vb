@@ -1,0 +1,150 @@
+''' <summary>The jobs of looncode.exe, run from its main form on what a user enters, and the rules they rest on.</summary>
+Public Class LoonCodesTests
+    Private Shared Function Lijn(bestand As String, i As Integer) As String
+        Return File.ReadAllLines(Pad & bestand)(i)
+    End Function
+
+    <Fact>
+    Public Sub Werkgever_SlaatNaamSoortGrootboekFactorEnBedragOp()
+        MaakWerkgever()
+        Dim keuze As frm_KiesWerkgever = Nothing
+        MetVensters(Sub()
+                        Dim lc = Open()
+                        keuze = Application.OpenForms.OfType(Of frm_KiesWerkgever).Single
+                        Assert.False(keuze.Visible)
+                        Kies(lc, 5)
+                        lc.txt_Naam.Text = "Overwerk" : Doe(lc.txt_Naam, "LostFocus")
+                        lc.lst_Soort.SelectedIndex = 5 : Doe(lc.lst_Soort, "Click")
+                        lc.lst_Debet.SelectedIndex = 3
+                        lc.lgs_OverUren.Text = "1,5" : Doe(lc.lgs_OverUren, "Leave")
+                        lc.lgs_LoonCodeBedrag.Text = "12,50" : Doe(lc.lgs_LoonCodeBedrag, "Leave")
+                        lc.cmd_Terug.PerformClick()
+                    End Sub, "OK", "Yes")
+        Assert.Equal({"LogiSal: Vergeet niet onderin de overurenfactor in te voeren.", "LogiSal: Gegevens zijn gewijzigd. Opslaan?"}, Gezien)
+        Assert.Equal(Regel(5, "Overwerk".PadRight(30), "05", "1100101011NNNNJNNJNNNNNNNRRNP21", "3", "50", "1.500000", "12.5"), Lijn(Lk, 5))
+        Assert.True(keuze.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Master_SchrijftMaslkFixEnLaatDeWerkgeverStaan()
+        MaakWerkgever()
+        MetVensters(Sub()
+                        Dim lc = Open(master:=True)
+                        Assert.Equal("Muteren Looncodes.", lc.Text)
+                        Kies(lc, 1)
+                        lc.txt_Naam.Text = "Toeslag" : Doe(lc.txt_Naam, "LostFocus")
+                        lc.cmd_Terug.PerformClick()
+                    End Sub, "Yes", "Yes")
+        Assert.Equal(Regel(1, "Toeslag".PadRight(30)), Lijn("maslk.fix", 1))
+        Assert.Equal(Regel(1), Lijn(Lk, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Geavanceerd_ZetVlaggenDieMetDeLooncodeWordenOpgeslagen()
+        MaakWerkgever()
+        MetVensters(Sub()
+                        Dim lc = Open()
+                        lc.cmd_Geavanceerd.PerformClick()
+                        lc.Close()
+                    End Sub, CType(Sub(f As Form)
+                                       Dim g = CType(f, frm_Geavanceerd)
+                                       Assert.Equal("Loon", g.chk_Grondslag1.Text)
+                                       g.chk_Grondslag3.Checked = True : g.chk_KostPrijs.Checked = False : g.chk_BijzonderLoon.Checked = True
+                                       g.rdb_SoortUren3.Checked = True
+                                       g.cmd_OK.PerformClick()
+                                   End Sub, Action(Of Form)), "Yes")
+        Assert.Equal(Regel(0, "Salaris", "01", "1110101011JNNNNNNNNNNNNNNRRNP31", "1", "50"), Lijn(Lk, 0))
+    End Sub
+
+    <Fact>
+    Public Sub Koppeling_HandmatigePremieKoppeltAanEenInhoudingMaarNietAanEenWerknemersverzekering()
+        MaakWerkgever()
+        MetVensters(Sub()
+                        Dim lc = Open()
+                        Kies(lc, 2)
+                        lc.lst_Soort.SelectedIndex = 15 : Doe(lc.lst_Soort, "Click")
+                        lc.Close()
+                    End Sub, Typ("1"), CType(Sub(f As Form)
+                                                 Dim k = CType(f, frm_Koppeling)
+                                                 Assert.Equal("Pensioenfonds", k.lst_Koppelingen.Items(2))
+                                                 k.lst_Koppelingen.SelectedIndex = 12 : Doe(k.lst_Koppelingen, "Click")
+                                             End Sub, Action(Of Form)), "OK",
+                    CType(Sub(f As Form)
+                              Dim k = CType(f, frm_Koppeling)
+                              k.lst_Koppelingen.SelectedIndex = 2 : Doe(k.lst_Koppelingen, "Click")
+                          End Sub, Action(Of Form)), "Yes")
+        Assert.Contains("LogiSal: U mag geen koppeling maken met een werknemersverzekering.", Gezien)
+        Assert.Equal(Regel(2, "", "15", "0011111001NNNNNNNNNNNNNNJRRNNR0", "70", "50", "902"), Lijn(Lk, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Verwijderen_MaaktDeRegelLeeg()
+        MaakWerkgever()
+        MetVensters(Sub()
+                        Dim lc = Open()
+                        Kies(lc, 6)
+                        lc.cmd_Verwijderen.PerformClick()
+                        Assert.Equal("106", lc.lst_LoonCodes.Items(6).ToString)
+                        lc.Close()
+                    End Sub, "Yes", "Yes")
+        Assert.Equal(Regel(6, f:="0"), Lijn(Lk, 6))
+    End Sub
+
+    <Fact>
+    Public Sub Opslaan_AnnulerenHoudtHetSchermOpenEnNeeLaatHetBestandStaan()
+        MaakWerkgever()
+        Dim lc As frm_LoonCode = Nothing
+        MetVensters(Sub()
+                        lc = Open()
+                        Kies(lc, 3)
+                        lc.txt_Naam.Text = "Bonus" : Doe(lc.txt_Naam, "LostFocus")
+                        lc.cmd_Terug.PerformClick()
+                        Assert.True(lc.Visible)
+                        lc.cmd_Terug.PerformClick()
+                    End Sub, "Cancel", "No")
+        Assert.False(lc.Visible)
+        Assert.Equal(LoonCodes(), File.ReadAllLines(Pad & Lk))
+    End Sub
+
+    <Fact>
+    Public Sub Printen_ToontHetSchemaMaaktPdfEnMailtViaSyteRexEnKeertTerug()
+        MaakWerkgever()
+        File.WriteAllLines(Pad & Path.Combine("001", "001grsl.dat"), Enumerable.Range(1, 10).Select(Function(i) "Eigen " & i))
+        LokaleServer.MaakOpnameProgramma(Pad.TrimEnd(Path.DirectorySeparatorChar), "SyteRex.exe")
+        Dim lc As frm_LoonCode = Nothing
+        Dim pr As frm_PrintLoonCode = Nothing
+        MetVensters(Sub()
+                        lc = Open()
+                        lc.cmd_Printen.PerformClick()
+                        pr = Application.OpenForms.OfType(Of frm_PrintLoonCode).Single
+                        Assert.False(lc.Visible)
+                        pr.cmd_PDF.PerformClick()
+                        pr.cmd_Email.PerformClick()
+                        pr.cmd_Terug.PerformClick()
+                    End Sub, Typ(Pad & "schema.pdf"))
+        Dim doc = CType(GetType(frm_PrintLoonCode).GetField("report", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pr), C1.C1Preview.C1PrintDocument)
+        Dim tabellen = doc.Body.Children.OfType(Of C1.C1Preview.RenderTable).ToList
+        Assert.Equal("1 = Eigen 1", tabellen(0).Cells(1, 0).Text)
+        Assert.Equal({"100", "Salaris", "4000 Lonen en s", "Te betalen nett", "", "Bruto loon per periode", "1100101011", "", "x", "", ""},
+                     Enumerable.Range(0, 11).Select(Function(c) If(tabellen(1).Cells(1, c).Text, "")))
+        Assert.Equal({"106", "Pensioen", "Pensioenfonds"}, {0, 1, 4}.Select(Function(c) tabellen(1).Cells(2, c).Text))
+        Assert.StartsWith("%PDF", File.ReadAllText(Pad & "schema.pdf"))
+        Assert.StartsWith("%PDF", File.ReadAllText(Pad & Path.Combine("001", "001Looncode.pdf")))
+        Assert.Contains("SyteRex.exe", LokaleServer.Gestart(Pad))
+        Assert.True(lc.Visible)
+        Assert.Equal(1, Application.OpenForms.OfType(Of frm_LoonCode).Count)
+    End Sub
+
+    <Fact>
+    Public Sub Conversie_ZetKommaBestandenEenmaalOmNaarPuntkomma()
+        MaakWerkgever()
+        File.WriteAllLines(Pad & Lk, LoonCodes(","))
+        File.WriteAllLines(Pad & "maslk.fix", LoonCodes(","))
+        Dim lc As frm_LoonCode = Nothing
+        MetVensters(Sub() lc = Open())
+        Assert.Empty(Gezien)
+        Assert.Equal("100 Salaris", lc.lst_LoonCodes.Items(0).ToString)
+        Assert.Equal(LoonCodes(), File.ReadAllLines(Pad & Lk))
+        Assert.Equal(LoonCodes(), File.ReadAllLines(Pad & "maslk.fix"))
+    End Sub
+End Class

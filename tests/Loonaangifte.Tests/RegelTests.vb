@@ -1,0 +1,76 @@
+Imports Loonaangifte
+
+''' <summary>
+''' The rules the return rests on: the licence limits, the end levies and reductions in the amount
+''' due, the checks that reject a return, and the payment file's refusal of a bad account.
+''' </summary>
+<Collection("Formulieren")>
+Public Class RegelTests
+    <Fact>
+    Public Sub Demo_AlleenPeriode1EnGeenIndiening()
+        MaakWerkgever(demo:=True)
+        MetAntwoorden(Sub()
+                          Start().CmdOpen.PerformClick()
+                          Wacht(Function() Open(Of Frm1Tijdvak)() IsNot Nothing)
+                          Dim tv = Open(Of Frm1Tijdvak)()
+                          tv.lstTV.SelectedIndex = 2
+                          tv.cmdOK.PerformClick()
+                      End Sub)
+        Assert.Contains(Gezien, Function(g) g.Contains("alleen loonaangiften zien/maken van periode 1"))
+        Assert.Null(Open(Of Frm2Log1)())
+
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        MetAntwoorden(Sub() prla.cmdXml.PerformClick(), "Save")
+        Assert.Contains(Gezien, Function(g) g.Contains("demoversie loonaangiften niet echt indienen"))
+        Assert.Empty(Directory.GetFiles(Pad, "*.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub Eindheffingen_EnAfdrachtverminderingen_TellenInHetTeBetalen()
+        MaakWerkgever()
+        File.WriteAllText(Pad & Wg & Sep & Wg & "EINDH.DAT", "1,15/01/2024,,,,2G,,,,,,,150" & vbCrLf)
+        File.WriteAllText(Pad & Wg & Sep & Wg & "SUBS.DAT", "1,20/01/2024,3H,100" & vbCrLf)
+        MetAntwoorden(Sub() MaakAangifte())
+        Dim xml = TempXml()
+        Assert.Contains("<EHPubUitk>150</EHPubUitk>", xml)
+        Assert.Contains("<AVZeev>100</AVZeev>", xml)
+        Assert.Contains("<TotTeBet>705</TotTeBet>", xml)
+    End Sub
+
+    <Fact>
+    Public Sub FoutePostcode_KeurtDeAangifteAf()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "EM0001.dat", 5, "0123 AB")
+        Dim log1 As Frm2Log1 = Nothing
+        MetAntwoorden(Sub() log1 = TelSlips())
+        Assert.True(ModLA.L1Fataal)
+        Assert.Contains(log1.LL.Items.Cast(Of String), Function(r) r.StartsWith("POSTCODE FOUT"))
+    End Sub
+
+    <Fact>
+    Public Sub HogeAwf_EnAofUitkering_GaanInHunEigenVakken()
+        MaakWerkgever()
+        Dim slip = File.ReadAllLines(Pad & Wg & Sep & Wg & "SL0001.dat")
+        slip(21) = slip(21).Replace("AWFVast", "AWFFlex")
+        File.WriteAllLines(Pad & Wg & Sep & Wg & "SL0001.dat", slip)
+        Zet(Wg & Sep & Wg & "EM0001.dat", 58, "00001" & New String("0"c, 18) & "1" & New String("0"c, 6))
+        MetAntwoorden(Sub() MaakAangifte())
+        Dim xml = TempXml()
+        Assert.Contains("<PrAwfHg>79.20</PrAwfHg>", xml)
+        Assert.Contains("<PrlnAwfAnwHg>3000.00</PrlnAwfAnwHg>", xml)
+        Assert.Contains("<PrAofUit>76.80</PrAofUit>", xml)
+        Assert.Contains("<PrAofLg>0.00</PrAofLg>", xml)
+    End Sub
+
+    <Fact>
+    Public Sub Sepa_WeigertEenOngeldigeIban()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "wg.dat", 11, "NL00ABNA0000000000")
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        MetAntwoorden(Sub() prla.btnSepa.PerformClick())
+        Assert.Contains(Gezien, Function(g) g.Contains("IBAN van de werkgever is niet geldig"))
+        Assert.Empty(Directory.GetFiles(Pad).Where(Function(f) Path.GetFileName(f).ToLower.StartsWith("sepa")))
+    End Sub
+End Class
