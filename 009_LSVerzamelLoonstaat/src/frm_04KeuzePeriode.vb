@@ -445,7 +445,7 @@ Public Class frm_04KeuzePeriode
             If Emp(19) <> "00/00/0000" And Emp(19).Replace(" ", "") <> "//" Then datumTot = Emp(19) Else datumTot = "31/12/" & ditJaar
             ' The + 1 counts both ends: 01/01 to 31/12 is 364 + 1 = 365 days. A leap year gives
             ' 366, which the next line caps at 365.
-            ptf = DateDifference(datumTot, datumVan, returnType.Days) + 1
+            ptf = DateDifference(datumTot, datumVan, returnType.dagen) + 1
             If ptf > 365 Then ptf = 365 'dagen in jaar
             Dim dagenInJaar As Integer
             ' Digit "0" gives 261, "2" gives 260, and "1" or anything else falls back to

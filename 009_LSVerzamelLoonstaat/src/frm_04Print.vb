@@ -447,6 +447,55 @@ Public Class frm_04Print
 
     End Sub
     ''' <summary>
+    ''' Builds the statement: the title lines, then one table with a row per employee and the totals.
+    ''' </summary>
+    Private Sub PrintActions()
+        Dim rptItems As ReportLayOutItems
+        Dim rptReportSettings(6) As String
+        Try
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.ErBnaam = ""
+            rptItems = reportFunctions.GetReportDefaultItems()
+            reportFunctions.SetReportMargins(report, rptItems)
+            GeneralFunctions.GetHeaderFooterGegevens(rptReportSettings, False)
+            reportFunctions.SetHeaderFooter(report, rptItems, rptReportSettings, Nothing)
+
+            rptItems.fontSize = 10
+            rptItems.positionLeft = 10
+            reportFunctions.AddText(report, rptItems, printData.reportTitle & "   " & printData.printTijd)
+            rptItems.positionToPreviousControl = True
+            reportFunctions.AddText(report, rptItems, "Werkgever:")
+            rptItems.fontBold = True
+            rptItems.positionLeft = 40
+            rptItems.positionOnSameLine = True
+            reportFunctions.AddText(report, rptItems, printData.werkGeverNaam)
+            rptItems.positionLeft = 10
+            reportFunctions.AddText(report, rptItems, "Loonheffingennummer:")
+            rptItems.fontBold = True
+            rptItems.positionLeft = 40
+            rptItems.positionOnSameLine = True
+            reportFunctions.AddText(report, rptItems, printData.loonHeffingsNummer)
+            rptItems.positionLeft = 10
+            reportFunctions.AddText(report, rptItems, printData.periodeRegel)
+            reportFunctions.AddLegeRegel(report, rptItems, 1)
+
+            With printData
+                rptItems.tableName = "VerzamelLoonstaat"
+                rptItems.fontSize = 6
+                rptItems.tableColumnHeaders = New String() {.headerWerknemerNummer, .headerWerknemerNaam, .headerBsn, .headerGeboorteDatum, .headerGeslacht, .headerPeriodeVan, .headerPeriodeTot,
+                                                            .headerAantalDagen, .headerAantalUren, .headerPartTime, .headerLoonInGeld, .headerSvwLoon, .headerHeffingsLoon, .headerPensioen}
+            End With
+            rptItems.tableColumnWidths = New String() {"8mm", "28mm", "14mm", "14mm", "6mm", "8mm", "8mm", "8mm", "12mm", "11mm", "16mm", "16mm", "16mm", "15mm"}
+            rptItems.alignment = {AlignHorzEnum.Left, AlignHorzEnum.Left, AlignHorzEnum.Left, AlignHorzEnum.Left, AlignHorzEnum.Left, AlignHorzEnum.Left, AlignHorzEnum.Left,
+                                  AlignHorzEnum.Right, AlignHorzEnum.Right, AlignHorzEnum.Right, AlignHorzEnum.Right, AlignHorzEnum.Right, AlignHorzEnum.Right, AlignHorzEnum.Right}
+            reportFunctions.AddTable(report, rptItems)
+            FillTableRange(report, rptItems.tableName, printData)
+        Catch ex As Exception
+            GeneralFunctions.ErModule = "VerzamelLoonstaat - frm_Print - PrintActions"
+            GeneralFunctions.ErPres()
+        End Try
+    End Sub
+    ''' <summary>
     ''' Fills the report table named tableName with one row per employee from row 1 on, then a blank
     ''' row, then a totals row. Example: 3 employees fill rows 1–3, row 4 is blank, and row 5 holds
     ''' the totals.

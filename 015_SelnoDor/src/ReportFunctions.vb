@@ -670,15 +670,15 @@ Public Class ReportFunctions
         Try
 
             table = FindTable(report, tableName)
-            ' Entries are taken in pairs: label in column 0, value in column 1. Pair i goes to row
-            ' i, not i / 2, so six entries fill rows 0, 2 and 4. An odd count ends with an index
-            ' error after the earlier pairs have been written.
+            ' Entries are taken in pairs: label in column 0, value in column 1, one pair a row, so
+            ' six entries fill rows 0, 1 and 2. An odd count ends with an index error after the
+            ' earlier pairs have been written.
             For i As Integer = 0 To data.Length - 1 Step 2
 
                 If Not IsNothing(table) Then
                     With table
-                        .Cells(i, 0).Text = data(i)
-                        .Cells(i, 1).Text = data(i + 1)
+                        .Cells(i \ 2, 0).Text = data(i)
+                        .Cells(i \ 2, 1).Text = data(i + 1)
                     End With
                 End If
             Next

@@ -19,7 +19,7 @@ Public Class Frm0WgKies
             lst_Werkgevers.Items.Clear()
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = classListWerkgever.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(classListWerkgever.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     listWerkGeversFromFile = listWerkGevers
                 Else
                     listWerkGeversFromFile = listWerkGevers
@@ -215,7 +215,7 @@ Public Class Frm0WgKies
             Fase = 10
             Fout = 0
             If Len(instellingen.versieNummerInternet) > 6 _
-              And Left(instellingen.versieNummerInternet, 4) = Jaar Then
+              And Strings.Left(instellingen.versieNummerInternet, 4) = Jaar Then
                 If Mid(instellingen.versieNummerInternet, 6, 1) > Mid(instellingen.versieNummer, 6, 1) Then
                     Fout = 1
                 Else

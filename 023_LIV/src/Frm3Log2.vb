@@ -137,7 +137,7 @@ Public Class Frm3Log2
             ' ---------------------------------------------------------------------------------------------------------
 
             Dim XLHsWit(100), XLHsReal(100) As String
-            Dim LRWit, XX, JJ As Integer
+            Dim LRWit, XX, JJ, GG, X As Integer
             Dim HetTijdvak(13) As Boolean
             ' Fase values repeat in this method (901, 22 and 72 occur more than once), so a
             ' reported Fase may point to several places.
@@ -632,7 +632,7 @@ Public Class Frm3Log2
                                         Z3 = ZoekInX("<PersNr>", Z1, Z2)
                                         If Z3 > 0 Then
                                             Oude = Mid(Ber(Z3), P1, P2 - P1)
-                                            Oude = Right(Oude, 4)
+                                            Oude = Strings.Right(Oude, 4)
                                             EmpX = ConvertToInt32(Oude)
                                             EmpsDone(EmpX) = True
                                             Histtellen()
@@ -669,12 +669,12 @@ Public Class Frm3Log2
                                                 ' ends in one space. A hit counts only when the
                                                 ' entry's index equals the last four digits of
                                                 ' PersNr.
-                                                If Left(SofiDex(Gg2) & "          ", 9) = Mid(Ber(Z3), P1, P2 - P1) Then
+                                                If Strings.Left(SofiDex(Gg2) & "          ", 9) = Mid(Ber(Z3), P1, P2 - P1) Then
 
                                                     ' Bij twee of meer gelijke Sofinrs beslist het PersNr
                                                     z6 = ZoekInX("<PersNr>", Z1, Z3)
                                                     Oude = Mid(Ber(z6), P1, P2 - P1)
-                                                    If Val(Right(Oude, 4)) = Val(Gg2) Then
+                                                    If Val(Strings.Right(Oude, 4)) = Val(Gg2) Then
                                                         EmpX = Gg2
                                                         LL.Items.Add("Gevonden Sofi en PersNr: " & SofiDex(Gg2))
                                                         Exit For
@@ -688,7 +688,7 @@ Public Class Frm3Log2
                                             ' Any further entries are ignored.
                                             If EmpX = 0 Then
                                                 For Gg2 = 1 To 9999
-                                                    If Left(SofiDex(Gg2) & "          ", 9) = Mid(Ber(Z3), P1, P2 - P1) Then
+                                                    If Strings.Left(SofiDex(Gg2) & "          ", 9) = Mid(Ber(Z3), P1, P2 - P1) Then
                                                         If EmpX = 0 Then
                                                             EmpX = Gg2
                                                         ElseIf EmpY = 0 Then
@@ -712,7 +712,7 @@ Public Class Frm3Log2
                                                     Oude = Mid(Ber(Z3), P1, P2 - P1)
                                                     If Mid(Oude, 4, 2) = "EM" Then
 
-                                                        EmpX = ConvertToInt32(Right(Oude, 4))
+                                                        EmpX = ConvertToInt32(Strings.Right(Oude, 4))
                                                         Oude = "Gevonden PersNr 4 = " & Oude
                                                         If LaSerie = False Then LL.Items.Add(Oude)
                                                         Histtellen()
@@ -738,7 +738,7 @@ Public Class Frm3Log2
                                                 If EmpZ > 0 Then
                                                     Z3 = ZoekInX("<PersNr>", Z1, Z2)
                                                     If Z3 > 0 Then
-                                                        If Right(SofiDex(EmpZ), 4) = Right(Mid(Ber(Z3), P1, P2 - P1), 4) Then
+                                                        If Strings.Right(SofiDex(EmpZ), 4) = Strings.Right(Mid(Ber(Z3), P1, P2 - P1), 4) Then
                                                             EmpX = EmpZ
                                                         End If
                                                     End If
@@ -746,7 +746,7 @@ Public Class Frm3Log2
                                                 If EmpY > 0 Then
                                                     Z3 = ZoekInX("<PersNr>", Z1, Z2)
                                                     If Z3 > 0 Then
-                                                        If Right(SofiDex(EmpY), 4) = Right(Mid(Ber(Z3), P1, P2 - P1), 4) Then
+                                                        If Strings.Right(SofiDex(EmpY), 4) = Strings.Right(Mid(Ber(Z3), P1, P2 - P1), 4) Then
                                                             EmpX = EmpY
                                                         End If
                                                     End If
@@ -759,7 +759,7 @@ Public Class Frm3Log2
                                                 Z3 = ZoekInX("<PersNr>", Z1, Z2)
                                                 If Z3 > 0 Then
                                                     If Mid(Mid(Ber(Z3), P1, P2 - P1), 4, 2) = "EM" Then
-                                                        Oude = Right(Mid(Ber(Z3), P1, P2 - P1), 4)
+                                                        Oude = Strings.Right(Mid(Ber(Z3), P1, P2 - P1), 4)
                                                         If Val(Oude) <> Val(EmpX) Then
                                                             LTe = "Sofinr " & SofiDex(EmpX) & " hoort bij " & IntegerToString(EmpX) & " en opgaaf hoort bij " & Oude
                                                             If LaSerie = False Then LL.Items.Add(LTe)
@@ -771,9 +771,9 @@ Public Class Frm3Log2
 
                                                 Fase = 2022
                                                 EmpsDone(EmpX) = True
-                                                ' Right(10000 + EmpX, 4) pads the number to four
+                                                ' Strings.Right(10000 + EmpX, 4) pads the number to four
                                                 ' digits, so EmpX 7 shows as 0007.
-                                                LTe = ZoekSofi & " = " & SofiDex(EmpX) & " = " & Right(DoubleToString(10000 + EmpX), 4)
+                                                LTe = ZoekSofi & " = " & SofiDex(EmpX) & " = " & Strings.Right(DoubleToString(10000 + EmpX), 4)
 
 
                                                 Fase = 22
@@ -786,7 +786,7 @@ Public Class Frm3Log2
                                             If Z3 > 0 Then
                                                 Oude = Mid(Ber(Z3), P1, P2 - P1)
                                                 If Mid(Oude, 4, 2) = "EM" Then
-                                                    EmpX = ConvertToInt32(Right(Oude, 4))
+                                                    EmpX = ConvertToInt32(Strings.Right(Oude, 4))
                                                     Oude = "Gevonden PersNr 5= " & Oude
                                                     If LaSerie = False Then LL.Items.Add(Oude)
                                                     EmpsDone(EmpX) = True
@@ -959,7 +959,7 @@ Correcties:
                                                         End If
                                                         EmpX = 0 : EmpY = 0 : EmpZ = 0
                                                         For Gg2 = 1 To 9999
-                                                            If Left(SofiDex(Gg2) & "          ", 9) = Mid(Ber(Z3), P1, P2 - P1) Then
+                                                            If Strings.Left(SofiDex(Gg2) & "          ", 9) = Mid(Ber(Z3), P1, P2 - P1) Then
                                                                 If EmpX = 0 Then
                                                                     EmpX = Gg2
                                                                 ElseIf EmpY = 0 Then
@@ -979,7 +979,7 @@ Correcties:
                                                             If Z3 > 0 Then
                                                                 Oude = Mid(Ber(Z3), P1, P2 - P1)
                                                                 If Mid(Oude, 4, 2) = "EM" Then
-                                                                    EmpX = ConvertToInt32(Right(Oude, 4))
+                                                                    EmpX = ConvertToInt32(Strings.Right(Oude, 4))
                                                                     Oude = "Gevonden PersNr 1 = " & Oude
                                                                     If LaSerie = False Then LL.Items.Add(Oude)
                                                                     HistTelCorr = True
@@ -1002,7 +1002,7 @@ Correcties:
                                                             If EmpZ > 0 Then
                                                                 Z3 = ZoekInX("<PersNr>", Z1, Z2)
                                                                 If Z3 > 0 Then
-                                                                    If Right(SofiDex(EmpZ), 4) = Right(Mid(Ber(Z3), P1, P2 - P1), 4) Then
+                                                                    If Strings.Right(SofiDex(EmpZ), 4) = Strings.Right(Mid(Ber(Z3), P1, P2 - P1), 4) Then
                                                                         EmpX = EmpZ
                                                                     End If
                                                                 End If
@@ -1010,7 +1010,7 @@ Correcties:
                                                             If EmpY > 0 Then
                                                                 Z3 = ZoekInX("<PersNr>", Z1, Z2)
                                                                 If Z3 > 0 Then
-                                                                    If Right(SofiDex(EmpY), 4) = Right(Mid(Ber(Z3), P1, P2 - P1), 4) Then
+                                                                    If Strings.Right(SofiDex(EmpY), 4) = Strings.Right(Mid(Ber(Z3), P1, P2 - P1), 4) Then
                                                                         EmpX = EmpY
                                                                     End If
                                                                 End If
@@ -1018,7 +1018,7 @@ Correcties:
                                                             Z3 = ZoekInX("<PersNr>", Z1, Z2)
                                                             If Z3 > 0 Then
                                                                 If Mid(Mid(Ber(Z3), P1, P2 - P1), 4, 2) = "EM" Then
-                                                                    Oude = Right(Mid(Ber(Z3), P1, P2 - P1), 4)
+                                                                    Oude = Strings.Right(Mid(Ber(Z3), P1, P2 - P1), 4)
                                                                     If Val(Oude) <> EmpX Then
                                                                         If LaSerie = False AndAlso CumulatiefLA = False Then
                                                                             LTe = "Sofinr " & SofiDex(EmpX) & " hoort bij " & IntegerToString(EmpX) & " en opgaaf hoort bij " & Oude
@@ -1031,7 +1031,7 @@ Correcties:
 
                                                             Fase = 52
                                                             If LaSerie = False And CumulatiefLA = False Then
-                                                                LTe = ZoekSofi & " = " & SofiDex(EmpX) & Right(DoubleToString(10000 + EmpX), 4)
+                                                                LTe = ZoekSofi & " = " & SofiDex(EmpX) & Strings.Right(DoubleToString(10000 + EmpX), 4)
                                                                 LL.Items.Add(LTe)
                                                             End If
                                                             Fase = 54
@@ -1294,16 +1294,16 @@ VolgendeOpgaaf:
             ' For each pair of SofiDex entries whose first nine characters match, the year totals
             ' of the later entry move onto the employee named by the last four characters of the
             ' earlier entry, and the later employee's totals are zeroed. The employee numbers come
-            ' from Right(SofiDex, 4), not from X and Y. With three equal entries at 4, 29 and 50,
+            ' from Strings.Right(SofiDex, 4), not from X and Y. With three equal entries at 4, 29 and 50,
             ' pass X=4 moves 29 and 50 onto 4, then pass X=29 meets 50 again and moves its already
             ' zeroed totals; AantIKV ends at 3, 1 and -1.
             For X = 1 To 9999
                 If SofiDex(X) <> "" Then
                     For Y = X + 1 To 9999
                         Fase = 3311
-                        If Left(SofiDex(Y) & "          ", 9) = Left(SofiDex(X) & "          ", 9) Then
-                            IX1 = ConvertToInt32(Right(SofiDex(X), 4))
-                            IXP = ConvertToInt32(Right(SofiDex(Y), 4))
+                        If Strings.Left(SofiDex(Y) & "          ", 9) = Strings.Left(SofiDex(X) & "          ", 9) Then
+                            IX1 = ConvertToInt32(Strings.Right(SofiDex(X), 4))
+                            IXP = ConvertToInt32(Strings.Right(SofiDex(Y), 4))
 
                             Fase = 3322
 

@@ -253,7 +253,7 @@ Public Class frm_03KiesWerkNemer
             ' search reads the file again.
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = objWg.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(objWg.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     objWgs = listWerkGevers
                 Else
                     objWgs = listWerkGevers

@@ -56,6 +56,8 @@ Public Class RegelTests
         Gestart()
         Directory.CreateDirectory(Pad & "001")
         For Each f In Directory.GetFiles(Bron & "001") : File.Copy(f, Pad & "001" & Sep & Path.GetFileName(f)) : Next
+        Try
+        MetAntwoorden(Sub()
         Werkgevers()
         Kies("001")
         Klik(Stap(Of frm_04ControleEenWerkGever).cmd_Volgende)
@@ -69,6 +71,11 @@ Public Class RegelTests
         Assert.Equal("Jansen", Regels("001/001EM0003.dat")(0))
         Assert.Equal(Directory.GetFiles(Bron & "001").Length + 1, Directory.GetFiles(Pad & "001").Length)
         Assert.False(File.Exists(Pad & "LAYOUT.KOP.bak"))
+
+        End Sub)
+        Finally
+        Console.WriteLine(String.Join(vbLf, Gezien))
+        End Try
     End Sub
 
     <Fact>

@@ -108,7 +108,12 @@ Public Module InstellTestData
 
     ''' <summary>Closes every window without its closing events, as the program ending does.</summary>
     Private Sub Sluit()
-        For Each venster In Application.OpenForms.Cast(Of Form).ToList : venster.Dispose() : Next
+        For Each venster In Application.OpenForms.Cast(Of Form).Reverse.ToList
+            Try
+                venster.Dispose()
+            Catch ex As ObjectDisposedException        ' a menu of a form that is gone already
+            End Try
+        Next
     End Sub
 
     Public Function Alle(c As Control) As IEnumerable(Of Control)

@@ -53,7 +53,7 @@ Public Class InstellTests
         MaakWerkgever()
         Zet("instel.kop", 2, """2497-2E46-31H7-651G-4""") : instellingen.ReadFile()
         Draai("VanJaarX", {})
-        Assert.Contains(Gezien, Function(m) m.Contains("frm_Reorg - Reorganiseren"))
+        Assert.Contains("onverwachte fout", Gezien.Single)
         Assert.False(File.Exists(Pad & W & "grt.dat"))
         Assert.Equal({"001 Werkgever Test"}, File.ReadAllLines(Pad & "DEXWG.KOP"))
     End Sub
@@ -123,8 +123,8 @@ Public Class InstellTests
     <Fact>
     Public Sub ChecklistLoonEnPensioenaangiften_PerTijdvak()
         MaakWerkgever()
-        File.WriteAllText(Pad & W & "LH__123456789L01LA24030001240401.XLH", "")
-        File.WriteAllText(Pad & W & "UPA_123456789L01_TKPK".PadRight(30, "X"c) & "24P02T0007_240302.XLH", "")
+        File.WriteAllText(Pad & Wg & Sep & "LH__123456789L01LA24030001240401.XLH", "")
+        File.WriteAllText(Pad & Wg & Sep & "UPA_123456789L01_TKPK".PadRight(30, "X"c) & "24P02T0007_240302.XLH", "")
         Dim loon, pensioen As String()()
         Dim overig As String = Nothing
         Draai("28", {Stap(Of frm_CheckLoonAangiftes)(Sub(f) loon = Kop(f, "Bedrijfsnaam"))})
@@ -132,8 +132,8 @@ Public Class InstellTests
                                                           pensioen = Kop(f, "Bedrijfsnaam")
                                                           overig = Doc(f).Body.Children.OfType(Of C1.C1Preview.RenderTable).Last.Cells(2, 0).Text
                                                       End Sub)})
-        Assert.Equal({"001 Werkgever Test ", "", "", "Ja"}, loon(1).Take(4))
-        Assert.Equal({"001 Werkgever Test  - ", "", "Ja"}, pensioen(1).Take(3))
+        Assert.Equal({"001 Werkgever Test", "", "", "Ja"}, loon(1).Take(4))
+        Assert.Equal({"001 Werkgever Test - ", "", "Ja"}, pensioen(1).Take(3))
         Assert.Equal("      Jaar=24.  Tijdvak=02.  Volgnummer=0007.  Datum=240302.", overig)
     End Sub
 

@@ -116,7 +116,7 @@ Public Class KeuzeRegelTests
     End Sub
 
     <Fact>
-    Public Sub ConformModel_ZonderAdresVergoedingenEnKorting()
+    Public Sub ConformModel_ZonderVergoedingenEnKorting()
         Kies().chkVlgsModel.Checked = True
         Dim cijfers As String() = Nothing, korting As C1.C1Preview.RenderTable = Nothing
         Print("0001", Sub(p)
