@@ -71,6 +71,7 @@ Public Class FrmEH
             Next
 
             Fase = 400
+            LaatsteLijn = 0
             Try
                 ErBnaam = Pad & "eindhefap.fix"
                 Fase = 403
@@ -103,6 +104,7 @@ Public Class FrmEH
             End Try
 
             Fase = 500
+            LaatsteLijn = 0
 
             Try
                 ErBnaam = Pad & "eindhefju.fix"
@@ -203,7 +205,7 @@ Public Class FrmEH
 
             ' Each entry reads "nummer naam". Other handlers take the first 3 characters as the
             ' employer number, so numbers must be 3 characters long.
-            listWerkGevers = oList.ReadFile(instellingen, gebruiker, "")
+            listWerkGevers = If(oList.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
             oList.Sorteer(listWerkGevers, OptNr0.Checked)
 
             Laatste = 0
@@ -516,7 +518,7 @@ Public Class FrmEH
         End Try
     End Sub
 
-    Private Sub txtAfd_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAfd_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAfd.GotFocus
         Try
             Fase = 0
             ErBnaam = ""
@@ -527,7 +529,7 @@ Public Class FrmEH
         End Try
     End Sub
 
-    Private Sub txtAfd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAfd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAfd.KeyPress
         Try
             Fase = 0
             ErBnaam = ""

@@ -11,7 +11,7 @@ Public Class FrmEHhist
                 e.Handled = True
 
             ElseIf e.KeyCode = Keys.F2 Or e.KeyCode = Keys.F1 Then
-                Process.Start(HelpAdres)
+                Help.ShowHelp(Me, "https://support.renvofen.nl/kennisbank/" & HelpAdres)
                 e.Handled = True
             End If
         Catch ex As Exception

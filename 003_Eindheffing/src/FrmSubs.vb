@@ -472,7 +472,7 @@ Public Class FrmSubs
             ErBnaam = ""
             List1.Items.Clear()
 
-            listWerkGevers = myObjListWerkgever.ReadFile(instellingen, gebruiker, "")
+            listWerkGevers = If(myObjListWerkgever.ReadFile(instellingen, gebruiker, ""), New List(Of SelnoDor.objListWerkGever))
 
             myObjListWerkgever.Sorteer(listWerkGevers, OptNr0.Checked)
 

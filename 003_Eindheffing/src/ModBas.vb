@@ -8,11 +8,10 @@ Module ModBas
 
     Public PerDatum, WGnaam As String
     Public MessKop, MessBody As String
-    Public instellingen As New SelnoDor.objInstellingen
     Public Antw As DialogResult
-    Public SoortOptie, CBO, ETel, InhNr, AW, EHBLaatste, Volg, Leeftijd, EmpSelLaatste, SBlaatste As Integer
+    Public SoortOptie, CBO, ETel, InhNr, AW, EHBLaatste, Volg, EmpSelLaatste, SBlaatste As Integer
     Public DDnu, InpBoxDefault, InpBoxAntw As String
-    Public EmoluStoppen, KeuzeEH, StarterAlGedaan, LFase, DemoVersie, AowRechtPD As Boolean
+    Public EmoluStoppen, KeuzeEH, LFase, AowRechtPD As Boolean
     Public ByzOT, ByzLH, Jaarloon As Double
     Public myHelpProvider As New System.Windows.Forms.HelpProvider()
     Public OTp(20) As Double
@@ -32,7 +31,7 @@ Module ModBas
 
     Public Sub StartDezeModule()
         Try
-            If instellingen.keuzeMenu = "20" Then
+            If instellingen.keuzeMenu = "21" Then
                 HelpAdres = "afdrachtvermindering-logisal"
                 HelpContextID = "8240"
             Else

@@ -450,9 +450,9 @@ Public Class frm_04KeuzePeriode
             Dim dagenInJaar As Integer
             ' Digit "0" gives 261, "2" gives 260, and "1" or anything else falls back to
             ' VerzamelLoonstaatGeneral.dagenInJaar.
-            If WG(43).PadRight(6).Substring(6, 1) = "0" Then dagenInJaar = 261 _
-                Else If WG(43).PadRight(6).Substring(6, 1) = "1" Then dagenInJaar = VerzamelLoonstaatGeneral.dagenInJaar _
-                    Else If WG(43).PadRight(6).Substring(6, 1) = "2" Then dagenInJaar = 260 Else dagenInJaar = VerzamelLoonstaatGeneral.dagenInJaar
+            If WG(43).PadRight(7).Substring(6, 1) = "0" Then dagenInJaar = 261 _
+                Else If WG(43).PadRight(7).Substring(6, 1) = "1" Then dagenInJaar = VerzamelLoonstaatGeneral.dagenInJaar _
+                    Else If WG(43).PadRight(7).Substring(6, 1) = "2" Then dagenInJaar = 260 Else dagenInJaar = VerzamelLoonstaatGeneral.dagenInJaar
             ' Expected hours for the employed days, scaled to the year; VB "/" is floating
             ' division, so a WG(18) of 38 gives 7.6 rather than 7. Example with 365 days,
             ' dagenInJaar 261 and WG(18) 40: 365 / 365 * 261 * 40 / 5 = 2088, so 1044 hours gives

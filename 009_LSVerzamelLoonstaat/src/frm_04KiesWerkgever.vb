@@ -127,7 +127,7 @@ Public Class frm_04KiesWerkgever
                 ' The employer file is read only on the first fill. Later fills and search results
                 ' reuse this cached list.
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = objWerkgever.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(objWerkgever.ReadFile(instellingen, gebruiker, ""), New List(Of SelnoDor.objListWerkGever))
                     lijst = (listWerkGevers)
                 Else
                     lijst = (listWerkGevers)

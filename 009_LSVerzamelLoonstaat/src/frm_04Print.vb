@@ -466,13 +466,13 @@ Public Class frm_04Print
             rptItems.positionToPreviousControl = True
             reportFunctions.AddText(report, rptItems, "Werkgever:")
             rptItems.fontBold = True
-            rptItems.positionLeft = 40
+            rptItems.positionLeft = 55
             rptItems.positionOnSameLine = True
             reportFunctions.AddText(report, rptItems, printData.werkGeverNaam)
             rptItems.positionLeft = 10
             reportFunctions.AddText(report, rptItems, "Loonheffingennummer:")
             rptItems.fontBold = True
-            rptItems.positionLeft = 40
+            rptItems.positionLeft = 55
             rptItems.positionOnSameLine = True
             reportFunctions.AddText(report, rptItems, printData.loonHeffingsNummer)
             rptItems.positionLeft = 10

@@ -2,39 +2,41 @@ Imports System.IO
 
 ''' <summary>
 ''' The settings of the installation. Each field is one quoted line of the file instel.kop in Pad,
-''' in declaration order, and ReadFile and WriteFile keep that same order. The file is read when
+''' in declaration order, and ReadFile and WriteFile keep that same order. Line 7 (the version, set
+''' by SilentUpdate), 9 (the key), 11 (the SMTP server), 16 (the small-licence administration), 20
+''' (the password) and 23 (the printer) are where the updater and the year-change import read them. The file is read when
 ''' the object is made, so the settings hold before any explicit ReadFile.
 ''' </summary>
 Public Class objInstellingen
     Public naamKantoor As String = ""
-    Public sleutel As String = ""
-    Public multiUser As String = ""
-    Public kleineLicentie As String = ""
-    Public boekJaar As String = ""
-    Public versieNummer As String = ""
     Public versieNummerInternet As String = ""
-    Public laatsteUpdateCheck As String = ""
+    Public multiUser As String = ""
     Public opties As String = ""
+    Public boekJaar As String = ""
+    Public laatsteUpdateCheck As String = ""
+    Public versieNummer As String = ""
+    Public werkGeverLaatstGeopend As String = ""
+    Public sleutel As String = ""
     Public keuzeMenu As String = ""
-    Public wachtWoord As String = ""
-    Public printerNaam As String = ""
+    Public smtpMail As String = ""
+    Public layOutCode As Integer
     Public KnoppenHoofdmenu As String = ""
     Public StartSchermInstelling As String = ""
     Public schermInstelling As String = ""
-    Public werkGeverLaatstGeopend As String = ""
+    Public kleineLicentie As String = ""
     Public werkGeverVolgorde As String = ""
     Public werkNemerLaatstGeopend As String = ""
     Public werkNemerVolgorde As String = ""
-    Public layOutCode As Integer
+    Public wachtWoord As String = ""
     Public SlipIDPrinten As String = ""
     Public conversieID As String = ""
-    Public copieerAdres As String = ""
+    Public printerNaam As String = ""
     Public leeg4 As String = ""
     Public leeg13 As String = ""
     Public uviNummer As String = ""
     Public loonBelastingNummer As String = ""
     Public guoNummer As String = ""
-    Public smtpMail As String = ""
+    Public copieerAdres As String = ""
     Public currentUser As String = ""
     ''' <summary>The modules opened in this run; not kept in the file.</summary>
     Public listOpenModules As New List(Of String)
@@ -63,34 +65,34 @@ Public Class objInstellingen
             Loop
 
             naamKantoor = regels(0)
-            sleutel = regels(1)
+            versieNummerInternet = regels(1)
             multiUser = regels(2)
-            kleineLicentie = regels(3)
+            opties = regels(3)
             boekJaar = regels(4)
-            versieNummer = regels(5)
-            versieNummerInternet = regels(6)
-            laatsteUpdateCheck = regels(7)
-            opties = regels(8)
+            laatsteUpdateCheck = regels(5)
+            versieNummer = regels(6)
+            werkGeverLaatstGeopend = regels(7)
+            sleutel = regels(8)
             keuzeMenu = regels(9)
-            wachtWoord = regels(10)
-            printerNaam = regels(11)
+            smtpMail = regels(10)
+            layOutCode = Val(regels(11))
             KnoppenHoofdmenu = regels(12)
             StartSchermInstelling = regels(13)
             schermInstelling = regels(14)
-            werkGeverLaatstGeopend = regels(15)
+            kleineLicentie = regels(15)
             werkGeverVolgorde = regels(16)
             werkNemerLaatstGeopend = regels(17)
             werkNemerVolgorde = regels(18)
-            layOutCode = Val(regels(19))
+            wachtWoord = regels(19)
             SlipIDPrinten = regels(20)
             conversieID = regels(21)
-            copieerAdres = regels(22)
+            printerNaam = regels(22)
             leeg4 = regels(23)
             leeg13 = regels(24)
             uviNummer = regels(25)
             loonBelastingNummer = regels(26)
             guoNummer = regels(27)
-            smtpMail = regels(28)
+            copieerAdres = regels(28)
             currentUser = regels(29)
             InstelKopGelezen = True
         Catch ex As Exception
@@ -109,12 +111,11 @@ Public Class objInstellingen
             ErBnaam = InstelKop()
             If gebruiker IsNot Nothing AndAlso Not String.IsNullOrEmpty(gebruiker.loginNaam) Then currentUser = gebruiker.loginNaam
 
-            Dim velden() As String = {naamKantoor, sleutel, multiUser, kleineLicentie, boekJaar, versieNummer,
-                versieNummerInternet, laatsteUpdateCheck, opties, keuzeMenu, wachtWoord, printerNaam,
-                KnoppenHoofdmenu, StartSchermInstelling, schermInstelling, werkGeverLaatstGeopend,
-                werkGeverVolgorde, werkNemerLaatstGeopend, werkNemerVolgorde, layOutCode.ToString,
-                SlipIDPrinten, conversieID, copieerAdres, leeg4, leeg13, uviNummer, loonBelastingNummer,
-                guoNummer, smtpMail, currentUser}
+            Dim velden() As String = {naamKantoor, versieNummerInternet, multiUser, opties, boekJaar, laatsteUpdateCheck,
+                versieNummer, werkGeverLaatstGeopend, sleutel, keuzeMenu, smtpMail, layOutCode.ToString,
+                KnoppenHoofdmenu, StartSchermInstelling, schermInstelling, kleineLicentie, werkGeverVolgorde,
+                werkNemerLaatstGeopend, werkNemerVolgorde, wachtWoord, SlipIDPrinten, conversieID, printerNaam,
+                leeg4, leeg13, uviNummer, loonBelastingNummer, guoNummer, copieerAdres, currentUser}
             Using fileWriter As New StreamWriter(ErBnaam)
                 For Each veld As String In velden
                     fileWriter.WriteLine(ControlChars.Quote & veld & ControlChars.Quote)

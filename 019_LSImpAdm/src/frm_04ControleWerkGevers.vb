@@ -47,7 +47,7 @@ Public Class frm_04ControleWerkGevers
             GeneralFunctions.Fase = 6
             ErBnaam = Pad
             Dim administraties() As String = GetSubFolders(ErBnaam, False, False)
-            ' With exactly one subfolder under Pad, no numbers are compared: every employee of
+            ' With no subfolder under Pad (index 0 stays empty), no numbers are compared: every employee of
             ' every administration is marked selected, whether or not the administration was
             ' chosen, and neither list is filled.
             If administraties.Length = 1 Then
@@ -90,8 +90,9 @@ Public Class frm_04ControleWerkGevers
                 lbl_FormTitle.Text = "Alle administraties kunnen geimporteerd worden." & Environment.NewLine &
                                     "Kies voor Volgende als u de geaccepteerde administraties wilt importeren."
             End If
-            ' Volgende is usable only when at least one administration was accepted.
-            If lst_AdministratiesGeaccepteerd.Items.Count = 0 Then
+            ' Volgende is usable only when at least one administration was accepted, or when this
+            ' year has no administrations yet and every one is taken.
+            If lst_AdministratiesGeaccepteerd.Items.Count = 0 AndAlso administraties.Length > 1 Then
                 cmd_Volgende.Enabled = False
             Else
                 cmd_Volgende.Enabled = True

@@ -103,6 +103,7 @@ Public Class frm_05ImportOptions
                 frm_041EenWerkGever.Show()
                 Me.Close()
             Else
+                frm_03KiesWerkGever.SetData = listAdministraties
                 frm_03KiesWerkGever.Show()
                 Me.Close()
             End If

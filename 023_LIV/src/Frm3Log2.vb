@@ -771,7 +771,7 @@ Public Class Frm3Log2
 
                                                 Fase = 2022
                                                 EmpsDone(EmpX) = True
-                                                ' Strings.Right(10000 + EmpX, 4) pads the number to four
+                                                ' Right(10000 + EmpX, 4) pads the number to four
                                                 ' digits, so EmpX 7 shows as 0007.
                                                 LTe = ZoekSofi & " = " & SofiDex(EmpX) & " = " & Strings.Right(DoubleToString(10000 + EmpX), 4)
 
@@ -1294,7 +1294,7 @@ VolgendeOpgaaf:
             ' For each pair of SofiDex entries whose first nine characters match, the year totals
             ' of the later entry move onto the employee named by the last four characters of the
             ' earlier entry, and the later employee's totals are zeroed. The employee numbers come
-            ' from Strings.Right(SofiDex, 4), not from X and Y. With three equal entries at 4, 29 and 50,
+            ' from Right(SofiDex, 4), not from X and Y. With three equal entries at 4, 29 and 50,
             ' pass X=4 moves 29 and 50 onto 4, then pass X=29 meets 50 again and moves its already
             ' zeroed totals; AantIKV ends at 3, 1 and -1.
             For X = 1 To 9999

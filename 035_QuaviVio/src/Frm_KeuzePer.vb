@@ -139,7 +139,7 @@ Public Class Frm_KeuzePer
 
         ' InputBox returns an empty string on Cancel as well, so cancelling falls back to period 1
         ' below.
-        Dim PerNumJn = InputBox(Oude, "Boekingen toekennen aan een periode", "1")
+        Dim PerNumJn = Interaction.InputBox(Oude, "Boekingen toekennen aan een periode", "1")
         Me.Refresh()
         If PerNumJn = "" Then PerNumJn = "1"
         Fase = 47

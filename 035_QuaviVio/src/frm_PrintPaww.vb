@@ -715,7 +715,7 @@ Public Class frm_PrintPaww
                 MessBody = "Geef betaaldatum (DD-MM-JJJJ) "
                 MessKop = "Sepa"
                 InpBoxDefault = StortDatum
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw Is "" Then
                     Exit Sub
                 Else

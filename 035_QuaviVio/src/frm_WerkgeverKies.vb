@@ -112,7 +112,7 @@ Public Class frm_WerkgeverKies
                 ' The file is read only while the cached list is empty. Later fills, including
                 ' those after a sort change or a cleared search, reuse the cache.
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = werkGever.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(werkGever.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     werkGevers = listWerkGevers
                 Else
                     werkGevers = listWerkGevers

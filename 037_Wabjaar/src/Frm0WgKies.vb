@@ -25,7 +25,7 @@ Public Class Frm0WgKies
             lst_Werkgevers.Items.Clear()
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = wg.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(wg.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                 End If
                 lst = listWerkGevers
             Else
@@ -340,7 +340,7 @@ Public Class Frm0WgKies
             Fout = 0
             Oude = instellingen.naamKantoor
             ' Only the first eight characters of the office name, in upper case, are compared.
-            If Len(Oude) > 8 Then Oude = Left(Oude, 8)
+            If Len(Oude) > 8 Then Oude = Strings.Left(Oude, 8)
             Oude = UCase(Oude)
 
             ' A "0" as the sixth character of the version marks the limited edition, unless the

@@ -1671,10 +1671,10 @@ Public Class Frm3Log2
                     ' TelAlleBsn turns a comma back into a dot before Val. Columns: 6 contract
                     ' hours with wage, 7 hours, 8 wage, 17 excluded hours, 18 weeks weight, 19 all
                     ' contract hours.
-                    Bsn(bsnL, 6) = FormatNumber(CtrctUrenPWkLg(1, EmpXX, 0), 2,
+                    Bsn(bsnL, 6) = Strings.FormatNumber(CtrctUrenPWkLg(1, EmpXX, 0), 2,
                                                 False, False, False)
-                    Bsn(bsnL, 7) = FormatNumber(AantVerlU(1, EmpXX, 0), 2, False, False, False)
-                    Bsn(bsnL, 8) = FormatNumber(PrAWfV(1, EmpXX, 0), 2, False, False, False)
+                    Bsn(bsnL, 7) = Strings.FormatNumber(AantVerlU(1, EmpXX, 0), 2, False, False, False)
+                    Bsn(bsnL, 8) = Strings.FormatNumber(PrAWfV(1, EmpXX, 0), 2, False, False, False)
                     Bsn(bsnL, 9) = "0"
 
                     Bsn(bsnL, 10) = Kaldagen(EmpXX, 14).ToString
@@ -1684,11 +1684,11 @@ Public Class Frm3Log2
                     Bsn(bsnL, 14) = DatAanvDex(EmpXX)
                     Bsn(bsnL, 15) = DatEindDex(EmpXX)
                     Bsn(bsnL, 16) = CdAardDex(EmpXX)
-                    Bsn(bsnL, 17) = FormatNumber(AantUitzU(1, EmpXX, 0), 2,
+                    Bsn(bsnL, 17) = Strings.FormatNumber(AantUitzU(1, EmpXX, 0), 2,
                                                 False, False, False)
-                    Bsn(bsnL, 18) = FormatNumber(Weging(EmpXX), 2,
+                    Bsn(bsnL, 18) = Strings.FormatNumber(Weging(EmpXX), 2,
                                                 False, False, False)
-                    Bsn(bsnL, 19) = FormatNumber(CtrctUrenPWkAll(1, EmpXX, 0), 2,
+                    Bsn(bsnL, 19) = Strings.FormatNumber(CtrctUrenPWkAll(1, EmpXX, 0), 2,
                                                 False, False, False)
                     For K = 1 To 366
                         BsnT(bsnL, K) = GCtel(EmpXX, K, 14)

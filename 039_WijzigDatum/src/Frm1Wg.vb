@@ -96,7 +96,7 @@ Public Class Frm1Wg
                 ' The file is read only while the cache is empty, so searching filters memory
                 ' instead of rereading. An empty read result is read again on the next fill.
                 If Me.listWerkGevers.Count = 0 Then
-                    Me.listWerkGevers = listWerkGever.ReadFile(instellingen, gebruiker, "")
+                    Me.listWerkGevers = If(listWerkGever.ReadFile(instellingen, gebruiker, ""), New List(Of SelnoDor.objListWerkGever))
                     listWerkGevers = Me.listWerkGevers
                 Else
                     listWerkGevers = Me.listWerkGevers

@@ -161,7 +161,7 @@ Public Class Frm2Param
             ErBnaam = Bron
 
             ' ErBnaam always ends in a backslash, e.g. C:\Data becomes C:\Data\.
-            If Right(ErBnaam, 1) <> "\" Then ErBnaam = ErBnaam & "\"
+            If Microsoft.VisualBasic.Right(ErBnaam, 1) <> "\" Then ErBnaam = ErBnaam & "\"
 
             Fase = 8
             BeginddDoen = chk_Begindatum.Checked

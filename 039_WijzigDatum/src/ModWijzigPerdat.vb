@@ -30,7 +30,6 @@ Module ModWijzigPerdat
     Public GaatOmSector As Boolean
     Public SectOud As String
     Public SectNieuw As String
-    Public DemoVersie As Boolean
     Public WgNaam As String
     Public Reeks As Integer
     Public Boekjaar As String
@@ -39,7 +38,6 @@ Module ModWijzigPerdat
     Public DDnw As String
     Public PerNr As String
     Public Bron As String
-    Public Fase As Integer
 
 
     ''' <summary>

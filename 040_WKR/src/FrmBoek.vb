@@ -434,7 +434,7 @@ Public Class FrmBoek
 
 #Region "Reset (net als in hfd)"
 
-    Private Sub cmdReset_Click(sender As Object, e As EventArgs) Handles cmdReset.Click
+    Friend Sub cmdReset_Click(sender As Object, e As EventArgs) Handles cmdReset.Click
         Try
             Dim NwBoekingen(10, 3) As String
             Dim R As Integer

@@ -867,7 +867,8 @@ Public Class FrmPrint
             Fase = 180
             FrmWkrHfd.Close()
             FrmBoek.Close()
-            Me.Close()
+            ' Hidden, not closed: closing this form quits the application (FormClosing).
+            Me.Hide()
             Fase = 190
             frmWgKies.Show()
         Catch ex As Exception

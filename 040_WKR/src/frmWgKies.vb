@@ -102,7 +102,7 @@ Public Class frmWgKies
             If listWerkGeversFromSearch Is Nothing Then
                 ' The file is read only while the cached list is empty, so later fills and
                 ' searches reuse it; an empty result is read again on every call.
-                If listWerkGevers.Count = 0 Then listWerkGevers = cls.ReadFile(instellingen, gebruiker, "")
+                If listWerkGevers.Count = 0 Then listWerkGevers = If(cls.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                 ListToSort = listWerkGevers
             Else
                 ListToSort = listWerkGeversFromSearch

@@ -95,10 +95,13 @@ Public Module ImpAdmTestData
 
     ''' <summary>From the options through confirmation to the import, then Start.</summary>
     Public Function Importeer() As frm_07StartImport
-        Klik(Stap(Of frm_05ImportOptions).cmd_Volgende)
-        Klik(Stap(Of frm_06Confirm).cmd_Volgende)
-        Dim import = Stap(Of frm_07StartImport)()
-        MetAntwoorden(Sub() Klik(import.cmd_Volgende))
+        Dim import As frm_07StartImport = Nothing
+        MetAntwoorden(Sub()
+                          Klik(Stap(Of frm_05ImportOptions).cmd_Volgende)
+                          Klik(Stap(Of frm_06Confirm).cmd_Volgende)
+                          import = Stap(Of frm_07StartImport)()
+                          Klik(import.cmd_Volgende)
+                      End Sub)
         Return import
     End Function
 

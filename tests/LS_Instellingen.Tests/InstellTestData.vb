@@ -25,6 +25,7 @@ Public Module InstellTestData
         For Each nr In {"0001", "0002"}
             Dim em = Enumerable.Repeat("", 211).ToArray
             em(0) = If(nr = "0001", "Jansen", "Pietersen") : em(29) = Left(em(0), 1) & "." : em(9) = "15/03/1980" : em(210) = "01/03/2024"
+            em(40) = "0;0;0;0;0;0;0;0;0" : em(42) = "17;100;;;;;;0;0;0;0"
             File.WriteAllLines(map & W & "EM" & nr & ".dat", em)
         Next
         File.WriteAllLines(map & W & "SL0001.dat", {"STARTSLIP;1;31/01/2024;;;;;;1;;;;;;", "EINDESLIP;;;;;;;;;;;;;;",
@@ -50,7 +51,7 @@ Public Module InstellTestData
     End Function
 
     ''' <summary>
-    ''' Starts Sub Main as the main menu does (keuzeMenu saved, login "sup") and does the steps in
+    ''' Starts Sub Main as the main menu does (keuzeMenu saved in instel.kop) and does the steps in
     ''' turn. Message boxes, input and file dialogs get the next answer (a button text, or text to
     ''' type and confirm) or are closed; Gezien keeps their title and text. The program is ended
     ''' when all steps are done.
@@ -81,14 +82,15 @@ Public Module InstellTestData
                     ' the step runs from the message queue, so the timer keeps answering its dialogs
                     Dim actie = stappen(volgende).Value
                     volgende += 1 : bezig += 1
-                    Application.OpenForms(0).BeginInvoke(Sub()
-                                                             Try
-                                                                 actie()
-                                                             Catch ex As Exception
-                                                                 fout = ex
-                                                             End Try
-                                                             bezig -= 1
-                                                         End Sub)
+                    Dim stap As Action = Sub()
+                                             Try
+                                                 actie()
+                                             Catch ex As Exception
+                                                 fout = ex
+                                             End Try
+                                             bezig -= 1
+                                         End Sub
+                    Application.OpenForms.Cast(Of Form).Last(Function(v) v.Visible).BeginInvoke(stap)
                 ElseIf (volgende = stappen.Length AndAlso bezig = 0) OrElse Now > einde Then
                     klok.Stop() : Sluit() : Application.Exit()
                 End If
@@ -108,12 +110,7 @@ Public Module InstellTestData
 
     ''' <summary>Closes every window without its closing events, as the program ending does.</summary>
     Private Sub Sluit()
-        For Each venster In Application.OpenForms.Cast(Of Form).Reverse.ToList
-            Try
-                venster.Dispose()
-            Catch ex As ObjectDisposedException        ' a menu of a form that is gone already
-            End Try
-        Next
+        For Each venster In Application.OpenForms.Cast(Of Form).Reverse.ToList : venster.Dispose() : Next
     End Sub
 
     Public Function Alle(c As Control) As IEnumerable(Of Control)

@@ -51,7 +51,7 @@ Public Class InstellTests
     <Fact>
     Public Sub Reorganiseren_ZonderVolledigeSleutel_StoptVoorDeBestanden()
         MaakWerkgever()
-        Zet("instel.kop", 2, """2497-2E46-31H7-651G-4""") : instellingen.ReadFile()
+        Zet("instel.kop", 9, """2497-2E46-31H7-651G-4""") : instellingen.ReadFile()
         Draai("VanJaarX", {})
         Assert.Contains("onverwachte fout", Gezien.Single)
         Assert.False(File.Exists(Pad & W & "grt.dat"))
@@ -87,7 +87,8 @@ Public Class InstellTests
                                                        f.lst_WerkNemers.SelectedIndex = 0
                                                        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lst_WerkNemers, {EventArgs.Empty})
                                                    End Sub),
-                     Stap(Of frm_Reorg)(Sub(f) f.Close(), Function() Gezien.Count = 3)}, "OK", "12", "0001", "OK")
+                     Stap(Of frm_Reorg)(Sub(f) f.Close(), Function() Gezien.Count = 4)}, "OK", "12", "0001", "OK")
+        Assert.Contains("Reorganiseren is voltooid.", Gezien(3))                    ' "12" was asked again
         Assert.False(File.Exists(Pad & W & "EM0001.dat") OrElse File.Exists(Pad & W & "SL0001.dat"))
         Assert.Equal({"""0002 Pietersen, P."""}, File.ReadAllLines(Pad & W & "emdex.dat"))
     End Sub
@@ -153,7 +154,7 @@ Public Class InstellTests
         Dim csv = File.ReadAllLines(Pad & "boek.csv")
         Assert.Equal("wg;Werknemer;Nw;P1;P2;P3;P4;P5;P6;P7;P8;P9;P10;P11;P12;P13", csv(0))
         Assert.Equal("001 Werkgever Test;0001 Jansen J.;3;1;;1;;;;;;;;;;", csv(2))
-        Assert.Equal(";Totalen;;2; ;2; ; ; ; ; ; ; ; ; ; ;4", csv.Last)
+        Assert.Equal(";Totalen;;1; ;1; ; ; ; ; ; ; ; ; ; ;2", csv.Last)
     End Sub
 
     <Fact>

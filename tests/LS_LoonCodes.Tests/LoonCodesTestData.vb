@@ -69,7 +69,7 @@ Public Module LoonCodesTestData
                     Dim stap = If(rij.Count > 0, rij.Dequeue, Nothing)
                     If TypeOf stap Is Action(Of Form) Then
                         CType(stap, Action(Of Form))(v)
-                    ElseIf stap IsNot Nothing Then
+                    ElseIf stap IsNot Nothing AndAlso Knop(v, CStr(stap)) IsNot Nothing Then
                         Knop(v, CStr(stap)).PerformClick()
                     Else
                         v.Close()
@@ -90,12 +90,12 @@ Public Module LoonCodesTestData
         Return Sub(f)
                    Dim invoer = If(Alle(f).OfType(Of TextBox).FirstOrDefault, Alle(f).LastOrDefault(Function(c) c.GetType Is GetType(ComboBox)))
                    invoer.Text = tekst
-                   If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else Knop(f, "OK").PerformClick()
+                   Call If(f.AcceptButton, Knop(f, "OK")).PerformClick()
                End Sub
     End Function
 
     Public Function Knop(f As Form, tekst As String) As Button
-        Return Alle(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "").ToUpper = tekst.ToUpper)
+        Return Alle(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "").ToUpper = tekst.ToUpper)
     End Function
 
     Private Function Alle(c As Control) As IEnumerable(Of Control)

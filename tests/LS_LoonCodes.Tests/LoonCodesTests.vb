@@ -125,7 +125,7 @@ Public Class LoonCodesTests
         Dim doc = CType(GetType(frm_PrintLoonCode).GetField("report", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pr), C1.C1Preview.C1PrintDocument)
         Dim tabellen = doc.Body.Children.OfType(Of C1.C1Preview.RenderTable).ToList
         Assert.Equal("1 = Eigen 1", tabellen(0).Cells(1, 0).Text)
-        Assert.Equal({"100", "Salaris", "4000 Lonen en s", "Te betalen nett", "", "Bruto loon per periode", "1100101011", "", "x", "", ""},
+        Assert.Equal({"100", "Salaris", "4000 Lonen en s", "1600 Te betalen", "", "Bruto loon per periode", "1100101011", "", "x", "", ""},
                      Enumerable.Range(0, 11).Select(Function(c) If(tabellen(1).Cells(1, c).Text, "")))
         Assert.Equal({"106", "Pensioen", "Pensioenfonds"}, {0, 1, 4}.Select(Function(c) tabellen(1).Cells(2, c).Text))
         Assert.StartsWith("%PDF", File.ReadAllText(Pad & "schema.pdf"))

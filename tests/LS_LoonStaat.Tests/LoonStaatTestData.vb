@@ -111,14 +111,20 @@ Public Module LoonStaatTestData
         Return Application.OpenForms.OfType(Of T).LastOrDefault(Function(f) f.Visible)
     End Function
 
+    ''' <summary>Starts the program's main form.</summary>
+    Public Function Hoofdscherm() As frm_03KiesWerkNemer
+        Dim hoofd = LS_LoonStaat.My.MyProject.Forms.frm_03KiesWerkNemer
+        hoofd.Show() : Wacht(Function() hoofd.Visible)
+        Return hoofd
+    End Function
+
     ''' <summary>
     ''' Starts the main form and goes on to the period screen for one or all employees. The test
     ''' runner's command line holds no list number, so a list (73-76) is chosen as SetParameters
     ''' does for it.
     ''' </summary>
     Public Function KiesPeriode(alleWerkNemers As Boolean, Optional lijst As String = "") As frm_03KeuzePeriode
-        Dim hoofd = LS_LoonStaat.My.MyProject.Forms.frm_03KiesWerkNemer
-        hoofd.Show() : Wacht(Function() hoofd.Visible)
+        Dim hoofd = Hoofdscherm()
         If lijst <> "" Then
             blokLoonStaatWettelijk = False : OnthoudArgument = lijst
             Select Case lijst

@@ -24,7 +24,18 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
-    Public Sub Loonstaat_EenWerknemer_DrukktElkGekozenBlokAf()
+    Public Sub Start_MetGeschipteData_OpentHoofdscherm()
+        MaakWerkgever()
+        File.WriteAllText(Pad & "DEXWG.KOP", "")
+        Dim hoofd As frm_03KiesWerkNemer = Nothing
+        MetAntwoorden(Sub() hoofd = Hoofdscherm())
+        Assert.Empty(Gezien)
+        Assert.True(hoofd.Visible)
+        Assert.Equal("Loonstaat 2024", hoofd.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Loonstaat_EenWerknemer_DruktElkGekozenBlokAf()
         MaakWerkgever()
         Dim doc = Loonstaat(False, "", AddressOf AlleBlokken)
         Assert.Empty(Gezien)

@@ -125,7 +125,7 @@ Public Class PensaangTests
     <Fact>
     Public Sub Licentie_NulEnDemoversie_MakenMaarDienenNietInEnDemoAlleenPeriodeEen()
         MaakWerkgever()
-        Zet("instel.kop", 6, """2024.0.0.0001""")
+        Zet("instel.kop", 7, """2024.0.0.0001""")
         GeneralFunctions.instellingen.ReadFile()
         MetAntwoorden(Sub()
                           Dim prla = MaakAangifte()

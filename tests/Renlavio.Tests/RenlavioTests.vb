@@ -103,7 +103,7 @@ Public Class RenlavioTests
     <Fact>
     Public Sub Licentie_NulEnDemoversie_MakenMaarDienenNietIn()
         MaakWerkgever()
-        Zet("instel.kop", 6, """2024.0.0.0001""")
+        Zet("instel.kop", 7, """2024.0.0.0001""")
         GeneralFunctions.instellingen.ReadFile()
         MetAntwoorden(Sub()
                           Dim prla = MaakAangifte()

@@ -1,0 +1,13 @@
+Namespace My
+    Partial Friend Class MyApplication
+        ' The main form closes itself when the count opens (CmdStart); the program runs on until the last form closes.
+        Public Sub New()
+            MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+            Me.ShutdownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterAllFormsClose
+        End Sub
+
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.Wabjaar.Frm0WgKies
+        End Sub
+    End Class
+End Namespace

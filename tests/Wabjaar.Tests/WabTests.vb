@@ -1,0 +1,60 @@
+Imports Wabjaar
+
+''' <summary>The jobs of wabjaar.exe, run from its main form on the stored returns.</summary>
+Public Class WabTests
+    <Fact>
+    Public Sub Herzieningstoets_TeltContracturenVerloondeUrenEnOverschrijding()
+        MaakWerkgevers()
+        Werknemer("001", "0001", "Jansen", "111222333", "15/03/1980")
+        Aangifte("001", 1, Iv("001", "0001", "111222333", 20, 130, 3000))
+        Aangifte("001", 2, Iv("001", "0001", "111222333", 20, 130, 3000))
+        Dim pr = Toets(0)
+        Assert.True(Gezien.Count = 0, String.Join("|", Gezien))
+        Dim t = Tabel(pr, 1)
+        Assert.Equal({"BSN", "AwfLaag", "VerlUren", "UitzUren", "ContrUren Laag", "Kaldagen laag", "Toets1 gemCUW", "ContrUren Alles", "Toets2 Overschr%"}, t(0))
+        ' 2 x 20 x 52/12 contract hours over 60 days: 20.2 a week rounded up; 260 paid hours are 50% over
+        Assert.Equal({"111222333", "6.000,00", "260,00", "0,00", "173,33", "60", "21", "173,33", "50"}, t(1))
+        Assert.Equal(2, Tabel(pr, 2).Length)
+    End Sub
+
+    <Fact>
+    Public Sub Uitvoer_PdfMailViaSyteRexPrinterkeuzeEnPrint()
+        MaakWerkgevers()
+        Werknemer("001", "0001", "Jansen", "111222333", "15/03/1980")
+        Aangifte("001", 1, Iv("001", "0001", "111222333", 20, 130, 3000))
+        Dim pr = Toets(0)
+        MetOpslaan(Sub() pr.cmdPDF.PerformClick())
+        Assert.StartsWith("%PDF", File.ReadAllText(Pad & "001WABherzieningstoets.pdf"))
+        LokaleServer.MaakOpnameProgramma(Pad.TrimEnd(Sep), "SyteRex.exe")
+        MetOpslaan(Sub() pr.cmdEmail.PerformClick())
+        Dim mailPdf = Pad & "001" & Sep & "LMail001WABHerzieningstoets.pdf"
+        Assert.StartsWith("%PDF", File.ReadAllText(mailPdf))
+        Dim mail = File.ReadAllLines(Pad & "Emeel.txt")
+        Assert.Equal("wg@test.example", mail(0))
+        Assert.Contains(mail, Function(r) r.Replace("\", Sep) = mailPdf)
+        Assert.Contains("SyteRex.exe", LokaleServer.Gestart(Pad))
+        Gezien.Clear()
+        MetMeldingenDicht(Sub() pr.cmdSetup.PerformClick())
+        Assert.Equal({"Print: "}, Gezien)                                           ' closing the choice prints nothing
+        Gezien.Clear()
+        MetMeldingenDicht(Sub() pr.cmdPrint.PerformClick())
+        Assert.All(Gezien, Sub(g) Assert.Contains("No printers are installed", g))  ' all a machine without printer may say
+    End Sub
+
+    <Fact>
+    Public Sub Help_OpentDeKennisbankpagina()
+        MaakWerkgevers()
+        Dim map = Path.Combine(Pad, "bin")
+        Directory.CreateDirectory(map)
+        File.WriteAllText(Path.Combine(map, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Pad & "geopend.txt""" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(map, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", map & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        MetMeldingenDicht(Sub()
+                              Dim hoofd = Global.Wabjaar.My.MyProject.Forms.Frm0WgKies
+                              hoofd.Show()
+                              hoofd.cmdHelp.PerformClick()
+                          End Sub)
+        Assert.True(Wacht(Function() File.Exists(Pad & "geopend.txt")), String.Join("|", Gezien))
+        Assert.Contains("kennisbank/awf-en-wab#30%25_Herzieningstoets_WAB", File.ReadAllText(Pad & "geopend.txt"))
+    End Sub
+End Class
