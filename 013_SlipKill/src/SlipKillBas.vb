@@ -18,7 +18,6 @@ Public Class objSlipsTeVerwijderen
     Public verwijderen As Boolean = False
 End Class
 Module SlipKillBas
-    Public quitingApplication As Boolean = False
     Public myHelpProvider As New HelpProvider
     ''' <summary>
     ''' VB bounds are inclusive: EN(100) holds indexes 0 to 100, 101 entries.
@@ -36,7 +35,6 @@ Module SlipKillBas
     Public TabNr As Integer
     Public VolgEmp As String   ' VOLGENDE EMP WAT AFKOMSTIG MOET ZIJN VAN Vast of Flex TAB.
     Public SectorBouw As Boolean
-    Public SectorID As String
     Public UnloadStopper As Boolean
     Public AllesNaarVPmeld As Boolean
     Public VolOpslag As Double

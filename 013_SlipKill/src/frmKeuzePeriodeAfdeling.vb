@@ -9,7 +9,7 @@ Public Class frmKeuzePeriodeAfdeling
             ' Einde sets quitingApplication and closes frmEmpKies first, so only Terug shows that
             ' form again.
             If Not quitingApplication Then
-                Application.OpenForms("frmEmpKies").Visible = True
+                Application.OpenForms("FrmEmpKies").Visible = True
             End If
         Catch ex As Exception
             ErModule = "Verwijder boekingen - frmKeuzePeriodeAfdeling - frmKeuzePeriodeAfdeling_FormClosing"

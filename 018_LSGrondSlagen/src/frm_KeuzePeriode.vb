@@ -53,7 +53,7 @@ Public Class frm_KeuzePeriode
                 End If
             ElseIf rdb_Tijdvak.Checked Then
                 ' A True result is treated as an invalid range and aborts the print.
-                If lgs_TijdvakVan.ControleOpDatum(lgs_TijdvakTM.DatumAsDagMaand) Then
+                If lgs_TijdvakVan.ControleOpDatum(lgs_TijdvakTM.DatumAsDagMaand, SelnoDorDateBox.CheckOpties.groterDan) Then
                     MessageBox.Show("Datum t/m is kleiner dan Datum van.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     lgs_TijdvakTM.Reset()
                     lgs_TijdvakTM.Focus()

@@ -794,7 +794,7 @@ Namespace C1.C1Preview
         Public Function LineRect(ByVal i As Integer) As RectangleF
             Dim free As Single = Rect.Height - 2 * TextTop - Text.Length * LineHeight
             Dim dy As Single = If(AlignV = AlignVertEnum.Center, free / 2, If(AlignV = AlignVertEnum.Bottom, free, 0))
-            Return New RectangleF(Rect.X + TextLeft, Rect.Y + TextTop + Math.Max(0, dy) + i * LineHeight, Rect.Width - 2 * TextLeft, LineHeight)
+            Return New RectangleF(Rect.X + TextLeft, Rect.Y + TextTop + Math.Max(0, dy) + i * LineHeight, Math.Max(0, Rect.Width - 2 * TextLeft), LineHeight)
         End Function
     End Class
 

@@ -61,9 +61,11 @@ Public Module LoonCodesTestData
     Public Sub MetVensters(actie As Action, ParamArray stappen() As Object)
         Dim rij As New Queue(Of Object)(stappen)
         Dim klok As New Windows.Forms.Timer With {.Interval = 50}
+        Dim fout As Exception = Nothing
         AddHandler klok.Tick,
             Sub()
                 For Each v In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList
+                  Try
                     Dim tekst = v.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     Gezien.Add(v.Text & ": " & If(tekst?.GetValue(v), ""))
                     Dim stap = If(rij.Count > 0, rij.Dequeue, Nothing)
@@ -74,6 +76,9 @@ Public Module LoonCodesTestData
                     Else
                         v.Close()
                     End If
+                  Catch ex As Exception
+                    fout = If(fout, ex) : v.Close()
+                  End Try
                 Next
             End Sub
         Application.DoEvents()
@@ -83,6 +88,7 @@ Public Module LoonCodesTestData
         Finally
             klok.Dispose()
         End Try
+        If fout IsNot Nothing Then Throw fout
     End Sub
 
     ''' <summary>Types tekst into an input or file dialog and confirms it.</summary>

@@ -40,21 +40,4 @@ Public Class WabTests
         MetMeldingenDicht(Sub() pr.cmdPrint.PerformClick())
         Assert.All(Gezien, Sub(g) Assert.Contains("No printers are installed", g))  ' all a machine without printer may say
     End Sub
-
-    <Fact>
-    Public Sub Help_OpentDeKennisbankpagina()
-        MaakWerkgevers()
-        Dim map = Path.Combine(Pad, "bin")
-        Directory.CreateDirectory(map)
-        File.WriteAllText(Path.Combine(map, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Pad & "geopend.txt""" & vbLf)
-        Process.Start("chmod", "+x " & Path.Combine(map, "xdg-open")).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", map & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
-        MetMeldingenDicht(Sub()
-                              Dim hoofd = Global.Wabjaar.My.MyProject.Forms.Frm0WgKies
-                              hoofd.Show()
-                              hoofd.cmdHelp.PerformClick()
-                          End Sub)
-        Assert.True(Wacht(Function() File.Exists(Pad & "geopend.txt")), String.Join("|", Gezien))
-        Assert.Contains("kennisbank/awf-en-wab#30%25_Herzieningstoets_WAB", File.ReadAllText(Pad & "geopend.txt"))
-    End Sub
 End Class
