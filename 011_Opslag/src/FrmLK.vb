@@ -9,7 +9,7 @@ Public Class FrmLK
             Fase = 0
             Erbnaam = ""
             If Not quitingApplication Then
-                Application.OpenForms.Item("frmKies").Visible = True
+                Application.OpenForms.Item("FrmKies").Visible = True
             End If
 
         Catch ex As Exception

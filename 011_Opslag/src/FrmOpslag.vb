@@ -83,7 +83,7 @@ Public Class FrmOpslag
                 ToolStripProgressBar1.Value += 1
                 Me.Refresh()
                 ' The first four characters of the index entry are the employee number.
-                GeneralFunctions.EmpNr = Left(EmpDex(EmpNr), 4)
+                GeneralFunctions.EmpNr = Strings.Left(EmpDex(EmpNr), 4)
                 EmpNaam = EmpDex(EmpNr)
                 VoorElkeSlip()
             Next EmpNr

@@ -1,11 +1,7 @@
 Module OpslagBas
     Public WgNaam As String
-    Public Fase As Integer  ' =0: startfase; keuze = 0 als behoefte aan een subscherm 
-    '                               =10: fase waar nog niets gekozen is
-    '                               >=100: ergens in programma (af te lezen in language file 
     Public VorigeEmp As String
     Public VolgEmp As String
-    Public Erbnaam As String  ' voor welke werkgever
     Public SchaalSalVerh As Boolean  'schaal of salarisverhoging
     Public Perc As Double
     Public LoonK As Integer '0=loonschaal, 1=Salvb

@@ -6,8 +6,8 @@ Partial Class FrmKies
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If

@@ -18,8 +18,8 @@ Public Class FrmKies
 
     Private Sub FrmKies_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             ' Hiding this form to open FrmLK does not close it, so the shutdown here happens only
             ' when the application is quitting.
@@ -35,8 +35,8 @@ Public Class FrmKies
 
     Private Sub FrmKies_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             If e.KeyCode = Keys.Enter Then
                 ' Enter moves focus like Tab. Suppressing the key press keeps the Enter from
@@ -90,7 +90,7 @@ Public Class FrmKies
             ' after this call.
             Me.FillListWerkgevers()
 
-            OpslagBas.Fase = 21
+            GeneralFunctions.Fase = 21
             KiesActief()
             fromLoad = False    'Einde Initialiseren
         Catch ex As Exception
@@ -101,8 +101,8 @@ Public Class FrmKies
 
     Private Sub KiesActief()
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
             Me.Refresh()
         Catch ex As Exception
             SelnoDor.GeneralFunctions.ErModule = "OpslagDN - FrmKies - Sub KiesActief"
@@ -116,8 +116,8 @@ Public Class FrmKies
     ''' </summary>
     Private Sub OptNr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptNr0.CheckedChanged
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
             If Not fromLoad Then FillListWerkgevers()
 
 
@@ -133,8 +133,8 @@ Public Class FrmKies
         Dim helpWerkGever As objListWerkGever = New objListWerkGever
 
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             lst_Werkgevers.Items.Clear()
 
@@ -144,7 +144,7 @@ Public Class FrmKies
                 If listWerkGevers.Count = 0 Then
                     ' The file is read only on the first fill. Later calls reuse the cache, but an
                     ' empty result is read again on every call.
-                    listWerkGevers = helpWerkGever.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, "")
+                    listWerkGevers = If(helpWerkGever.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, ""), New List(Of objListWerkGever))
                     listWerkGeversSortedAndFound = listWerkGevers
                 Else
                     listWerkGeversSortedAndFound = listWerkGevers
@@ -181,8 +181,8 @@ Public Class FrmKies
         Dim aantal As Integer
 
         Try
-            OpslagBas.Erbnaam = ""
-            OpslagBas.Fase = 0
+            GeneralFunctions.Erbnaam = ""
+            GeneralFunctions.Fase = 0
 
             lst_Werknemers.Items.Clear()
 
@@ -270,7 +270,7 @@ Public Class FrmKies
                     getyptenr = ""
                     Exit Sub
                 Else
-                    OpslagBas.Fase = 444
+                    GeneralFunctions.Fase = 444
                     Me.lst_Werkgevers.SelectedIndex = index
                     getyptenr = ""
                 End If
@@ -314,8 +314,8 @@ Public Class FrmKies
 
     Private Sub CmdSortEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSortEmp.Click
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             If Me.rdb_WerknemerNummer.Checked Then
                 SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde = "0"
@@ -323,7 +323,7 @@ Public Class FrmKies
                 SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde = "1"
             End If
 
-            OpslagBas.Fase = 88
+            GeneralFunctions.Fase = 88
             ' The department box is emptied before the refill, so this button always shows every
             ' employee of the employer.
             Me.txtAfd.Text = ""
@@ -348,8 +348,8 @@ Public Class FrmKies
     End Sub
     Private Sub LstEmp_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lst_Werknemers.KeyUp
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             Dim index As Integer = -1
             ' Employee numbers are matched on four digits, against the first four characters of
@@ -377,8 +377,8 @@ Public Class FrmKies
     End Sub
     Private Sub LstEmp_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lst_Werknemers.SelectedIndexChanged
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
             ' Padding with "0000" keeps EmpNr four characters long, even when the list text is
             ' empty and EmpNr becomes "0000".
             SelnoDor.GeneralFunctions.EmpNr = Microsoft.VisualBasic.Left((Me.lst_Werknemers.Text + "0000"), 4)
@@ -391,8 +391,8 @@ Public Class FrmKies
     End Sub
     Private Sub LstEmp_DoubleClick() Handles lst_Werknemers.DoubleClick
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
             Call DoeEen()
 
         Catch ex As Exception
@@ -416,7 +416,7 @@ Public Class FrmKies
             SelnoDor.GeneralFunctions.ErPres()
         End Try
     End Sub
-    Private Sub txtAfd_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtAfd_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAfd.GotFocus
         Try
             Me.txtAfd.SelectAll()
         Catch ex As Exception
@@ -424,10 +424,10 @@ Public Class FrmKies
             SelnoDor.GeneralFunctions.ErPres()
         End Try
     End Sub
-    Private Sub txtAfd_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAfd_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAfd.KeyPress
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
             If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or e.KeyChar = "," And Me.txtAfd.Text.IndexOf(",") = -1 Then
                 If Not Char.IsControl(e.KeyChar) Then
                     If Me.txtAfd.Text.Length >= 2 Then     '2 
@@ -446,8 +446,8 @@ Public Class FrmKies
     End Sub
     Private Sub Cmdeind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmdeind.Click
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             ' The flag is set before closing so FormClosed also calls SluitOpslag. It therefore
             ' runs twice on this path.
@@ -533,8 +533,8 @@ Public Class FrmKies
     End Sub
     Private Function FindWerkGevers(ByVal werkGever As objListWerkGever) As Boolean
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             ' VB string = treats Nothing as "", so employers with an empty name are left out of
             ' the search as well.
@@ -566,8 +566,8 @@ Public Class FrmKies
         ' every employee with a number and a name matches.
         Dim resultsWN As List(Of objListWerkNemer) = listWerkNemers.FindAll(AddressOf FindWerkNemers)
         Try
-            OpslagBas.Erbnaam = ""
-            OpslagBas.Fase = 0
+            GeneralFunctions.Erbnaam = ""
+            GeneralFunctions.Fase = 0
 
             Me.FillListWerknemers(resultsWN)
 
@@ -578,8 +578,8 @@ Public Class FrmKies
     End Sub
     Private Function FindWerkNemers(ByVal werkNemer As objListWerkNemer) As Boolean
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             ' Only Nothing is excluded here. Empty strings pass and match an empty search.
             If werkNemer.nummer Is Nothing Then
@@ -612,8 +612,8 @@ Public Class FrmKies
         Dim addaantal = 12
         Dim center As Boolean = False
         Try
-            OpslagBas.Fase = 0
-            OpslagBas.Erbnaam = ""
+            GeneralFunctions.Fase = 0
+            GeneralFunctions.Erbnaam = ""
 
             ' Heights use the full cached counts, not the number of rows shown after a search.
             ' Below 11 in both lists the height is 121, and 30 or more in either gives 374.

@@ -120,7 +120,7 @@ Public Class FrmEmpKies
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
                     instellingen.keuzeMenu = "16"
-                    listWerkGevers = lijstWerkGever.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(lijstWerkGever.ReadFile(instellingen, gebruiker, ""), New List(Of SelnoDor.objListWerkGever))
                     currentListWerkGevers = listWerkGevers
                 Else
                     currentListWerkGevers = listWerkGevers
@@ -902,7 +902,7 @@ Public Class FrmEmpKies
             Fase = 6
             ' AndAlso keeps Substring(34) inside WG(40). The question is asked only when the
             ' portal is in use and no connection is available.
-            If WG(40).Length >= 35 AndAlso (WG(40).Substring(34, 1) = "1" And sociaalInformatie.Less = 1) Then
+            If Len(WG(40)) >= 35 AndAlso (WG(40).Substring(34, 1) = "1" And sociaalInformatie.Less = 1) Then
                 If Conn = False Then
                     Fase = 9
                     MessBody = "LogiSal-ESS is momenteel niet beschikbaar. Dat betekent dat uw acties niet doorgezet kunnen worden. Ook niet achteraf."

@@ -106,7 +106,7 @@ Public Class frm_KiesWerkGever
                 ' The file is read only while the cached list is empty. Later calls reuse the
                 ' cache, so sorting and clearing the search do not reread the file.
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = werkgevers.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(werkgevers.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     listOfWerkGevers = listWerkGevers
                 Else
                     listOfWerkGevers = listWerkGevers

@@ -62,24 +62,30 @@ Public Module LoonCodesTestData
         Dim rij As New Queue(Of Object)(stappen)
         Dim klok As New Windows.Forms.Timer With {.Interval = 50}
         Dim fout As Exception = Nothing
+        Dim bezig As Form = Nothing
         AddHandler klok.Tick,
             Sub()
-                For Each v In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList
-                  Try
-                    Dim tekst = v.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                    Gezien.Add(v.Text & ": " & If(tekst?.GetValue(v), ""))
-                    Dim stap = If(rij.Count > 0, rij.Dequeue, Nothing)
-                    If TypeOf stap Is Action(Of Form) Then
-                        CType(stap, Action(Of Form))(v)
-                    ElseIf stap IsNot Nothing AndAlso Knop(v, CStr(stap)) IsNot Nothing Then
-                        Knop(v, CStr(stap)).PerformClick()
-                    Else
-                        v.Close()
-                    End If
-                  Catch ex As Exception
-                    fout = If(fout, ex) : v.Close()
-                  End Try
-                Next
+                ' only the front window, and out of the timer's own call, so that a window it opens is handled too
+                Dim v = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                If v Is Nothing OrElse v Is bezig Then Return
+                bezig = v
+                Dim tekst = v.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Gezien.Add(v.Text & ": " & If(tekst?.GetValue(v), ""))
+                Dim stap = If(rij.Count > 0, rij.Dequeue, Nothing)
+                v.BeginInvoke(Sub()
+                                  Try
+                                      If TypeOf stap Is Action(Of Form) Then
+                                          CType(stap, Action(Of Form))(v)
+                                      ElseIf stap IsNot Nothing AndAlso Knop(v, CStr(stap)) IsNot Nothing Then
+                                          Knop(v, CStr(stap)).PerformClick()
+                                      Else
+                                          v.Close()
+                                      End If
+                                  Catch ex As Exception
+                                      fout = If(fout, ex) : v.Close()
+                                  End Try
+                                  bezig = Nothing
+                              End Sub)
             End Sub
         Application.DoEvents()
         klok.Start()

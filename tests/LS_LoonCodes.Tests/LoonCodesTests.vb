@@ -35,6 +35,7 @@ Public Class LoonCodesTests
                         lc.txt_Naam.Text = "Toeslag" : Doe(lc.txt_Naam, "LostFocus")
                         lc.cmd_Terug.PerformClick()
                     End Sub, "Yes", "Yes")
+        Assert.Equal(2, Gezien.Count)
         Assert.Equal(Regel(1, "Toeslag".PadRight(30)), Lijn("maslk.fix", 1))
         Assert.Equal(Regel(1), Lijn(Lk, 1))
     End Sub
@@ -46,7 +47,7 @@ Public Class LoonCodesTests
                         Dim lc = Open()
                         lc.cmd_Geavanceerd.PerformClick()
                         lc.Close()
-                    End Sub, CType(Sub(f As Form)
+                    End Sub, "OK", CType(Sub(f As Form)
                                        Dim g = CType(f, frm_Geavanceerd)
                                        Assert.Equal("Loon", g.chk_Grondslag1.Text)
                                        g.chk_Grondslag3.Checked = True : g.chk_KostPrijs.Checked = False : g.chk_BijzonderLoon.Checked = True

@@ -24,11 +24,13 @@ Public Class WabTests
         Aangifte("001", 1, Iv("001", "0001", "111222333", 20, 130, 3000))
         Dim pr = Toets(0)
         MetOpslaan(Sub() pr.cmdPDF.PerformClick())
-        Assert.StartsWith("%PDF", File.ReadAllText(Pad & "001WABherzieningstoets.pdf"))
+        Dim pdf = File.ReadAllText(Pad & "001WABherzieningstoets.pdf")
+        Assert.StartsWith("%PDF", pdf) : Assert.DoesNotContain("/Encrypt", pdf)        ' no password given
         LokaleServer.MaakOpnameProgramma(Pad.TrimEnd(Sep), "SyteRex.exe")
-        MetOpslaan(Sub() pr.cmdEmail.PerformClick())
+        MetOpslaan(Sub() pr.cmdEmail.PerformClick(), "geheim")
         Dim mailPdf = Pad & "001" & Sep & "LMail001WABHerzieningstoets.pdf"
-        Assert.StartsWith("%PDF", File.ReadAllText(mailPdf))
+        Assert.Contains("/Encrypt", File.ReadAllText(mailPdf))                     ' the password given protects the attachment
+        Assert.Equal("""geheim""", File.ReadAllLines(Pad & "001" & Sep & "001wg.dat")(38))        ' and is kept (chkOpslaan)
         Dim mail = File.ReadAllLines(Pad & "Emeel.txt")
         Assert.Equal("wg@test.example", mail(0))
         Assert.Contains(mail, Function(r) r.Replace("\", Sep) = mailPdf)
