@@ -302,6 +302,7 @@ Public Class FrmKies
 
             Me.FillListWerknemers()
             '-----
+            SelnoDor.GeneralFunctions.LeesWgStam()           'WG(1) naam, WG(10) e-mail, WG(36) map voor het verslag
             SelnoDor.GeneralFunctions.LeesEmpDex()           'bepaal aantal werknemers
             SelnoDor.GeneralFunctions.LeesWgAfd()           'bepaal aantal afdelingen
             SelnoDor.GeneralFunctions.LeesLoonKode(SelnoDor.GeneralFunctions.WgNr)     'vul combos met lonen en rest

@@ -1,7 +1,6 @@
 Imports System.Drawing.Printing
 
 Imports SelnoDor
-Imports LogiSal.Sorteringen
 
 Public Class frm_KiesWerkGever
 

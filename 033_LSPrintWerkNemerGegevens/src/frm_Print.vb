@@ -157,6 +157,32 @@ Public Class frm_Print
         End Try
     End Sub
 
+    Private Sub PrintActions(ByVal reportItems As ReportLayOutItems)
+        Dim printHeaderFooter(6) As String
+        Dim tableName As String = "WerknemerGegevens"
+        Try
+            Fase = 0
+            ErBnaam = ""
+            GeneralFunctions.GetHeaderFooterGegevens(printHeaderFooter, False)
+            reportFunctions.SetHeaderFooter(report, reportItems, printHeaderFooter, Nothing)
+            reportItems.fontBold = True
+            reportFunctions.AddText(report, reportItems, "Lijst werknemers")
+            reportItems.fontBold = False
+            reportItems.positionToPreviousControl = True
+            reportFunctions.AddText(report, reportItems, "Werkgever: " & WgNr & " " & WG(1).Trim)
+            reportFunctions.AddText(report, reportItems, "Gesorteerd op: " & gesorteerdOp)
+            reportItems.tableName = tableName
+            reportItems.tableColumnHeaders = {"Nr.", "Naam", "M/V", "Afd.", "BSN", "Geb.datum", "In dienst", "Uit dienst", "Einde contract"}
+            reportItems.tableColumnWidths = {"12mm", "50mm", "9mm", "14mm", "20mm", "18mm", "18mm", "18mm", "20mm"}
+            reportFunctions.AddTable(report, reportItems)
+            FillTableRangeWerknemerGegevens(report, tableName, werknemerList)
+            cpp_PrintPreview.Document = report
+        Catch ex As Exception
+            ErModule = "PrintWerkNemerGegevens - frm_Print - PrintActions"
+            ErPres()
+        End Try
+    End Sub
+
     Private Sub cmdX_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_Einde.Click
         Try
             Fase = 0

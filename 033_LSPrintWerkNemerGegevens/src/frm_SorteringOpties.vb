@@ -13,7 +13,7 @@ Public Class frm_SorteringOpties
 
             ' Application.OpenForms must contain frm_KiesWerkgever here, otherwise the lookup
             ' gives no form and the handler reports an error.
-            If Not quitingApplication Then Application.OpenForms("frm_KiesWerkgever").Visible = True
+            If Not quitingApplication Then Application.OpenForms("frm_KiesWerkGever").Visible = True
 
         Catch ex As Exception
 

@@ -26,6 +26,7 @@ Public Module EhTestData
         File.Copy(map & "MASLK.FIX", map & w & "LK.DAT")
         ' rate table: lower bound of the annual wage in cell 1, the table percentage in cell 3
         File.WriteAllLines(map & "eindhef.fix", {"1;0;0", "", "", "20000;0;30", "30000;0;40", "40000;0;50"})
+        GeneralFunctions.instellingen.ReadFile()
         Return map
     End Function
 
@@ -53,6 +54,7 @@ Public Module EhTestData
         Dim hoofd = Global.Eindheffing.My.MyProject.Forms.FrmEH
         MetMeldingenDicht(Sub() hoofd.Show())
         Wacht(Function() Not hoofd.Visible OrElse hoofd.List1.Items.Count > 0)
+        Console.WriteLine("GEZIEN " & String.Join(" | ", Gezien))
         Return hoofd
     End Function
 

@@ -9,7 +9,7 @@ Public Module GrootBoekTestData
     Public Function MaakWerkgever() As String
         For Each venster In Application.OpenForms.Cast(Of Form).ToList : venster.Dispose() : Next
         Dim map As String = MaakDataMap()
-        StarterAlGedaan = False : masterMuteer = False : Gezien.Clear()
+        StarterAlGedaan = True : masterMuteer = False : Gezien.Clear()   ' StartAltijd reads the exe's version year, the runner's here
         File.WriteAllText(map & "DEXWG.KOP", "001 Bakkerij Test" & vbCrLf & "002 Garage Test" & vbCrLf)
         Directory.CreateDirectory(map & Wg)
         Dim wgDat = Enumerable.Repeat("", 950).ToArray

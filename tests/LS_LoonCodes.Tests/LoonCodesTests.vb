@@ -111,6 +111,7 @@ Public Class LoonCodesTests
     Public Sub Printen_ToontHetSchemaMaaktPdfEnMailtViaSyteRexEnKeertTerug()
         MaakWerkgever()
         File.WriteAllLines(Pad & Path.Combine("001", "001grsl.dat"), Enumerable.Range(1, 10).Select(Function(i) "Eigen " & i))
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))   ' where Mono's file dialog starts for "c:\"
         LokaleServer.MaakOpnameProgramma(Pad.TrimEnd(Path.DirectorySeparatorChar), "SyteRex.exe")
         Dim lc As frm_LoonCode = Nothing
         Dim pr As frm_PrintLoonCode = Nothing

@@ -90,14 +90,15 @@ Public Class OpslagTests
         Kies().CmdAllen.PerformClick()
         Verhoog(Sub(lk) lk.ChkSchaalSal.Checked = True, "10").CmdPrint.PerformClick()
         Dim pr = Open(Of FrmPrOpslag)()
-        Dim t = CType(pr.Prev.Document, C1.C1Preview.C1PrintDocument).Body.Children.OfType(Of C1.C1Preview.RenderTable).Single
+        Dim delen = CType(pr.Prev.Document, C1.C1Preview.C1PrintDocument).Body.Children
+        Assert.Equal("Verslag Loonsverhoging 001 Proef BV", delen.OfType(Of C1.C1Preview.RenderText).First.Text)
+        Dim t = delen.OfType(Of C1.C1Preview.RenderTable).Single
         Assert.Equal({"0001 Jansen", "2.000,00", "2.200,00", "200"}, Enumerable.Range(0, 4).Select(Function(c) t.Cells(1, c).Text))
         Assert.Equal("500", t.Cells(3, 3).Text)
         Assert.Equal(Color.Red.ToArgb, pr.cmdPrint.BackColor.ToArgb)
         pr.cmdEmail.PerformClick()
-        Console.Error.WriteLine(String.Join("|", Gezien) & String.Join("|", Directory.GetFiles(Pad, "*", SearchOption.AllDirectories)))
         Assert.True(File.Exists(Pad & "001/LMail001loonsverhoging.pdf"))
-        Assert.True(New DirectoryInfo(Pad).GetFiles("*").Any(Function(f) File.ReadAllText(f.FullName).Contains("wg@test.example") AndAlso f.Extension.ToLower <> ".dat"))
+        Assert.StartsWith("wg@test.example", File.ReadAllText(Pad & "emeel.txt"))
         Dim tot = Now.AddSeconds(20)
         Do Until LokaleServer.Gestart(Pad) <> "" OrElse Now > tot : Threading.Thread.Sleep(100) : Loop
         Assert.Contains("SyteRex.exe", LokaleServer.Gestart(Pad))
