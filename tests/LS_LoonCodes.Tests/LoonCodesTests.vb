@@ -132,6 +132,8 @@ Public Class LoonCodesTests
         Assert.Equal({"106", "Pensioen", "Pensioenfonds"}, {0, 1, 4}.Select(Function(c) tabellen(1).Cells(2, c).Text))
         Assert.StartsWith("%PDF", File.ReadAllText(Pad & "schema.pdf"))
         Assert.StartsWith("%PDF", File.ReadAllText(Pad & Path.Combine("001", "001Looncode.pdf")))
+        Assert.Equal("wg@test.example", File.ReadLines(Pad & "Emeel.txt").First)
+        Assert.Contains(Pad & "001\001Looncode.pdf", File.ReadAllLines(Pad & "Emeel.txt"))
         Assert.Contains("SyteRex.exe", LokaleServer.Gestart(Pad))
         Assert.True(lc.Visible)
         Assert.Equal(1, Application.OpenForms.OfType(Of frm_LoonCode).Count)
