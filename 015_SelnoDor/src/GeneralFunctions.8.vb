@@ -13,6 +13,7 @@ Partial Public Class GeneralFunctions
         LeftChar = ToEnd
         rechts = ToEnd
         Achteraan = ToEnd
+        Fixed = ToEnd
         addendmeth = ToEnd
     End Enum
 

@@ -122,7 +122,7 @@ Public Class frm_KiesWerkgever
                 ' The employer file is read only while the cached list is empty. Search results
                 ' are always filtered from this cache, never read from the file.
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = objWGs.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, "")
+                    listWerkGevers = If(objWGs.ReadFile(SelnoDor.GeneralFunctions.instellingen, SelnoDor.GeneralFunctions.gebruiker, ""), New List(Of SelnoDor.objListWerkGever))
                     filteredList = listWerkGevers
                 Else
                     filteredList = listWerkGevers

@@ -423,6 +423,57 @@ Public Class frm_PrintNotities
 
 #Region "Private functions"
 
+    ''' <summary>
+    ''' Builds the report body from notities: the header, the employer block and, per employee, the
+    ''' data lines and the notes. Without "Ontslagen werknemers ook" an employee with a leaving date
+    ''' is left out.
+    ''' </summary>
+    Private Sub PrintActions(layOutItems As ReportLayOutItems)
+        Try
+            'Initialiseer para's gebruikt bij foutafhandeling
+            SelnoDor.GeneralFunctions.Fase = 0
+            SelnoDor.GeneralFunctions.ErBnaam = ""
+
+            layOutItems.positionToPreviousControl = True
+            layOutItems.fontSize = 12
+            layOutItems.fontBold = True
+            rptFunctions.AddText(report, layOutItems, notities.header)
+            layOutItems.fontSize = 8
+            rptFunctions.AddLegeRegel(report, layOutItems)
+            AddRegel(layOutItems, "Werkgever", notities.werkGever, True)
+            AddRegel(layOutItems, "Melding berekenen", notities.meldingBereken)
+            AddRegel(layOutItems, "Melding nieuwe wn", notities.meldingNieuweWerkNemer)
+            AddRegel(layOutItems, "Notities werkgever", notities.notitiesWerkGever)
+
+            Fase = 20
+            For Each werkNemer As objNotitiesWerkNemer In notities.notitiesWerkNemers
+                If Not NotitiesGeneral.OntslagenWgMeenemen And werkNemer.werkNemerUitDienst <> "" Then Continue For
+                rptFunctions.AddLegeRegel(report, layOutItems)
+                AddRegel(layOutItems, "Werknemer", werkNemer.werkNemerNummer & " " & werkNemer.werkNemerNaam, True)
+                AddRegel(layOutItems, "Gegevens", "Geslacht " & werkNemer.werkNemerGeslacht & "   Afdeling " & werkNemer.werkNemerAfdeling & "   BSN " & werkNemer.werkNemerBsn & "   Geboren " & werkNemer.werkNemerGeboortedatum)
+                AddRegel(layOutItems, "Dienstverband", "In dienst " & werkNemer.werkNemerInDienst & "   Uit dienst " & werkNemer.werkNemerUitDienst & "   Einde contract " & werkNemer.werkNemerOntslag)
+                AddRegel(layOutItems, "Notities", werkNemer.werkNemerOpmerkingen)
+                ' Without a notes file the notes already are the calculation remark.
+                If werkNemer.werkNemerOpmerkingenBereken.Trim <> werkNemer.werkNemerOpmerkingen.Trim Then AddRegel(layOutItems, "Melding berekenen", werkNemer.werkNemerOpmerkingenBereken)
+            Next
+
+        Catch ex As Exception
+            'Geef melding van onverwachste fout
+            SelnoDor.GeneralFunctions.ErModule = "Notities - frm_PrintNotities - PrintActions"
+            SelnoDor.GeneralFunctions.ErPres()
+        End Try
+    End Sub
+
+    ''' <summary>One line of the report: the label at the left, the value (one or more lines) beside it.</summary>
+    Private Sub AddRegel(layOutItems As ReportLayOutItems, label As String, waarde As String, Optional vet As Boolean = False)
+        layOutItems.positionLeft = 10
+        rptFunctions.AddText(report, layOutItems, label)
+        layOutItems.positionLeft = 45
+        layOutItems.positionOnSameLine = True
+        layOutItems.fontBold = vet
+        rptFunctions.AddText(report, layOutItems, If(waarde, "").TrimEnd)
+    End Sub
+
     Private Function GetDatumUitDienst() As String
         Try
             'Initialiseer para's gebruikt bij foutafhandeling

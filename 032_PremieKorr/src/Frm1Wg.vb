@@ -152,7 +152,7 @@ Public Class Frm1Wg
 
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = wgtmp.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(wgtmp.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     lijstWerkGevers = listWerkGevers
                 Else
                     lijstWerkGevers = listWerkGevers

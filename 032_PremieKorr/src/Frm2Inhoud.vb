@@ -19,8 +19,8 @@ Public Class Frm2Inhoud
             Dim LayTekst As String
             Fase = 4
             Bnaam = Pad & wgnr & "\" & wgnr & "WG.dat"
-            Fase = 10 : CheckBestandOpen()
-            If CBO = 1 Then
+            Fase = 10
+            If CheckBestandOpen() Then
                 Resp = MsgBox("Bestand " & Bnaam & " is reeds in gebruik!" & Chr(13) & "Sluit eerst andere module af.", MsgBoxStyle.OkOnly, "Controle") : Oude = "eruit" : Exit Sub
             End If
             Fase = 20

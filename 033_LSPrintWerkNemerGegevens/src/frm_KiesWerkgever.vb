@@ -102,7 +102,7 @@ Public Class frm_KiesWerkGever
             If listWerkGeversFromSearch Is Nothing Then
 
                 If listWerkGevers.Count = 0 Then ' Alleen eerste keer vullen
-                    listWerkGevers = objLstWerkgever.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = If(objLstWerkgever.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
                     lstWerkGeversTOFill = listWerkGevers
                 Else
                     lstWerkGeversTOFill = listWerkGevers
