@@ -237,7 +237,7 @@ Public Class frm_KiesWerkGever
             ' The default "0" matches neither accepted reply.
             [Default] = "0"      ' Set the default value.
             ' Display message, title, and default value.
-            echt = InputBox(Txt, Caption, [Default])
+            echt = Interaction.InputBox(Txt, Caption, [Default])
 
             If echt Is "" Then
                 echt = [Default]

@@ -454,7 +454,7 @@ Public Class frm_PrintNotities
                 AddRegel(layOutItems, "Dienstverband", "In dienst " & werkNemer.werkNemerInDienst & "   Uit dienst " & werkNemer.werkNemerUitDienst & "   Einde contract " & werkNemer.werkNemerOntslag)
                 AddRegel(layOutItems, "Notities", werkNemer.werkNemerOpmerkingen)
                 ' Without a notes file the notes already are the calculation remark.
-                If werkNemer.werkNemerOpmerkingenBereken.Trim <> werkNemer.werkNemerOpmerkingen.Trim Then AddRegel(layOutItems, "Melding berekenen", werkNemer.werkNemerOpmerkingenBereken)
+                If werkNemer.werkNemerOpmerkingenBereken.Trim <> "" And werkNemer.werkNemerOpmerkingenBereken.Trim <> werkNemer.werkNemerOpmerkingen.Trim Then AddRegel(layOutItems, "Melding berekenen", werkNemer.werkNemerOpmerkingenBereken)
             Next
 
         Catch ex As Exception

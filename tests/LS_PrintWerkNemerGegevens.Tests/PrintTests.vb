@@ -81,8 +81,6 @@ Public Class PrintTests
         MetBestand(Pad & "wn.doc", Sub() export.cmd_Export.PerformClick())
         Assert.Equal("0001 Jansen, J. van" & vbTab & "Dorpsstraat 1" & vbTab & "1234 AB" & vbTab & "Utrecht" & vbTab, File.ReadAllLines(Pad & "wn.doc")(1))
         File.WriteAllLines(Pad & "001/001lk0002.dat", {"""100""", """12,50"""})
-        export.ExportGegevens = New List(Of objWerkNemerForPrint)
-        sort.GetGegevens(New List(Of objWerkNemerForPrint))
         export.rdb_ScheidKomma.Checked = True : export.rdb_DecimaalPunt.Checked = True
         export.rdb_ExportToVerloning.Checked = True
         Dim lijst As New List(Of objWerkNemerForPrint) : sort.GetGegevens(lijst) : export.ExportGegevens = lijst
