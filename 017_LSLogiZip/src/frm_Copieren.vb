@@ -844,7 +844,7 @@ Public Class frm_Copieren
             Fase = 0
             ErBnaam = ""
             lst_WerkGevers.Items.Clear()
-            listWerkGevers = objList.ReadFile(instellingen, gebruiker, "")
+            listWerkGevers = If(objList.ReadFile(instellingen, gebruiker, ""), New List(Of objListWerkGever))
             ' The second argument is True when sorting by number.
             objList.Sorteer(listWerkGevers, rdb_WerkGeverNummer.Checked)
 

@@ -236,7 +236,7 @@ Public Class frm_Unzip
                     MessKop = "Unzip lukt niet"
                     MessBody = "Dit bestand is mogelijk beveiligd met een wachtwoord: Geef het wachtwoord. "
                     InpBoxDefault = ""
-                    InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                    InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                     ' An empty answer, Cancel included, stops asking and leaves passControl False.
                     If InpBoxAntw = "" Then
                         Exit Do

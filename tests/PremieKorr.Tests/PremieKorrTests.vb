@@ -224,7 +224,7 @@ Public Class PremieKorrTests
         MaakWerkgever()
         File.WriteAllLines(Pad & "OPENBEST.FIX", {"""" & Pad & "001\001WG.dat"""})
         keuze = Inhoud(DialogResult.Yes)
-        Assert.True(Gezien.Count = 1, String.Join(" ## ", Gezien))
+        Assert.Single(Gezien)
         Assert.True(keuze.OptKies3.Checked)
         Assert.Equal("Pensioen", keuze.LstInhn.Text)
     End Sub

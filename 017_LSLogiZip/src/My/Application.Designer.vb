@@ -1,0 +1,7 @@
+Namespace My
+    Partial Friend Class MyApplication
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.LS_LogiZip.frm_Copieren
+        End Sub
+    End Class
+End Namespace
