@@ -568,12 +568,20 @@ Partial Public Class GeneralFunctions
         End Try
     End Sub
 
+    Private Shared afsluitenBezig As Boolean
     Public Shared Sub QuitApplication()
         Try
             ' The flag is set before Exit so it is already true while the open forms receive their
-            ' closing events.
+            ' closing events. A form that calls this from its closing event while Exit runs (Mono
+            ' raises that event again) does not start Exit a second time.
             quitingApplication = True
-            Application.Exit()
+            If afsluitenBezig Then Exit Sub
+            afsluitenBezig = True
+            Try
+                Application.Exit()
+            Finally
+                afsluitenBezig = False
+            End Try
         Catch ex As Exception
             ErModule = "GeneralFunctions - QuitApplication"
             ErPres()

@@ -99,7 +99,7 @@ Public Class Frm1Wgkies
 
             '---------------------------------- Haal alle werknemers op zodat bij afbreken alles duidelijk is
             LeesEmpDex()
-            If Ixi > 0 Then
+            If EmpLaatste > 0 Then
                 Oude = "U kunt niet importeren in een administratie waar al werknemers zijn aangemaakt."
                 Oude = Oude & vbCr
                 Oude = Oude & "Maak eerst een nieuwe lege werkgever."

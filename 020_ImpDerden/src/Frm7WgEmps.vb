@@ -658,7 +658,7 @@ VV1:                                If Len(UitdLine) < 10 Then GoTo VV0
             instellingen.WriteFile(gebruiker)
             Fase = 11 ' Start de instellingen, die het volgende formulier opent.
             ErBnaam = "Instell.exe"
-            Shell("instell.exe " & gebruiker.loginNaam, AppWinStyle.NormalFocus)
+            Shell(Pad & "instell.exe " & gebruiker.loginNaam, AppWinStyle.NormalFocus)
             QuitApplication()
         Catch exc As Exception
             ErModule = "LS_Imp3en - frm7WgEmps - Cmd_Volgende" : ErPres()

@@ -59,7 +59,10 @@ Public Module GrootBoekTestData
                 Dim knop = Alle(venster).OfType(Of Button).FirstOrDefault(Function(b) TypeOf volgende Is String AndAlso b.Text.Replace("&", "") = CStr(volgende))
                 If TypeOf volgende Is Action(Of Form) Then
                     rij.Dequeue() : bezig = venster
-                    venster.BeginInvoke(Sub() DirectCast(volgende, Action(Of Form))(venster))
+                    venster.BeginInvoke(Sub()
+                                            DirectCast(volgende, Action(Of Form))(venster)
+                                            bezig = Nothing
+                                        End Sub)
                 ElseIf tekst IsNot Nothing Then
                     Gezien.Add(venster.Text & ": " & CStr(tekst.GetValue(venster)))
                     If knop IsNot Nothing Then rij.Dequeue() : knop.PerformClick() Else venster.Close()

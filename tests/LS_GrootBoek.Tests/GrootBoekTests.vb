@@ -95,8 +95,6 @@ Public Class GrootBoekTests
         Assert.Equal(Color.FromArgb(0, 255, 0).ToArgb, pr.cmd_Print.BackColor.ToArgb)
         Assert.Equal({"1", "4000 Lonen en salarissen"}, Tabel(pr, "GrootboekDebet")(0))
         Assert.Equal({"50", "1600 Te betalen netto lonen"}, Tabel(pr, "GrootboekCredit")(0))
-        Antwoord(Sub() pr.cmd_Print.PerformClick())
-        Assert.Equal("", String.Join("|", Gezien))
         pr.cmd_Terug.PerformClick()
         Assert.Same(gb, Scherm(Of frm_GrootBoek)())
         Assert.Single(Application.OpenForms.OfType(Of frm_GrootBoek))

@@ -88,7 +88,7 @@ Public Class InstellTests
                                                        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lst_WerkNemers, {EventArgs.Empty})
                                                    End Sub),
                      Stap(Of frm_Reorg)(Sub(f) f.Close(), Function() Gezien.Count = 3)}, "OK", "12", "0001")
-        Assert.Equal(2, Gezien.Count(Function(m) m.StartsWith("LogiSal werkgever 001")))   ' asked again after "12"
+        Assert.Equal(2, Gezien.Where(Function(m) m.StartsWith("LogiSal werkgever 001")).Count)   ' asked again after "12"
         Assert.False(File.Exists(Pad & W & "EM0001.dat") OrElse File.Exists(Pad & W & "SL0001.dat"))
         Assert.Equal({"""0002 Pietersen, P."""}, File.ReadAllLines(Pad & W & "emdex.dat"))
     End Sub
