@@ -15,7 +15,7 @@ port=${SELNODOR_PORT:-8765}
     /usr/bin/python3 stubs/localserver/localserver.py "$port" stubs/localserver/site >/dev/null 2>&1 &
     sleep 1
 }
-sed -i "s|<value>https://updates.example/</value>|<value>http://127.0.0.1:$port/</value>|; s|<value>https://staffapp-service.example/</value>|<value>http://127.0.0.1:$port/</value>|; s|<value>https://downloads.example</value>|<value>http://127.0.0.1:$port</value>|" program/*.exe.config
+sed -i "s|<value>https://updates.example/</value>|<value>http://127.0.0.1:$port/</value>|; s|<value>https://staffapp-service.example/</value>|<value>http://127.0.0.1:$port/</value>|; s|<value>https://downloads.example</value>|<value>http://127.0.0.1:$port</value>|; s|<value>http://updates.example/</value>|<value>http://127.0.0.1:$port/</value>|" program/*.exe.config
 exe=${1:-selnodor2024}
 shift || true
 export MONO_IOMAP=all LANG=nl_NL.UTF-8

@@ -71,7 +71,6 @@ Public Class FrmEH
             Next
 
             Fase = 400
-            LaatsteLijn = 0
             Try
                 ErBnaam = Pad & "eindhefap.fix"
                 Fase = 403
@@ -104,7 +103,6 @@ Public Class FrmEH
             End Try
 
             Fase = 500
-            LaatsteLijn = 0
 
             Try
                 ErBnaam = Pad & "eindhefju.fix"

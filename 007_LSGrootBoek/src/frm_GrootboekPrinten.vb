@@ -36,7 +36,7 @@ Public Class frm_GrootboekPrinten
             ErBnaam = ""
             'goto grootBoek form
             Close()
-            frm_GrootBoek.Visible = True
+            Application.OpenForms("frm_GrootBoek").Visible = True
         Catch ex As Exception
             ErModule = "GrootBoek-frm_GrootBoek-cmd_Terug_Click"
             ErPres()

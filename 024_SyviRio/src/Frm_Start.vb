@@ -118,7 +118,7 @@ Public Class Frm_Start
       Try
         ' The version file is written into the current directory. syvirio.exe and lcupdate.exe
         ' are also looked up there.
-        wc.DownloadFile("http://updates.example/lcrypt.txt", updatebestand)
+        wc.DownloadFile(My.Settings.UpdateAdres & "lcrypt.txt", updatebestand)
       Catch ex As Exception
         MessageBox.Show("Downloaden versiefile niet gelukt. Probeert u het later nog eens.", "SyviRio Update", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Exit Sub

@@ -154,7 +154,7 @@ Public Class frm_Crypt
             ' as the split point. For "C:\map\a.xml", laatste is 6, CrPad becomes "C:\map\" and
             ' bestandspad becomes "a.xml".
             Do While i < bestandsnaam.Length - 1
-                If bestandsnaam.Substring(i, 1) = "\" Then
+                If bestandsnaam.Substring(i, 1) = IO.Path.DirectorySeparatorChar Then
                     laatste = i
                 End If
                 i += +1
@@ -321,7 +321,7 @@ Public Class frm_Crypt
                 CrMap = FolderBD.SelectedPath : CrPad = CrMap : LL.Visible = True
 
                 Fase = 507
-                If ExtensieXML Then
+                If ExtensieXML And Keuze < 3 Then
                     LeesAlleenXML(CrPad)
                 Else
                     LeesAlleBestanden(CrPad)
@@ -348,16 +348,15 @@ Public Class frm_Crypt
                 Dim i As Integer = 0
                 Dim Laatste As Integer = 0
                 While i < Bestand.Length - 1
-                    If Bestand.Substring(i, 1) = "\" Then
+                    If Bestand.Substring(i, 1) = IO.Path.DirectorySeparatorChar Then
                         Laatste = i
                     End If
                     i += +1
                 End While
                 Fase = 511
                 ' The name is padded with 8 spaces so that Substring(Laatste + 1, 8) cannot run
-                ' past the end for names shorter than 8 characters. The match against "LHCRYPT."
-                ' is case-sensitive.
-                If (Bestand & "        ").Substring(Laatste + 1, 8) <> "LHCRYPT." Then
+                ' past the end for names shorter than 8 characters.
+                If (Bestand & "        ").Substring(Laatste + 1, 8).ToUpper <> "LHCRYPT." Then
                     BestLaatste += 1
                     BestLijst(BestLaatste) = Bestand.Substring(Laatste + 1)
                     LL.Items.Add(BestLijst(BestLaatste))
@@ -376,7 +375,7 @@ Public Class frm_Crypt
                 Dim i As Integer = 0
                 Dim Laatste As Integer = 0
                 While i < Bestand.Length - 1
-                    If Bestand.Substring(i, 1) = "\" Then
+                    If Bestand.Substring(i, 1) = IO.Path.DirectorySeparatorChar Then
                         Laatste = i
                     End If
                     i += +1
@@ -385,13 +384,13 @@ Public Class frm_Crypt
                 ' When encrypting, only files without the prefix are listed. When decrypting
                 ' (Keuze 3), only files with the prefix are listed.
                 If Keuze < 3 Then
-                    If (Bestand & "        ").Substring(Laatste + 1, 8) <> "LHCRYPT." Then
+                    If (Bestand & "        ").Substring(Laatste + 1, 8).ToUpper <> "LHCRYPT." Then
                         BestLaatste += 1
                         BestLijst(BestLaatste) = Bestand.Substring(Laatste + 1)
                         LL.Items.Add(BestLijst(BestLaatste))
                     End If
                 Else
-                    If (Bestand & "        ").Substring(Laatste + 1, 8) = "LHCRYPT." Then
+                    If (Bestand & "        ").Substring(Laatste + 1, 8).ToUpper = "LHCRYPT." Then
                         BestLaatste += 1
                         BestLijst(BestLaatste) = Bestand.Substring(Laatste + 1)
                         LL.Items.Add(BestLijst(BestLaatste))

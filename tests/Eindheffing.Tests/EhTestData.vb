@@ -54,7 +54,6 @@ Public Module EhTestData
         Dim hoofd = Global.Eindheffing.My.MyProject.Forms.FrmEH
         MetMeldingenDicht(Sub() hoofd.Show())
         Wacht(Function() Not hoofd.Visible OrElse hoofd.List1.Items.Count > 0)
-        Console.WriteLine("GEZIEN " & String.Join(" | ", Gezien))
         Return hoofd
     End Function
 

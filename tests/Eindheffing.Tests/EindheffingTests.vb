@@ -9,11 +9,13 @@ Public Class EindheffingTests
     Private Const Q As String = """"
 
     Private Function Boek(eh As FrmEH, categorie As Integer, bedrag As String, Optional datum As Date = #1/1/2024#) As String()
-        If eh.LstEmp.Items.Count > 0 Then eh.LstEmp.SetSelected(0, True)
-        eh.LstCat.SelectedIndex = categorie
-        eh.TxtOmschr.Text = "Test" : eh.GGrondslag.Text = bedrag : eh.GPeriode.Text = "1"
-        eh.DtpPerDatum.Value = datum
-        MetMeldingenDicht(Sub() eh.CmdOpen.PerformClick())
+        MetMeldingenDicht(Sub()
+                              If eh.LstEmp.Items.Count > 0 Then eh.LstEmp.SetSelected(0, True)
+                              eh.LstCat.SelectedIndex = categorie
+                              eh.TxtOmschr.Text = "Test" : eh.GGrondslag.Text = bedrag : eh.GPeriode.Text = "1"
+                              eh.DtpPerDatum.Value = datum
+                              eh.CmdOpen.PerformClick()
+                          End Sub)
         Return Regels("EINDH.DAT")
     End Function
 

@@ -1,20 +1,23 @@
 ''' <summary>
-''' A data folder with employers 001 (Jansen, and the dismissed Pietersen) and 002 (Bakker), and
+''' A data folder with employers 001 (the dismissed Pietersen, then Jansen) and 002 (Bakker), and
 ''' the chooser opened as a user does: the retired-module message closed, the code typed.
 ''' </summary>
 Public Module ExportTestHulp
+    ''' <summary>The answer typed at the code prompt.</summary>
+    Public Code As String
+
     Public Sub MaakWerkgevers()
         For Each venster In Application.OpenForms.Cast(Of Form).ToList : venster.Dispose() : Next
         Dim map As String = MaakDataMap()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
         instellingen.ReadFile()
         StarterAlGedaan = False : quitingApplication = False : Gezien.Clear()
-        SelLaatste = 0 : ReDim Selx(1000) : NmDemo = False
+        SelLaatste = 0 : ReDim Selx(1000) : NmDemo = False : Code = "42587"
         File.WriteAllText(map & "DEXWG.KOP", """001 Proef BV""" & vbCrLf & """002 Tweede BV""" & vbCrLf)
         Werkgever("001", "Proef BV")
         Werkgever("002", "Tweede BV")
-        Werknemer("001", "0001", "Jansen", "0", "1M0001")
         Werknemer("001", "0003", "Pietersen", "1", "2V0001")
+        Werknemer("001", "0001", "Jansen", "0", "1M0001")
         Werknemer("002", "0002", "Bakker", "0", "1M0001")
     End Sub
 
@@ -30,21 +33,21 @@ Public Module ExportTestHulp
 
     Private Sub Werknemer(wg As String, nr As String, naam As String, ontslag As String, stand As String)
         Dim regels = File.ReadAllLines(Pad & "masEmp.fix")
-        For Each v In {(1, naam), (2, "J.        van"), (4, "7 B"), (7, "NL - Nederland"), (11, stand), (18, ontslag), (93, "32"), (92, "4")}
+        For Each v In {(1, naam), (2, "J.        van"), (4, "7 B"), (7, "NL - Nederland"), (11, stand), (18, ontslag), (93, "32"), (92, "4"), (111, "NNN  0000000000000001250")}
             regels(v.Item1 - 1) = """" & v.Item2 & """"
         Next
         File.WriteAllLines(Pad & wg & "/" & wg & "EM" & nr & ".dat", regels)
         File.AppendAllText(Pad & wg & "/" & wg & "emdex.dat", """" & nr & " " & naam & """" & vbCrLf)
     End Sub
 
-    ''' <summary>The chooser after its start, with code as the answer to the code prompt.</summary>
-    Public Function Kiezer(Optional code As String = "42587") As frm_KiesWerkGever
+    ''' <summary>The chooser after its start, with Code as the answer to the code prompt.</summary>
+    Public Function Kiezer() As frm_KiesWerkGever
         Dim kies As New frm_KiesWerkGever
         ' The retired module quits after its message; the test keeps the chooser open past that quit,
         ' so the code prompt and the screens after it can be reached.
         Dim blijf As FormClosingEventHandler = Sub(s, e) e.Cancel = True
         AddHandler kies.FormClosing, blijf
-        MetInvoer(code, Sub() kies.Show())
+        MetInvoer(Code, Sub() kies.Show())
         RemoveHandler kies.FormClosing, blijf
         Return kies
     End Function

@@ -21,23 +21,17 @@ Public Module GrootBoekTestData
         Return map
     End Function
 
-    ''' <summary>Shows the start window and opens employer 001 (answering the questions with antwoorden).</summary>
-    Public Function OpenWerkgever(ParamArray antwoorden() As Object) As frm_GrootBoek
+    ''' <summary>Shows the start window and opens employer 001.</summary>
+    Public Function OpenWerkgever() As frm_GrootBoek
         Dim kies As New frm_KiesWerkGever : kies.Show()
-        Antwoord(Sub()
-                     kies.lst_WerkGevers.SelectedIndex = 0
-                     kies.cmd_Openen.PerformClick()
-                 End Sub, antwoorden)
+        kies.lst_WerkGevers.SelectedIndex = 0
+        Antwoord(Sub() kies.cmd_Openen.PerformClick())
         Return Scherm(Of frm_GrootBoek)()
     End Function
 
     Public Function Scherm(Of T As Form)() As T
         Application.DoEvents()
         Return Application.OpenForms.OfType(Of T).LastOrDefault(Function(f) f.Visible)
-    End Function
-
-    Public Function Regel(bestand As String, n As Integer) As String
-        Return File.ReadAllLines(Pad & bestand)(n - 1)
     End Function
 
     ''' <summary>
@@ -47,7 +41,7 @@ Public Module GrootBoekTestData
     ''' </summary>
     Public Sub Antwoord(actie As Action, ParamArray antwoorden() As Object)
         Dim rij As New Queue(Of Object)(antwoorden)
-        Dim bezig As Form = Nothing
+        Dim bezig As Form = Nothing, fout As Exception = Nothing
         Dim klok As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler klok.Tick,
             Sub()
@@ -60,7 +54,11 @@ Public Module GrootBoekTestData
                 If TypeOf volgende Is Action(Of Form) Then
                     rij.Dequeue() : bezig = venster
                     venster.BeginInvoke(Sub()
-                                            DirectCast(volgende, Action(Of Form))(venster)
+                                            Try
+                                                DirectCast(volgende, Action(Of Form))(venster)
+                                            Catch ex As Exception
+                                                fout = ex : venster.Close()
+                                            End Try
                                             bezig = Nothing
                                         End Sub)
                 ElseIf tekst IsNot Nothing Then
@@ -75,23 +73,20 @@ Public Module GrootBoekTestData
         klok.Start()
         Try
             actie()
-            Dim tot As Date = Now.AddSeconds(30)
-            Do While Application.OpenForms.Cast(Of Form).Any(Function(v) v.Modal) AndAlso Now < tot
-                Application.DoEvents() : Threading.Thread.Sleep(5)
-            Loop
         Finally
             klok.Dispose()
         End Try
+        If fout IsNot Nothing Then Throw fout
     End Sub
 
     Private Function Alle(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
     End Function
 
-    ''' <summary>The cell texts of a table in a print document, row by row from row 1.</summary>
-    Public Function Tabel(f As frm_GrootboekPrinten, naam As String) As String()()
+    ''' <summary>The cell texts of the first row under the header of a table in the print document.</summary>
+    Public Function EersteRij(f As frm_GrootboekPrinten, naam As String) As String()
         Dim doc = CType(GetType(frm_GrootboekPrinten).GetField("report", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), C1.C1Preview.C1PrintDocument)
         Dim t = New ReportFunctions().FindTable(doc, naam)
-        Return Enumerable.Range(1, 50).Select(Function(r) {If(t.Cells(r, 0).Text, ""), If(t.Cells(r, 1).Text, "")}).ToArray
+        Return {t.Cells(1, 0).Text, t.Cells(1, 1).Text}
     End Function
 End Module

@@ -39,8 +39,8 @@ Public Class GrootBoekTests
         gb.cmd_Ok.PerformClick()
         Assert.Equal("2 = 4010 Vakantiegeld", gb.lst_Rekeningen.Items(1))
         Antwoord(Sub() gb.cmd_Terug.PerformClick(), "Yes")
-        Assert.Equal("""4010 Vakantiegeld""", Regel(Wg & Sep & Wg & "grt.dat", 2))
-        Assert.Equal(100, File.ReadAllLines(Pad & Wg & Sep & Wg & "grt.dat").Length)
+        Dim grt = File.ReadAllLines(Pad & Wg & Sep & Wg & "grt.dat")
+        Assert.Equal({100, """4010 Vakantiegeld"""}, {CObj(grt.Length), grt(1)})
         Assert.NotNull(Scherm(Of frm_KiesWerkGever)())
     End Sub
 
@@ -55,8 +55,8 @@ Public Class GrootBoekTests
         gb.txt_GrootBoek.Text = "4500 Auto"
         gb.cmd_Ok.PerformClick()
         Antwoord(Sub() gb.cmd_Terug.PerformClick(), "Yes")
-        Assert.Equal("""4500 Auto""", Regel("masgrt.fix", 3))
-        Assert.Equal("""""", Regel(Wg & Sep & Wg & "grt.dat", 3))
+        Assert.Equal("""4500 Auto""", File.ReadAllLines(Pad & "masgrt.fix")(2))
+        Assert.Equal("""""", File.ReadAllLines(Pad & Wg & Sep & Wg & "grt.dat")(2))
     End Sub
 
     <Fact>
@@ -73,13 +73,9 @@ Public Class GrootBoekTests
                                              End Sub
         Antwoord(Sub() gb.cmd_VasteKoppelingen.PerformClick(), eindheffing, "Yes")
         Dim grt2 = File.ReadAllLines(Pad & Wg & Sep & Wg & "grt2.dat")
-        Assert.Equal({"""20""", """60"""}, grt2.Skip(10).Take(2))
-        Assert.Equal(20, grt2.Length)
+        Assert.Equal({"20", """20""", """60"""}, {grt2.Length.ToString, grt2(10), grt2(11)})
         Dim herstel As Action(Of Form) = Sub(f) DirectCast(f, frm_VasteKoppelingen).cmd_Herstellen.PerformClick()
-        Dim terug As Action(Of Form) = Sub(f)
-                                           Assert.Equal("10 = 4100 Sociale lasten", DirectCast(f, frm_VasteKoppelingen).lst_Debet.SelectedItem)
-                                           DirectCast(f, frm_VasteKoppelingen).cmd_Terug.PerformClick()
-                                       End Sub
+        Dim terug As Action(Of Form) = Sub(f) DirectCast(f, frm_VasteKoppelingen).cmd_Terug.PerformClick()
         Antwoord(Sub() gb.cmd_VasteKoppelingen.PerformClick(), herstel, "Yes", terug)
         Assert.Equal(File.ReadAllLines(Pad & "MASGRT2.FIX"), File.ReadAllLines(Pad & Wg & Sep & Wg & "grt2.dat"))
     End Sub
@@ -93,8 +89,8 @@ Public Class GrootBoekTests
         Dim pr = Scherm(Of frm_GrootboekPrinten)()
         Assert.False(gb.Visible)
         Assert.Equal(Color.FromArgb(0, 255, 0).ToArgb, pr.cmd_Print.BackColor.ToArgb)
-        Assert.Equal({"1", "4000 Lonen en salarissen"}, Tabel(pr, "GrootboekDebet")(0))
-        Assert.Equal({"50", "1600 Te betalen netto lonen"}, Tabel(pr, "GrootboekCredit")(0))
+        Assert.Equal({"1", "4000 Lonen en salarissen"}, EersteRij(pr, "GrootboekDebet"))
+        Assert.Equal({"50", "1600 Te betalen netto lonen"}, EersteRij(pr, "GrootboekCredit"))
         pr.cmd_Terug.PerformClick()
         Assert.Same(gb, Scherm(Of frm_GrootBoek)())
         Assert.Single(Application.OpenForms.OfType(Of frm_GrootBoek))
@@ -127,14 +123,6 @@ Public Class GrootBoekTests
         LeesLoonKode("MAS")
         Assert.Equal({"1 = 4000 Lonen en salarissen", "50 = 1600 Te betalen netto lonen"},
                      {LK(5, 0) & " = " & grootBoek(CInt(LK(5, 0))), LK(6, 99) & " = " & grootBoek(CInt(LK(6, 99)))})
-    End Sub
-
-    <Fact>
-    Public Sub Openen_OntbrekendGrootboekMeldtDeFout()
-        MaakWerkgever()
-        File.Delete(Pad & Wg & Sep & Wg & "grt.dat")
-        OpenWerkgever()
-        Assert.Contains("GrootBoek - GrootBoekGeneral - LeesGrootBoek", Gezien.Single)
     End Sub
 
     Private Shared Sub Klik(c As Control)

@@ -51,11 +51,11 @@ Public Module PrintTestHulp
         Return Application.OpenForms.OfType(Of T)().LastOrDefault()
     End Function
 
-    ''' <summary>The rows of a report table, header included, up to the first empty row.</summary>
+    ''' <summary>The rows of a report table, header included, empty rows left out.</summary>
     Public Function Rijen(doc As C1.C1Preview.C1PrintDocument, naam As String) As String()
         Dim t = doc.Body.Children.OfType(Of C1.C1Preview.RenderTable).Single(Function(r) r.Name = naam)
         Return Enumerable.Range(0, 100).Select(Function(r) String.Join("|", Enumerable.Range(0, t.Cols.Count).Select(Function(c) If(t.Cells(r, c).Text, "")))).
-            TakeWhile(Function(s) s.Trim("|"c, " "c) <> "").ToArray()
+            Where(Function(s) s.Trim("|"c, " "c) <> "").ToArray()
     End Function
 
     ''' <summary>Runs actie; a file dialog that opens gets bestand as its name, any other dialog is closed.</summary>

@@ -39,6 +39,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://updates.example/")>  _
+        Public ReadOnly Property UpdateAdres() As String
+            Get
+                Return CType(Me("UpdateAdres"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
