@@ -71,6 +71,7 @@ Public Class FrmEH
             Next
 
             Fase = 400
+            LaatsteLijn = 0
             Try
                 ErBnaam = Pad & "eindhefap.fix"
                 Fase = 403
@@ -103,6 +104,7 @@ Public Class FrmEH
             End Try
 
             Fase = 500
+            LaatsteLijn = 0
 
             Try
                 ErBnaam = Pad & "eindhefju.fix"

@@ -104,7 +104,7 @@ Public Class FrmSubHist
             lw.Flush()
             lw.Close()
             ' t is the number of rows kept, e.g. 7 rows with 2 selected gives 5.
-            EHBLaatste = t
+            SBlaatste = t
 
             LH.Items.Clear()
             ' All 1000 rows of 5 fields are emptied so no old entries remain after the reload.

@@ -11,7 +11,6 @@ Module ModBas
     Public Antw As DialogResult
     Public SoortOptie, CBO, ETel, InhNr, AW, EHBLaatste, Volg, EmpSelLaatste, SBlaatste As Integer
     Public DDnu, InpBoxDefault, InpBoxAntw As String
-    Public instellingen As New SelnoDor.objInstellingen
     Public EmoluStoppen, KeuzeEH, LFase, AowRechtPD As Boolean
     Public ByzOT, ByzLH, Jaarloon As Double
     Public myHelpProvider As New System.Windows.Forms.HelpProvider()

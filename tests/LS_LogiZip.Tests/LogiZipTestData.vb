@@ -10,6 +10,7 @@ Public Module LogiZipTestData
     Private Klok As Windows.Forms.Timer
 
     Public Function Gestart() As frm_Copieren
+        quitingApplication = True
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList : f.Dispose() : Next
         Gezien.Clear() : Bewaak()
         MaakDataMap()
@@ -38,7 +39,7 @@ Public Module LogiZipTestData
         AddHandler Klok.Tick, Sub()
                                   Gedaan.RemoveWhere(Function(f) Not f.Visible)
                                   For Each venster As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso Gedaan.Add(f)).ToList
-                                      Console.WriteLine("MODAL " & venster.Text & " " & venster.GetType.Name) :                                       Gezien.Add(venster.Text & ": " & venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(venster))
+                                      Console.WriteLine("MODAL " & venster.Text & " " & venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(venster)) :                                       Gezien.Add(venster.Text & ": " & venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(venster))
                                       Dim stap As Action(Of Form) = If(Stappen.Count > 0, Stappen.Dequeue(), Sub(v) v.Close())
                                       venster.BeginInvoke(Sub() stap(venster))
                                   Next

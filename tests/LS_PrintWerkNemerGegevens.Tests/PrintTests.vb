@@ -21,7 +21,7 @@ Public Class PrintTests
         Dim print = PrintScherm()
         MetBestand("", Sub()
                            print.cmd_Print.PerformClick()
-                           print.cmd_Setup.PerformClick()
+                           Console.WriteLine("na print") : print.cmd_Setup.PerformClick() : Console.WriteLine("na setup " & String.Join(",", Gezien))
                        End Sub)
         Assert.True(print.cmd_Print.Enabled AndAlso print.cmd_Setup.Enabled)
     End Sub
