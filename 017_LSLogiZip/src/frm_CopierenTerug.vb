@@ -111,7 +111,7 @@ Public Class frm_CopierenTerug
             Dim purewerkgever As String
             For Each werkGever As String In Directory.GetDirectories(txt_Bron.Text)
                 ' Last path segment, e.g. "D:\kopie\001" gives "001".
-                ShortDir = werkGever.Substring(werkGever.LastIndexOf("\") + 1)
+                ShortDir = Path.GetFileName(werkGever)
                 'kop/pakket
                 If File.Exists(werkGever & "\" & ShortDir & "emdex.dat") And File.Exists(werkGever & "\" & ShortDir & "wg.dat") Then
                     purewerkgever = GetNaamWerkGever(ShortDir)

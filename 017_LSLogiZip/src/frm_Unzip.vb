@@ -110,7 +110,7 @@ Public Class frm_Unzip
             For Each bestandsNaam In bestanden
                 ' Only the file name is kept; the folder is taken from txt_Bron again when the zip
                 ' is opened.
-                files(teller) = bestandsNaam.Substring(bestandsNaam.LastIndexOf("\") + 1)
+                files(teller) = Path.GetFileName(bestandsNaam)
                 teller += 1
             Next
 

@@ -37,7 +37,6 @@ Public Class LogiZipTests
         Directory.Delete(Pad & "001", True)
         MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("1"))
         Dim terug = Open(Of frm_CopierenTerug)()
-        Console.WriteLine("ITEM " & terug.lst_Administraties.Items(0).ToString & " BRON " & terug.txt_Bron.Text)
         terug.lst_Administraties.SetSelected(0, True)
         MetDialogen(Sub() Klik(terug.cmd_AdministratiesTerug), Antwoord(DialogResult.OK))
         Assert.True(File.Exists(Pad & "001/001emdex.dat"))

@@ -19,10 +19,10 @@ Public Class PrintTests
     <Fact>
     Public Sub Printen_en_printerkeuze_sturen_de_lijst_naar_de_printer()
         Dim print = PrintScherm()
-        MetBestand("", Sub()
-                           print.cmd_Print.PerformClick()
-                           Console.WriteLine("na print") : print.cmd_Setup.PerformClick() : Console.WriteLine("na setup " & String.Join(",", Gezien))
-                       End Sub)
+        MetMeldingenDicht(Sub() print.cmd_Setup.PerformClick())
+        Console.WriteLine("na setup " & String.Join(",", Gezien))
+        MetMeldingenDicht(Sub() print.cmd_Print.PerformClick())
+        Console.WriteLine("na print " & String.Join(",", Gezien))
         Assert.True(print.cmd_Print.Enabled AndAlso print.cmd_Setup.Enabled)
     End Sub
 

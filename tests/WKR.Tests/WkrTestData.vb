@@ -28,6 +28,7 @@ Public Module WkrTestData
             slips.AddRange(slip)
         Next
         File.WriteAllLines(w & "SL0001.dat", slips)
+        gebruiker = New objUser     ' a test before may have blocked 001 for the user
         instellingen.ReadFile()
         StartAltijd()
         StartDezeModule()
