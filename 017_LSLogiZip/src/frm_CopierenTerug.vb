@@ -359,7 +359,7 @@ Public Class frm_CopierenTerug
                 ' only in the destination remain. Only top-level files are copied, not subfolders.
                 System.IO.Directory.CreateDirectory(txt_Bestemming.Text + administratie)
                 For Each fi As IO.FileInfo In aryFi
-                    IO.File.Copy(txt_Bron.Text + administratie + "\" + fi.ToString, txt_Bestemming.Text + administratie + "\" + fi.ToString, True)
+                    IO.File.Copy(txt_Bron.Text + administratie + "\" + fi.Name, txt_Bestemming.Text + administratie + "\" + fi.Name, True)
                 Next
             Next
             Me.Height = 425

@@ -14,7 +14,7 @@ Public Module LogiZipTestData
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList : f.Dispose() : Next
         Gezien.Clear() : Bewaak()
         MaakDataMap()
-        WGDexlaatste = 0 : quitingApplication = False : StarterAlGedaan = False
+        WGDexlaatste = 0 : quitingApplication = False
         File.WriteAllText(Pad & "DEXWG.KOP", """001 Demo BV""" & vbCrLf)
         Directory.CreateDirectory(Pad & "001")
         File.WriteAllLines(Pad & "001/001wg.dat", File.ReadAllLines(Pad & "ALGEMEEN.BRA"))
@@ -39,7 +39,7 @@ Public Module LogiZipTestData
         AddHandler Klok.Tick, Sub()
                                   Gedaan.RemoveWhere(Function(f) Not f.Visible)
                                   For Each venster As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso Gedaan.Add(f)).ToList
-                                      Console.WriteLine("MODAL " & venster.Text & " " & venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(venster)) :                                       Gezien.Add(venster.Text & ": " & venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(venster))
+                                      Gezien.Add(venster.Text & ": " & venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(venster))
                                       Dim stap As Action(Of Form) = If(Stappen.Count > 0, Stappen.Dequeue(), Sub(v) v.Close())
                                       venster.BeginInvoke(Sub() stap(venster))
                                   Next

@@ -40,6 +40,92 @@ Public Class LogiZipTests
         terug.lst_Administraties.SetSelected(0, True)
         MetDialogen(Sub() Klik(terug.cmd_AdministratiesTerug), Antwoord(DialogResult.OK))
         Assert.True(File.Exists(Pad & "001/001emdex.dat"))
+
+        ' Einde after a restore starts instell.exe for the reorganisation.
+        File.WriteAllText(Pad & "instell.exe", "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Pad & "gestart.txt""" & vbLf)
+        Process.Start("chmod", "+x " & Pad & "instell.exe").WaitForExit()
+        Klik(terug.cmd_Einde)
+        Assert.Equal("VanJaarX", instellingen.keuzeMenu)
+        Dim tot As Date = Now.AddSeconds(10)
+        Do Until File.Exists(Pad & "gestart.txt") OrElse Now > tot : Threading.Thread.Sleep(50) : Loop
+        Assert.True(File.Exists(Pad & "gestart.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub ZipMeerdereAdministraties()
+        Dim hoofd = Gestart()
+        Directory.CreateDirectory(Pad & "002")
+        File.WriteAllText(Pad & "002/002wg.dat", "x")
+        hoofd.lst_WerkGevers.Items.Add("002 Tweede BV")
+        Klik(hoofd.btnSelectAll)
+        Dim doel = Doelmap()
+        MetDialogen(Sub() Klik(hoofd.cmd_ZipSelectie), Kies(hoofd.fbd_DirBestemming, doel), Antwoord(DialogResult.OK))
+        Dim z As New C1ZipFile
+        z.Open(Zip(doel))
+        Assert.Equal({"001", "002"}, z.Entries.Select(Function(e) e.FileName.Substring(0, 3)).Distinct.OrderBy(Function(n) n))
+        Assert.False(Directory.EnumerateDirectories(Pad, "TeZippenMap*").Any)
+    End Sub
+
+    <Fact>
+    Public Sub DoelIsProgrammamapGeweigerd()
+        Dim hoofd = Gestart()
+        Pad = Pad.TrimEnd("/"c) & "\"
+        MetDialogen(Sub() Klik(hoofd.btnZipHelpdesk), Kies(hoofd.fbd_DirBestemming, Pad.TrimEnd("\"c)), Antwoord(DialogResult.OK))
+        Assert.Contains("U mag de map van LogiSal zelf niet selecteren", Gezien.Last)
+        Assert.Empty(Directory.GetFiles(Pad, "*.zip"))
+    End Sub
+
+    <Fact>
+    Public Sub WachtwoordenMoetenKloppen()
+        Dim hoofd = Gestart()
+        Dim doel = Doelmap()
+        hoofd.chk_Ww.Checked = True
+        MetDialogen(Sub() Klik(hoofd.cmd_ZipSelectie), Typ("geheim"), Typ("anders"), Antwoord(DialogResult.OK))
+        Assert.Contains("Wachtwoorden zijn ongelijk.", Gezien.Last)
+        MetDialogen(Sub() Klik(hoofd.cmd_ZipSelectie), Typ("geheim"), Typ("geheim"), Kies(hoofd.fbd_DirBestemming, doel), Antwoord(DialogResult.OK))
+
+        File.Delete(Pad & "001/001emdex.dat")
+        MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("2"))
+        Dim uit = Open(Of frm_Unzip)()
+        uit.lst_ZipBestanden.SelectedIndex = 0
+        uit.lst_Administraties.SetSelected(0, True)
+        MetDialogen(Sub() Klik(uit.cmd_Unzip), Typ("fout"), Typ(""), Antwoord(DialogResult.OK))
+        Assert.Contains("Wachtwoord niet correct", Gezien.Last)
+        Assert.False(File.Exists(Pad & "001/001emdex.dat"))
+    End Sub
+
+    <Fact>
+    Public Sub UitpakkenBuitenDeMapGeweigerd()
+        Dim hoofd = Gestart()
+        Dim bron = Doelmap()
+        Using zip = Compression.ZipFile.Open(bron & "/kwaad.zip", Compression.ZipArchiveMode.Create)
+            For Each naam In {"001/001wg.dat", "001/../../kwaad.txt"}
+                Using w As New StreamWriter(zip.CreateEntry(naam).Open()) : w.Write("x") : End Using
+            Next
+        End Using
+        instellingen.copieerAdres = bron & "/"
+        MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("2"))
+        Dim uit = Open(Of frm_Unzip)()
+        uit.lst_ZipBestanden.SelectedIndex = 0
+        uit.lst_Administraties.SetSelected(0, True)
+        MetDialogen(Sub() Klik(uit.cmd_Unzip), Antwoord(DialogResult.Yes), Antwoord(DialogResult.OK))
+        Assert.Equal("x", File.ReadAllText(Pad & "001/001wg.dat"))
+        Assert.False(File.Exists(Path.GetFullPath(Pad & "../kwaad.txt")))
+        Assert.Contains("Bestand 001/../../kwaad.txt overgeslagen.", uit.lst_Administraties.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
+    Public Sub TerugzettenUitAnderJaarGeweigerd()
+        Dim hoofd = Gestart()
+        Dim bron = Doelmap()
+        Directory.CreateDirectory(bron & "/001")
+        File.Copy(Pad & "001/001wg.dat", bron & "/001/001wg.dat")
+        File.Copy(Pad & "001/001emdex.dat", bron & "/001/001emdex.dat")
+        File.WriteAllLines(bron & "/algperc.fix", Enumerable.Repeat("""2019""", 33))
+        instellingen.copieerAdres = bron & "/"
+        MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("1"), Antwoord(DialogResult.OK))
+        Assert.Contains("uit het jaar 2019 terugzetten", Gezien.Last)
+        Assert.Equal(0, Open(Of frm_CopierenTerug)().lst_Administraties.Items.Count)
     End Sub
 
     <Fact>
