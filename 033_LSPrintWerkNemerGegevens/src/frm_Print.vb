@@ -164,7 +164,7 @@ Public Class frm_Print
             Fase = 0
             ErBnaam = ""
             GeneralFunctions.GetHeaderFooterGegevens(printHeaderFooter, False)
-            If False Then reportFunctions.SetHeaderFooter(report, reportItems, printHeaderFooter, Nothing)
+            reportFunctions.SetHeaderFooter(report, reportItems, printHeaderFooter, Nothing)
             reportItems.fontBold = True
             reportFunctions.AddText(report, reportItems, "Lijst werknemers")
             reportItems.fontBold = False
@@ -174,7 +174,7 @@ Public Class frm_Print
             reportItems.tableName = tableName
             reportItems.tableColumnHeaders = {"Nr.", "Naam", "M/V", "Afd.", "BSN", "Geb.datum", "In dienst", "Uit dienst", "Einde contract"}
             reportItems.tableColumnWidths = {"12mm", "50mm", "9mm", "14mm", "20mm", "18mm", "18mm", "18mm", "20mm"}
-            If False Then reportFunctions.AddTable(report, reportItems)
+            reportFunctions.AddTable(report, reportItems)
             FillTableRangeWerknemerGegevens(report, tableName, werknemerList)
             cpp_PrintPreview.Document = report
         Catch ex As Exception
