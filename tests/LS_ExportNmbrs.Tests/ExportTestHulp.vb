@@ -42,7 +42,8 @@ Public Module ExportTestHulp
 
     ''' <summary>The chooser after its start, with Code as the answer to the code prompt.</summary>
     Public Function Kiezer() As frm_KiesWerkGever
-        Dim kies As New frm_KiesWerkGever
+        ' The program's own instance: its main form, and the one that frm_Export shows again.
+        Dim kies = Global.LS_ExportNmbrs.My.MyProject.Forms.frm_KiesWerkGever
         ' The retired module quits after its message; the test keeps the chooser open past that quit,
         ' so the code prompt and the screens after it can be reached.
         Dim blijf As FormClosingEventHandler = Sub(s, e) e.Cancel = True
@@ -55,8 +56,10 @@ Public Module ExportTestHulp
     ''' <summary>The export screen for the given employers, opened from the chooser.</summary>
     Public Function ExportScherm(ParamArray wgs As String()) As frm_Export
         Dim kies = Kiezer()
-        For Each w In wgs : kies.lstWgs.SelectedItems.Add(w) : Next
-        kies.cmdVoegToe.PerformClick()
+        For Each w In wgs
+            kies.lstWgs.SelectedItem = w
+            kies.cmdVoegToe.PerformClick()
+        Next
         kies.cmd_OK.PerformClick()
         Return Application.OpenForms.OfType(Of frm_Export)().Last()
     End Function

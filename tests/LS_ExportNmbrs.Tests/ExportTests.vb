@@ -105,7 +105,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Verlofsaldo_is_beginstand_plus_opbouw_min_opname_uit_de_boekingen()
-        Dim slip = Enumerable.Range(1, 19).Select(Function(i) "x").Concat({"951;;8;2", "EINDESLIP"})
+        Dim slip = {"STARTSLIP;1;;;;;;;1"}.Concat(Enumerable.Range(2, 18).Select(Function(i) "x")).Concat({"951;;8;2", "EINDESLIP"})
         File.WriteAllLines(Pad & "001/001SL0001.dat", slip)
         Dim scherm = ExportScherm("001 Proef BV")
         scherm.lgsVerlof1.Text = "1"
