@@ -582,11 +582,19 @@ Partial Public Class GeneralFunctions
             Finally
                 afsluitenBezig = False
             End Try
+            ' Mono ends only the innermost message loop (a dialog's) and drops the quit once the main
+            ' form is gone; a loop left running with no form then ends the process, as Windows does.
+            RemoveHandler Application.Idle, AddressOf ZonderVensters
+            AddHandler Application.Idle, AddressOf ZonderVensters
         Catch ex As Exception
             ErModule = "GeneralFunctions - QuitApplication"
             ErPres()
         End Try
 
+    End Sub
+
+    Private Shared Sub ZonderVensters(sender As Object, e As EventArgs)
+        If Application.OpenForms.Count = 0 Then Environment.Exit(0)
     End Sub
 
     Public Shared Sub SchrijfEmpDex()

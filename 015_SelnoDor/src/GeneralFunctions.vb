@@ -321,7 +321,7 @@ Partial Public Class GeneralFunctions
       FoutMelding = FoutMelding & "Als het probleem blijft kijkt u op https://www.renvofen.example/support"
       FoutMelding = FoutMelding & vbCr
       MessageBox.Show(FoutMelding, "LogiSal Foutmelding")
-      Application.Exit()
+      QuitApplication()
 
     Catch ex As Exception
       MessageBox.Show("GeneralFunctions - Erpres " & Environment.NewLine & ex.Message)

@@ -126,8 +126,8 @@ Public Class frm_02WerkGevers
         Try
             Fase = 859
             ErBnaam = ""
-            Me.Close()
             frm_01Start.Show()
+            Me.Close()
         Catch ex As Exception
             ErModule = "LS_ImpAdm - frm_02WerkGevers - cmd_Vorige_Click"
             ErPres()

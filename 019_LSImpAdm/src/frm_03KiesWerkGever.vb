@@ -104,9 +104,9 @@ Public Class frm_03KiesWerkGever
             Fase = 869
             ErBnaam = ""
 
-            Me.Close()
-            ' The previous step is shown again after this form closes.
+            ' The previous step is shown before this form closes, so the program runs on.
             frm_02WerkGevers.Show()
+            Me.Close()
 
         Catch ex As Exception
             ErModule = "LS_ImpAdm - frm_03KiesWerkGever - cmd_Vorige_Click"

@@ -159,4 +159,24 @@ Public Class AangifteTests
         MetAntwoorden(Sub() pr1.cmdEmail.PerformClick())
         Assert.True(File.Exists(Pad & Wg & Sep & "LMail001CijfersLA.pdf"))
     End Sub
+
+    <Fact>
+    Public Sub MaakLA_HetProgrammaGaatDoorNaarHetTijdvak()
+        MaakWerkgever()
+        ' the program as it starts: My.Application runs the main form until the program ends
+        Dim app = GetType(Frm0WgKies).Assembly.GetType("Loonaangifte.My.MyProject").GetProperty("Application", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim tijdvakOpen As Integer = 0
+        Dim klok As New Timer With {.Interval = 100}
+        AddHandler klok.Tick, Sub()
+                                  Dim hoofd = Open(Of Frm0WgKies)()
+                                  If hoofd IsNot Nothing AndAlso tijdvakOpen = 0 Then hoofd.CmdOpen.PerformClick()
+                                  If Open(Of Frm1Tijdvak)() IsNot Nothing Then tijdvakOpen += 1
+                                  If tijdvakOpen = 5 Then Open(Of Frm1Tijdvak)().Close()
+                              End Sub
+        klok.Start()
+        MetAntwoorden(Sub() CType(app, ApplicationServices.WindowsFormsApplicationBase).Run({}))
+        klok.Dispose()
+        ' the period form stays while the program runs on after the main form has closed
+        Assert.Equal(5, tijdvakOpen)
+    End Sub
 End Class
