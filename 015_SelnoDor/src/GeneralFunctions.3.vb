@@ -577,15 +577,23 @@ Partial Public Class GeneralFunctions
             quitingApplication = True
             If afsluitenBezig Then Exit Sub
             afsluitenBezig = True
+            Dim geweigerd As New System.ComponentModel.CancelEventArgs
+            ' Mono's Exit closes the forms without the FormClosed that .NET raises on each; a form
+            ' already closing (Mono's close_raised) raises its own.
+            Dim sluitend = GetType(Form).GetField("close_raised", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim vensters = Application.OpenForms.Cast(Of Form).Where(Function(f) sluitend IsNot Nothing AndAlso Not CBool(sluitend.GetValue(f))).ToList
             Try
-                Application.Exit()
+                Application.Exit(geweigerd)
+                For Each venster In vensters.Where(Function(f) f.IsDisposed AndAlso Not geweigerd.Cancel)
+                    GetType(Form).GetMethod("OnFormClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(venster, {New FormClosedEventArgs(CloseReason.ApplicationExitCall)})
+                Next
             Finally
                 afsluitenBezig = False
             End Try
-            ' Mono ends only the innermost message loop (a dialog's) and drops the quit once the main
-            ' form is gone; a loop left running with no form then ends the process, as Windows does.
-            RemoveHandler Application.Idle, AddressOf ZonderVensters
-            AddHandler Application.Idle, AddressOf ZonderVensters
+            ' Windows ends every message loop; Mono only the innermost (a dialog's), and drops the
+            ' quit once the main form is gone. NaAfsluiten ends what is left.
+            RemoveHandler Application.Idle, AddressOf NaAfsluiten
+            If Not geweigerd.Cancel AndAlso Lus() IsNot Nothing Then AddHandler Application.Idle, AddressOf NaAfsluiten
         Catch ex As Exception
             ErModule = "GeneralFunctions - QuitApplication"
             ErPres()
@@ -593,9 +601,26 @@ Partial Public Class GeneralFunctions
 
     End Sub
 
-    Private Shared Sub ZonderVensters(sender As Object, e As EventArgs)
-        If Application.OpenForms.Count = 0 Then Environment.Exit(0)
+    ''' <summary>
+    ''' A message loop that runs on after a quit asked from within one: a dialog's loop ends at once,
+    ''' and the program's main loop (whose context holds a form that is not a dialog) ends the
+    ''' process. Forms closing during Exit may still ask.
+    ''' </summary>
+    Private Shared Sub NaAfsluiten(sender As Object, e As EventArgs)
+        If afsluitenBezig Then Exit Sub
+        If Not quitingApplication Then RemoveHandler Application.Idle, AddressOf NaAfsluiten : Exit Sub
+        For Each venster As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList
+            venster.DialogResult = DialogResult.Cancel
+        Next
+        If Lus()?.MainForm IsNot Nothing AndAlso Not Lus().MainForm.Modal Then Environment.Exit(0)
     End Sub
+
+    ''' <summary>The context of the message loop that runs now under Mono (Nothing outside one, and on .NET).</summary>
+    Private Shared Function Lus() As ApplicationContext
+        Dim alle = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
+        Dim draad = GetType(Application).GetNestedType("MWFThread", alle)
+        Return If(draad Is Nothing, Nothing, DirectCast(draad.GetProperty("Context", alle).GetValue(draad.GetProperty("Current", alle).GetValue(Nothing)), ApplicationContext))
+    End Function
 
     Public Shared Sub SchrijfEmpDex()
         Try
