@@ -603,16 +603,15 @@ Partial Public Class GeneralFunctions
 
     ''' <summary>
     ''' A message loop that runs on after a quit asked from within one: a dialog's loop ends at once,
-    ''' and the program's main loop (whose context holds a form that is not a dialog) ends the
-    ''' process. Forms closing during Exit may still ask.
+    ''' and the program's main loop (whose form is not a dialog) ends the process. Forms closing
+    ''' during Exit may still ask.
     ''' </summary>
     Private Shared Sub NaAfsluiten(sender As Object, e As EventArgs)
         If afsluitenBezig Then Exit Sub
         If Not quitingApplication Then RemoveHandler Application.Idle, AddressOf NaAfsluiten : Exit Sub
-        For Each venster As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList
-            venster.DialogResult = DialogResult.Cancel
-        Next
-        If Lus()?.MainForm IsNot Nothing AndAlso Not Lus().MainForm.Modal Then Environment.Exit(0)
+        Dim venster = Lus()?.MainForm
+        If venster Is Nothing Then Exit Sub
+        If venster.Modal Then venster.DialogResult = DialogResult.Cancel Else Environment.Exit(0)
     End Sub
 
     ''' <summary>The context of the message loop that runs now under Mono (Nothing outside one, and on .NET).</summary>
