@@ -99,6 +99,7 @@ Public Module InstellTestData
         instellingen.WriteFile(gebruiker)
         StarterAlGedaan = False : quitingApplication = False : emailGemaakt = False
         klok.Start()
+        Application.DoEvents()   ' takes off a quit that an earlier error report left on the queue
         Try
             InstellingenAlgemeen.Main()
         Finally

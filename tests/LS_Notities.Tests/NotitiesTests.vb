@@ -48,6 +48,8 @@ Public Class NotitiesTests
         MetMeldingenDicht(Sub() pr.cmd_Print.PerformClick())
         Assert.All(Gezien, Sub(g) Assert.Matches("^Print: $|No printers are installed", g))   ' all a machine without printer may say
         Assert.True(pr.cmd_Setup.Enabled)
+        ' the printer error ends the program, so Terug is tried on the next start
+        quitingApplication = False : pr = Print()
         pr.cmd_Terug.PerformClick()
         Assert.True(LS_Notities.My.MyProject.Forms.frm_KiesWerkgever.Visible)
     End Sub
