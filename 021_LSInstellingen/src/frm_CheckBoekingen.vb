@@ -239,6 +239,7 @@ Public Class frm_CheckBoekingen
             GeneralFunctions.quitingApplication = True
             GeneralFunctions.CloseForm("frm_CheckBoekingenKies")
             Me.Close()
+            GeneralFunctions.QuitApplication()
         Catch ex As Exception
             GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - cmd_Einde_Click" : GeneralFunctions.ErPres()
         End Try
