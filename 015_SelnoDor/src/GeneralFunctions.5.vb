@@ -25,7 +25,7 @@ Partial Public Class GeneralFunctions
             Fase = 3
             ' The first file GetFiles returns is used. IMP000001.txt in the same folder is used
             ' only when no imp*.txt exists.
-            Dim vpBestanden = Directory.GetFiles(pad, "imp*.txt")
+            Dim vpBestanden = GetFiles(pad, "imp*.txt")
             If vpBestanden.Length <> 0 Then
                 vpBestand = vpBestanden(0)
             Else

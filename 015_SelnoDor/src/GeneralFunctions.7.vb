@@ -552,6 +552,18 @@ Partial Public Class GeneralFunctions
         Return t
     End Function
 
+    ''' <summary>
+    ''' The files of a folder whose names fit the pattern (* any run of characters, ? one), matched
+    ''' without regard to case as Windows matches it: "*.fix" also gives ALGPERC.FIX.
+    ''' </summary>
+    Public Shared Function GetFiles(folder As String, pattern As String) As String()
+        Return Directory.GetFiles(folder).Where(Function(f) LCase(Path.GetFileName(f)) Like LCase(pattern)).ToArray
+    End Function
+
+    Public Shared Function GetFiles(folder As DirectoryInfo, pattern As String) As FileInfo()
+        Return folder.GetFiles().Where(Function(f) LCase(f.Name) Like LCase(pattern)).ToArray
+    End Function
+
     Public Shared Function GetFrameworkVersion() As String
         Dim version As String = ""
         Try

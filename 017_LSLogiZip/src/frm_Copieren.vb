@@ -932,14 +932,14 @@ Public Class frm_Copieren
             Me.Cursor = Cursors.WaitCursor
             Dim CaD As String  ' current administratie directory 
 
-            Dim Admins As IEnumerable(Of String) = Directory.EnumerateFiles(Pad, "*.fix")
+            Dim Admins As IEnumerable(Of String) = GeneralFunctions.GetFiles(Pad, "*.fix")
             For Each VariantFile As String In Admins
                 ' De adm.fix uit de root kopieeren naar de bestemming bijv.C:\LogiZip\logisaldata\adm.fix
                 File.Copy(VariantFile, Bestemming & VariantFile.Substring(Pad.Length), True)
             Next
 
             'Het adm.kop bestand bewaren in de root van bestemming
-            Dim werkGevers As IEnumerable(Of String) = Directory.EnumerateFiles(Pad, "*.kop")
+            Dim werkGevers As IEnumerable(Of String) = GeneralFunctions.GetFiles(Pad, "*.kop")
             For Each VariantFile As String In werkGevers
                 ' De adm.kop uit de root kopieeren naar de bestemming bijv.C:\LogiZip\logisaldata\adm.kop
                 File.Copy(VariantFile, Bestemming & VariantFile.Substring(Pad.Length), True)
@@ -1010,7 +1010,7 @@ Public Class frm_Copieren
                 ' In de listbox
                 Dim TmsPth As String = Pad & Me.lst_WerkGevers.Text.Substring(0, 3)
                 Dim di As New IO.DirectoryInfo(TmsPth)
-                Dim diar1 As IO.FileInfo() = di.GetFiles("*.pdf")
+                Dim diar1 As IO.FileInfo() = GeneralFunctions.GetFiles(di, "*.pdf")
                 Dim dra As IO.FileInfo
                 Dim tt As Integer
                 For Each dra In diar1

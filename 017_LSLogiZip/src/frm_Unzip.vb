@@ -105,7 +105,7 @@ Public Class frm_Unzip
 
             GeneralFunctions.Fase = 20
             Dim bestandsNaam As String
-            Dim bestanden = From bestand As String In Directory.EnumerateFiles(txt_Bron.Text, "*.zip") Select bestand
+            Dim bestanden = From bestand As String In GeneralFunctions.GetFiles(txt_Bron.Text, "*.zip") Select bestand
             Dim teller As Integer
             For Each bestandsNaam In bestanden
                 ' Only the file name is kept; the folder is taken from txt_Bron again when the zip

@@ -361,7 +361,7 @@ Module ImpAdmGeneral
                 End If
             End If
             Dim dir As New IO.DirectoryInfo(administratie.directory)
-            Dim files() As IO.FileInfo = dir.GetFiles("*.jpg")
+            Dim files() As IO.FileInfo = GeneralFunctions.GetFiles(dir, "*.jpg")
             For Each logo As FileInfo In files
                 ' Every .jpg in the source folder is copied, and existing files with the same name
                 ' are overwritten.

@@ -53,7 +53,7 @@ Public Class frm_02WerkGevers
 
             Dim subfolders = GetSubFolders(ErBnaam, True, False)
             For i = 1 To subfolders.Length - 1
-                If Directory.GetFiles(subfolders(i), "*wg.dat").Length > 0 Then
+                If GeneralFunctions.GetFiles(subfolders(i), "*wg.dat").Length > 0 Then
                     Dim administratie As New objAdministratie
                     ' The number is the last path segment, so C:\bron\1234 gives 1234.
                     administratie.nummer = Path.GetFileName(subfolders(i))

@@ -417,6 +417,7 @@ Public Class frm_07StartImport
 
             Fase = 79
             Call SchrijfLogosForImport(administratie)
+            Call SchrijfJournaalPosten(administratie)
             Fase = 99
         Catch ex As Exception
             ErModule = "LS_ImpAdm - frm_07StartImport - WerkGeverImportActions"
@@ -1454,7 +1455,7 @@ Public Class frm_07StartImport
 
             Fase = 46
             Dim directoryInfo As DirectoryInfo = New DirectoryInfo(importSettings.bron)
-            Dim fileInfos() As FileInfo = directoryInfo.GetFiles("user*")
+            Dim fileInfos() As FileInfo = GeneralFunctions.GetFiles(directoryInfo, "user*")
 
             Fase = 48
             For Each fi As FileInfo In fileInfos
@@ -1710,7 +1711,7 @@ Public Class frm_07StartImport
 
             ' Copies every *.xlh file, overwriting existing ones in the target folder.
             Dim directoryInfo As DirectoryInfo = New DirectoryInfo(administratie.directory)
-            Dim foundFiles() As FileInfo = directoryInfo.GetFiles("*.xlh")
+            Dim foundFiles() As FileInfo = GeneralFunctions.GetFiles(directoryInfo, "*.xlh")
 
             For Each fileInfo As FileInfo In foundFiles
                 Call fileInfo.CopyTo(doelDir & "\" & fileInfo.Name, True)
@@ -1736,7 +1737,7 @@ Public Class frm_07StartImport
 
             ' Copies every *.log file, overwriting existing ones in the target folder.
             Dim directoryInfo As DirectoryInfo = New DirectoryInfo(administratie.directory)
-            Dim foundFiles() As FileInfo = directoryInfo.GetFiles("*.log")
+            Dim foundFiles() As FileInfo = GeneralFunctions.GetFiles(directoryInfo, "*.log")
 
             For Each fileInfo As FileInfo In foundFiles
                 Call fileInfo.CopyTo(doelDir & "\" & fileInfo.Name, True)
@@ -1762,7 +1763,7 @@ Public Class frm_07StartImport
 
             ' Copies every *.jrn file, overwriting existing ones in the target folder.
             Dim directoryInfo As DirectoryInfo = New DirectoryInfo(administratie.directory)
-            Dim foundFiles() As FileInfo = directoryInfo.GetFiles("*.jrn")
+            Dim foundFiles() As FileInfo = GeneralFunctions.GetFiles(directoryInfo, "*.jrn")
 
             For Each fileInfo As FileInfo In foundFiles
                 Call fileInfo.CopyTo(doelDir & "\" & fileInfo.Name, True)

@@ -343,7 +343,7 @@ Public Class frm_Crypt
         Try
             LL.Items.Clear()
             ' The *.xml pattern also matches longer extensions that start with xml, such as .xmlx.
-            For Each Bestand As String In IO.Directory.GetFiles(mapje, "*.xml")
+            For Each Bestand As String In SelnoDor.GeneralFunctions.GetFiles(mapje, "*.xml")
                 ErBnaam = Bestand : Fase = 509
                 Dim i As Integer = 0
                 Dim Laatste As Integer = 0

@@ -49,7 +49,7 @@ Public Class Frm5Log
         For Each Unt In AOFunt
             MsgBox(Unt.Name)
         Next
-        Dim files As String() = System.IO.Directory.GetFiles(Pad, "*SL*.dat")
+        Dim files As String() = GeneralFunctions.GetFiles(Pad, "*SL*.dat")
 
     End Sub
 

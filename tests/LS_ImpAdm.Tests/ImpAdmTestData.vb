@@ -26,7 +26,7 @@ Public Module ImpAdmTestData
     Public Sub Werkgever(nr As String, naam As String, Optional slipJaar As String = "2023")
         Dim w = Bron & nr & Sep & nr
         Directory.CreateDirectory(Bron & nr)
-        File.WriteAllLines(w & "wg.dat", File.ReadAllLines(Bron & "ALGEMEEN.BRA").Select(Function(r, i) If(i = 0, naam, r)))
+        File.WriteAllLines(w & "WG.dat", File.ReadAllLines(Bron & "ALGEMEEN.BRA").Select(Function(r, i) If(i = 0, naam, r)))
         File.WriteAllLines(w & "emdex.dat", {"0001 Jansen", "0002 Pietersen"})
         File.Copy(Bron & "MASLK.FIX", w & "lk.dat")
         File.Copy(Bron & "MASRESER.FIX", w & "reser.dat")

@@ -33,6 +33,7 @@ Public Class LogiZipTests
         MetDialogen(Sub() Klik(hoofd.cmd_ZipSelectie), Kies(hoofd.fbd_DirBestemming, doel), Antwoord(DialogResult.OK))
         Assert.True(File.Exists(doel & "/001/001wg.dat"))
         Assert.True(File.Exists(doel & "/instel.kop"))
+        Assert.True(File.Exists(doel & "/ALGPERC.FIX") AndAlso File.Exists(doel & "/DEXWG.KOP"))
 
         Directory.Delete(Pad & "001", True)
         MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("1"))

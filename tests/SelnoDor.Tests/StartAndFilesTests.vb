@@ -57,4 +57,15 @@ Public Class StartAndFilesTests
         Assert.Equal("a@example.org", gelezen.Single.Email)
         Assert.Equal(bijlage, gelezen.Single.Attachment)
     End Sub
+
+    <Fact>
+    Public Sub VPMeldSchrijven_AppendsToTheImpFileWhateverItsCase()
+        MaakDataMap()
+        File.WriteAllText(Pad & "IMP000002.TXT", "")
+        WG(45) = Pad : WG(12) = ""
+        For i = 0 To 211 : Emp(i) = "" : Next
+        Emp(10) = "15/03/1980" : Emp(11) = "1M"
+        MetMeldingenDicht(Sub() VPMeldSchrijven(False, False))
+        Assert.StartsWith("""_PS1.1"";", File.ReadAllText(Pad & "IMP000002.TXT"))
+    End Sub
 End Class
