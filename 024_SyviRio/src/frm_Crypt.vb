@@ -342,7 +342,7 @@ Public Class frm_Crypt
     Private Sub LeesAlleenXML(ByVal mapje As String)
         Try
             LL.Items.Clear()
-            ' The *.xml pattern also matches longer extensions that start with xml, such as .xmlx.
+            ' The *.xml pattern matches without regard to case, so .XML files are listed too.
             For Each Bestand As String In SelnoDor.GeneralFunctions.GetFiles(mapje, "*.xml")
                 ErBnaam = Bestand : Fase = 509
                 Dim i As Integer = 0
