@@ -342,8 +342,8 @@ Public Class frm_Crypt
     Private Sub LeesAlleenXML(ByVal mapje As String)
         Try
             LL.Items.Clear()
-            ' The *.xml pattern also matches longer extensions that start with xml, such as .xmlx.
-            For Each Bestand As String In IO.Directory.GetFiles(mapje, "*.xml")
+            ' The *.xml pattern matches without regard to case, so .XML files are listed too.
+            For Each Bestand As String In SelnoDor.GeneralFunctions.GetFiles(mapje, "*.xml")
                 ErBnaam = Bestand : Fase = 509
                 Dim i As Integer = 0
                 Dim Laatste As Integer = 0
