@@ -5,7 +5,8 @@
 set -e
 cd "$(dirname "$0")"
 [ -f program/SelnoDor.dll ] || dotnet build Suite.sln -nologo -v q
-cp -n data/* program/
+# a shipped data file is copied only where no file of its name, in any case, is there
+for f in data/*; do ls program | grep -qixF "${f#data/}" || cp "$f" program/; done
 view=${SELNODOR_VIEW:-/tmp/selnodor-view}
 mkdir -p "$view"
 mountpoint -q "$view" || /usr/bin/python3 stubs/ciview/ciview.py program "$view"
@@ -15,9 +16,13 @@ port=${SELNODOR_PORT:-8765}
     /usr/bin/python3 stubs/localserver/localserver.py "$port" stubs/localserver/site >/dev/null 2>&1 &
     sleep 1
 }
-sed -i "s|<value>https://updates.example/</value>|<value>http://127.0.0.1:$port/</value>|; s|<value>https://staffapp-service.example/</value>|<value>http://127.0.0.1:$port/</value>|; s|<value>https://downloads.example</value>|<value>http://127.0.0.1:$port</value>|; s|<value>http://updates.example/</value>|<value>http://127.0.0.1:$port/</value>|" program/*.exe.config
+sed -i -E "/name=\"(UpdateAdres|NorratecAdres)\"/,/<\/setting>/ s|<value>[a-z]+://[^/<]*|<value>http://127.0.0.1:$port|" program/*.exe.config
 exe=${1:-selnodor2024}
 shift || true
-export MONO_IOMAP=all LANG=nl_NL.UTF-8
+# a program started by another as Pad & "X.exe" finds its libraries, and one started by its bare
+# name finds its exe, in the program folder as on Windows
+export MONO_IOMAP=all LANG=nl_NL.UTF-8 MONO_PATH="$view" PATH="$view:$PATH"
 cd "$view"
-if [ -n "${DISPLAY:-}" ]; then exec mono "$exe.exe" "$@"; else exec xvfb-run -a mono "$exe.exe" "$@"; fi
+if [ -n "${DISPLAY:-}" ]; then exec mono "$exe.exe" "$@"; fi
+# the code needs a window manager for Form.Activated
+exec xvfb-run -a bash -c 'openbox >/dev/null 2>&1 & exec mono "$0" "$@"' "$exe.exe" "$@"

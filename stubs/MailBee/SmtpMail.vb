@@ -104,8 +104,9 @@ Namespace MailBee.SmtpMail
             VoegToe(bericht.Bcc, Message.Bcc)
             bericht.Subject = Message.Subject
             Dim opbouw As New BodyBuilder With {.TextBody = Message.BodyPlainText}
+            ' The attachment takes the file's own name; the paths join folders with "\".
             For Each bestand As String In Message.Attachments
-                opbouw.Attachments.Add(bestand)
+                opbouw.Attachments.Add(bestand.Substring(bestand.LastIndexOfAny({"\"c, "/"c}) + 1), System.IO.File.ReadAllBytes(bestand))
             Next
             bericht.Body = opbouw.ToMessageBody()
 

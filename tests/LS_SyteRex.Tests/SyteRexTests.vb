@@ -45,10 +45,10 @@ Public Class SyteRexTests
         File.WriteAllText(Pad & "MailAfzs.kop", $"Lokaal,{server},,,kantoor@example.org,Kantoor,0,{poortNr},0,,archief@example.org,0")
     End Sub
 
-    ''' <summary>The single mail that a print form hands over, with two attachments.</summary>
-    Private Function EenMail() As String()
-        Dim bijlagen As String() = {Pad & "loonstaat.pdf", Pad & "extra.pdf"}
-        For Each bijlage In bijlagen : File.WriteAllText(bijlage, "inhoud van " & Path.GetFileName(bijlage)) : Next
+    ''' <summary>The single mail that a print form hands over, with two attachments in map (default Pad).</summary>
+    Private Function EenMail(Optional map As String = Nothing) As String()
+        Dim bijlagen As String() = {If(map, Pad) & "loonstaat.pdf", If(map, Pad) & "extra.pdf"}
+        For Each bijlage In bijlagen : File.WriteAllText(bijlage, "inhoud van " & bijlage.Substring(bijlage.LastIndexOfAny({"\"c, "/"c}) + 1)) : Next
         Dim mail As New objMailGegevens With {.Email = "jan@example.org", .Onderwerp = "Loonstaat", .BodyTekst = "Zie bijlage."}
         mail.listAttachments.AddRange(bijlagen)
         Call New objMailGegevens().WriteFile(New List(Of objMailGegevens) From {mail}, objMailGegevens.eOptie.MaakMail, gebruiker.loginNaam)
@@ -88,7 +88,8 @@ Public Class SyteRexTests
     <Fact>
     Public Sub EenMail_ViaSmtp_KomtAanEnDeGebruikteBestandenGaanWeg()
         Afzender("127.0.0.1", poort)
-        Dim bijlagen As String() = EenMail()
+        ' The report programs join the folder and the file name with a backslash.
+        Dim bijlagen As String() = EenMail(Pad.TrimEnd("/"c) & "\")
         Dim frm As frm_Mail = Toon("")
         frm.txt_CC.Text = "cc@example.org"
         frm.lsv_Bijlages.Items(1).Selected = True
