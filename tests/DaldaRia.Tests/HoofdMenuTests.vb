@@ -63,6 +63,33 @@ Public Class HoofdMenuTests
     End Sub
 
     <Fact>
+    Public Sub ReturnPrograms_FindTheirVersionFileOnTheLocalUpdateServer()
+        Dim site As String = Path.Combine(Path.GetDirectoryName(GetType(HoofdMenuTests).Assembly.Location), "..", "..", "..", "stubs", "localserver", "site")
+        For Each bestand As String In Directory.GetFiles(site)
+            server.Bestanden(Path.GetFileName(bestand)) = File.ReadAllBytes(bestand)
+        Next
+        For Each naam As String In {"loonaangifte.exe", "RENLAVIO.exe", "UPA.EXE", "PloDiv.exe"}
+            LokaleServer.MaakOpnameProgramma(Pad.TrimEnd("/"c), naam)
+        Next
+        Gezien.Clear()
+        Using menu As frm_HoofdMenu = OpenMenu()
+            MetMeldingenDicht(Sub()
+                                  menu.LoonaangifteToolStripMenuItem.PerformClick()
+                                  menu.LPGAPGToolStripMenuItem.PerformClick()
+                                  menu.tsmUpaVoorZorg.PerformClick()
+                                  menu.PLOUitzendStiPPToolStripMenuItem.PerformClick()
+                              End Sub)
+        End Using
+        For Each modul In {"LA", "RENLAVIO", "UPA", "DIV"}
+            Assert.DoesNotContain(Gezien, Function(m) m.Contains("Downloaden " & modul & " "))
+        Next
+        Assert.Equal(File.ReadAllText(Path.Combine(site, "la2024.txt")), File.ReadAllText(Pad & "chkLAversie.txt"))
+        Assert.Equal(File.ReadAllText(Path.Combine(site, "renlavio2024.txt")), File.ReadAllText(Pad & "chkAPGversie.txt"))
+        Assert.Equal(File.ReadAllText(Path.Combine(site, "upa2024.txt")), File.ReadAllText(Pad & "chkUPAversie.txt"))
+        Assert.Equal(File.ReadAllText(Path.Combine(site, "div2024.txt")), File.ReadAllText(Pad & "chkDIVversie.txt"))
+    End Sub
+
+    <Fact>
     Public Sub UpdateCheck_FindsANewerVersionOnlyWhenItDiffers()
         StartAltijd()
         server.Bestanden("lsu2024.txt") = Encoding.ASCII.GetBytes("2024.1.0.0002")
