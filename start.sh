@@ -7,6 +7,9 @@ cd "$(dirname "$0")"
 [ -f program/SelnoDor.dll ] || dotnet build Suite.sln -nologo -v q
 # a shipped data file is copied only where no file of its name, in any case, is there
 for f in data/*; do ls program | grep -qixF "${f#data/}" || cp "$f" program/; done
+# the programs are executable, so a program started by its bare name (Shell("Instell.exe ...")) is
+# found on PATH
+chmod +x program/*.exe
 view=${SELNODOR_VIEW:-/tmp/selnodor-view}
 mkdir -p "$view"
 mountpoint -q "$view" || /usr/bin/python3 stubs/ciview/ciview.py program "$view"
