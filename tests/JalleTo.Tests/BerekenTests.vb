@@ -21,6 +21,15 @@ Public Class BerekenTests
     End Sub
 
     <Fact>
+    Public Sub Berekenen_LoonheffingMetKortingenUitDeGeleverdeTabel()
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(BerekenTests).Assembly.Location), "..", "..", "..", "data", "LHPERC.FIX"), Pad & "LHPERC.FIX", True)
+        ZetRegels("001/001EM0001.dat", 211, (60, "1"))
+        MetMeldingenDicht(Sub() Bereken())
+        Assert.Empty(Gezien)
+        Assert.Equal({"410", "-436.5"}, {SL(21, 1), SL(21, 3)})
+    End Sub
+
+    <Fact>
     Public Sub BoekenEnEinde_SchrijftDeSlipInHetSlipbestand()
         MetMeldingenDicht(Sub() Klik(Bereken(), "CmdBoekEinde_Click"))
         Assert.Empty(Gezien)

@@ -17,7 +17,7 @@ Public Class AangifteTests
         Assert.Contains("<PrAofLg>76.80</PrAofLg>", xml)
         Assert.Contains("<PrAwfLg>79.20</PrAwfLg>", xml)
         Assert.Contains("<TotPrlnAwfAnwLg>3000</TotPrlnAwfAnwLg>", xml)
-        Assert.Contains("<TotTeBet>655</TotTeBet>", xml)
+        Assert.Contains("<TotTeBet>670</TotTeBet>", xml)
         Assert.Contains("<IndWAO>J</IndWAO>", xml)
 
         MetAntwoorden(Sub() prla.cmdXml.PerformClick(), "Save")
@@ -62,7 +62,7 @@ Public Class AangifteTests
         Dim datum = Date.Today.AddDays(3).ToString("dd-MM-yyyy")
         MetAntwoorden(Sub() prla.btnSepa.PerformClick(), datum, "Save", "")
         Dim sepa = File.ReadAllText(Enig(Pad, "sepa001loonaangifte*.xml"))
-        Assert.Contains("<InstdAmt Ccy=""EUR"">655.00</InstdAmt>", sepa)
+        Assert.Contains("<InstdAmt Ccy=""EUR"">670.00</InstdAmt>", sepa)
         Assert.Contains("<IBAN>NL91ABNA0417164300</IBAN>", sepa)
         Assert.Contains("<IBAN>NL86INGB0002445588</IBAN>", sepa)
         Assert.Contains("<ReqdExctnDt>" & Date.Today.AddDays(3).ToString("yyyy-MM-dd") & "</ReqdExctnDt>", sepa)

@@ -35,7 +35,7 @@ Public Class RegelTests
         Dim xml = TempXml()
         Assert.Contains("<EHPubUitk>150</EHPubUitk>", xml)
         Assert.Contains("<AVZeev>100</AVZeev>", xml)
-        Assert.Contains("<TotTeBet>705</TotTeBet>", xml)
+        Assert.Contains("<TotTeBet>720</TotTeBet>", xml)
     End Sub
 
     <Fact>
