@@ -26,9 +26,6 @@ Public Class PremieKorrTests
         File.WriteAllLines(map & "001RESER.DAT", reser)
         File.WriteAllLines(map & "001emdex.dat", {"0001 Jansen", "0002 Pietersen"})
         File.WriteAllLines(Pad & Slips, Boeking(1, "31/01/2024").Concat(Boeking(2, "29/02/2024")))
-        Dim algperc = File.ReadAllLines(Pad & "ALGPERC.FIX")
-        algperc(40) = "6.18" : algperc(41) = "7.76"
-        File.WriteAllLines(Pad & "ALGPERC.FIX", algperc)
     End Sub
 
     ''' <summary>A booking of 27 rows: STARTSLIP, cost price 500.00 in row 4, detail rows from 20; the row
@@ -40,7 +37,7 @@ Public Class PremieKorrTests
         rijen(19) = "701;3000.00;100.00;2.94;;;;;;;;;;;"
         rijen(20) = "801;1500.00;50.00;2.94;;;;;;;;;;;"
         rijen(21) = "720;3000.00;30.00;1;0000000000WNSWA*SRCODE=03501;;;;;;;;;;"
-        rijen(22) = "730;3000.00;185.40;6.18;0000000000WNSWAOBASIS*;;;;;;;Laag;;;"
+        rijen(22) = "730;3000.00;190.80;6.36;0000000000WNSWAOBASIS*;;;;;;;Laag;;;"
         rijen(23) = "740;3000.00;45.60;1.52;0000000000WNSWHK*;;;;;;;;;;"
         rijen(24) = "951;3000.00;240.00;8;;;;;;;;;;;"
         rijen(25) = "100;3000.00;3000.00;;;;;;;;;;;;"
@@ -136,9 +133,9 @@ Public Class PremieKorrTests
         MaakWerkgever()
         Corrigeer(Sub(k) k.OptKies1.Checked = True, Sub(p) p.CmbAofNew.SelectedIndex = 1)
         Dim aof = Rij(22)
-        Assert.Equal({"730", "3000.00", "232.80", "7.76"}, aof.Take(4))
+        Assert.Equal({"730", "3000.00", "211.80", "7.06"}, aof.Take(4))
         Assert.Equal("Hoog", aof(11))
-        Assert.Equal("547.40", Rij(3)(0))
+        Assert.Equal("521.00", Rij(3)(0))
     End Sub
 
     <Fact>
