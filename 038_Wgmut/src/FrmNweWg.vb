@@ -72,6 +72,9 @@ Public Class FrmNweWg
             FileCopy(ErBnaam, Map & "GRT2.DAT")
             Array.Clear(Afd, 0, Afd.Length)
             Array.Clear(BHP, 0, BHP.Length)
+            ' As frm_Reorg starts a department file: no export package, account length 4, the rest 0.
+            BHP(1) = "Geen" : BHP(3) = "4"
+            For I = 4 To 50 : BHP(I) = "0" : Next I
             SchrijfAfd()
             Fase = 40 : ErBnaam = Map & "emdex.dat"
             File.WriteAllText(ErBnaam, "")

@@ -54,7 +54,7 @@ Partial Public Class frmWgMut
                     BHP(4) = "1"
                     BHP(5) = "0"
                     BHP(8) = "2"
-                Case "DAVI ACCOUNT"
+                Case "DAVI ACCOUNT", "DAVI ACCOUNT/DAVILEX ONLINE"
                     BHP(4) = "1"
                     BHP(5) = "0"
                     BHP(6) = "0"

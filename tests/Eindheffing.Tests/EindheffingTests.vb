@@ -56,6 +56,16 @@ Public Class EindheffingTests
     End Sub
 
     <Fact>
+    Public Sub Eindheffing_MetDeMeegeleverdeTabel_BerekentDeHeffing()
+        MaakWerkgever("20")
+        Dim data = Path.Combine(Path.GetDirectoryName(GetType(EhTestData).Assembly.Location), "..", "..", "..", "data")
+        File.Copy(Path.Combine(data, "eindhef.fix"), Pad & "eindhef.fix", True)
+        Zet(Wg & Sep & Wg & "EM0001.dat", 60, Q & "1" & Q)    ' with tax credit; annual wage 32000
+        Dim regels = Boek(Start(), 5, "1000")
+        Assert.EndsWith($"{Q}69.86{Q},{Q}698{Q},{Q}{Q},{Q}{Q}", regels.Single)
+    End Sub
+
+    <Fact>
     Public Sub Eindheffing_ZonderCategorieOfBedrag_BoektNiets()
         MaakWerkgever("20")
         Dim eh = Start()

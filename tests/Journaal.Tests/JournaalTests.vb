@@ -211,4 +211,31 @@ Public Class JournaalTests
         Assert.StartsWith("Export Boekhoudpakket niet mogelijk.: ", Gezien.Single)
         Assert.Empty(Jrn())
     End Sub
+
+    <Fact>
+    Public Sub Journaal_VoorEenWerkgeverUitHetSjabloon()
+        MaakWerkgever()
+        Dim sjabloon = File.ReadAllLines(Pad & "ALGEMEEN.BRA") : sjabloon(0) = "Bedrijf 001"
+        File.WriteAllLines(Pad & Wg & Sep & Wg & "wg.dat", sjabloon)
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("1", "1"))
+        Assert.Empty(Gezien)
+        Assert.Equal(JanuariJournaal(1), Tabel(pj)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Export_ElkPakketUitBhpFix_MaaktEenRegel()
+        MaakWerkgever()
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("1", "1"))
+        Dim regel = GetType(Frm_05PrJourn).GetField("ExpRegel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim leeg As New List(Of String)
+        For n = 8 To 50 : BHP(n) = "0" : Next                                     ' as a new employer's department file has them
+        For Each pakket In File.ReadAllLines(Pad & "bhp.fix").Skip(1).Select(Function(r) r.Trim(""""c))
+            BHP(1) = pakket
+            MetAntwoorden(Sub() pj.XPakketkeus(1, 1, 1))                        ' period 1, ledger 4000, department 1
+            If CStr(regel.GetValue(pj)) = "" Then leeg.Add(pakket)
+        Next
+        Assert.Empty(leeg)
+    End Sub
 End Class

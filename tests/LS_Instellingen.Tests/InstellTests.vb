@@ -23,6 +23,16 @@ Public Class InstellTests
     End Sub
 
     <Fact>
+    Public Sub Doorkoppelen_MeegeleverdFonds_SchrijftDeHeleWerkgever()
+        MaakWerkgever()                                                  ' the template's Whk deduction (WG 380-409) links fund 8
+        Draai("3", {Stap(Of frm_JaarBestand)(Sub(f) f.cmd_Start.PerformClick())}, "OK")
+        Dim wg = File.ReadAllLines(Pad & W & "wg.dat").Select(Function(r) r.Replace("""", "")).ToArray
+        Assert.Equal(950, wg.Length)
+        Assert.Equal({"WNSWHK*", "1.44", "P", "NAAP"}, {wg(381), wg(384), wg(391), wg(394)})
+        Assert.EndsWith("Koppelen alle werkgevers gedaan.", Gezien.Single)
+    End Sub
+
+    <Fact>
     Public Sub ControleKoppelingen_LijstPerWerkgeverMetVerschillen()
         MaakWerkgever()
         Dim t As String()() = Nothing
@@ -73,6 +83,18 @@ Public Class InstellTests
     End Sub
 
     <Fact>
+    Public Sub Minimumlonen_2024UitHetMeegeleverdeBestand()
+        MaakWerkgever()
+        Dim jan, jul As String
+        Draai("9", {Stap(Of frm_MinimumLonen)(Sub(f)
+                                                   jan = f.lst_MinimumLoon1.Items(6).ToString
+                                                   jul = f.lst_MinimumLoon2.Items(6).ToString
+                                               End Sub)})
+        Assert.Equal("Leeftijd 21:    Dag € 106,16     Week € 530,80     Maand € 2.300,13", jan)   ' 13.27 an hour, 40 hours a week
+        Assert.Equal("Leeftijd 21:    Dag € 109,44     Week € 547,20     Maand € 2.371,20", jul)   ' 13.68 from 1 July
+    End Sub
+
+    <Fact>
     Public Sub ChecklistAlgemeen_ToontDeWerkgevers()
         MaakWerkgever()
         Dim t As String()() = Nothing
@@ -103,7 +125,7 @@ Public Class InstellTests
                                                     f.cmd_PDF.PerformClick()
                                                     f.cmd_Email.PerformClick()
                                                 End Sub)}, Pad & "fondsen.pdf")
-        Assert.Equal({"PGB pensioen", "PGB*", "16.322,00", "137.800,00", "15,5000", "8,2500", "21", "2024", "4"}, t(2))
+        Assert.Equal({"PGB pensioen", "PGB*", "16.322,00", "137.800,00", "15,5000", "8,2500", "21", "2024", "4"}, t(1))
         Assert.StartsWith("%PDF", File.ReadAllText(Pad & "fondsen.pdf"))
         Assert.Equal({"", "Lijst Fondsen", "Bijgaand uw lijst fondsen", Pad & "LMailFondsen.pdf"}, File.ReadAllLines(Pad & "Emeel.txt"))
         Assert.StartsWith("%PDF", File.ReadAllText(Pad & "LMailFondsen.pdf"))
@@ -117,8 +139,9 @@ Public Class InstellTests
         MaakWerkgever()
         Dim t As String()() = Nothing
         Draai("27", {Stap(Of frm_SectorCodesLijst)(Sub(f) t = Kop(f, "Sector"))})
-        Assert.Equal({"000", "Algemeen", "", "", "", ""}, t(1))
-        Assert.Equal({"003", "Bouwbedrijf", "PGB pensioen", "15,5000", "8,2500", "2024"}, t(3))
+        Assert.Equal({"001", "Agrarisch bedrijf", "Whk sector 001 Agrarisch bedrijf", "1,4400", "0,0000", "2024"}, t(1))
+        Assert.Equal({"003", "Bouwbedrijf", "PGB pensioen", "15,5000", "8,2500", "2024"}, t(2))
+        Assert.Equal({"", "", "Whk sector 003 Bouwbedrijf", "1,4400", "0,0000", "2024"}, t(3))
     End Sub
 
     <Fact>

@@ -117,7 +117,7 @@ Public Class WerkgeverTests
         Sluit(Of frmWgMut)()
         Dim afd = Regels("001/001afd.dat")
         Assert.Equal("Verkoop", afd(0))
-        Assert.Equal({"EXACT", "", "", "2"}, afd.Skip(100).Take(4))
+        Assert.Equal({"EXACT", "", "4", "2"}, afd.Skip(100).Take(4))
         Assert.Equal("Loon zonder toeslag", Regels("001/001GRSL.DAT")(1))
         Assert.Contains("Afspraak met de klant", File.ReadAllText(Pad & "001/001TE.DAT"))
     End Sub
@@ -192,5 +192,24 @@ Public Class WerkgeverTests
         MetDialogen(Sub() Klik(mut.btnSector), Antwoord(DialogResult.Yes))
         Assert.Null(Open(Of frmWgMut)())
         Assert.Equal("001", Open(Of frmHerstel)().LblNr.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Sector_NeeKiestDeSectorEnKoppeltDeWhkPremie()
+        Gestart()
+        Dim mut = OpenWerkgever("001")
+        MetDialogen(Sub() Klik(mut.btnSector), Antwoord(DialogResult.No))
+        mut.lsbSect.SelectedIndex = mut.lsbSect.FindString("003")
+        Doe(mut.lsbSect, "OnClick")
+        Assert.Equal("003 Bouwbedrijf", WG(14))
+        Assert.Equal("5", WG(403))                                   ' the Whk fund of sector 003 in fondsen.fix
+        Assert.StartsWith("WHK premie: WHK ook gekoppeld", Gezien.Last)
+    End Sub
+
+    <Fact>
+    Public Sub Nieuw_UitHetSjabloon_ZonderExportpakketInEenGeldigeSector()
+        Gestart()                                                        ' employer 001 made from ALGEMEEN.BRA
+        Assert.Equal({"Geen", "", "4", "0"}, Regels("001/001afd.dat").Skip(100).Take(4))
+        Assert.StartsWith("055 ", Regels("001/001WG.dat")(13))
     End Sub
 End Class
