@@ -433,7 +433,7 @@ Partial Public Class frmWgMut
             ofd_Import.FilterIndex = 1
 
             ' WG(38) holds the full path of the last chosen file. It is split at the last
-            ' backslash into the start folder and the preselected file name.
+            ' backslash or slash into the start folder and the preselected file name.
             Dim zoekpad As String = SelnoDor.GeneralFunctions.WG(38).Trim
 
             ' With nothing remembered yet, the dialog starts in the application folder.
@@ -441,8 +441,8 @@ Partial Public Class frmWgMut
                 ofd_Import.InitialDirectory = Application.StartupPath
                 ofd_Import.FileName = ""
             Else
-                ofd_Import.InitialDirectory = zoekpad.Substring(0, zoekpad.LastIndexOf("\"))
-                ofd_Import.FileName = zoekpad.Substring(zoekpad.LastIndexOf("\") + 1)
+                ofd_Import.InitialDirectory = zoekpad.Substring(0, zoekpad.LastIndexOfAny("\/".ToCharArray))
+                ofd_Import.FileName = zoekpad.Substring(zoekpad.LastIndexOfAny("\/".ToCharArray) + 1)
             End If
 
             If ofd_Import.ShowDialog() = DialogResult.OK Then

@@ -116,7 +116,7 @@ Module ModWg
 
 	''' <summary>
 	''' Runs once after StartAltijd: per-user settings, licence data, slip layouts, field names,
-	''' CAO list, funds (lvp6) with their pick list LvpZien, and the packages of bhp.fix.
+	''' CAO list, DAGEN.FIX, funds (lvp6) with their pick list LvpZien, and the packages of bhp.fix.
 	''' </summary>
 	Public Sub StartDezeModule()
 		Try
@@ -134,6 +134,7 @@ Module ModWg
 			LeesLayouts()
 			LeesWgNames()
 			LeesCaoFix()
+			LeesDagenFix()
 			LeesFondsen2006(False, "")
 			' Column 0 is the fund number stored at WG(73 + InhNr * 30), column 1 the text shown.
 			For T As Integer = 1 To LvpLaatste

@@ -93,11 +93,11 @@ Public Class frmLogo
 
                 If CDlogo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     Oude = CDlogo.FileName           'CDlogo.FileName bevat path en het bestand.
-                    ' Keeps the part after the last backslash, for example "C:\Map\logo.jpg" gives
-                    ' "logo.jpg". Without a backslash, pos stays 0 and the whole name is kept.
+                    ' Keeps the part after the last "\" or "/", for example "C:\Map\logo.jpg" gives
+                    ' "logo.jpg". Without either, pos stays 0 and the whole name is kept.
                     Dim pos As Integer = 0         'Ontdek de positie van de laatste backslash door de tekst van links af te lezen
                     For x As Integer = 1 To Len(Oude)
-                        If Mid(Oude, x, 1) = "\" Then pos = x
+                        If Mid(Oude, x, 1) = "\" Or Mid(Oude, x, 1) = "/" Then pos = x
                     Next
                     Oude = Strings.Right(Oude, Len(Oude) - pos)
                     List1.Items.Add(UCase(Oude))

@@ -93,6 +93,17 @@ Public Class WerkgeverTests
         Assert.Equal(em(93), em(94))
     End Sub
     <Fact>
+    Public Sub Loonaangifte_MaandNeemtDertienTijdvakkenUitDagenFix()
+        Gestart()
+        Dim mut = OpenWerkgever("001")
+        mut.lstLaTv.SelectedIndex = 1
+        mut.lstLaTv.SelectedIndex = 0
+        Sluit(Of frmWgMut)()
+        Assert.Equal("0" & String.Concat(Regels("DAGEN.FIX").Skip(39).Take(26)), Regels("001/001WG.dat")(20))
+        Assert.Empty(Gezien)
+    End Sub
+
+    <Fact>
     Public Sub Afdeling_Grondslag_Tekst_Export_SchrijvenHunBestand()
         Gestart()
         Dim mut = OpenWerkgever("001")
@@ -140,6 +151,42 @@ Public Class WerkgeverTests
         Assert.Equal("101;1;25;25;25;LOGO.JPG", Regels("001/001WG.dat")(16))
         Assert.Single(Gezien)
     End Sub
+    <Fact>
+    Public Sub Logo_ToevoegenKopieertGekozenBestandNaarDeMap()
+        Gestart()
+        Directory.CreateDirectory(Pad & "beeld")
+        Using bmp As New Bitmap(120, 40) : bmp.Save(Pad & "beeld/Logo.jpg", Drawing.Imaging.ImageFormat.Jpeg) : End Using
+        Dim mut = OpenWerkgever("001")
+        Dim lijst() As String = Nothing
+        MetDialogen(Sub() Klik(mut.cmdGoLogo), Sub(f)
+                                                     Dim l = CType(f, frmLogo)
+                                                     Klik(l.CmdImpLogo)
+                                                     lijst = l.List1.Items.Cast(Of String).ToArray
+                                                     l.Close()
+                                                 End Sub, Antwoord(DialogResult.Yes), KiesBestand(Pad & "beeld/Logo.jpg"))
+        Assert.True(File.Exists(Pad & "001/Logo.jpg"))
+        Assert.Equal({"LOGO.JPG"}, lijst)
+        Assert.Equal(3, Gezien.Count)
+    End Sub
+
+    <Fact>
+    Public Sub UwBestand_OpentVolgendeKeerInDeGekozenMap()
+        Gestart()
+        NepProgramma("eigen.sh")
+        Dim mut = OpenWerkgever("001")
+        MetDialogen(Sub() Klik(mut.cmd_UwBestand), KiesBestand(Pad & "eigen.sh"))
+        Assert.Equal("", Argumenten("eigen.sh"))
+        Sluit(Of frmWgMut)()
+        Assert.Equal(Pad & "eigen.sh", Regels("001/001WG.dat")(37))
+        mut = OpenWerkgever("001")
+        Dim gekozen() As String = Nothing
+        MetDialogen(Sub() Klik(mut.cmd_UwBestand), Sub(f)
+                                                          gekozen = {mut.ofd_Import.InitialDirectory, mut.ofd_Import.FileName}
+                                                          f.Close()
+                                                      End Sub)
+        Assert.Equal({Pad.TrimEnd("/"c), "eigen.sh"}, gekozen)
+    End Sub
+
     <Fact>
     Public Sub Grootboek_BewaartEnStartGrootboek()
         Gestart()

@@ -6,7 +6,7 @@ Public Module WgmutTestData
     Private Const Verborgen As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance
 
     Public Sub Gestart(Optional metWerkgever As Boolean = True)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList : f.Dispose() : Next
+        Call New WgmutOpruimen().Dispose()
         Gezien.Clear()
         Bewaak()
         MaakDataMap()
@@ -97,6 +97,14 @@ Public Module WgmutTestData
 
     Public Function Antwoord(r As DialogResult) As Action(Of Form)
         Return Sub(f) f.DialogResult = r
+    End Function
+
+    ''' <summary>The file dialog as a user fills it: the path typed in its file-name box, then Open.</summary>
+    Public Function KiesBestand(bestand As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of ComboBox).Single(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = bestand
+                   CType(f.AcceptButton, Button).PerformClick()
+               End Sub
     End Function
 
     Public Function Regels(bestand As String) As String()
