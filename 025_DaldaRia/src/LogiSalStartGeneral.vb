@@ -18,6 +18,8 @@ Module LogiSalStartGeneral
             Fase = 3
             Dim arguments As String() = System.Environment.GetCommandLineArgs()
             If arguments.Length > 1 Then
+                ' Started by another program with a task: the data folder is the program folder.
+                GetStartDirectory()
                 If arguments(1) = "Layout" Then
                     Fase = 5
                     If instellingen.multiUser = "199959" Then gebruiker.ReadFile(instellingen, arguments(7))

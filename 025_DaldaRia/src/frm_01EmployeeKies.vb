@@ -185,10 +185,9 @@ Public Class frm_01EmployeeKies
             Fase = 0
             ErBnaam = ""
             If slipIdPrinten.Substring(0, 8) = "PROFORMA" Then
-                ' Takes everything from index 9 on: the 8-character prefix plus one separator
-                ' character are dropped. For example "PROFORMA" & "x" & "123" gives WensSlip
-                ' "123".
-                WensSlip = slipIdPrinten.Substring(9)
+                ' Takes everything after the 8-character prefix, which jalleTo puts straight
+                ' before the slip id. For example "PROFORMA" & "123" gives WensSlip "123".
+                WensSlip = slipIdPrinten.Substring(8)
                 onderdeelKostPrijs = True
             Else
                 WensSlip = slipIdPrinten

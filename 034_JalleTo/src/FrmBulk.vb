@@ -138,6 +138,8 @@ Public Class FrmBulk
             PresenteerWG()
             Fase = 77
             VanLaad = False
+            ' Mono raises no Click for the preselected option as the form opens; Windows does.
+            KeuzeHandel()
 
         Catch ex As Exception
             ErModule = "JalleToN - FrmBulk - FrmBulkLoad"

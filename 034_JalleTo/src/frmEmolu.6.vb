@@ -319,12 +319,14 @@ Public Sub GaTerug()
             End If
 
             Fase = 300
-            ' Clears columns 0 to 3 of slots 0 to 30.
+            ' Clears columns 0 to 3 of slots 0 to 30 and their count, which GZD_Validating
+            ' walks when the form closes.
             For k = 0 To 30
                 For kk = 0 To 3
                     Wlk(kk, k) = ""
                 Next
             Next
+            WlkLaatste = 0
 
             Fase = 310
             NulstellenCum()
