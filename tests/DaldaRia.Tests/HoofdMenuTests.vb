@@ -93,6 +93,18 @@ Public Class HoofdMenuTests
     End Sub
 
     <Fact>
+    Public Sub MultiUserFirstStart_ReadsTheShippedUserListAndOffersTheSupervisor()
+        instellingen.multiUser = "199959"
+        Gezien.Clear()
+        MetMeldingenDicht(Sub() LeesUserList())
+        Assert.Empty(Gezien)
+        Using login As New frm_LoginUser
+            login.Show()
+            Assert.Equal({"SUP"}, login.cbo_Gebruiker.Items.Cast(Of String)())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SingleUserLogin_RefusesAWrongPasswordAndAcceptsTheSettingsPassword()
         instellingen.wachtWoord = "open"
         Using login As New frm_Login, meldingen As New MeldingenSluiter

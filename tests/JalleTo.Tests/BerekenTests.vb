@@ -36,11 +36,20 @@ Public Class BerekenTests
                               Dim kies = Kiesscherm()
                               kies.Show()
                               Klik(kies, "CmdB_Click_1")
-                              Klik(Scherm(Of FrmBulk)(), "OptBulkKeuze0_Click")
                               Klik(Scherm(Of FrmBulk)(), "cmdBulk_Click")
                           End Sub)
         Assert.Empty(Gezien)
         Assert.Contains(File.ReadAllLines(Pad & "001" & Path.DirectorySeparatorChar & "001SL0001.dat"), Function(r) r.StartsWith("100;;3000.00;"))
+    End Sub
+
+    <Fact>
+    Public Sub Terug_VanDeBekekenSlipKomtTerugInHetKiesscherm()
+        MetMeldingenDicht(Sub()
+                              Klik(Bereken(), "CmdTerug_Click")
+                              Klik(Scherm(Of frmEmolu)(), "CmdTerug_Click")
+                          End Sub)
+        Assert.Empty(Gezien)
+        Assert.True(Kiesscherm().Visible)
     End Sub
 
     <Fact>
