@@ -122,7 +122,7 @@ Partial Public Class frm_HoofdMenu
     End Sub
 
     '#########################################################################################
-    Private Sub BrancheMasterFondsenlijstToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BrancheMasterFondsenlijstToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrancheMasterFondsenlijstToolStripMenuItem.Click
         Try
             Fase = 759
 

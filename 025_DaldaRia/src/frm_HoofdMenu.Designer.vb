@@ -87,6 +87,7 @@ Partial Class frm_HoofdMenu
         Me.SectorenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SectorlijstToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FondsenlijstToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BrancheMasterFondsenlijstToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ControlelijstKoppelingenMetInhoudingenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
         Me.FondsenDoorkoppelenNaarAlleInhoudingenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -638,7 +639,7 @@ Partial Class frm_HoofdMenu
         '
         'SectorenToolStripMenuItem
         '
-        Me.SectorenToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SectorlijstToolStripMenuItem, Me.FondsenlijstToolStripMenuItem, Me.ControlelijstKoppelingenMetInhoudingenToolStripMenuItem, Me.ToolStripSeparator11, Me.FondsenDoorkoppelenNaarAlleInhoudingenToolStripMenuItem, Me.ToolStripSeparator12, Me.InformatieOverSectorenbranchesInLogiSalToolStripMenuItem, Me.NieuweAdministratieInEenSectorMakenToolStripMenuItem})
+        Me.SectorenToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SectorlijstToolStripMenuItem, Me.FondsenlijstToolStripMenuItem, Me.BrancheMasterFondsenlijstToolStripMenuItem, Me.ControlelijstKoppelingenMetInhoudingenToolStripMenuItem, Me.ToolStripSeparator11, Me.FondsenDoorkoppelenNaarAlleInhoudingenToolStripMenuItem, Me.ToolStripSeparator12, Me.InformatieOverSectorenbranchesInLogiSalToolStripMenuItem, Me.NieuweAdministratieInEenSectorMakenToolStripMenuItem})
         Me.SectorenToolStripMenuItem.Name = "SectorenToolStripMenuItem"
         Me.SectorenToolStripMenuItem.Size = New System.Drawing.Size(81, 24)
         Me.SectorenToolStripMenuItem.Text = "&Sectoren"
@@ -654,6 +655,12 @@ Partial Class frm_HoofdMenu
         Me.FondsenlijstToolStripMenuItem.Name = "FondsenlijstToolStripMenuItem"
         Me.FondsenlijstToolStripMenuItem.Size = New System.Drawing.Size(526, 26)
         Me.FondsenlijstToolStripMenuItem.Text = "Fondsenlijst"
+        '
+        'BrancheMasterFondsenlijstToolStripMenuItem
+        '
+        Me.BrancheMasterFondsenlijstToolStripMenuItem.Name = "BrancheMasterFondsenlijstToolStripMenuItem"
+        Me.BrancheMasterFondsenlijstToolStripMenuItem.Size = New System.Drawing.Size(526, 26)
+        Me.BrancheMasterFondsenlijstToolStripMenuItem.Text = "Branchemaster fondsenlijst"
         '
         'ControlelijstKoppelingenMetInhoudingenToolStripMenuItem
         '

@@ -25,6 +25,7 @@ Partial Class frm_HoofdMenu
     Friend WithEvents LijstWerknemersDiverseSorteringenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SectorlijstToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FondsenlijstToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BrancheMasterFondsenlijstToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ControlelijstKoppelingenMetInhoudingenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents FondsenDoorkoppelenNaarAlleInhoudingenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

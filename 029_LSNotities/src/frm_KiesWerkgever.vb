@@ -495,8 +495,8 @@ Public Class frm_KiesWerkgever
             SelnoDor.GeneralFunctions.Fase = 0
             SelnoDor.GeneralFunctions.ErBnaam = ""
 
-            ' A date field starting with "00" or "__" counts as no date and yields "".
-            If SelnoDor.GeneralFunctions.Emp(19).Substring(0, 2) <> "00" And SelnoDor.GeneralFunctions.Emp(19).Substring(0, 2) <> "__" Then
+            ' A date field starting with "00", "__" or blanks (an empty date box) counts as no date and yields "".
+            If SelnoDor.GeneralFunctions.Emp(19).Substring(0, 2) <> "00" And SelnoDor.GeneralFunctions.Emp(19).Substring(0, 2) <> "__" And SelnoDor.GeneralFunctions.Emp(19).Substring(0, 2).Trim <> "" Then
                 Return SelnoDor.GeneralFunctions.Emp(19)
             End If
             Return ""
@@ -513,7 +513,7 @@ Public Class frm_KiesWerkgever
             SelnoDor.GeneralFunctions.Fase = 0
             SelnoDor.GeneralFunctions.ErBnaam = ""
 
-            If SelnoDor.GeneralFunctions.Emp(15).Substring(0, 2) <> "00" And SelnoDor.GeneralFunctions.Emp(15).Substring(0, 2) <> "__" Then
+            If SelnoDor.GeneralFunctions.Emp(15).Substring(0, 2) <> "00" And SelnoDor.GeneralFunctions.Emp(15).Substring(0, 2) <> "__" And SelnoDor.GeneralFunctions.Emp(15).Substring(0, 2).Trim <> "" Then
                 Return SelnoDor.GeneralFunctions.Emp(15)
             End If
             Return ""

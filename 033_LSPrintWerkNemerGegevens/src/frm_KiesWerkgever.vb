@@ -68,8 +68,6 @@ Public Class frm_KiesWerkGever
 
             FillListWerkgevers()
             SetFormHeightControls()
-
-            fromLoad = False
         Catch myerror As Exception
             GeneralFunctions.ErModule = "PrintWerkNemerGegevens - frm_KiesWerkGever - frm_KiesWerkGever_Load"
             GeneralFunctions.ErPres()

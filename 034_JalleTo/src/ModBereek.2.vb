@@ -451,6 +451,8 @@ Partial Module ModBereek
             SL(10, 2) = Emp(19)
             SL(10, 10) = olpInformatie.verbijzonderingIkvCode
             SL(11, 7) = sociaalInformatie.invloedVerzekeringsPlicht.ToString
+            ' Tien vlaggen (kortingen, uurverhogingen) die de berekening per positie op 1 zet.
+            SL(17, 4) = "0000000000"
             SL(18, 2) = Emp(10)
             ' Loonheffing, werknemersverzekeringen, Zvw en Sv-loon; na de AOW-maand geen werknemersverzekeringen.
             SL(19, 2) = "1" & If(RechtAowEindMnd, "0", "1") & "1" & If(RechtAowEindMnd, "0", "1")
