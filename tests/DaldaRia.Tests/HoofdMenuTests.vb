@@ -35,7 +35,7 @@ Public Class HoofdMenuTests
 
     <Fact>
     Public Sub MenuItems_StartTheirProgramWithTheLoginAndTheChoice()
-        For Each naam As String In {"WgMut.exe", "eindheffing.exe"}
+        For Each naam As String In {"WgMut.exe", "eindheffing.exe", "instell.exe"}
             LokaleServer.MaakOpnameProgramma(Pad.TrimEnd("/"c), naam)
         Next
         Using menu As frm_HoofdMenu = OpenMenu()
@@ -45,6 +45,10 @@ Public Class HoofdMenuTests
             menu.AfdrachtverminderingNietLoongerelateerdToolStripMenuItem.PerformClick()
             Assert.Matches("eindheffing\.exe""? sup", LokaleServer.Gestart(Pad))
             Assert.Equal("21", New objInstellingen().keuzeMenu)
+            File.Delete(Pad & "gestart.txt")
+            menu.SectorenToolStripMenuItem.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Branchemaster fondsenlijst").PerformClick()
+            Assert.Matches("instell\.exe""? sup", LokaleServer.Gestart(Pad))
+            Assert.Equal("30", New objInstellingen().keuzeMenu)
         End Using
     End Sub
 

@@ -21,6 +21,13 @@ Public Class BerekenTests
     End Sub
 
     <Fact>
+    Public Sub Berekenen_ZetDeTienVlaggenVanRegel17MetDeJonggehandicaptenkorting()
+        ZetRegels("001/001EM0001.dat", 211, (74, "JGK"))
+        MetMeldingenDicht(Sub() Bereken())
+        Assert.Equal("0001000000", SL(17, 4))                            ' loonstaat reads position 4
+    End Sub
+
+    <Fact>
     Public Sub BoekenEnEinde_SchrijftDeSlipInHetSlipbestand()
         MetMeldingenDicht(Sub() Klik(Bereken(), "CmdBoekEinde_Click"))
         Assert.Empty(Gezien)

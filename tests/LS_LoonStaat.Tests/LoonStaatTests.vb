@@ -57,6 +57,16 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
+    Public Sub Wettelijk_LeestDeJonggehandicaptenkortingUitDeTienSlipvlaggen()
+        MaakWerkgever()
+        Dim slips = Pad & Wg & Sep & Wg & "SL0001.dat"                     ' line 17 as jalleTo books it
+        File.WriteAllLines(slips, File.ReadAllLines(slips).Select(Function(r) If(r.StartsWith(";;;0000;"), ";;;0001000000;;;;;;;;;;;", r)))
+        Dim doc = Loonstaat(False, "", Nothing)
+        Assert.Empty(Gezien)
+        Assert.Equal({"Ja", "Ja"}, Tabel(doc, "WettelijkB1").Skip(2).Take(2).Select(Function(r) r(8)))
+    End Sub
+
+    <Fact>
     Public Sub Loonstaat_AlleWerknemers_PerWerknemerEnTotalen()
         MaakWerkgever()
         Dim doc = Loonstaat(True, "", Sub(kp) kp.chk_SpecificatieInhoudingen.Checked = True)

@@ -31,6 +31,19 @@ Public Class NotitiesTests
     End Sub
 
     <Fact>
+    Public Sub ZonderOntslagen_TeltEenLeegDatumvakNietAlsUitDienst()
+        MaakWerkgever()
+        Dim em = Pad & Wg & "EM0002.dat"                                  ' what the empty date boxes store
+        File.WriteAllLines(em, File.ReadAllLines(em).Select(Function(r, i) If(i = 14 OrElse i = 18, """  /  /""", r)))
+        Dim pr = Print(Sub(k)
+                           k.rdb_WerkNemerNummer.Checked = True
+                           k.chk_OntslagenMeenemen.Checked = False
+                       End Sub)
+        Assert.Equal({"0001 J. Zwart  Piet", "0002 J. Aalders  Ans"}, Werknemers(pr))
+        Assert.DoesNotContain(Teksten(pr), Function(t) t.Contains("/  /"))
+    End Sub
+
+    <Fact>
     Public Sub ZonderNotitiebestanden_BlijvenDeNotitiesLeegOfDeBerekenmelding()
         MaakWerkgever()
         For Each b In Directory.GetFiles(Pad & "001").Where(Function(f) Path.GetFileName(f).ToUpper.StartsWith("001TE")) : File.Delete(b) : Next

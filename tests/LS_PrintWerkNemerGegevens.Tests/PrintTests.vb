@@ -57,6 +57,21 @@ Public Class PrintTests
         Assert.Equal(4, regels.Length)
     End Sub
 
+    <Fact>
+    Public Sub Export_uit_EmplMut_gaat_door_naar_de_keuzes_voor_de_open_werkgever()
+        ' EmplMut starts the program with "FromWerknemer" after the login; the runner's command line is as long.
+        Dim kies As New frm_KiesWerkGever
+        MetMeldingenDicht(Sub()
+                              kies.Show()
+                              Dim tot = Now.AddSeconds(20)
+                              Do While Open(Of frm_SorteringOpties)() Is Nothing AndAlso Now < tot : Application.DoEvents() : Loop
+                          End Sub)
+        Assert.False(kies.Visible)
+        Assert.Equal("001", WgNr)
+        MetMeldingenDicht(Sub() Open(Of frm_SorteringOpties)().cmd_Export.PerformClick())
+        Assert.NotNull(Open(Of frm_Export)())
+    End Sub
+
     <Theory>
     <InlineData("rdb_Naam", True, "0002 0001 0003")>
     <InlineData("rdb_GeboorteMaand", True, "0003 0001 0002")>
