@@ -31,7 +31,7 @@ Partial Public Class frmEmolu
             Fase = 603 : If quitingApplication = False Then
 
                 If VanForm = "Historie" Then
-                    Fase = 604 : Application.OpenForms().Item("frmHistorie").Visible = True
+                    Fase = 604 : Application.OpenForms().Item("FrmHistorie").Visible = True
                 Else
                     Fase = 605
                     'Look if frmKies is opened. Otherwise running Kies

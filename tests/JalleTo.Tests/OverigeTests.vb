@@ -80,6 +80,20 @@ Public Class OverigeTests
     End Sub
 
     <Fact>
+    Public Sub Historie_TerugNaWijzigenToontDeHistorieWeer()
+        MetInvoer(Sub()
+                      Klik(Bereken(), "CmdBenA_Click")
+                      Klik(Kiesscherm(), "CmdHistorie_Click")
+                      Dim historie = Scherm(Of FrmHistorie)()
+                      CType(historie.Controls.Find("LstSL", True)(0), ListBox).SelectedIndex = 0
+                      Klik(historie, "CmdBoekWijz_Click")
+                      Klik(Scherm(Of frmEmolu)(), "CmdTerug_Click")
+                  End Sub)
+        Assert.Equal({"Melding: "}, Gezien)
+        Assert.True(Scherm(Of FrmHistorie)().Visible)
+    End Sub
+
+    <Fact>
     Public Sub Notities_WordenBijSluitenAlsRtfBewaard()
         MetInvoer(Sub()
                       kies.Show()
