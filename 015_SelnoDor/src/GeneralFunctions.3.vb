@@ -611,7 +611,8 @@ Partial Public Class GeneralFunctions
         If Not quitingApplication Then RemoveHandler Application.Idle, AddressOf NaAfsluiten : Exit Sub
         Dim venster = Lus()?.MainForm
         If venster Is Nothing Then Exit Sub
-        If venster.Modal Then venster.DialogResult = DialogResult.Cancel Else Environment.Exit(0)
+        ' A dialog whose Load asked the quit leaves its context current with the form closed.
+        If venster.Modal AndAlso venster.Visible Then venster.DialogResult = DialogResult.Cancel Else Environment.Exit(0)
     End Sub
 
     ''' <summary>The context of the message loop that runs now under Mono (Nothing outside one, and on .NET).</summary>
