@@ -140,7 +140,7 @@ Module JaarOpgaafGeneral
                 If LogoDoen = "1" Then
                     If IO.File.Exists(LogoNaam) Then
                         ErBnaam = "Logonaam " & LogoNaam
-                        myImage.Image = Image.FromFile(LogoNaam)
+                        myImage.Image = Image.FromFile(LogoNaam.Replace("\", "/"))
                         myImage.X = CStr(ConvertToInt32(LogoLeft)) & "mm"
                         myImage.Y = CStr(ConvertToInt32(LogoTop)) & "mm"
                         myImage.Width = LogoBreed & "mm"
@@ -154,7 +154,7 @@ Module JaarOpgaafGeneral
                 If SV(180) = "1" Then 'Logo printen
                     If IO.File.Exists(Pad & SV(183)) Then
                         ErBnaam = "Logonaam " & SV(183)
-                        myImage.Image = Image.FromFile(Pad & SV(183))
+                        myImage.Image = Image.FromFile((Pad & SV(183)).Replace("\", "/"))
                         myImage.X = SV(182).Trim & "mm"
                         myImage.Y = SV(181).Trim & "mm"
                         If Val(SV(184)) = 0 Then
@@ -186,7 +186,7 @@ Module JaarOpgaafGeneral
             ErBnaam = logoNaam
             If Not IO.File.Exists(fileName) Then Return "0"
             Fase = 2
-            GetBreedteImage = Math.Round(Image.FromFile(fileName).Width * 0.2646).ToString
+            GetBreedteImage = Math.Round(Image.FromFile(fileName.Replace("\", "/")).Width * 0.2646).ToString
 
         Catch myEx As Exception
             ErModule = "Jaaropgaaf - General - GetBreedteImage"

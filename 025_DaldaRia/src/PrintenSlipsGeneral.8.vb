@@ -425,7 +425,7 @@ Partial Module PrintenSlipsGeneral
                 If LogoDoen = "1" Then
                     If File.Exists(LogoNaam) Then
                         ErBnaam = "Logonaam " & LogoNaam
-                        logo.Image = Image.FromFile(LogoNaam)
+                        logo.Image = Image.FromFile(LogoNaam.Replace("\", "/"))
                         logo.X = ConvertToInt32(LogoLeft) & "mm"
                         logo.Y = ConvertToInt32(LogoTop) & "mm"
                         logo.Width = LogoBreed & "mm"
@@ -442,7 +442,7 @@ Partial Module PrintenSlipsGeneral
                     ' also includes the WgNr folder.
                     If File.Exists(Pad & SV(183)) Then
                         ErBnaam = "Logonaam " & SV(183)
-                        logo.Image = Image.FromFile(Pad & SV(183))
+                        logo.Image = Image.FromFile((Pad & SV(183)).Replace("\", "/"))
                         ' X comes from setting 182 and Y from setting 181, the reverse of their
                         ' index order.
                         logo.X = SV(182).Trim & "mm"
@@ -511,7 +511,7 @@ Partial Module PrintenSlipsGeneral
                 If LogoDoen = "1" Then
                     If File.Exists(LogoNaam) Then
                         ErBnaam = "Logonaam " & LogoNaam
-                        logo.Image = Image.FromFile(LogoNaam)
+                        logo.Image = Image.FromFile(LogoNaam.Replace("\", "/"))
                         logo.X = ConvertToInt32(LogoLeft) & "mm"
                         logo.Y = ConvertToInt32(LogoTop) & "mm"
                         logo.Width = LogoBreed & "mm"
@@ -526,7 +526,7 @@ Partial Module PrintenSlipsGeneral
                 If SV(180) = "1" Then
                     If File.Exists(Pad & SV(183)) Then
                         ErBnaam = "Logonaam " & SV(183)
-                        logo.Image = Image.FromFile(Pad & SV(183))
+                        logo.Image = Image.FromFile((Pad & SV(183)).Replace("\", "/"))
                         logo.X = SV(182).Trim & "mm"
                         logo.Y = SV(181).Trim & "mm"
                         If Val(SV(184)) = 0 Then

@@ -14,7 +14,7 @@ Partial Module PrintenSlipsGeneral
             If Not System.IO.File.Exists(afbeeldingsLocatie) Then Return "0"
 
             Fase = 2
-            Dim afbeelding As Image = Image.FromFile(afbeeldingsLocatie)
+            Dim afbeelding As Image = Image.FromFile(afbeeldingsLocatie.Replace("\", "/"))
             ' Converts pixels to millimetres at 96 dpi (25.4 / 96 ≈ 0.2646), so a 300-pixel-wide
             ' logo gives "79". The width is returned as text so that callers can append "mm".
             Return Math.Round(afbeelding.Width * 0.2646).ToString

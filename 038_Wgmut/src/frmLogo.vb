@@ -302,7 +302,7 @@ Public Class frmLogo
             If Not File.Exists(imageInfo) Then Return "0"
 
             Fase = 2
-            Dim logoImage As Image = Image.FromFile(imageInfo)
+            Dim logoImage As Image = Image.FromFile(imageInfo.Replace("\", "/"))
             ' Converts pixels to millimetres at 96 pixels per inch (25.4 / 96 ≈ 0.2646). For
             ' example, 300 px gives 79.38, which rounds to 79.
             Return Math.Round(logoImage.Width * 0.2646).ToString

@@ -16,6 +16,16 @@ Public Class JaarOpgaafTests
     End Sub
 
     <Fact>
+    Public Sub Logo_VanDeWerkgeverStaatOpDeJaaropgaaf()
+        Using logo As New Bitmap(200, 80) : logo.Save(Pad & "001/LOGO.JPG", Imaging.ImageFormat.Jpeg) : End Using
+        WgNr = "001" : WG(17) = "101;1;10;10;50;LOGO.JPG"
+        Dim report As New C1.C1Preview.C1PrintDocument
+        Antwoord()
+        JaarOpgaafGeneral.PrintLogo(report, Nothing, Nothing)
+        Assert.Equal(200, report.Body.Children.OfType(Of C1.C1Preview.RenderImage).Single().Image.Width)
+    End Sub
+
+    <Fact>
     Public Sub PrinterKeuze_OpentDePrintdialoog()
         Print("0001", Sub(p) p.cmd_Setup.PerformClick())
         Assert.Equal("Print", Getoond.Last)

@@ -152,6 +152,17 @@ Public Class WerkgeverTests
         Assert.Single(Gezien)
     End Sub
     <Fact>
+    Public Sub Logo_OudeStijlNeemtDeBreedteVanHetBeeld()
+        Gestart()
+        Using bmp As New Bitmap(120, 40) : bmp.Save(Pad & "001/LOGO.JPG", Drawing.Imaging.ImageFormat.Jpeg) : End Using
+        LogoInfo = "1   10   10LOGO.JPG"
+        Using l As New frmLogo
+            l.Show()
+            Assert.Equal("32", l.lgs_LogoBreedte.Text.Trim)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Logo_ToevoegenKopieertGekozenBestandNaarDeMap()
         Gestart()
         Directory.CreateDirectory(Pad & "beeld")
