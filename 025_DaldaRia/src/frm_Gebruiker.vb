@@ -189,7 +189,6 @@ Public Class frm_Gebruiker
             gebruikerToEdit.telInLoonAangifte = txt_LoonAangifteTelNr.Text
             gebruikerToEdit.EmailGebruiker = txt_Email.Text
             gebruikerToEdit.WriteFile(False)
-            MyBase.Dispose()
             Me.Close()
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_Gebruiker - cmd_Ok_Click"

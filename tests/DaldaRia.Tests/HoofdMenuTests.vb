@@ -150,6 +150,27 @@ Public Class HoofdMenuTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Users_OkInTheUserDialogEnablesTheListAgain()
+        instellingen.multiUser = "199959"
+        LeesUserList()
+        Dim nieuw As New objUser With {.loginNaam = "ABC"}
+        nieuw.WriteFile(True)
+        Users(1) = "ABC"
+        Using klok As New Timer With {.Interval = 50, .Enabled = True}, lijst As New frm_LijstGebruikers
+            AddHandler klok.Tick, Sub()
+                                      For Each edit In Application.OpenForms.OfType(Of frm_Gebruiker).Where(Function(f) f.Visible).ToList
+                                          edit.txt_Wachtwoord.Text = "geheim7"
+                                          edit.cmd_Ok.PerformClick()
+                                      Next
+                                  End Sub
+            lijst.Show()
+            lijst.lst_Users.SelectedItem = "ABC"
+            lijst.cmd_Bewerken.PerformClick()
+            Assert.True(lijst.Enabled)
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Dispose()
     End Sub
