@@ -313,7 +313,7 @@ Partial Public Class frm_03KeuzePeriode
 
             'Button temporair uitschakelen.
             cmd_Printen.Text = "Moment a.u.b."
-            ' These stay disabled until the form is activated again.
+            ' These stay disabled until the form is activated again or a check refuses.
             cmd_Printen.Enabled = False
             cmd_Terug.Enabled = False
             cmd_Einde.Enabled = False
@@ -338,10 +338,10 @@ Partial Public Class frm_03KeuzePeriode
             Refresh()
             ' Settings are saved before the period checks. If either step fails, nothing is
             ' collected or printed.
-            If SetParameters(True) = False Then Exit Sub
+            If SetParameters(True) = False Then frm_03KeuzePeriode_Activated(Me, EventArgs.Empty) : Exit Sub
 
             'Periode bepalingen.
-            If PeriodeChecks() = False Then Exit Sub
+            If PeriodeChecks() = False Then frm_03KeuzePeriode_Activated(Me, EventArgs.Empty) : Exit Sub
 
             'SET -> report titel.
             LoonStaatPrint.reportTitle = formCaption

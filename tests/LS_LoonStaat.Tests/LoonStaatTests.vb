@@ -157,6 +157,19 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
+    Public Sub Periode_NaEenGeweigerdBereik_VerbeterenEnPrinten()
+        MaakWerkgever()
+        Dim doc = Loonstaat(False, "", Sub(kp)
+                                         kp.chk_AllePeriodes.Checked = False
+                                         kp.lgs_PeriodeVan.AddValue(2)
+                                         kp.lgs_PeriodeTM.AddValue(1)
+                                         Assert.Null(Print(kp))                  ' refused: Printen is back
+                                         kp.lgs_PeriodeTM.AddValue(2)
+                                     End Sub)
+        Assert.Equal({"2", "Totaal"}, Tabel(doc, "WettelijkA1").Skip(1).Select(Function(r) r(0)))
+    End Sub
+
+    <Fact>
     Public Sub Fouten_GeenBlokOfGeenSlips_GeenPrint()
         MaakWerkgever()
         Assert.Null(Loonstaat(False, "", Sub(kp) kp.chk_LoonstaatWettelijk.Checked = False))
