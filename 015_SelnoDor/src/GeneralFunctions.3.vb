@@ -583,7 +583,16 @@ Partial Public Class GeneralFunctions
             Dim sluitend = GetType(Form).GetField("close_raised", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Dim vensters = Application.OpenForms.Cast(Of Form).Where(Function(f) sluitend IsNot Nothing AndAlso Not CBool(sluitend.GetValue(f))).ToList
             Try
-                Application.Exit(geweigerd)
+                ' Windows asks every form before it closes any; Mono's Exit closes each form after its
+                ' own question, and the main form's close ended the question a later form asked. The
+                ' forms are asked first here; a form that cancels stops the quit with nothing closed.
+                Dim vraag = GetType(Form).GetMethod("FireClosingEvents", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                geweigerd.Cancel = vensters.Any(Function(f) Not f.IsDisposed AndAlso CBool(vraag.Invoke(f, {CloseReason.ApplicationExitCall, False})))
+                For Each venster In vensters.Where(Function(f) Not f.IsDisposed AndAlso Not geweigerd.Cancel)
+                    GetType(Form).GetField("suppress_closing_events", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(venster, True)
+                    venster.Close() : venster.Dispose()
+                Next
+                If Not geweigerd.Cancel Then Application.Exit(geweigerd)
                 For Each venster In vensters.Where(Function(f) f.IsDisposed AndAlso Not geweigerd.Cancel)
                     GetType(Form).GetMethod("OnFormClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(venster, {New FormClosedEventArgs(CloseReason.ApplicationExitCall)})
                 Next
