@@ -159,7 +159,7 @@ Public Class frm_CopierenTerug
             Fase = 0 : ErBnaam = ""
             quitingApplication = True
             CloseForm("frm_Copieren")
-            Close()
+            QuitApplication()
             CheckReorg()
         Catch ex As Exception
             ErModule = "LogiZip - frm_CopierenTerug - cmd_Einde_Click" : ErPres()
