@@ -41,6 +41,7 @@ Partial Public Class frm_BrancheMasterFondsen
             GeneralFunctions.ErBnaam = ""
             GeneralFunctions.SetReportPosition(Me)
             GeneralFunctions.instellingen.WriteFile(GeneralFunctions.gebruiker)
+            GeneralFunctions.QuitApplication()
         Catch ex As Exception
             GeneralFunctions.ErModule = "Instellingen - frm_BrancheMasterFondsen - frm_BrancheMasterFondsen_FormClosing"
             GeneralFunctions.ErPres()

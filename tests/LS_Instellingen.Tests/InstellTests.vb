@@ -193,4 +193,10 @@ Public Class InstellTests
         Assert.Equal({"", "Bouw"}, t(32).Take(2))
         Assert.Equal({"1", "Pensioen PGB", "PGB pensioen", "15.5", "", "2024"}, t(33))
     End Sub
+    <Fact>
+    Public Sub BranchemasterFondsen_SluitvakjeBeeindigtHetProgramma()
+        MaakWerkgever()
+        Draai("30", {Stap(Of frm_BrancheMasterFondsen)(Sub(f) f.Close())})
+        Assert.True(quitingApplication)
+    End Sub
 End Class
