@@ -31,6 +31,9 @@ Partial Public Class frmEmolu
             Fase = 603 : If quitingApplication = False Then
 
                 If VanForm = "Historie" Then
+                    ' The slip file may have been restored (Terug), so the history reads its rows and list again.
+                    LeesSlipFile(WgNr, EmpNr)
+                    With CType(Application.OpenForms().Item("FrmHistorie"), FrmHistorie) : .LstSL.Items.Clear() : .KiesSlip() : End With
                     Fase = 604 : Application.OpenForms().Item("FrmHistorie").Visible = True
                 Else
                     Fase = 605

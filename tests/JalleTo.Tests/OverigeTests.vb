@@ -94,6 +94,28 @@ Public Class OverigeTests
     End Sub
 
     <Fact>
+    Public Sub Historie_VerwijdertNaWijzigenEnTerugDeGekozenBoeking()
+        Dim voor As String() = Nothing
+        MetInvoer(Sub()
+                      Klik(Bereken(), "CmdBenA_Click")
+                      Kiesscherm().Controls.Find("GPeriode", True)(0).Text = "2"
+                      Klik(Bereken(), "CmdBenA_Click")
+                      voor = File.ReadAllLines(Slipbestand())
+                      Klik(Kiesscherm(), "CmdHistorie_Click")
+                      Dim historie = Scherm(Of FrmHistorie)()
+                      Dim lijst = CType(historie.Controls.Find("LstSL", True)(0), ListBox)
+                      lijst.SelectedIndex = 0
+                      Klik(historie, "CmdBoekWijz_Click")
+                      Klik(Scherm(Of frmEmolu)(), "CmdTerug_Click")
+                      lijst.SelectedIndex = 1
+                      Klik(historie, "cmdDel_Click")
+                  End Sub)
+        Assert.Equal({"Melding: ", "Verwijderen: Weet u zeker dat u deze wilt verwijderen?"}, Gezien)
+        ' alleen de gekozen tweede boeking is weg; de eerste staat er ongewijzigd
+        Assert.Equal(voor.Take(Array.FindIndex(voor, Function(r) r.StartsWith("EINDESLIP")) + 1), File.ReadAllLines(Slipbestand()))
+    End Sub
+
+    <Fact>
     Public Sub Notities_WordenBijSluitenAlsRtfBewaard()
         MetInvoer(Sub()
                       kies.Show()
