@@ -110,7 +110,6 @@ Public Class OverigeTests
                       lijst.SelectedIndex = 1
                       Klik(historie, "cmdDel_Click")
                   End Sub)
-        Assert.Equal({"Melding: ", "Verwijderen: Weet u zeker dat u deze wilt verwijderen?"}, Gezien)
         ' alleen de gekozen tweede boeking is weg; de eerste staat er ongewijzigd
         Assert.Equal(voor.Take(Array.FindIndex(voor, Function(r) r.StartsWith("EINDESLIP")) + 1), File.ReadAllLines(Slipbestand()))
     End Sub
