@@ -67,6 +67,24 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
+    Public Sub Grondslagen_SlipVanEenWerkgeverUitHetSjabloon()
+        MaakWerkgever()
+        Dim sjabloon = File.ReadAllLines(Pad & "ALGEMEEN.BRA").Select(Function(r) r.Trim(""""c)).ToArray
+        Dim wgDat = Pad & Wg & Sep & Wg & "wg.dat", regels = File.ReadAllLines(wgDat)
+        For Each b In {350, 380, 650} : Array.Copy(sjabloon, b - 1, regels, b - 1, 30) : Next    ' Aof basis, Whk, PAWW
+        File.WriteAllLines(wgDat, regels)
+        ' column 5 as jalleTo books it: the block's flags (wg part line 18, wn part line 19), then its code or name
+        Dim lijn = New Dictionary(Of String, String) From {{"201;", "221;1000;-1;;" & sjabloon(668) & "PAWW"},
+            {"701;", "711;1000;60;;" & sjabloon(367) & sjabloon(351)}, {"951;", "712;1000;14.4;;" & sjabloon(397) & sjabloon(381)}}
+        Dim slips = Pad & Wg & Sep & Wg & "SL0001.dat"
+        File.WriteAllLines(slips, File.ReadAllLines(slips).Select(Function(r) If(lijn.ContainsKey(Left(r, 4)), lijn(Left(r, 4)) & ";;;;;;;;;;", r)))
+        Dim doc = Loonstaat(False, "", Sub(kp) kp.chk_GrondslagenOpbouw.Checked = True)
+        Assert.Empty(Gezien)
+        Assert.Equal({"PAWW (wn-deel gewoon loon)", "Aof basis (wg-deel gewoon loon)", "Whk premie (wg-deel gewoon loon)"},
+                     Tabel(doc, "GrondSlagen1").Select(Function(r) r(2)).Where(Function(s) s.Contains("-deel")).Distinct)
+    End Sub
+
+    <Fact>
     Public Sub Loonstaat_AlleWerknemers_PerWerknemerEnTotalen()
         MaakWerkgever()
         Dim doc = Loonstaat(True, "", Sub(kp) kp.chk_SpecificatieInhoudingen.Checked = True)

@@ -76,7 +76,7 @@ Public Class PloDivTests
         Assert.StartsWith("C056007000123456SCHILDER TEST ", r(1).Trim)
         Assert.StartsWith(Space(12) & "E111222333JANSEN", r(2))
         ' January and February together: the insured wage counts from the start of the year
-        Assert.Equal("0006000" & "202402" & "20240201" & "20240228", Mid(r(3), 37, 29))
+        Assert.Equal("0006000" & "202402" & "20240201" & "20240229", Mid(r(3), 37, 29))
         Assert.Equal("00001", Mid(r(4), 88, 5))
     End Sub
 
@@ -108,7 +108,7 @@ Public Class PloDivTests
         Assert.StartsWith("LOGI111222333L01TKPLAN00124PPVVVV", Path.GetFileName(PloBas.DoelPadNaam.Replace("\", "/")))
         Dim plo = r.Single(Function(x) x.StartsWith("PLO 001E0001H"))
         Assert.Equal("020" & "0003000", Mid(plo, 81, 10))                        ' days and wage of February only
-        Assert.Equal("01022024" & "28022024", Mid(plo, 130, 16))
+        Assert.Equal("01022024" & "29022024", Mid(plo, 130, 16))
     End Sub
 
     <Fact>
