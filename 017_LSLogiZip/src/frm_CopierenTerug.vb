@@ -113,7 +113,7 @@ Public Class frm_CopierenTerug
                 ' Last path segment, e.g. "D:\kopie\001" gives "001".
                 ShortDir = Path.GetFileName(werkGever)
                 'kop/pakket
-                If File.Exists(werkGever & "\" & ShortDir & "emdex.dat") And File.Exists(werkGever & "\" & ShortDir & "wg.dat") Then
+                If GetFiles(werkGever, ShortDir & "emdex.dat").Length > 0 And GetFiles(werkGever, ShortDir & "wg.dat").Length > 0 Then
                     purewerkgever = GetNaamWerkGever(ShortDir)
                     ' Entry format is "<folder> <employer name>", e.g. "001 Voorbeeld".
                     ' cmd_AdministratiesTerug_Click cuts the first three characters back out, so
@@ -179,8 +179,8 @@ Public Class frm_CopierenTerug
         Dim jaar As String = ""
         Try
             Fase = 0 : ErBnaam = ""
-            ErBnaam = directory & "algperc.fix"
-            If File.Exists(ErBnaam) = True Then
+            ErBnaam = GetFiles(directory, "algperc.fix").FirstOrDefault
+            If ErBnaam IsNot Nothing Then
                 Using myStream As New StreamReader(ErBnaam)
                     For i = 1 To 33
                         jaar = myStream.ReadLine.Replace(Chr(34), "")
@@ -322,7 +322,7 @@ Public Class frm_CopierenTerug
         Dim WerkGever As String = ""
         Try
             Fase = 0 : ErBnaam = ""
-            ErBnaam = txt_Bron.Text + "\" + administratie + "\" & administratie & "wg.dat"
+            ErBnaam = GetFiles(txt_Bron.Text + "\" + administratie, administratie & "wg.dat")(0)
             Using myStream As New StreamReader(ErBnaam)
                 For i = 0 To 31
                     WerkGever = myStream.ReadLine.Replace(Chr(34), "")

@@ -131,7 +131,7 @@ Public Class frm_01Start
             Fase = 845
             ' When the chosen folder lacks algperc.fix, the parent folder is checked, since users
             ' often pick an administration subfolder instead of the program folder.
-            If Not File.Exists(ImpAdmGeneral.importSettings.bron & "algperc.fix") Then
+            If Not Directory.Exists(ImpAdmGeneral.importSettings.bron) OrElse GetFiles(ImpAdmGeneral.importSettings.bron, "algperc.fix").Length = 0 Then
                 Try
                     ChDir(ImpAdmGeneral.importSettings.bron)
                     ChDir("..")
@@ -139,7 +139,7 @@ Public Class frm_01Start
                     ' the bron convention, e.g. bron "C:\Data\A\" gives hoger "C:\Data\".
                     Dim hoger As String = Directory.GetCurrentDirectory() & "\"
 
-                    If File.Exists(hoger & "algperc.fix") Then
+                    If GetFiles(hoger, "algperc.fix").Length > 0 Then
                         If MessageBox.Show( _
                             "U lijkt een administratiemap gekozen te hebben." & Environment.NewLine & _
                             "De map hierboven lijkt wel op de map waarin LogiSal zit: " & Environment.NewLine & _
@@ -156,7 +156,7 @@ Public Class frm_01Start
             End If
 
             Fase = 7
-            ErBnaam = ImpAdmGeneral.importSettings.bron & "algperc.fix"
+            ErBnaam = If(Directory.Exists(ImpAdmGeneral.importSettings.bron), GetFiles(ImpAdmGeneral.importSettings.bron, "algperc.fix").FirstOrDefault, "")
             Dim jaar As Integer = ImpAdmGeneral.GetJaarFromAlgPerc(ErBnaam)
             ' The year is accepted when it matches importJaar or the booking year; otherwise the
             ' user is asked until importJaar or huidigJaar is entered.

@@ -418,6 +418,8 @@ Public Class frm_07StartImport
             Fase = 79
             Call SchrijfLogosForImport(administratie)
             Call SchrijfJournaalPosten(administratie)
+            Call SchrijfXlhFiles(administratie)
+            Call SchrijfLogFiles(administratie)
             Fase = 99
         Catch ex As Exception
             ErModule = "LS_ImpAdm - frm_07StartImport - WerkGeverImportActions"

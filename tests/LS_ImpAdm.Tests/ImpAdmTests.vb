@@ -86,4 +86,19 @@ Public Class ImpAdmTests
         Assert.Equal({"VanJaarX", "2024MGWL"}, {Regels("instel.kop")(9), Regels("instel.kop")(21)})
         Assert.Empty(Application.OpenForms)
     End Sub
+
+    <Fact>
+    Public Sub Importeren_UitEenMapBuitenDeProgrammamapMetJournaalXlhEnLog()
+        Gestart()
+        Dim buiten = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        My.Computer.FileSystem.CopyDirectory(Bron, buiten)
+        For Each naam In {"00100112.JRN", "001Loon.XLH", "001Import.LOG"} : File.WriteAllText(buiten & "/001/" & naam, naam) : Next
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("LogiSal2023\Settings").SetValue("OpgestartIn", buiten & "/")
+        MetAntwoorden(Sub() Werkgevers())
+        Assert.Equal(2023, ImpAdmGeneral.importSettings.importJaar)
+        Kies("001")
+        Klik(Stap(Of frm_041EenWerkGever).cmd_Volgende)
+        Importeer()
+        Assert.Equal({"00100112.JRN", "001Loon.XLH", "001Import.LOG"}, {"00100112.JRN", "001Loon.XLH", "001Import.LOG"}.Where(Function(n) File.Exists(Pad & "001/" & n)))
+    End Sub
 End Class

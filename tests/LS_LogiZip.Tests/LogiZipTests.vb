@@ -154,4 +154,21 @@ Public Class LogiZipTests
         Assert.True(File.Exists(Pad & "001/001wg.dat"))
         Assert.Contains("Er zijn 1 PDF bestanden verwijderd.", Gezien.Last)
     End Sub
+
+    <Fact>
+    Public Sub TerugzettenUitKopieBuitenDeProgrammamap()
+        Dim hoofd = Gestart()
+        Dim bron = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N")) & "/"
+        Directory.CreateDirectory(bron & "001")
+        File.Copy(Pad & "001/001wg.dat", bron & "001/001WG.dat")
+        File.Copy(Pad & "001/001emdex.dat", bron & "001/001emdex.dat")
+        File.WriteAllLines(bron & "ALGPERC.FIX", Enumerable.Repeat("2019", 33))
+        instellingen.copieerAdres = bron
+        MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("1"), Antwoord(DialogResult.OK))
+        Assert.Contains("uit het jaar 2019 terugzetten", Gezien.Last)
+        File.Delete(bron & "ALGPERC.FIX")
+        Klik(Open(Of frm_CopierenTerug)().cmd_Terug)
+        MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("1"))
+        Assert.StartsWith("001 ", Open(Of frm_CopierenTerug)().lst_Administraties.Items(0))
+    End Sub
 End Class
