@@ -9,6 +9,8 @@ Public Class HoofdMenuTests
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
         MaakDataMap()
         instellingen.ReadFile()
+        ' The print forms of PrintTests set the quit flag when they close, as before a program ends.
+        quitingApplication = False
         Global.DaldaRia.My.MySettings.Default("UpdateAdres") = server.Adres
         server.Bestanden("fondsenlijst/2024/fondsenSettings.php") = Encoding.UTF8.GetBytes("{""lastModifiedDate"":""2020-01-01"",""lastModifiedTime"":""00:00:00""}")
     End Sub
