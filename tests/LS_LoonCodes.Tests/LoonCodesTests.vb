@@ -151,4 +151,29 @@ Public Class LoonCodesTests
         Assert.Equal(LoonCodes(), File.ReadAllLines(Pad & Lk))
         Assert.Equal(LoonCodes(), File.ReadAllLines(Pad & "maslk.fix"))
     End Sub
+    <Fact>
+    Public Sub Einde_VraagtOpslaanSlaatOpEnBeeindigtHetProgramma()
+        MaakWerkgever()
+        Dim keuze As New frm_KiesWerkgever, lus As New ApplicationContext(keuze)
+        AddHandler keuze.Shown, Sub()
+                                    keuze.cmd_Openen.PerformClick()
+                                    Dim lc = Application.OpenForms.OfType(Of frm_LoonCode).Single
+                                    Kies(lc, 20)
+                                    lc.txt_Naam.Text = "Fietsvergoeding" : Doe(lc.txt_Naam, "LostFocus")
+                                    lc.cmd_Einde.PerformClick()
+                                End Sub
+        ' a loop left running after the quit (Mono posts its quit to the closed main form) is ended after 10 seconds
+        Dim nood As New Windows.Forms.Timer With {.Interval = 10000, .Enabled = True}
+        AddHandler nood.Tick, Sub()
+                                  nood.Stop() : lus.MainForm = Nothing
+                                  gegevensGewijzigd = False : Application.Exit()
+                              End Sub
+        MetVensters(Sub() Application.Run(lus), "Yes")
+        nood.Dispose()
+        ' the quit's flag and its idle handler stay behind in the runner; later message boxes would close at once
+        GeneralFunctions.quitingApplication = False
+        Assert.Equal({"LogiSal: Gegevens zijn gewijzigd. Opslaan?"}, Gezien)
+        Assert.Equal(Regel(20, "Fietsvergoeding".PadRight(30)), Lijn(Lk, 20))
+        Assert.Empty(Application.OpenForms)
+    End Sub
 End Class
