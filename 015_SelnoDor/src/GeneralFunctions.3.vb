@@ -587,9 +587,10 @@ Partial Public Class GeneralFunctions
                 ' own question, and the main form's close ended the question a later form asked. The
                 ' forms are asked first here; a form that cancels stops the quit with nothing closed.
                 Dim vraag = GetType(Form).GetMethod("FireClosingEvents", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Dim nietVragen = GetType(Form).GetField("suppress_closing_events", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 geweigerd.Cancel = vensters.Any(Function(f) Not f.IsDisposed AndAlso CBool(vraag.Invoke(f, {CloseReason.ApplicationExitCall, False})))
                 For Each venster In vensters.Where(Function(f) Not f.IsDisposed AndAlso Not geweigerd.Cancel)
-                    GetType(Form).GetField("suppress_closing_events", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(venster, True)
+                    nietVragen.SetValue(venster, True)
                     venster.Close() : venster.Dispose()
                 Next
                 If Not geweigerd.Cancel Then Application.Exit(geweigerd)
