@@ -88,9 +88,6 @@ Public Class frm_CopierenTerug
                 ' Cancelling keeps the current folder and list.
                 Exit Sub
             End If
-            ' On a year mismatch the message shows once and the list keeps its previous contents,
-            ' because GetBestanden is not reached.
-            If Not Controles() Then Exit Sub
             GetBestanden()
         Catch ex As Exception
             ErModule = "LogiZip - frm_CopierenTerug - cmd_Dir_Click" : ErPres()

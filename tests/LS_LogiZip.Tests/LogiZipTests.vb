@@ -171,4 +171,25 @@ Public Class LogiZipTests
         MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("1"))
         Assert.StartsWith("001 ", Open(Of frm_CopierenTerug)().lst_Administraties.Items(0))
     End Sub
+
+    <Fact>
+    Public Sub GeweigerdeKopieZetNietsTerug()
+        Dim hoofd = Gestart()
+        Dim goed = Doelmap(), fout = Doelmap()
+        For Each map In {goed, fout}
+            Directory.CreateDirectory(map & "/001")
+            File.Copy(Pad & "001/001wg.dat", map & "/001/001wg.dat")
+            File.Copy(Pad & "001/001emdex.dat", map & "/001/001emdex.dat")
+        Next
+        File.WriteAllLines(fout & "/algperc.fix", Enumerable.Repeat("2019", 33))
+        instellingen.copieerAdres = goed & "/"
+        MetDialogen(Sub() Klik(hoofd.cmd_TerugCopieren), Typ("1"))
+        Dim terug = Open(Of frm_CopierenTerug)()
+        terug.lst_Administraties.SetSelected(0, True)
+        MetDialogen(Sub() Klik(terug.cmd_Dir), Kies(terug.fbd_GetBron, fout), Antwoord(DialogResult.OK))
+        Assert.Contains("uit het jaar 2019 terugzetten", Gezien.Last)
+        Directory.Delete(Pad & "001", True)
+        MetDialogen(Sub() Klik(terug.cmd_AdministratiesTerug), Antwoord(DialogResult.OK))
+        Assert.False(Directory.Exists(Pad & "001"))
+    End Sub
 End Class
