@@ -371,7 +371,7 @@ Partial Public Class frm_03KeuzePeriode
                     'Haal de data op.
                     LoonStaatPrint = frm_03LoonCodes.LoonStaatPrint
                 Else
-                    Exit Sub
+                    frm_03KeuzePeriode_Activated(Me, EventArgs.Empty) : Exit Sub
                 End If
             End If
             If blokReserveringen = True Then
@@ -387,7 +387,7 @@ Partial Public Class frm_03KeuzePeriode
                 'Alleen een werknemer.
                 GetGegevensEenWerkNemer(LoonStaatPrint)
                 'Was de keuze tussen looncodes niet gemaakt dan stoppen.
-                If geenSlips = True Then Exit Sub
+                If geenSlips = True Then frm_03KeuzePeriode_Activated(Me, EventArgs.Empty) : Exit Sub
             End If
 
             'Verwijder de lege werknemers.
@@ -406,7 +406,7 @@ Partial Public Class frm_03KeuzePeriode
                 MessageBox.Show("Geen data om te printen", GeneralFunctions.applicationTitle,
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ProgressBar1.Visible = False
-                Exit Sub
+                frm_03KeuzePeriode_Activated(Me, EventArgs.Empty) : Exit Sub
             End If
 
             'Is er een ascii bestand gevraagd.
@@ -414,7 +414,7 @@ Partial Public Class frm_03KeuzePeriode
                 'Maak het Ascii - csv bestand.
                 If CreateCsvBestand(LoonStaatPrint) = False Then
                     'Er kwam een fout van een bestand.
-                    Exit Sub
+                    frm_03KeuzePeriode_Activated(Me, EventArgs.Empty) : Exit Sub
                 End If
             End If
 

@@ -188,6 +188,20 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
+    Public Sub Periode_NaGeenDataOmTePrinten_VerbeterenEnPrinten()
+        MaakWerkgever()
+        Dim doc = Loonstaat(False, "", Sub(kp)
+                                         kp.chk_AllePeriodes.Checked = False
+                                         kp.lgs_PeriodeVan.AddValue(5)
+                                         kp.lgs_PeriodeTM.AddValue(6)
+                                         Assert.Null(Print(kp))                  ' no slips in 5-6: Printen is back
+                                         kp.lgs_PeriodeVan.AddValue(2)
+                                     End Sub)
+        Assert.Contains("Geen data om te printen", Gezien.Single)
+        Assert.Equal({"2", "Totaal"}, Tabel(doc, "WettelijkA1").Skip(1).Select(Function(r) r(0)))
+    End Sub
+
+    <Fact>
     Public Sub Fouten_GeenBlokOfGeenSlips_GeenPrint()
         MaakWerkgever()
         Assert.Null(Loonstaat(False, "", Sub(kp) kp.chk_LoonstaatWettelijk.Checked = False))
