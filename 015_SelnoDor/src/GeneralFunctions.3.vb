@@ -573,7 +573,9 @@ Partial Public Class GeneralFunctions
         Try
             ' The flag is set before Exit so it is already true while the open forms receive their
             ' closing events. A form that calls this from its closing event while Exit runs (Mono
-            ' raises that event again) does not start Exit a second time.
+            ' raises that event again) does not start Exit a second time. A quit that a form cancels
+            ' sets it back, as the program carries on.
+            Dim vooraf = quitingApplication
             quitingApplication = True
             If afsluitenBezig Then Exit Sub
             afsluitenBezig = True
@@ -603,6 +605,7 @@ Partial Public Class GeneralFunctions
             ' Windows ends every message loop; Mono only the innermost (a dialog's), and drops the
             ' quit once the main form is gone. NaAfsluiten ends what is left.
             RemoveHandler Application.Idle, AddressOf NaAfsluiten
+            If geweigerd.Cancel Then quitingApplication = vooraf
             If Not geweigerd.Cancel AndAlso Lus() IsNot Nothing Then AddHandler Application.Idle, AddressOf NaAfsluiten
         Catch ex As Exception
             ErModule = "GeneralFunctions - QuitApplication"

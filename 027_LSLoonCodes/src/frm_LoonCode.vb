@@ -15,6 +15,8 @@ Public Class frm_LoonCode
             If gegevensGewijzigd Then
                 If Not GegevensOpslaan() Then
                     e.Cancel = True
+                    ' A quit (Einde) cancelled here leaves the program running: Terug shows the chooser again.
+                    quitingApplication = False
                     Exit Sub
                 End If
             End If
