@@ -176,4 +176,19 @@ Public Class LoonCodesTests
         Assert.Equal(Regel(20, "Fietsvergoeding".PadRight(30)), Lijn(Lk, 20))
         Assert.Empty(Application.OpenForms)
     End Sub
+    <Fact>
+    Public Sub EindeGeannuleerd_TerugToontDeWerkgeverKeuzeWeer()
+        MaakWerkgever()
+        MetVensters(Sub()
+                        Dim lc = Open()
+                        Kies(lc, 20)
+                        lc.txt_Naam.Text = "Fietsvergoeding" : Doe(lc.txt_Naam, "LostFocus")
+                        lc.cmd_Einde.PerformClick()
+                        lc.cmd_Terug.PerformClick()
+                    End Sub, "Cancel", "No")
+        Dim stopt = GeneralFunctions.quitingApplication : GeneralFunctions.quitingApplication = False
+        Assert.False(stopt)
+        Assert.Equal(2, Gezien.Count)
+        Assert.True(Application.OpenForms.OfType(Of frm_KiesWerkgever).Single.Visible)
+    End Sub
 End Class
