@@ -27,6 +27,7 @@ Private Sub FrmEmolu_Activated(sender As Object, e As EventArgs) Handles Me.Acti
 
     Private Sub frmEmolu_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
+            If IsDisposed Then Exit Sub ' closed in its Load (GaTerug): Windows raises no Shown then
             Fase = 9033
             ' Shown fires once per form instance, so this first-time setup is not repeated on
             ' later activations.

@@ -89,4 +89,16 @@ Public Class BerekenTests
         Assert.Equal({"101", "500.00", "951"}, {SL(21, 1), SL(21, 3), SL(21, 5)})
         Assert.Equal({"951", "3500", "280"}, {SL(22, 1), SL(22, 2), SL(22, 3)})
     End Sub
+
+    <Fact>
+    Public Sub DemoPeriode4_KeertZonderVerdereVraagTerugInHetKiesscherm()
+        MetMeldingenDicht(Sub()
+                              Dim kies = Kiesscherm()
+                              kies.Show()
+                              kies.Controls.Find("GPeriode", True)(0).Text = "4"
+                              Klik(kies, "CmdBereken_Click")
+                          End Sub)
+        Assert.StartsWith("LogiSal Demonstratie: U kunt in de DEMONSTRATIE-versie niet Berekenen in periode 4.", Assert.Single(Gezien))
+        Assert.True(Kiesscherm().Visible)
+    End Sub
 End Class
