@@ -175,7 +175,7 @@ Module ImpAdmGeneral
     Public Function GetWerkgeverNaam(ByVal administratie As objAdministratie) As String
         Try
             Fase = 757
-            ErBnaam = administratie.directory + "\" + administratie.nummer & "wg.dat"
+            ErBnaam = If(GeneralFunctions.GetFiles(administratie.directory, administratie.nummer & "wg.dat").FirstOrDefault, "")
 
             If Not File.Exists(ErBnaam) Then Return ""
 
@@ -401,7 +401,7 @@ Module ImpAdmGeneral
         Try
             Fase = 767
             ErBnaam = ""
-            ErBnaam = administratie.directory & "\" & administratie.nummer & "grt.dat"
+            ErBnaam = If(GeneralFunctions.GetFiles(administratie.directory, administratie.nummer & "grt.dat").FirstOrDefault, "")
             If Not File.Exists(ErBnaam) Then Exit Sub
             If administratie.dotNetVersie = False Then
                 ' Files in the older format are read as the system ANSI code page and written back

@@ -247,7 +247,7 @@ Public Class frm_02WerkGevers
             For Each werknemer In administratie.listWerknemers
                 ' For example directory\1234sl0012.dat.
                 Dim slipBestand = administratie.directory + "\" + administratie.nummer + "sl" + werknemer.nummer + ".dat"
-                If Not CheckJaarInSlipFile(slipBestand) Then
+                If Not CheckJaarInSlipFile(If(GetFiles(administratie.directory, administratie.nummer + "sl" + werknemer.nummer + ".dat").FirstOrDefault, slipBestand)) Then
                     administratie.geweigerd = True
                     administratie.foutMelding = "2 - " & slipBestand
                     ' Only the first failing slip file is reported, with code 2.

@@ -1681,6 +1681,7 @@ Public Class frm_07StartImport
         Try
             Fase = 789
             Erbnaam = ""
+            importBestand = If(GetFiles(administratie.directory, Path.GetFileName(importBestand.Replace("\", "/"))).FirstOrDefault, importBestand)
             If File.Exists(importBestand) Then
                 ' New administrations, and those without nieuwNummer ("" counts as Nothing), keep
                 ' their number. Otherwise both the folder and the file name use nieuwNummer.

@@ -101,4 +101,20 @@ Public Class ImpAdmTests
         Importeer()
         Assert.Equal({"00100112.JRN", "001Loon.XLH", "001Import.LOG"}, {"00100112.JRN", "001Loon.XLH", "001Import.LOG"}.Where(Function(n) File.Exists(Pad & "001/" & n)))
     End Sub
+
+    <Fact>
+    Public Sub Importeren_UitEenMapBuitenDeProgrammamapMetNaamGrootboekenEnSlipjaarInHoofdletters()
+        Gestart()
+        Werkgever("003", "Oud BV", slipJaar:="2021")
+        Dim buiten = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        My.Computer.FileSystem.CopyDirectory(Bron, buiten)
+        File.Move(buiten & "/001/001grt.dat", buiten & "/001/001GRT.DAT") : File.WriteAllText(buiten & "/001/001GRT2.DAT", "grootboek 2")
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("LogiSal2023\Settings").SetValue("OpgestartIn", buiten & "/")
+        MetAntwoorden(Sub() Werkgevers())
+        Assert.Equal({"001 Bouw BV", "002 Schilder BV"}, Stap(Of frm_03KiesWerkGever).lst_Werkgevers.Items.Cast(Of String).OrderBy(Function(r) r))
+        Kies("001")
+        Klik(Stap(Of frm_041EenWerkGever).cmd_Volgende)
+        Importeer()
+        Assert.Equal({"Grootboek", "grootboek 2"}, {Regels("001/001grt.dat")(99), File.ReadAllText(Pad & "001/001GRT2.dat")})
+    End Sub
 End Class
