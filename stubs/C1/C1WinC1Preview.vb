@@ -39,6 +39,8 @@ Namespace C1.Win.C1Preview
         Public Property IntegrateExternalTools As Boolean
         Public Property ShowRulers As ShowRulersFlags
         Public ReadOnly Property PrintOptions As New PrintOptions
+        ''' <summary>Raised when the pages or the scroll position change, so the page number follows.</summary>
+        Friend Event PageChanged As EventHandler
 
         Public Sub New()
             AutoScroll = True
@@ -89,6 +91,39 @@ Namespace C1.Win.C1Preview
             End If
             AutoScrollMinSize = New Size(CInt(w), CInt(h))
             Invalidate()
+            RaiseEvent PageChanged(Me, EventArgs.Empty)
+        End Sub
+
+        ''' <summary>Top of the page of this index (from 0) in the scrolled area: the pages above it with their gaps.</summary>
+        Private Function PageTop(ByVal index As Integer) As Integer
+            Return CInt(_pages.Take(index).Sum(Function(p) p.Size.Height * PixelsPerMm + 10))
+        End Function
+
+        ''' <summary>The page (from 1) at the top of the view; the last one when scrolled to the end.</summary>
+        Friend ReadOnly Property CurrentPage As Integer
+            Get
+                If _pages Is Nothing Then Return 0
+                Dim y As Integer = -AutoScrollPosition.Y
+                If y > 0 AndAlso y >= DisplayRectangle.Height - ClientSize.Height Then Return _pages.Count
+                Return Enumerable.Range(0, _pages.Count).Count(Function(i) PageTop(i) <= y)
+            End Get
+        End Property
+
+        ''' <summary>Scrolls page n (from 1, kept within the document) to the top of the view.</summary>
+        Friend Sub GoToPage(ByVal n As Integer)
+            If _pages Is Nothing Then Return
+            AutoScrollPosition = New Point(-AutoScrollPosition.X, PageTop(Math.Max(1, Math.Min(n, _pages.Count)) - 1))
+            RaiseEvent PageChanged(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub OnScroll(ByVal se As ScrollEventArgs)
+            MyBase.OnScroll(se)
+            RaiseEvent PageChanged(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
+            MyBase.OnMouseWheel(e)
+            RaiseEvent PageChanged(Me, EventArgs.Empty)
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
@@ -115,10 +150,12 @@ Namespace C1.Win.C1Preview
 
         Public Sub DoScrollUp()
             AutoScrollPosition = New Point(-AutoScrollPosition.X, Math.Max(0, -AutoScrollPosition.Y - 40))
+            RaiseEvent PageChanged(Me, EventArgs.Empty)
         End Sub
 
         Public Sub DoScrollDown()
             AutoScrollPosition = New Point(-AutoScrollPosition.X, -AutoScrollPosition.Y + 40)
+            RaiseEvent PageChanged(Me, EventArgs.Empty)
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -166,6 +203,14 @@ Namespace C1.Win.C1Preview
             AddHandler ToolBars.File.Reflow.Click, Sub() Document = Document
             AddHandler ToolBars.Zoom.ZoomIn.Click, Sub() PreviewPane.DoZoomIn()
             AddHandler ToolBars.Zoom.ZoomOut.Click, Sub() PreviewPane.DoZoomOut()
+            AddHandler ToolBars.Navigation.GoFirst.Click, Sub() PreviewPane.GoToPage(1)
+            AddHandler ToolBars.Navigation.GoPrev.Click, Sub() PreviewPane.GoToPage(PreviewPane.CurrentPage - 1)
+            AddHandler ToolBars.Navigation.GoNext.Click, Sub() PreviewPane.GoToPage(PreviewPane.CurrentPage + 1)
+            AddHandler ToolBars.Navigation.GoLast.Click, Sub() PreviewPane.GoToPage(PreviewPane.PageCount)
+            AddHandler PreviewPane.PageChanged, Sub()
+                                                    ToolBars.Navigation.LblPage.Text = CStr(PreviewPane.CurrentPage)
+                                                    ToolBars.Navigation.LblOfPages.Text = "/ " & PreviewPane.PageCount
+                                                End Sub
         End Sub
 
         Public Property Document As Object
@@ -174,7 +219,6 @@ Namespace C1.Win.C1Preview
             End Get
             Set(ByVal value As Object)
                 PreviewPane.Document = value
-                ToolBars.Navigation.LblOfPages.Text = "/ " & PreviewPane.PageCount
             End Set
         End Property
 

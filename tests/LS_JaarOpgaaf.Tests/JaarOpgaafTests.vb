@@ -126,6 +126,18 @@ Public Class KeuzeRegelTests
     End Sub
 
     <Fact>
+    Public Sub Voorbeeld_PaginaKnoppenGaanPerPaginaEnTonenHetNummer()
+        Dim paginas As New List(Of String)
+        Print("", Sub(p)
+                      Dim nav = p.cpp_PrintPreview.ToolBars.Navigation
+                      For Each knop In {nav.GoNext, nav.GoPrev, nav.GoLast, nav.GoFirst}
+                          knop.PerformClick() : paginas.Add(nav.LblPage.Text & nav.LblOfPages.Text)
+                      Next
+                  End Sub)
+        Assert.Equal({"2/ 2", "1/ 2", "2/ 2", "1/ 2"}, paginas)
+    End Sub
+
+    <Fact>
     Public Sub ConformModel_ZonderVergoedingenEnKorting()
         Kies().chkVlgsModel.Checked = True
         Dim cijfers As String() = Nothing, korting As C1.C1Preview.RenderTable = Nothing
