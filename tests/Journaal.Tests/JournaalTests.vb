@@ -224,6 +224,22 @@ Public Class JournaalTests
     End Sub
 
     <Fact>
+    Public Sub Journaal_SjabloonBoektPawwVanDeNettoLonenOpEenEigenRekening()
+        MaakWerkgever()
+        Dim w = Pad & Wg & Sep & Wg                                              ' as WgMut makes a new employer
+        File.Copy(Pad & "ALGEMEEN.BRA", w & "wg.dat", True) : File.Copy(Pad & "MASGRT.FIX", w & "GRT.DAT", True)
+        File.Copy(Pad & "MASGRT2.FIX", w & "GRT2.DAT", True) : File.Copy(Pad & "MASLK.FIX", w & "LK.dat", True)
+        File.WriteAllText(w & "SL0001.dat", File.ReadAllText(w & "SL0001.dat").Replace("401;", "221;;-3;;;;;;;;;;;;" & vbLf & "401;"))
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("1", "1"))
+        Assert.Empty(Gezien)
+        Assert.Equal({({"1600 Te betalen netto lonen", "-2.497,00", "", "", "", "", "-2.497,00"}),
+                      ({"1610 Te betalen loonheffing", "-500,00", "", "", "", "", "-500,00"}),
+                      ({"1620 Te betalen pensioenpremie", "-3,00", "", "", "", "", "-3,00"}),
+                      ({"Totaal", "0,00", "", "", "", "", "0,00"})}, Tabel(pj).Skip(2).Take(4))
+    End Sub
+
+    <Fact>
     Public Sub Export_ElkPakketUitBhpFix_MaaktEenRegel()
         MaakWerkgever()
         Dim pj As Frm_05PrJourn = Nothing
