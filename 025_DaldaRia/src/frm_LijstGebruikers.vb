@@ -69,7 +69,7 @@ Public Class frm_LijstGebruikers
 
             SetControls()
             ' Mutatie 2020-08-18
-            For nZoek = 1 To 10
+            For nZoek = 0 To 10
                 If LogiSalStartGeneral.Users(nZoek).ToUpper = myUser.loginNaam.ToUpper Then
                     MessageBox.Show("Gebruikersnaam bestaat al. Verzoek niet gehonoreerd.", "LogiSal",
                                     MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

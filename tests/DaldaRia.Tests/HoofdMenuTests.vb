@@ -173,6 +173,32 @@ Public Class HoofdMenuTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Users_NewUserNamedSupIsRefusedAndTheSupervisorKept()
+        instellingen.multiUser = "199959"
+        LeesUserList()
+        SchrijfUserSupervisor()
+        Dim sup As String = File.ReadAllText(Pad & "usersup.kop")
+        Dim meldingen As New List(Of String)
+        Using klok As New Timer With {.Interval = 50, .Enabled = True}, lijst As New frm_LijstGebruikers
+            AddHandler klok.Tick, Sub()
+                                      For Each venster As Form In Application.OpenForms.Cast(Of Form).ToList
+                                          If venster.GetType.Name = "frm_InputBox" Then
+                                              venster.Controls.Find("txt_Input", True)(0).Text = "SUP"
+                                              CType(venster.Controls.Find("cmd_Ok", True)(0), Button).PerformClick()
+                                          ElseIf venster.Modal Then
+                                              meldingen.Add(CStr(venster.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(venster)))
+                                              venster.Close()
+                                          End If
+                                      Next
+                                  End Sub
+            lijst.Show()
+            lijst.cmd_Toevoegen.PerformClick()
+        End Using
+        Assert.Equal({"Gebruikersnaam bestaat al. Verzoek niet gehonoreerd."}, meldingen)
+        Assert.Equal(sup, File.ReadAllText(Pad & "usersup.kop"))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Dispose()
     End Sub
