@@ -195,8 +195,15 @@ Namespace C1.Win.C1Preview
             ContentPanel.Controls.Add(PreviewNavigationPanel)
             PreviewStatusBar.Items.Add(PreviewStatusText)
             BottomToolStripPanel.Controls.Add(PreviewStatusBar)
-            For Each bar As PreviewToolBar In {ToolBars.Zoom, ToolBars.Text, ToolBars.Page, ToolBars.Navigation, ToolBars.File}
-                TopToolStripPanel.Controls.Add(bar.ToolStrip)
+            ' The page toolbar, which the programs hide, comes last, so its room does not push the page
+            ' buttons off the row. Each toolbar takes its own width whenever its buttons or page number
+            ' change: where Mono's toolbar panel sizes a toolbar while placing it, it puts the toolbar's
+            ' window back at its old place.
+            For Each bar As PreviewToolBar In {ToolBars.Zoom, ToolBars.Text, ToolBars.Navigation, ToolBars.File, ToolBars.Page}
+                Dim strip As ToolStrip = bar.ToolStrip
+                AddHandler strip.Layout, Sub() strip.Width = strip.GetPreferredSize(Size.Empty).Width
+                strip.PerformLayout()
+                TopToolStripPanel.Controls.Add(strip)
             Next
             AddHandler ToolBars.File.Print.Click, Sub() Print()
             AddHandler ToolBars.File.Save.Click, Sub() Save()
