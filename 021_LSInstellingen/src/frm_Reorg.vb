@@ -220,6 +220,9 @@ Public Class frm_Reorg
             ' starts without the summary message, which Activated shows instead.
             If instellingen.keuzeMenu = "VanJaarX" Then
                 Me.Refresh()
+                ' Mono shows a form only after its Load, and Show in Load changes nothing unless
+                ' the form is hidden first; Windows shows it at once.
+                Me.Hide()
                 Me.Show()
                 Pause(1)
                 Me.Refresh()

@@ -59,6 +59,19 @@ Public Class InstellTests
     End Sub
 
     <Fact>
+    Public Sub VanJaarX_ToontHetLogboekTerwijlHetReorganiseert()
+        MaakWerkgever()
+        instellingen.keuzeMenu = "VanJaarX"
+        Dim klaar = False, regelsGezien As New List(Of Integer)
+        Using f As New frm_Reorg                                         ' as Sub Main: New, then Show
+            AddHandler f.Paint, Sub() If Not klaar Then regelsGezien.Add(f.lst_Logboek.Items.Count)
+            AddHandler f.Load, Sub() klaar = True                         ' after the form's own Load, which runs the reorganise
+            f.Show()
+        End Using
+        Assert.Contains(regelsGezien, Function(n) n > 0)
+    End Sub
+
+    <Fact>
     Public Sub Reorganiseren_ZonderVolledigeSleutel_StoptVoorDeBestanden()
         MaakWerkgever()
         Zet("instel.kop", 9, """2497-2E46-31H7-651G-4""") : instellingen.ReadFile()
