@@ -622,10 +622,11 @@ Partial Public Class GeneralFunctions
     Private Shared Sub NaAfsluiten(sender As Object, e As EventArgs)
         If afsluitenBezig Then Exit Sub
         If Not quitingApplication Then RemoveHandler Application.Idle, AddressOf NaAfsluiten : Exit Sub
-        Dim venster = Lus()?.MainForm
-        If venster Is Nothing Then Exit Sub
-        ' A dialog whose Load asked the quit leaves its context current with the form closed.
-        If venster.Modal AndAlso venster.Visible Then venster.DialogResult = DialogResult.Cancel Else Environment.Exit(0)
+        If Lus() Is Nothing Then Exit Sub
+        Dim venster = Lus().MainForm
+        ' A dialog whose Load asked the quit leaves its context current with the form closed. A loop
+        ' with no form (Application.Run()) ends the process too, as Exit ends it on Windows.
+        If venster IsNot Nothing AndAlso venster.Modal AndAlso venster.Visible Then venster.DialogResult = DialogResult.Cancel Else Environment.Exit(0)
     End Sub
 
     ''' <summary>The context of the message loop that runs now under Mono (Nothing outside one, and on .NET).</summary>
