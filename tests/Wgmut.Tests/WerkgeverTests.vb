@@ -270,4 +270,13 @@ Public Class WerkgeverTests
         Assert.Equal({"Geen", "", "4", "0"}, Regels("001/001afd.dat").Skip(100).Take(4))
         Assert.StartsWith("055 ", Regels("001/001WG.dat")(13))
     End Sub
+    <Fact>
+    Public Sub Paww_DetailsOpenenEnSluitenHoudtHetPercentageVanHetSjabloon()
+        Gestart()                                                        ' employer 001 made from ALGEMEEN.BRA
+        Dim mut = OpenWerkgever("001")
+        mut.SStab1.SelectedTab = mut.TabInhoudingen : mut.SStab2.SelectedTab = mut.SubTabInhSocF
+        Application.DoEvents()
+        MetDialogen(Sub() Doe(mut.FGsf, "OnDoubleClick"), Sub(f) CType(f, frmAdvanced).cmdExit.PerformClick())
+        Assert.Equal(0.1, Val(WG(656)))                                  ' PAWW employee part
+    End Sub
 End Class
