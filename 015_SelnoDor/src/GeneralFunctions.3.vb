@@ -622,8 +622,9 @@ Partial Public Class GeneralFunctions
     Private Shared Sub NaAfsluiten(sender As Object, e As EventArgs)
         If afsluitenBezig Then Exit Sub
         If Not quitingApplication Then RemoveHandler Application.Idle, AddressOf NaAfsluiten : Exit Sub
-        If Lus() Is Nothing Then Exit Sub
-        Dim venster = Lus().MainForm
+        Dim context = Lus()
+        If context Is Nothing Then Exit Sub
+        Dim venster = context.MainForm
         ' A dialog whose Load asked the quit leaves its context current with the form closed. A loop
         ' with no form (Application.Run()) ends the process too, as Exit ends it on Windows.
         If venster IsNot Nothing AndAlso venster.Modal AndAlso venster.Visible Then venster.DialogResult = DialogResult.Cancel Else Environment.Exit(0)

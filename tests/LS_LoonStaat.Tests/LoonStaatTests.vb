@@ -175,30 +175,21 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
-    Public Sub Periode_NaEenGeweigerdBereik_VerbeterenEnPrinten()
-        MaakWerkgever()
-        Dim doc = Loonstaat(False, "", Sub(kp)
-                                         kp.chk_AllePeriodes.Checked = False
-                                         kp.lgs_PeriodeVan.AddValue(2)
-                                         kp.lgs_PeriodeTM.AddValue(1)
-                                         Assert.Null(Print(kp))                  ' refused: Printen is back
-                                         kp.lgs_PeriodeTM.AddValue(2)
-                                     End Sub)
-        Assert.Equal({"2", "Totaal"}, Tabel(doc, "WettelijkA1").Skip(1).Select(Function(r) r(0)))
-    End Sub
-
-    <Fact>
-    Public Sub Periode_NaGeenDataOmTePrinten_VerbeterenEnPrinten()
-        MaakWerkgever()
-        Dim doc = Loonstaat(False, "", Sub(kp)
-                                         kp.chk_AllePeriodes.Checked = False
-                                         kp.lgs_PeriodeVan.AddValue(5)
-                                         kp.lgs_PeriodeTM.AddValue(6)
-                                         Assert.Null(Print(kp))                  ' no slips in 5-6: Printen is back
-                                         kp.lgs_PeriodeVan.AddValue(2)
-                                     End Sub)
-        Assert.Contains("Geen data om te printen", Gezien.Single)
-        Assert.Equal({"2", "Totaal"}, Tabel(doc, "WettelijkA1").Skip(1).Select(Function(r) r(0)))
+    Public Sub Periode_NaEenWeigering_VerbeterenEnPrinten()
+        ' 2 t/m 1 is refused by the range check, 5 t/m 6 finds no slips; after either Printen is back and 2 t/m 2 prints.
+        For Each weigering In {(2, 1, "kleiner dan veld"), (5, 6, "Geen data om te printen")}
+            MaakWerkgever()
+            Dim doc = Loonstaat(False, "", Sub(kp)
+                                             kp.chk_AllePeriodes.Checked = False
+                                             kp.lgs_PeriodeVan.AddValue(weigering.Item1)
+                                             kp.lgs_PeriodeTM.AddValue(weigering.Item2)
+                                             Assert.Null(Print(kp))
+                                             kp.lgs_PeriodeVan.AddValue(2)
+                                             kp.lgs_PeriodeTM.AddValue(2)
+                                         End Sub)
+            Assert.Contains(weigering.Item3, Gezien.Single)
+            Assert.Equal({"2", "Totaal"}, Tabel(doc, "WettelijkA1").Skip(1).Select(Function(r) r(0)))
+        Next
     End Sub
 
     <Fact>
