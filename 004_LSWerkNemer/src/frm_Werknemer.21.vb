@@ -250,7 +250,10 @@ Partial Public Class frm_WerkNemer
             If cbo_Woonland.Text <> "NL - Nederland" Then
                 txt_Postcode.Mask = ""
             Else
+                ' Mono clears the text on a Mask set; as on Windows, a postcode that fits stays.
+                Dim postcode As String = txt_Postcode.Text
                 txt_Postcode.Mask = "#### ??"
+                If txt_Postcode.MaskedTextProvider.VerifyString(postcode) Then txt_Postcode.Text = postcode
             End If
 
             ' The mask is set before this exit, so a country text shorter than two characters

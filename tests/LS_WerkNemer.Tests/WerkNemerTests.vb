@@ -65,6 +65,16 @@ Public Class WerkNemerTests
     End Sub
 
     <Fact>
+    Public Sub Postcode_BlijftNaWoonlandEnWordtBewaard()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.txt_Postcode.Text = "3512 BB"
+        wn.ActiveControl = wn.cbo_Woonland
+        wn.ActiveControl = wn.txt_Email
+        wn.cmd_Terug.PerformClick()
+        Assert.Equal("3512 BB", Regel("0001", 5))
+    End Sub
+
+    <Fact>
     Public Sub Looncode_ToevoegenKomtInHetLooncodebestand()
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.tbc_WerkNemer.SelectedTab = wn.tpg_LoonED
