@@ -143,6 +143,7 @@ Partial Public Class Frm_05PrJourn
         Try
             ErBnaam = ""
             Fase = 0
+            EerstePeriode = True
             CP.DefaultUnit = UnitTypeEnum.Mm
             Fase = 711
             ' Set information on the report.

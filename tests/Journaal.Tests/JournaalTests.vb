@@ -27,6 +27,15 @@ Public Class JournaalTests
     End Sub
 
     <Fact>
+    Public Sub PaginaPerPeriode_ElkePeriodeOpEenEigenPaginaZonderLegeEerste()
+        MaakWerkgever()
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("1", "2", voor:=Sub(kp) kp.ChkPPP.Checked = True))
+        Dim pagina = GetType(C1.C1Preview.C1PrintDocument).GetField("Pages", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Assert.Equal(2, CType(pagina.GetValue(Document(pj)), IList).Count)
+    End Sub
+
+    <Fact>
     Public Sub Analyse_ToontElkePostPerWerknemerEnLooncode()
         MaakWerkgever()
         Dim pj As Frm_05PrJourn = Nothing
