@@ -437,10 +437,12 @@ Partial Module ModBereek
             SL(3, 4) = DoubleToString(ZD)
             SL(4, 2) = Emp(93)
             SL(4, 3) = IntegerToString(Leeftijd)
+            SL(4, 5) = DoubleToDecs(Val(BasisLoon), 2)
             SL(4, 6) = Emp(93)
             SL(4, 11) = WG(18)
             SL(4, 13) = If(Emp(58).Length > 23 AndAlso Emp(58).Substring(23, 1) = "1", "1", "0")
             Fase = 5
+            SL(5, 5) = DoubleToDecs(Val(BasisUurL), 2)
             SL(5, 7) = sociaalInformatie.Jaarurennorm.ToString
             SL(5, 8) = sociaalInformatie.contractDuur.ToString
             SL(5, 9) = sociaalInformatie.SchriftelijkeAO.ToString
