@@ -328,9 +328,15 @@ Partial Public Class GeneralFunctions
     End Try
   End Sub
 
+  ''' <summary>Takes a form that its own Load closed out of OpenForms, where Mono's Show puts it after that Load.</summary>
+  Private Shared ReadOnly SelnoDorNaLoad As EventHandler = Sub(venster, e) If DirectCast(venster, Form).IsDisposed Then GetType(Application).GetMethod("RemoveForm", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, {venster})
+
   Public Shared Sub StartAltijd()
     Try
       Fase = 0 : ErBnaam = ""
+      ' As on Windows, a form closed in its Load is no open form (Application.OpenForms("naam") finds the one that is)
+      Dim erbij = GetType(Application).GetEvent("FormAdded", BindingFlags.NonPublic Or BindingFlags.Static)
+      erbij?.GetRemoveMethod(True).Invoke(Nothing, {SelnoDorNaLoad}) : erbij?.GetAddMethod(True).Invoke(Nothing, {SelnoDorNaLoad})
 
       Fase = 10
       If Pad = Nothing Then
