@@ -18,6 +18,7 @@ Public Class BerekenTests
         Assert.Equal({"100", "3000.00"}, {SL(20, 1), SL(20, 3)})
         Assert.Equal({"410", "-1107.92"}, {SL(21, 1), SL(21, 3)})
         Assert.Equal("1892.08", SL(3, 5))
+        Assert.Equal({"3000.00", "17.24"}, {SL(4, 5), SL(5, 5)})   ' printed as Basissalaris / Basisuurloon
     End Sub
 
     <Fact>
@@ -100,5 +101,23 @@ Public Class BerekenTests
                           End Sub)
         Assert.StartsWith("LogiSal Demonstratie: U kunt in de DEMONSTRATIE-versie niet Berekenen in periode 4.", Assert.Single(Gezien))
         Assert.True(Kiesscherm().Visible)
+    End Sub
+
+    ''' <summary>
+    ''' Het berekenscherm dat zich in zijn Load sluit (demoperiode 4) staat daarna niet meer open,
+    ''' zodat Terug na een latere berekening het open berekenscherm weer toont.
+    ''' </summary>
+    <Fact>
+    Public Sub TerugNaGeweigerdePeriode_ToontHetBerekenschermWeer()
+        Dim kies = Kiesscherm()
+        MetInvoer(Sub()
+                      kies.Show()
+                      kies.Controls.Find("GPeriode", True)(0).Text = "4"
+                      Klik(kies, "CmdBereken_Click")
+                      kies.Controls.Find("GPeriode", True)(0).Text = "5"
+                      Klik(Bereken(), "CmdTerug_Click")
+                  End Sub)
+        Assert.Contains(Gezien, Function(g) g.Contains("niet Berekenen in periode 4."))
+        Assert.True(Scherm(Of frmEmolu)().Visible)
     End Sub
 End Class
