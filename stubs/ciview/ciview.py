@@ -1,7 +1,8 @@
 #!/usr/bin/python3
 """Stand-in for Windows' case-insensitive file system: a FUSE view over a real folder in which
 each part of a path is resolved without regard to case (OPENMODU.FIX finds openmodu.fix,
-RENLAVIO.exe finds renlavio.exe); a name that does not exist yet is created as given.
+RENLAVIO.exe finds renlavio.exe); a name that does not exist yet is created as given. A folder
+lists its names sorted without regard to case, as Windows' file system does.
 
     /usr/bin/python3 ciview.py FOLDER MOUNTPOINT        (runs in the background; fusermount -u MOUNTPOINT)
 """
@@ -36,7 +37,7 @@ class CaseInsensitiveView(Operations):
                                              'st_nlink', 'st_size', 'st_uid')}
 
     def readdir(self, path, fh):
-        return ['.', '..'] + os.listdir(self._real(path))
+        return ['.', '..'] + sorted(os.listdir(self._real(path)), key=str.upper)
 
     def readlink(self, path):
         return os.readlink(self._real(path))

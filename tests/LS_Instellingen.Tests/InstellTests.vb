@@ -47,15 +47,17 @@ Public Class InstellTests
         MaakWerkgever()
         Directory.CreateDirectory(Pad & "tmp123456789012")
         File.WriteAllText(Pad & "DEXWG.KOP", "")
+        File.Copy(Pad & W & "EM0002.dat", Pad & W & "EM0004.dat")
+        File.Copy(Pad & W & "EM0002.dat", Pad & W & "EM0003.dat")
         Draai("4", {Stap(Of frm_Reorg)(Sub(f) f.cmd_Start.PerformClick()), Stap(Of frm_Reorg)(Sub(f) f.Close())}, "OK")
-        Assert.StartsWith("LogiSal Reorganiseren: Reorganiseren is voltooid." & vbLf & "Werkgevers: 1. Werknemers: 2.", Gezien.Single.Replace(vbCrLf, vbLf))
+        Assert.StartsWith("LogiSal Reorganiseren: Reorganiseren is voltooid." & vbLf & "Werkgevers: 1. Werknemers: 4.", Gezien.Single.Replace(vbCrLf, vbLf))
         Assert.Equal({"""001 Werkgever Test"""}, File.ReadAllLines(Pad & "dexwg.kop"))
-        Assert.Equal({"""0001 Jansen, J.""", """0002 Pietersen, P."""}, File.ReadAllLines(Pad & W & "emdex.dat"))
+        Assert.Equal({"""0001 Jansen, J.""", """0002 Pietersen, P.""", """0003 Pietersen, P.""", """0004 Pietersen, P."""}, File.ReadAllLines(Pad & W & "emdex.dat"))
         For Each f In {"grt.dat", "grt2.dat", "lk.dat", "reser.dat", "afd.dat", "LK0001.dat", "TE0002.dat"}
             Assert.True(File.Exists(Pad & W & f), f)
         Next
         Assert.False(Directory.Exists(Pad & "tmp123456789012"))
-        Assert.StartsWith("""1*2*2*", File.ReadAllLines(Pad & "instel.kop")(24))
+        Assert.StartsWith("""1*4*4*", File.ReadAllLines(Pad & "instel.kop")(24))
     End Sub
 
     <Fact>
