@@ -1340,7 +1340,7 @@ namespace C1.Win.C1InputPanel {
                         object value = array.GetValue(0);
                         // Only the first element is checked, so an array of mixed element kinds is
                         // classified by its first element alone.
-                        if (value is string || value.GetType().IsValueType) {
+                        if (value is string || (value != null && value.GetType().IsValueType)) {
                             lookForList = false;
                         }
                     }
