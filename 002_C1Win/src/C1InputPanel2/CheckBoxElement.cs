@@ -122,13 +122,13 @@ namespace C1.Win.C1InputPanel2
         {
             if (this.input != null)
             {
-                if (this.Enabled != ((oldState & IFrameworkElement.ChangeFlags.Disabled) == IFrameworkElement.ChangeFlags.Disabled))
+                if (this.Enabled == ((oldState & IFrameworkElement.ChangeFlags.Disabled) == IFrameworkElement.ChangeFlags.Disabled))
                 {
                     this.input.Enabled = this.Enabled;
                     this.input.Invalidate();
                 }
 
-                if (this.Focusable != ((oldState & IFrameworkElement.ChangeFlags.NotFocusable) == IFrameworkElement.ChangeFlags.NotFocusable))
+                if (this.Focusable == ((oldState & IFrameworkElement.ChangeFlags.NotFocusable) == IFrameworkElement.ChangeFlags.NotFocusable))
                 {
                     this.input.TabStop = this.Focusable;
                     this.input.OnTabStopChanged();
