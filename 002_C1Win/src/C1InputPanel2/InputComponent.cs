@@ -693,6 +693,7 @@ namespace C1.Win.C1InputPanel2
 
                 if (boundField != value)
                 {
+                    object dataSource = boundDataSource;
                     // With no source there is nothing to bind yet. The field is only stored, and
                     // the DataSource setter uses it later.
                     if (boundDataSource == null)
@@ -702,11 +703,11 @@ namespace C1.Win.C1InputPanel2
                         {
                             // Rebind with the new field. On failure the component keeps the source
                             // but ends up with an empty field.
-                            SetDataBinding(boundDataSource, value);
+                            SetDataBinding(dataSource, value);
                         }
                         catch
                         {
-                            SetDataBinding(boundDataSource, string.Empty);
+                            SetDataBinding(dataSource, string.Empty);
                         }
                 }
             }
