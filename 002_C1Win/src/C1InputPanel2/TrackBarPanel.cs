@@ -363,7 +363,7 @@ namespace C1.Win.C1InputPanel2
             int baseSliderSize;
             int availSlideSize;
             int thumbSize;
-            double range = (double)(_maximum - _minimum);
+            double range = (double)Math.Max(_maximum - _minimum, 1);
             ElementPadding thumbMargin;
             if( GetLayoutOrientation() == Orientation.Horizontal )
             {
