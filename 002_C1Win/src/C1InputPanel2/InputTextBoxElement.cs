@@ -183,7 +183,7 @@ namespace C1.Win.C1InputPanel2
 
 		protected override void OnFlagsChanged(IFrameworkElement.ChangeFlags flags)
 		{
-			if (_textBox != null && IsEnabled() ^ ((flags & IFrameworkElement.ChangeFlags.Disabled) == IFrameworkElement.ChangeFlags.Disabled))
+			if (_textBox != null && IsEnabled() == ((flags & IFrameworkElement.ChangeFlags.Disabled) == IFrameworkElement.ChangeFlags.Disabled))
 			{
 				this.SetControlEnabled(_textBox.GetTextBox(), IsEnabled());
 			}
