@@ -1,4 +1,4 @@
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	using C1.Framework;
 	using System.Windows.Forms;

@@ -3,7 +3,7 @@ using System.Drawing;
 using System.Windows.Forms;
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
     /// <summary>
     /// Slider element for the track bar: a back button, a front button and a track panel holding

@@ -9,7 +9,7 @@ using System.Globalization;
 
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	internal class InputTimePickerElement : IInputElement
 	{

@@ -2,7 +2,7 @@ using System;
 
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	/// <summary>
 	/// Progress bar input wrapping a continuous ProgressElement with a default range of 0 to 100

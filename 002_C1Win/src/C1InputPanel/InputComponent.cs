@@ -11,7 +11,7 @@ using C1.Framework;
 using System.Globalization;
 using C1.Util.Localization;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
     [Designer("C1.Win.C1InputPanel.Design.InputComponentDesigner, C1.Win.C1InputPanel.4.Design")]
     [DesignTimeVisible(false)]
@@ -486,7 +486,7 @@ namespace C1.Win.C1InputPanel2
 
             InputUtil.Write(writer, "enabled", Enabled, true);
 
-            if (Visibility != C1.Win.C1InputPanel2.Visibility.Visible)
+            if (Visibility != C1.Win.C1InputPanel.Visibility.Visible)
                 writer.WriteAttributeString("visibility", Visibility.ToString());
 
             InputUtil.Write(writer, "toolTipText", ToolTipText, string.Empty);
@@ -498,7 +498,7 @@ namespace C1.Win.C1InputPanel2
             // Break is written only when it is not None, which is the value LoadFromXml uses when
             // the attribute is absent.
             if ((filter & ElementKind.Break) == 0)
-                if (Break != C1.Win.C1InputPanel2.BreakType.None)
+                if (Break != C1.Win.C1InputPanel.BreakType.None)
                     writer.WriteAttributeString("break", Break.ToString());
 
             if ((filter & ElementKind.Height) == 0)

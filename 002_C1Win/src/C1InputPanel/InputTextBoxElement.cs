@@ -5,7 +5,7 @@ using System.ComponentModel;
 using C1.Util.Win;
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	#region InputTextBoxElement
 

@@ -6,7 +6,7 @@ using System.Windows.Forms.VisualStyles;
 
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	/// <summary>
 	/// Radio button input: an image cell and a text cell docked in a panel, with Up/Down moving

@@ -4,7 +4,7 @@ using System.Drawing;
 using C1.Util.Win;
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	#region SplitButtonElement
 

@@ -4,7 +4,7 @@ using System.Windows.Forms;
 
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	/// <summary>
 	/// Root element of the input panel. It owns the theme StyleSet, the scrollable inner panel

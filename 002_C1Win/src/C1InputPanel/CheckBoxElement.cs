@@ -4,7 +4,7 @@ using System.Drawing;
 using C1.Framework;
 using System.Windows.Forms.VisualStyles;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	internal class CheckBoxElement : PanelBehaviorBase
 	{

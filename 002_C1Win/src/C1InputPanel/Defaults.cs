@@ -5,7 +5,7 @@ using C1.Framework;
 using System.Windows.Forms;
 using System.Windows.Forms.VisualStyles;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	#region Internal Colors and visual style helper
 

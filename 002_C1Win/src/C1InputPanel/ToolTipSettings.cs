@@ -1,6 +1,6 @@
 using System.Xml;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
     using System;
     using System.ComponentModel;
@@ -14,7 +14,7 @@ namespace C1.Win.C1InputPanel2
     /// protected. Properties whose default depends on another value use those pairs instead of a
     /// DefaultValue attribute.
     /// </summary>
-    [TypeConverter(typeof (C1.Win.C1InputPanel2.Design.GenericExpandableConverter))]
+    [TypeConverter(typeof (C1.Win.C1InputPanel.Design.GenericExpandableConverter))]
     public class ToolTipSettings
     {
         private ToolTipState toolTip;

@@ -2,7 +2,7 @@ using System;
 using System.Windows.Forms;
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	internal class InputPanelBehavior : PanelBehaviorBase 
 	{

@@ -1,4 +1,4 @@
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	/// <summary>
 	/// Per-panel state: three texts, a position and three flags.

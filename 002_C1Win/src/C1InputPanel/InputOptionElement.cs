@@ -1,6 +1,6 @@
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	/// <summary>
 	/// Option item of a combo box drop-down list: an outer list-item panel holding an ArrowGlyph

@@ -2,7 +2,7 @@ using System;
 
 using C1.Framework;
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	/// <summary>
 	/// Separator line input, styled as a menu separator in modal use and as a centered line on the

@@ -6,7 +6,7 @@ using System.Windows.Forms;
 using C1.Util.Localization;
 
 
-namespace C1.Win.C1InputPanel2
+namespace C1.Win.C1InputPanel
 {
 	#region InputGroupHeader
 	/// <summary>
