@@ -6,7 +6,7 @@ Imports SelnoDorDataClasses
 
 Partial Public Class GeneralFunctions
 
-#Region "OpenmođificeFile"
+#Region "OpenModuleFile"
 
     Private Shared Sub AddOpenModule(filePath As String, moduleName As String)
         Dim fileLines As List(Of String) = File.ReadAllLines(filePath).ToList()
