@@ -1,7 +1,0 @@
-Partial Class frm_Cumulatieven
-    Inherits System.Windows.Forms.Form
-
-#Region "Windows Form Designer generated code "
-#End Region
-
-End Class

@@ -1,6 +1,0 @@
-Imports SelnoDor
-
-Partial Class frm_LayoutOptions
-    Inherits System.Windows.Forms.Form
-
-End Class
