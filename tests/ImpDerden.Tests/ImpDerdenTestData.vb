@@ -52,7 +52,7 @@ Public Module ImpDerdenTestData
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Job 1: start screen, then employer 001 chosen.</summary>
+    ''' <summary>Start screen, then employer 001 chosen.</summary>
     Public Sub KiesWerkgever()
         F.Frm0Start.Show()
         Klik(F.Frm0Start.cmd_Volgende)
@@ -61,7 +61,7 @@ Public Module ImpDerdenTestData
         Klik(F.Frm1Wgkies.cmd_Volgende)
     End Sub
 
-    ''' <summary>Job 2: month period, the message folder, every message selected; Frm5LAcontr then checks them.</summary>
+    ''' <summary>Month period, the message folder, every message selected; Frm5LAcontr then checks them.</summary>
     Public Sub KiesBerichten(map As String)
         F.Frm2Tijdvak.lstLaTv.SelectedIndex = 1
         Klik(F.Frm2Tijdvak.cmd_Volgende)
@@ -71,7 +71,7 @@ Public Module ImpDerdenTestData
         Klik(F.Frm4Las.cmd_Volgende)
     End Sub
 
-    ''' <summary>Jobs 4 and 5: options (cash wage code, numbers taken over), then Frm7WgEmps makes the employees.</summary>
+    ''' <summary>Options (cash wage code, numbers taken over), then Frm7WgEmps makes the employees.</summary>
     Public Sub Importeer(Optional looncode As String = "150", Optional nummersMee As Boolean = False)
         Klik(F.Frm5LAcontr.cmd_Volgende)
         F.Frm6Opties.ChkLK.Checked = True : F.Frm6Opties.TxtLk.Text = looncode

@@ -1,4 +1,4 @@
-''' <summary>One test a job of LSExportNmbrs, then the rules the export rests on.</summary>
+''' <summary>The jobs of LSExportNmbrs, then the rules the export rests on.</summary>
 Public Class ExportTests
     Public Sub New()
         MaakWerkgevers()

@@ -1,4 +1,4 @@
-''' <summary>One test a job of the year-change wizard, each walked from the start form as a user does.</summary>
+''' <summary>The jobs of the year-change wizard, each walked from the start form as a user does.</summary>
 Public Class ImpAdmTests
     <Fact>
     Public Sub Start_VindtMapVorigJaarInHetRegisterEnControleertHetJaar()

@@ -1,4 +1,4 @@
-''' <summary>One test a job of PrintWerknemerGegevens, then its sort, export and name rules.</summary>
+''' <summary>The jobs of PrintWerknemerGegevens, then its sort, export and name rules.</summary>
 Public Class PrintTests
     Public Sub New()
         MaakWerkgever()

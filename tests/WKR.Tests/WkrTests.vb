@@ -1,4 +1,4 @@
-''' <summary>One test a job of the WKR module, each driven from the chooser as a user does.</summary>
+''' <summary>The jobs of the WKR module, each driven from the chooser as a user does.</summary>
 Public Class WkrTests
     <Fact>
     Public Sub Kiezen_OpentHoofdschermEnWeigertGeblokkeerdeAdministratie()

@@ -1,4 +1,4 @@
-''' <summary>One test a job of the employer module, each driven from the chooser as a user does.</summary>
+''' <summary>The jobs of the employer module, each driven from the chooser as a user does.</summary>
 <Collection("Wgmut")>
 Public Class WerkgeverTests
     <Fact>
