@@ -40,7 +40,7 @@ Public Class Frm1Tijdvak
             Fase = 192
             For nn = 1 To 13
                 Dim hVla As String = vla(nn)
-                If Year(Date.Today) = 2023 Then
+                If ditJaar = 2023 Then
                     ' Only the display text changes, for one calendar year. The start of the first
                     ' four-week period moves one day.
                     If hVla = "1 = 01/01 tm 29/01" Then hVla = "1 = 02/01 tm 29/01"
@@ -220,6 +220,7 @@ Public Class Frm1Tijdvak
             ' This runs the same checks and period setup as Volgende, with only AllTheWay set
             ' first.
             AllTheWay = True : CmdOk_Click(sender, e)
+            If Me.Visible Then AllTheWay = False
         Catch ex As Exception
             ErModule = "APGolp - FrmTijdvak - cmdSnel_click" : ErPres()
         End Try
@@ -272,7 +273,8 @@ Public Class Frm1Tijdvak
             Fase = 5 : MessBody = Oude : MessKop = "RENLAVIO Intrekkingen"
             InpBoxAntw = Interaction.InputBox(MessBody, MessKop)
             Dim hnr As String = InpBoxAntw.ToString : Fase = 7
-            ' An empty answer, from Cancel or a blank entry, becomes "0000". "7" becomes "0007".
+            ' An empty answer, from Cancel or a blank entry, adds nothing. "7" becomes "0007".
+            If Trim(hnr) = "" Then Exit Sub
             Do Until Len(hnr) >= 4
                 hnr = "0" & hnr
             Loop
