@@ -2104,7 +2104,7 @@ Public Class Frm2Log1
 
                         Producti = WG(22 + Regel * 30)
                         Producti = Trim(UCase(Producti))
-                        If Producti = "P" Or Strings.Left(Producti, 2) = "WNS" Or Trim(Producti) = "" Or Trim(UCase(Producti)) = "OV" Then
+                        If Producti = "P" Or Strings.Left(Producti, 3) = "WNS" Or Trim(Producti) = "" Or Trim(UCase(Producti)) = "OV" Then
                             Producti = ""
                         End If
 
@@ -2230,6 +2230,7 @@ Public Class Frm2Log1
             AGPi = 0
             For EmppT = 0 To 9
                 If Len(Trim(ResStam(EmppT, 25))) > 4 Then
+                    DifBrutoSomRenlavioMaar0750 = 0
                     Producti = Trim(ResStam(EmppT, 25))
                     GejTel = 0
                     For j = 1 To PCodelaatste
@@ -2249,8 +2250,8 @@ Public Class Frm2Log1
 
                     If GejTel <> 0 Then
 
-                        i = 419
-                        Do Until SL(i, 1) = "eindeslip"
+                        i = 19
+                        Do Until UCase(SL(i, 1)) = "EINDESLIP"
 
                             i = i + 1
                             Fase = 311
