@@ -262,16 +262,18 @@ Public Class Frm3Log2
                 Fase = 8
                 ' In eerste Xnr bepaal de Tijdvakken en de rubrieksnummers
                 Z1 = ZoekInX("<datumAanvangTijdvak>", TA1, TA2)
-                ' Exit For rather than GoTo Volgende, so a file without a period start date also
-                ' ends the processing of every remaining file.
+                ' GoTo Volgende, so a file without a period start date is logged and skipped while
+                ' the remaining files are still processed.
                 If Z1 = 0 Then
                     ' Deze situatie komt wel degelijk voor, als de aangifte wat geklemd heeft.
-                    Exit For
+                    LL.Items.Add("GEEN ELEMENT datumAanvangTijdvak GEVONDEN.")
+                    GoTo Volgende
                 End If
                 van = Mid(Ber(Z1), P1, P2 - P1)
                 Z2 = ZoekInX("<datumEindeTijdvak>", TA1, TA2)
                 If Z2 = 0 Then
-                    Exit For
+                    LL.Items.Add("GEEN ELEMENT datumEindeTijdvak GEVONDEN.")
+                    GoTo Volgende
                 End If
                 tot = Mid(Ber(Z2), P1, P2 - P1)
                 PerX = 99
@@ -451,6 +453,7 @@ Volgende2:
 
                                     ' Als de sofi niet gevonden wordt lukt de koppeling naar zijn historie ook niet meer.
                                     Fase = 3281
+                                    EmpX = 0
 
                                     ' Tel de NumIV, SofiNr, en Personeelsnr's die we bij de huidige lijst niet gevonden hebben
                                     IntrekTeller(PerX) += 1
@@ -638,6 +641,7 @@ Volgende:
                 ' is made. A difference sets it to 1.
                 If TeKorrigerenTV(Xnr) = 4 Then
                     LTe = "Periode " & IntegerToString(Xnr + 1) & " wordt op uw verzoek geheel opnieuw aangegeven."
+                    LL.Items.Add(LTe)
                 Else
                     Fase = 82
                     LL.Items.Add("Periode " & IntegerToString(Xnr + 1))
@@ -782,7 +786,7 @@ Volgende:
                 End If
             Next L4
             If L2 = 0 Then
-                LTe = "Werknemer " & EmpDex(L4).ToString & " niet gevonden in index. "
+                LTe = "Werknemer " & EmpX.ToString & " niet gevonden in index. "
                 LL.Items.Add(LTe)
                 LL.Items.Add(".")
                 LTe = "DOE DE AANGIFTE VAN PERIODE " & (PerX + 1).ToString & " OPNIEUW VOOR U MET DEZE PERIODE VERDER GAAT"
