@@ -118,6 +118,13 @@ Partial Public Class Frm4Afzender
                     Exit Sub
                 End If
             End If
+            ' Clearing AllTheWay stops the Shown handler from re-running this step automatically
+            ' after a validation failure.
+            If txtRenlavioRelatienr.Text = "" Or txtRenlavioRelatienr.Text = " " Or txtRenlavioRelatienr.Text = "0000000" Then
+                AllTheWay = False
+                MessageBox.Show("Geef het relatienummer op.")
+                Exit Sub
+            End If
             Fase = 217
             If WG(13) <> txtWgAansluitnr.Text Then
                 WG(13) = txtWgAansluitnr.Text
@@ -166,6 +173,7 @@ Partial Public Class Frm4Afzender
                     Fase = 19
                     If WG(33).Substring(2, 7) <> txtRenlavioRelatienr.Text Then
                         WG(33) = WG(33).Substring(0, 2) + txtRenlavioRelatienr.Text
+                        WgStamGewijzigd = True
                     End If
                 End If
                 If Mid(WG(40), 31, 1) <> "W" Then
@@ -196,13 +204,6 @@ Partial Public Class Frm4Afzender
 
 #Region "Regels relatienummer"
             Fase = 300
-            ' Clearing AllTheWay stops the Shown handler from re-running this step automatically
-            ' after a validation failure.
-            If txtRenlavioRelatienr.Text = "" Or txtRenlavioRelatienr.Text = " " Or txtRenlavioRelatienr.Text = "0000000" Then
-                AllTheWay = False
-                MessageBox.Show("Geef het relatienummer op.")
-                Exit Sub
-            End If
 
             Fase = 304
             Fase = 317
@@ -317,39 +318,39 @@ Partial Public Class Frm4Afzender
             Dim Xp As String = "sbc."
 
             Dim MaandDag As Integer = 0
+            Dim Nu As Date = Now
 
             ' yKenmerk has the form "sbc.M<relation>.yyyyMMdd.HH.mm.ss." and X has the form
             ' "yyyy-MM-ddTHH:mm:ss".
             yKenmerk &= Xp & "M" & xRenlavioRelatie & "."
-            ' The date and time parts come from separate reads of the clock, so they can disagree
-            ' across a midnight or minute boundary.
-            X = Year(Now()).ToString
+            ' The date and time parts come from one read of the clock.
+            X = Year(Nu).ToString
             'yKenmerk/X Jaar
             yKenmerk &= X
             X &= "-"
             ' Adding 100 and keeping the right 2 digits gives a two-digit value with a leading
             ' zero, so month 3 becomes 103 and then "03".
-            MaandDag = Month(Now) + 100
+            MaandDag = Month(Nu) + 100
             'X Jaar/Maand
             X &= Strings.Right(IntegerToString(MaandDag), 2)
             X &= "-"
             'yKenmerk Jaar/Maand
             yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2)
-            MaandDag = Now.Day + 100
+            MaandDag = Nu.Day + 100
             X &= Strings.Right(IntegerToString(MaandDag), 2)
             yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2) & "."
             X &= "T"
 
             'tijd
-            MaandDag = TimeOfDay.Hour + 100
+            MaandDag = Nu.Hour + 100
             X &= Strings.Right(IntegerToString(MaandDag), 2)
             X &= ":"
             yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2) & "."
-            MaandDag = TimeOfDay.Minute + 100
+            MaandDag = Nu.Minute + 100
             X &= Strings.Right(IntegerToString(MaandDag), 2)
             X &= ":"
             yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2) & "."
-            MaandDag = TimeOfDay.Second + 100
+            MaandDag = Nu.Second + 100
             X &= Strings.Right(IntegerToString(MaandDag), 2)
 
             yKenmerk &= Strings.Right(IntegerToString(MaandDag), 2) & "."
