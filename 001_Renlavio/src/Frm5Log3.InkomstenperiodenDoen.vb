@@ -46,6 +46,7 @@ Partial Public Class Frm5Log3
                     Else
                         Fase = 6056
                         Dim IX As Integer
+                        oId = -1
                         ' Picks the first of the 13 periods in LaTV whose start and end enclose
                         ' the booking date, both ends inclusive. QQ is the number of days from the
                         ' period start to the booking date, and KK is the number of days from the
