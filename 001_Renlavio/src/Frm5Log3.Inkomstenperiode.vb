@@ -22,6 +22,7 @@ Partial Public Class Frm5Log3
                 Exit Sub
             End If
             DatEersteDag = ""
+            Ct = 0
             Writer.WriteLine(Tabs(4) & "<inkomstenperiode>")
 
             ' This is a plain string comparison. It is chronological only because both dates are
@@ -259,6 +260,7 @@ Partial Public Class Frm5Log3
                 If CaCo = "0018" Or CaCo = "0019" Then V138018 = True
 
                 If V138018 Then
+                    Ct = ConvertToInt32(olpInformatie.beroepenCode)
                     If Val(olpInformatie.beroepenCode) <> 690 AndAlso (Val(olpInformatie.beroepenCode) < 600 Or Val(olpInformatie.beroepenCode) > 681) Then
                         LTe = "FATAAL: Code beroep =" & Ct.ToString & " maar moet zijn van 600 tm 681."
                         LL.Items.Add(LTe)
