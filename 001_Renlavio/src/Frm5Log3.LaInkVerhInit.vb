@@ -401,7 +401,7 @@ Partial Public Class Frm5Log3
                             LTe = "<Str> te lang (max 9). " & Oude
                             LL.Items.Add(LTe)
                         End If
-                        Writer.WriteLine(Tabs(7) & "<HuisNr>{0}</HuisNr>", TekenCheck(Oude, 6))
+                        Writer.WriteLine(Tabs(7) & "<HuisNr>{0}</HuisNr>", TekenCheck(Oude, 9))
                         Fase = 42
                         Oude = Emp(5)
                         If Len(Oude) > 9 Then
@@ -582,7 +582,7 @@ Partial Public Class Frm5Log3
             If Oude <> "X" Then
                 Writer.WriteLine(Tabs(6) & "<CdInvlVpl>{0}</CdInvlVpl>", Oude)
             End If
-            If Oude = "C" And Not OudeBollean Then
+            If Oude = "D" And Not OudeBollean Then
                 LTe = "FATAAL: CODE INVLOED VERZPLICHT IS DGA MAAR INKOMENSCODE IS GEEN 17."
                 LL.Items.Add(LTe)
                 FataalFout = True
@@ -714,7 +714,7 @@ Partial Public Class Frm5Log3
                 End If
 
                 Dim PtPerc As Double
-                PtPerc = AfrondXDec(UrenWerk * 100 / AantUNormWk(EN, gtv), 2)
+                PtPerc = AfrondXDec(UrenWerk * 100 / UrenNorm, 2)
                 ' 2021 nieuw , gewerkte uren
                 Fase = 609
                 X = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab
