@@ -127,10 +127,10 @@ Partial Public Class Frm5Log3
             Fase = 201
             For h2 = 1 To PCodelaatste
                 PaPremieTot = 0
-                ' The test is on h2, not h1: for a PPA-A or PPA-B product this sums columns 1 and
-                ' 2 of every product slot, and for any other product PaPremieTot stays 0.
+                ' The test is on h1: this sums columns 1 and 2 of every PPA-A and PPA-B
+                ' product slot.
                 For h1 = 1 To PCodelaatste
-                    If ProductCode(h2) = "RENLAVIO-PPA-A" Or ProductCode(h2) = "RENLAVIO-PPA-B" Then
+                    If ProductCode(h1) = "RENLAVIO-PPA-A" Or ProductCode(h1) = "RENLAVIO-PPA-B" Then
                         PaPremieTot += PA(h1, 1, EmpT, GTV) + PA(h1, 2, EmpT, GTV)
                     End If
                 Next
