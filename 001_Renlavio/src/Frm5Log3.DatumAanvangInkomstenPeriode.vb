@@ -50,7 +50,7 @@ Partial Public Class Frm5Log3
                 Else
                     ' oDatIK is read as yyyy-MM-dd; a later employment start replaces the period
                     ' start, e.g. "2024-03-15" becomes "15/03/2024".
-                    Dim oDatIK As String = DatumAanvangInkVerhoudingEmp(EN, GTV)
+                    Dim oDatIK As String = DatumAanvangInkVerhoudingEmp(daEN, daGTV)
                     Getal = DateDiff("d", CDatum(oDatIK, "00/00/0000"), dDatAlid)
                     If Getal < 0 Then
                         dDatAlid = oDatIK.Substring(8, 2) & "/" & oDatIK.Substring(5, 2) & "/" & oDatIK.Substring(0, 4)
@@ -61,14 +61,14 @@ Partial Public Class Frm5Log3
             SelnoDor.GeneralFunctions.Fase = 702
             DaAangekomen = True
             ' Did(daEN, daGTV) is used only when it lies on or after dDatAlid and on or before
-            ' LaTV(GTV, 1); otherwise dDatAlid is used.
+            ' LaTV(daGTV, 1); otherwise dDatAlid is used.
             Getal = DateDiff("d", CDatum(Did(daEN, daGTV), "00/00/0000"), CDatum(dDatAlid, "00/00/0000"))
             If Getal > 0 Then
                 DaAangekomen = False
             End If
             SelnoDor.GeneralFunctions.Fase = 703
             If DaAangekomen Then
-                Getal = DateDiff("d", CDatum(Did(daEN, daGTV), "00/00/0000"), CDatum(LaTV(GTV, 1), "00/00/0000"))
+                Getal = DateDiff("d", CDatum(Did(daEN, daGTV), "00/00/0000"), CDatum(LaTV(daGTV, 1), "00/00/0000"))
                 If Getal < 0 Then
                     DaAangekomen = False
                 End If
