@@ -75,9 +75,9 @@ Partial Public Class Frm5Log3
             Fase = 104
 
             ErBnaam = Pad & WgNr & "\apgxml.tmp"
-            ' CreateText overwrites an earlier apgxml.tmp; AutoFlush puts every line on disk as it
+            ' The writer overwrites an earlier apgxml.tmp; AutoFlush puts every line on disk as it
             ' is written.
-            Writer = File.CreateText(ErBnaam)
+            Writer = New StreamWriter(ErBnaam, False, System.Text.Encoding.GetEncoding("ISO-8859-1"))
             Writer.AutoFlush = True
 
             Fase = 109
@@ -218,6 +218,7 @@ Partial Public Class Frm5Log3
             ' Reached only when the whole file was written; an exception skips it.
             AangifteZien = Pad & WgNr & "\apgxml.tmp"
         Catch ex As Exception
+            If Writer IsNot Nothing Then Writer.Close()
             ErModule = "APGolp - FrmLog3 - SubLog3Actief"
             ErPres()
         End Try
