@@ -232,7 +232,7 @@ Partial Public Class Frm6PrLA
             Cursor = Cursors.WaitCursor : cmdPrint.Enabled = False : Refresh()
             CP.Print()
             Cursor = Cursors.Default : cmdPrint.Enabled = True
-        Catch ex As Exception : ErModule = "APGolp - FrmPrPa - CmdPrint_Click" : ErPres()
+        Catch ex As Exception : Cursor = Cursors.Default : cmdPrint.Enabled = True : ErModule = "APGolp - FrmPrPa - CmdPrint_Click" : ErPres()
         End Try
     End Sub
     Private Sub cmdSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSetup.Click
@@ -866,12 +866,11 @@ Partial Public Class Frm6PrLA
                 Oude = Strings.Left(Oude, Len(Oude) - 4) : XKenmerk = Oude
                 bestand = AangifteZien
             Else
-                ' This is a single-line If continued over three lines. Both the suffix strip and
-                ' the full-path xml name happen only when XKenmerk ends in ".XLH". Otherwise xml
-                ' keeps the bare XKenmerk from above.
+                ' The suffix strip happens only when XKenmerk ends in ".XLH". The full-path xml
+                ' name is always built from the resulting XKenmerk.
                 If Strings.Right(XKenmerk.ToUpper, 4) = ".XLH" Then _
-                   XKenmerk = XKenmerk.Substring(0, XKenmerk.Length - 4) : _
-                    xml = Pad & WgNr & "\" & XKenmerk & ".xml"
+                   XKenmerk = XKenmerk.Substring(0, XKenmerk.Length - 4)
+                xml = Pad & WgNr & "\" & XKenmerk & ".xml"
 
                 bestand = Pad & WgNr & "\" & "apgxml.tmp"
 
@@ -925,7 +924,7 @@ Partial Public Class Frm6PrLA
     ''' </summary>
     Private Sub CmdEinde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEinde.Click
         Try
-            If JopBel Then Me.Close()
+            If JopBel Then Me.Close() : Exit Sub
 
             If VanHist Then
                 FrmHist.Show()
@@ -964,8 +963,8 @@ Partial Public Class Frm6PrLA
     End Sub
     Sub XmlOpslaanOpSchijf(XmlOpslagPlaats As String)
         Try
-            ' "C:\" is used when the WG(36) folder does not exist.
-            If Not Directory.Exists(WG(36)) Then XmlOpslagPlaats = "C:\"
+            ' "C:\" is used when the given folder does not exist.
+            If Not Directory.Exists(XmlOpslagPlaats) Then XmlOpslagPlaats = "C:\"
             If VanHist Then
                 Oude = AangifteZien : Dim VindSlash, Laatste As Integer
                 Do
