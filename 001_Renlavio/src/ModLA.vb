@@ -85,9 +85,9 @@ Module ModLA
             PCodelaatste = 0 : PAvoorRENLAVIO = False
             For Lp1 = 1 To LvpLaatste
                 ' Keeps only codes of at least six characters, with no '*', starting with RENLAVIO in
-                ' any case, except the exact code RENLAVIO-SFBW-BW. The length test comes first, so
-                ' Substring(0, 3) never runs on a shorter string.
-                If Len(lvp6(Lp1, 4)) < 6 OrElse InStr(lvp6(Lp1, 4), "*") > 0 OrElse lvp6(Lp1, 4).Substring(0, Lnkl).ToUpper <> A OrElse lvp6(Lp1, 4).Trim = "RENLAVIO-SFBW-BW" Then GoTo 40
+                ' any case, except the exact code RENLAVIO-SFBW-BW. Left takes at most the whole
+                ' string, so a code shorter than Lnkl cannot throw.
+                If Len(lvp6(Lp1, 4)) < 6 OrElse InStr(lvp6(Lp1, 4), "*") > 0 OrElse Left(lvp6(Lp1, 4), Lnkl).ToUpper <> A OrElse lvp6(Lp1, 4).Trim = "RENLAVIO-SFBW-BW" Then GoTo 40
                 Fout = 0
                 ' A code already in ProductCode is not added again, so codes keep the order of
                 ' their first appearance. The duplicate test compares untrimmed values, and
@@ -269,7 +269,7 @@ Module ModLA
             Do While ErBnaam <> ""
                 If ErBnaam <> "." And ErBnaam <> ".." Then
                     ' The prefix test is case-sensitive, while the extension test is not.
-                    If ErBnaam.Substring(0, 5) = "sbc.M" And Right(ErBnaam.ToUpper, 4) = ".XLH" Then
+                    If Left(ErBnaam, 5) = "sbc.M" And Right(ErBnaam.ToUpper, 4) = ".XLH" Then
                         LBv = LBv + 1
                         XLHs(LBv) = ErBnaam
                     End If
