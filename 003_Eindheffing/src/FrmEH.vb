@@ -109,6 +109,7 @@ Public Class FrmEH
             Try
                 ErBnaam = Pad & "eindhefju.fix"
                 Fase = 503
+                ReDim St(70, 7)
                 Using MyReader As New StreamReader(ErBnaam)
                     Do While MyReader.EndOfStream = False
                         Sterin = MyReader.ReadLine.Replace(Chr(34), "").Split(New [Char]() {";"c})
@@ -1593,11 +1594,11 @@ Public Class FrmEH
             LblBoekjaar.Visible = False
             Gboekjaar.Visible = False
 
-            ' Select Case takes the first matching Case. Index 7 therefore ends here with the
+            ' Select Case takes the first matching Case. Index 1 therefore ends here with the
             ' message and never reaches Case 1, 7, 8, 9 or the label updates below. Index 15 does
             ' not occur in the list.
             Select Case LstCat.SelectedIndex
-                Case 2, 3, 4, 7, 15
+                Case 1, 2, 3, 4, 6, 12, 15
                     MsgBox("Optie is niet meer beschikbaar", (MsgBoxStyle.OkOnly), "U kiest voor Vrij")
                     Exit Sub
                 Case 0
@@ -1676,6 +1677,7 @@ Public Class FrmEH
 
     Private Sub DtpPerDatum_CloseUp(sender As System.Object, e As System.EventArgs) Handles DtpPerDatum.CloseUp
         Try
+            AddHandler DtpPerDatum.ValueChanged, AddressOf DtpPerDatum_ValueChanged
             DtpPerDatum_ValueChanged(sender, System.EventArgs.Empty)
 
         Catch ex As Exception
