@@ -297,6 +297,8 @@ Public Class FrmPrES
             cmdPrint.Enabled = True ' Bedbutton
         Catch ex As Exception
             ErModule = "Eindheffing - FrmPrint - CmdPrint"
+            Me.Cursor = Cursors.Default        ' Bedbutton
+            cmdPrint.Enabled = True ' Bedbutton
             ErPres()
         End Try
 
@@ -309,7 +311,7 @@ Public Class FrmPrES
             ' The tooltip appears only when a printer name is set and is not "0", and stays for
             ' 2000ms.
             If instellingen.printerNaam <> "" And instellingen.printerNaam <> "0" Then
-                ToolTip1.Show("Direct naar " + instellingen.printerNaam, Me, System.Windows.Forms.Control.MousePosition.X, System.Windows.Forms.Control.MousePosition.Y, 2000)
+                ToolTip1.Show("Direct naar " + instellingen.printerNaam, Me, Me.PointToClient(System.Windows.Forms.Control.MousePosition).X, Me.PointToClient(System.Windows.Forms.Control.MousePosition).Y, 2000)
             End If
         Catch ex As Exception
             ErModule = "Eindheffing - FrmPrint - CmdPrint_MouseHover"
