@@ -232,6 +232,7 @@ Public Class FrmSubs
                         Oude += "U mag (van LogiSal) dus wel handmatig bedragen boeken in eerdere perioden."
                         Oude += vbCr
                         Oude += "Als u alles boekt in periode 1 dan verrekent LogiSal zoveel mogelijk in periode 1. De rest in periode 2 enz."
+                        MsgBox(Oude, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Speur en ontwikkelingswerk")
                     End If
             End Select
 
@@ -394,8 +395,8 @@ Public Class FrmSubs
             SBlaatste = 0
 
             Fase = 3
-            ' The constructor throws when the file does not exist yet. The Catch below clears the
-            ' error without reporting it, so an employer without bookings has SBlaatste 0.
+            ' The constructor throws when the file does not exist yet. The first Catch below clears
+            ' that error without reporting it, so an employer without bookings has SBlaatste 0.
             Dim myfile As New IO.StreamReader(ErBnaam)
             Dim ly As Integer
 
@@ -423,9 +424,12 @@ Public Class FrmSubs
                     SBlaatste = ly
                 Loop
             End Using
-        Catch ex As Exception
+        Catch ex As Exception When TypeOf ex Is IO.FileNotFoundException OrElse TypeOf ex Is IO.DirectoryNotFoundException
             ErModule = "EHdn - FrmSubs - SubsHaal"
             Err.Clear()
+        Catch ex As Exception
+            ErModule = "EHdn - FrmSubs - SubsHaal"
+            Throw
         End Try
     End Sub
 
@@ -610,8 +614,9 @@ Public Class FrmSubs
 
     Private Sub DtpPerDatum_CloseUp(sender As Object, e As EventArgs) Handles DtpPerDatum.CloseUp
         Try
-            ' Applies the date chosen in the calendar, which ValueChanged skipped while its
-            ' handler was detached.
+            ' Reattaches the handler and applies the date chosen in the calendar, which
+            ' ValueChanged skipped while its handler was detached.
+            AddHandler Me.DtpPerDatum.ValueChanged, AddressOf DtpPerDatum_ValueChanged
             DtpPerDatum_ValueChanged(sender, System.EventArgs.Empty)
         Catch ex As Exception
             ErModule = "Eindheffing DN - FrmSubs - DtpPerDatum_CloseUp"
