@@ -98,7 +98,11 @@ Module ModBas
             ' Any failure, including a missing file, leaves EHBLaatste at 0. Rows read before the
             ' failure stay in EHB.
             EHBLaatste = 0
-            Err.Clear()
+            If TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is DirectoryNotFoundException Then
+                Err.Clear()
+            Else
+                ErPres()
+            End If
         End Try
     End Sub
 
@@ -110,6 +114,7 @@ Module ModBas
 
         Try
             Fase = 1
+            Array.Clear(SB, 0, 6006)
             ErBnaam = Pad & WgNr & "\" & WgNr & "SUBS.DAT"
             Fase = 3
 
@@ -132,7 +137,11 @@ Module ModBas
             ErModule = "EHdn - FrmEH - Subsidieshalen"
             ' Any failure, including a missing file, leaves SBlaatste at 0.
             SBlaatste = 0
-            Err.Clear()
+            If TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is DirectoryNotFoundException Then
+                Err.Clear()
+            Else
+                ErPres()
+            End If
         End Try
     End Sub
 
