@@ -62,11 +62,10 @@ Public Class frm_KiesWerknemer
             Fase = 0
             ErBnaam = ""
             If e.KeyCode = Keys.Return Then 'Verspring Field to Field by pressing Enter
-                If Me.ActiveControl.Name <> "txt_Zoek" Or Me.ActiveControl.Name <> "lst_Werknemers" Then
+                If Me.ActiveControl.Name <> "txt_Zoek" And Me.ActiveControl.Name <> "lst_WerkNemers" Then
                     SendKeys.Send("{TAB}")
+                    e.SuppressKeyPress = True
                 End If
-
-                e.SuppressKeyPress = True
             ElseIf e.KeyCode = 113 Or e.KeyCode = 112 Then
                 Help.ShowHelp(Me, "https://support.example/kennisbank/werknemer-algemeen-logisal")
                 e.SuppressKeyPress = True
