@@ -66,6 +66,8 @@ Public Class frm_LBverklaring
             Cursor = Cursors.Default
             cmdPrint.Enabled = True
         Catch ex As Exception
+            Cursor = Cursors.Default
+            cmdPrint.Enabled = True
             ErModule = "Empl - frm_LBverklaring -  CmdPrint_Click"
             ErPres()
         End Try
