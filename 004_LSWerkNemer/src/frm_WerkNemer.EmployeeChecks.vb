@@ -458,7 +458,7 @@ Partial Public Class frm_WerkNemer
                 If chkJaarurennorm.Checked = True Then
                     MessageBox.Show("Als Jaaruurennorm aan staat kan werknemer geen oproepkracht zijn. ", "Controle WAB/AWf", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     tbc_WerkNemer.SelectedTab = tpg_Sociaal
-                    cbo_AardArbVerh.Select()
+                    cbo_InvloedVerzekeringsPlicht.Select()
                     Return False
                 End If
             End If
