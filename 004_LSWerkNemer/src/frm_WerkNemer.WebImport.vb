@@ -56,11 +56,12 @@ Partial Public Class frm_WerkNemer
                     Dim ImpZipEntry As C1.C1Zip.C1ZipEntry = ImpZip.Entries(0)
                     Dim AantalBestanden As Integer = ImpZip.Entries.Count
                     Fase = 651
+                    Try
                     For Each Entry2 As C1.C1Zip.C1ZipEntry In ImpZip.Entries
                         Fase = 66
                         Dim r = Entry2.OpenReader
                         Fase = 661
-                        Dim FileStreamReader As New StreamReader(r)
+                        Using FileStreamReader As New StreamReader(r)
                         Fase = 67
                         Do While Not FileStreamReader.EndOfStream
                             Ber(BerTeller) = FileStreamReader.ReadLine.Trim
@@ -71,8 +72,11 @@ Partial Public Class frm_WerkNemer
                         ' each other in Ber from index 1. BerLaatste ends one past the last line
                         ' written: with 3 lines in total it is 4.
                         BerLaatste = BerTeller
-                        FileStreamReader.Close()
+                        End Using
                     Next
+                    Finally
+                        ImpZip.Close()
+                    End Try
                 End If
 
                 ' StatusImport stays True while the fields are filled, and it is reset both at the
@@ -248,7 +252,7 @@ Partial Public Class frm_WerkNemer
                     cbo_InvloedVerzekeringsPlicht.SelectedIndex = 5
                 End If
 
-                Fase = 3160 : BspElfproef = GetValueFromArray("AutoZaak", 10, BerLaatste)
+                Fase = 3160 : BspElfproef = GetValueFromArray("AutoZaak", 10, BerLaatste).Replace(",", ".")
                 If Val(BspElfproef) > 0.0 Then
                     WlkLaatste += 1
                     Wlk(1, WlkLaatste) = "118"

@@ -39,6 +39,11 @@ Namespace C1.C1Zip
             _batch = Nothing
         End Sub
 
+        ''' <summary>Closes the zip file: a batch still open is written; the file is not held open otherwise.</summary>
+        Public Sub Close()
+            CloseBatch()
+        End Sub
+
         ''' <summary>Runs an action on the open zip: the batch, or the file read and saved again.</summary>
         Friend Sub Change(ByVal action As Action(Of ZipFile))
             If _batch IsNot Nothing Then
