@@ -42,6 +42,7 @@ Partial Public Class frm_WerkNemer
         Catch ex As Exception
             ErModule = "Emp-frm_Werknemer-cmd_StamKaart_Click"
             ErPres()
+            KnoppenAan()
         End Try
     End Sub
 
@@ -65,6 +66,7 @@ Partial Public Class frm_WerkNemer
                 If snelEruit = True Then
                     lst_LoonHeffingTijdvak1.SelectedIndex = 2
                 ElseIf MessageBox.Show("Loonheffingskorting niet (juist) ingevuld!", "Invoercontrole", MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.Cancel Then
+                    lst_LoonHeffingTijdvak1.SelectedIndex = 2
                     lgs_LoonHeffingTijdvak1.Text = "01-01"
                     snelEruit = True
                 Else
@@ -274,6 +276,8 @@ Partial Public Class frm_WerkNemer
         Catch ex As Exception
             ErModule = "Emp-frm_Werknemer-cmd_Rooster_Click"
             ErPres()
+        Finally
+            wf.Dispose()
         End Try
     End Sub
 
