@@ -296,7 +296,7 @@ Partial Public Class frm_WerkNemer
             ' it.
             If Convert.ToInt32(chk_Nedeco.Checked) <> ConvertToInt32(Emp(58).Substring(10, 1)) AndAlso SlipCheck() Then
                 If MessageBox.Show("U wijzigt 30%-regeling terwijl er al salarisspecificaties zijn." & Environment.NewLine & "Wilt u deze wijziging doorzetten?", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
-                    chk_Nedeco.Checked = Convert.ToBoolean(Emp(58).Substring(10, 1))
+                    chk_Nedeco.Checked = ConvertToInt32(Emp(58).Substring(10, 1)) <> 0
                 End If
             End If
         Catch ex As Exception
@@ -333,9 +333,9 @@ Partial Public Class frm_WerkNemer
             Fase = 0
             If Convert.ToInt32(chk_SporterBuitenland.Checked) <> ConvertToInt32(Emp(79)) AndAlso SlipCheck() Then
                 If MessageBox.Show("U wijzigt BEROEPSSPORTER BUITENLAND terwijl er al salarisspecificaties zijn." & Environment.NewLine & "Bij wijziging van deze status adviseren wij een nieuwe werknemer te maken." & Environment.NewLine & "Wilt u deze wijziging doorzetten?", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
-                    ' On No the box is set to False, not to the stored Emp(79), and Exit Sub skips
+                    ' On No the box is restored to the stored Emp(79), and Exit Sub skips
                     ' the insurance notice.
-                    chk_SporterBuitenland.Checked = False
+                    chk_SporterBuitenland.Checked = ConvertToInt32(Emp(79)) <> 0
                     Exit Sub
                 End If
             End If
