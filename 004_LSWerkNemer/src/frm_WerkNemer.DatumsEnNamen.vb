@@ -53,13 +53,13 @@ Partial Public Class frm_WerkNemer
             ErBnaam = ""
             Fase = 0
             If Not lgs_GeboorteDatum.IsEmpty Then
-                ' Only years before 1900 and the current year are rejected here. The year is taken
+                ' Years before 1900 and from the current year on are rejected here. The year is taken
                 ' from the local clock.
                 If lgs_GeboorteDatum.DatumAsJaar < 1900 Then
                     MessageBox.Show("Werknemer kan niet geboren zijn voor 1900.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     lgs_GeboorteDatum.Reset(False)
                     lgs_GeboorteDatum.Focus()
-                ElseIf lgs_GeboorteDatum.DatumAsJaar = Now.Year Then
+                ElseIf lgs_GeboorteDatum.DatumAsJaar >= Now.Year Then
                     MessageBox.Show("Werknemer kan niet geboren zijn in dit jaar.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     lgs_GeboorteDatum.Reset(False)
                     lgs_GeboorteDatum.Focus()
@@ -155,7 +155,7 @@ Partial Public Class frm_WerkNemer
                     rdbGP8085100.Visible = True
                 End If
             Else
-                showGroepspensioen = False
+                showGroepspensioen = Sgbu
             End If
 
             ' From 60 on, the group and the not-applicable option show for every sector, even when
@@ -536,10 +536,12 @@ Partial Public Class frm_WerkNemer
                 PrtMel.PrintOnderdeel = frm_PrintWerknemer.Onderdeel.PrintMeldingSocialeVerz
                 PrtMel.PrintGegevens = gegevens
                 PrtMel.ShowDialog()
+                PrtMel.Dispose()
 
             End With
             KnoppenAan()
         Catch ex As Exception
+            KnoppenAan()
             ErModule = "Emp-frm_Werknemer-cmd_MsvPrint_Click"
             ErPres()
         End Try
