@@ -306,9 +306,9 @@ Partial Public Class frm_WerkNemer
             Fase = 12
             LeesEmpStam()
             Try
-                ' Emp(2) is split at position 9. If Emp(2) is shorter than 9 characters, the
-                ' exception is swallowed and EmpNaam keeps its previous value.
-                EmpNaam = Emp(1).Trim & " " & Emp(2).Substring(0, 9).Trim & " " & Emp(2).Substring(9).Trim
+                ' Emp(2) is split at position 9. If Emp(2) is shorter than 9 characters, it is
+                ' space-padded to 9 first, so the second part is empty.
+                EmpNaam = Emp(1).Trim & " " & Emp(2).PadRight(9).Substring(0, 9).Trim & " " & Emp(2).PadRight(9).Substring(9).Trim
             Catch ex As Exception
             End Try
 
