@@ -108,10 +108,11 @@ Partial Public Class frm_WerkNemer
                 SchrijfEdmBestand(bestandsNaam, xmlText)
                 MessageBox.Show("EDM is gemaakt als " & bestandsNaam, "EDM", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
-            KnoppenAan()
         Catch ex As Exception
             ErModule = "Emp-frm_WerkNemer-cmd_Edm_Click"
             ErPres()
+        Finally
+            KnoppenAan()
         End Try
     End Sub
 
