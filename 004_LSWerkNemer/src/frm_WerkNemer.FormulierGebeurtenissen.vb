@@ -18,6 +18,7 @@ Partial Public Class frm_WerkNemer
                 EmployeeToArray()
                 If Not EmployeeChecks() Then
                     e.Cancel = True
+                    Exit Sub
                 End If
                 EmployeeToFile()
                 SaveOmschrijvingToFile()
