@@ -128,7 +128,7 @@ Partial Public Class frm_WerkNemer
                 End If
 
                 ' A zero result keeps both labels hidden.
-                If VastLoon <> 0.0 Then
+                If VastLoon <> 0.0 AndAlso Not Double.IsInfinity(VastLoon) Then
                     lbl_Uurloon.Text = DoubleToDecs(VastLoon, 2)
                     lbl_Uurloon.Visible = True
                     lbl_RekenUL.Visible = True
@@ -231,12 +231,16 @@ Partial Public Class frm_WerkNemer
             ' The employee is written to file before the dialog opens. Buttons stay disabled while
             ' the modal dialog is shown.
             KnoppenUit()
-            EmployeeToArray()
-            EmployeeToFile()
-            SaveOmschrijvingToFile()
-            Dim frm_lbvl As New frm_LBverklaring
-            frm_lbvl.ShowDialog()
-            KnoppenAan()
+            Try
+                EmployeeToArray()
+                EmployeeToFile()
+                SaveOmschrijvingToFile()
+                Using frm_lbvl As New frm_LBverklaring
+                    frm_lbvl.ShowDialog()
+                End Using
+            Finally
+                KnoppenAan()
+            End Try
         Catch ex As Exception
             ErModule = "Emp-frm_Werknemer-btnLBverklaring_Click"
             ErPres()
