@@ -183,7 +183,7 @@ Partial Public Class frm_WerkNemer
                 ElseIf currentSector = eSector.sectorUitzend Then
                     Fase = 280
                     cbo_UitzendFaseFZ.SelectedIndex = ConvertToInt32(Emp(42))
-                    If cbo_Cao.Text <> "" AndAlso (cbo_Cao.Text.Substring(0, 2) = "10" Or cbo_Cao.Text.Substring(0, 3) = "633") Then
+                    If cbo_Cao.Text <> "" AndAlso (cbo_Cao.Text.StartsWith("10", StringComparison.Ordinal) OrElse cbo_Cao.Text.StartsWith("633", StringComparison.Ordinal)) Then
                         ' This block only fills the bouw combos for a CAO starting with 10 or 633.
                         ' Its errors are ignored so that loading the tab goes on.
                         Try
@@ -348,11 +348,11 @@ Partial Public Class frm_WerkNemer
             Dim hulpInlener As Boolean = False
 
             'Eerst Uitzendwerknemers
-            If cbo_AardArbVerh.SelectedIndex = 6 Or (Emp(40) & " ").Substring(0, 2) = "11" Then bestOpDerVermaning = True
+            If cbo_AardArbVerh.SelectedIndex = 6 Or (Emp(40) & "  ").Substring(0, 2) = "11" Then bestOpDerVermaning = True
             Fase = 6
 
             'Een ZPP die inleent, kan worden geklassified als normale collega die ook uitzendt.
-            If cbo_AardArbVerh.SelectedIndex = 10 Or (Emp(40) & " ").Substring(0, 2) = "82" Then hulpInlener = True
+            If cbo_AardArbVerh.SelectedIndex = 10 Or (Emp(40) & "  ").Substring(0, 2) = "82" Then hulpInlener = True
 
             Fase = 10
             Dim codewerknemerOpWG As Integer
