@@ -307,7 +307,7 @@ Partial Public Class frm_WerkNemer
                 retValue = True
             ElseIf isBbl Then
                 SetBblLabelText()
-                retValue = True
+                retValue = Not hasUitzendBeding
             Else
                 ' Val returns 0 for an empty or non-numeric age, which fails the "> 0" test. For
                 ' example, age 19 with 12 hours gives the low rate, and age 19 with 12.5 hours
