@@ -114,7 +114,7 @@ Partial Public Class frm_WerkNemer
                 ' A trailing "-" marks a negative opening balance. Otherwise chars 17-23 hold
                 ' cents, e.g. "0012345" gives 123.45.
                 If Emp(110 + ReserveringIndex).Substring(Emp(110 + ReserveringIndex).Length - 1, 1) = "-" Then
-                    Dim PSVal As String = Emp(110 + ReserveringIndex).Substring(15, 8)
+                    Dim PSVal As String = Emp(110 + ReserveringIndex).Substring(17, 7)
                     BegindSaldo = Val(PSVal) / 100 * (-1)
                 Else
                     BegindSaldo = Val(Emp(110 + ReserveringIndex).Substring(17, 7)) / 100
