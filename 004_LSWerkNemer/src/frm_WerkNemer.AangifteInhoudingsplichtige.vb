@@ -34,10 +34,12 @@ Partial Public Class frm_WerkNemer
                 MessageBox.Show("Datum in dienst jaartal klopt niet.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 lgs_DatumInDienst.Reset(False)
                 lgs_DatumInDienst.Select()
+                Exit Sub
             ElseIf lgs_DatumInDienst.ControleOpJaar(1900, SelnoDor.SelnoDorDateBox.CheckOpties.Ondergrens) Then
                 MessageBox.Show("Datum in dienst kan niet eerder dan 1900 zijn", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 lgs_DatumInDienst.Reset(False)
                 lgs_DatumInDienst.Select()
+                Exit Sub
             End If
 
             ' The comparison must run before Emp(14) is overwritten below. The warning appears
@@ -292,9 +294,9 @@ Partial Public Class frm_WerkNemer
                 If SlipCheck() Then
                     If MessageBox.Show("U wijzigt ARTIEST BINNENLAND terwijl er al salarisspecificaties zijn." & Environment.NewLine &
                         "Bij wijziging van deze status adviseren wij u een nieuwe werknemer te maken." & Environment.NewLine & "Wilt u deze wijziging to doorzetten", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
-                        ' Declining clears the box and returns before Emp(72) is written. The
-                        ' resulting CheckedChanged also resets the gage to 0.
-                        chk_ArtiestBinnenland.Checked = False
+                        ' Declining restores the stored tick and returns before Emp(72) is written. The
+                        ' resulting CheckedChanged also updates the gage.
+                        chk_ArtiestBinnenland.Checked = Not chk_ArtiestBinnenland.Checked
                         Exit Sub
                     End If
                 End If
