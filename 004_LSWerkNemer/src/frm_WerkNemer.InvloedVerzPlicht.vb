@@ -25,8 +25,7 @@ Partial Public Class frm_WerkNemer
                 ' Each Fase value marks the step reached, and ErModule names the handler before
                 ' ErPres is called in the catch.
                 Fase = 555
-                If cbo_InvloedVerzekeringsPlicht.SelectedIndex = 1 Or
-                    cbo_InvloedVerzekeringsPlicht.SelectedIndex = 2 Or
+                If cbo_InvloedVerzekeringsPlicht.SelectedIndex = 2 Or
                     cbo_InvloedVerzekeringsPlicht.SelectedIndex = 3 Then ' familielid waarvan DGA is vennoot of statutair bestuurder
 
                     Fase = 653
