@@ -271,9 +271,9 @@ Partial Public Class frm_WerkNemer
             End If
 
             Select Case landcode
-                Case "BE", "BG", "CY", "DK", "DE", "EE", "FI", "FR", "GR", "HU", "IE", "IT"
-                Case "HR", "LV", "LT", "LU", "MT", "AT", "PL", "PT", "RO", "SI", "SK", "ES"
-                Case "CZ", "GB", "SE", "CH", "BQ", "IS", "LI", "NO"
+                Case "BE", "BG", "CY", "DK", "DE", "EE", "FI", "FR", "GR", "HU", "IE", "IT",
+                     "HR", "LV", "LT", "LU", "MT", "AT", "PL", "PT", "RO", "SI", "SK", "ES",
+                     "CZ", "GB", "SE", "CH", "BQ", "IS", "LI", "NO"
                     ChkInwNL.Checked = False : ChkInwEu.Checked = True
                 Case Else
                     ChkInwNL.Checked = False : ChkInwEu.Checked = False
