@@ -119,7 +119,7 @@ Public Class frm_Export
 
             CD1.Title = "Export voor Nmbrs opslaan als "
             CD1.InitialDirectory = "C:"
-            CD1.FileName = "ExportNmbrsDd" & DateTime.Now.ToString("dd/MM/yyyy/HHmm") & ".csv"
+            CD1.FileName = "ExportNmbrsDd" & DateTime.Now.ToString("dd-MM-yyyy-HHmm") & ".csv"
             CD1.Filter = "CSV bestanden (*.CSV)|*.csv"
             If CD1.ShowDialog <> Windows.Forms.DialogResult.OK Then
                 Exit Sub
@@ -337,9 +337,9 @@ Public Class frm_Export
             S2 += "" & Veldscheider
 
             ' Padding to 50 spaces keeps both Substring calls in range for short or empty values.
-            ' The slice from position 34 (10 characters) is written before the first 34
+            ' The slice from position 34 (11 characters) is written before the first 34
             ' characters.
-            S2 += (WG(11) & Space(50)).Substring(34, 10).Trim & Veldscheider
+            S2 += (WG(11) & Space(50)).Substring(34, 11).Trim & Veldscheider
             S2 += (WG(11) & Space(50)).Substring(0, 34).Trim & Veldscheider
             S2 += "" & Veldscheider
             S2 += "" & Veldscheider
@@ -436,7 +436,7 @@ Public Class frm_Export
 
             Fase = 2320
             ' ErBnaam names the file for the error report if the write fails.
-            ErBnaam = FilenameEmps
+            ErBnaam = FilenameWgs
             Using outputWgs As StreamWriter = New StreamWriter(FilenameWgs, True)
                 outputWgs.Write(S2)
             End Using
@@ -612,7 +612,7 @@ Public Class frm_Export
 
                     S2 += "" & Veldscheider
                     S2 += "" & Veldscheider
-                    S2 += Emp(2).Substring(10).Trim & Veldscheider
+                    S2 += (Emp(2) & Space(10)).Substring(10).Trim & Veldscheider
                     ' Marital status: a leading 1 is written as 2, a 2 as 1, and anything else as
                     ' 10.
                     If Emp(11).Substring(0, 1) = "1" Then
@@ -1211,14 +1211,14 @@ Public Class frm_Export
 
 
                     ' A balance of zero is written as an empty field, not as "0,00".
-                    If Val(GNmbrs(SaldoVakgeldBegin)) = 0 Then
+                    If Val(GNmbrs(SaldoVakgeldBegin).Replace(",", ".")) = 0 Then
                         S2 += "" & Veldscheider
                     Else
                         S2 += GNmbrs(SaldoVakgeldBegin) & Veldscheider
                     End If
 
                     Dim wl3 As Boolean = False
-                    If Emp(111).Length >= 3 Then
+                    If Emp(111).Length >= 4 Then
                         If Emp(111).Substring(3, 1) = "J" Then
                             S2 += "3" & Veldscheider
                             wl3 = True
@@ -1228,25 +1228,25 @@ Public Class frm_Export
                         S2 += "9" & Veldscheider
                     End If
 
-                    If Val(GNmbrs(saldoVerlofVorigBegin1)) = 0 Then
+                    If Val(GNmbrs(saldoVerlofVorigBegin1).Replace(",", ".")) = 0 Then
                         S2 += "" & Veldscheider
                     Else
                         S2 += GNmbrs(saldoVerlofVorigBegin1) & Veldscheider
 
                     End If
-                    If Val(GNmbrs(saldoVerlofVorigBegin2)) = 0 Then
+                    If Val(GNmbrs(saldoVerlofVorigBegin2).Replace(",", ".")) = 0 Then
                         S2 += "" & Veldscheider
                     Else
                         S2 += GNmbrs(saldoVerlofVorigBegin2) & Veldscheider
 
                     End If
-                    If Val(GNmbrs(saldoVerlofVorigBegin3)) = 0 Then
+                    If Val(GNmbrs(saldoVerlofVorigBegin3).Replace(",", ".")) = 0 Then
                         S2 += "" & Veldscheider
                     Else
                         S2 += GNmbrs(saldoVerlofVorigBegin3) & Veldscheider
 
                     End If
-                    If Val(GNmbrs(saldoVerlofVorigBegin4)) = 0 Then
+                    If Val(GNmbrs(saldoVerlofVorigBegin4).Replace(",", ".")) = 0 Then
                         S2 += "" & Veldscheider
                     Else
                         S2 += GNmbrs(saldoVerlofVorigBegin4) & Veldscheider
@@ -1287,6 +1287,7 @@ Public Class frm_Export
             ErModule = "ExportSZ - frm_Export - ExpEenWerkgever"
             LL.Items.Add("Fout opgetreden in fase. " & Fase.ToString & " Kan fataal zijn voor deze administratie. ")
             LL.Items.Add(Err.Number.ToString & "---" & Err.Description)
+            Foutmelding = True
             Err.Clear()
         End Try
     End Sub
