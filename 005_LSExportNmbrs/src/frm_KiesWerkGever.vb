@@ -445,6 +445,8 @@ Public Class frm_KiesWerkGever
             lstWgs.Items.Clear()
             ReDim Selx(1000)
             SelLaatste = 0
+            ReDim WGdex(1000)
+            WGDexlaatste = 0
             ' The right list gets the whole backup from Load. It does not depend on the entries
             ' moved before.
             For wgloop = 1 To OorLaatste
