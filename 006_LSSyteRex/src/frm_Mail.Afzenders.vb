@@ -396,6 +396,7 @@ Partial Public Class frm_Mail
                     Case 5 : fName = fName & "5.kop"
                     Case Else
                         listMailGegevens(0).BodyTekst = txt_Body.Text
+                        Exit Sub
                 End Select
                 ErBnaam = fName
                 Dim myStream As StreamWriter = New StreamWriter(fName)
