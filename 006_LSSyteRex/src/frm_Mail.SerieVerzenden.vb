@@ -157,9 +157,9 @@ Partial Public Class frm_Mail
     ''' rules.
     ''' </summary>
     Private Sub VerzendEenMailVanSerie(ByVal mailItem As objMailGegevens, ByVal frm As frm_MailLog, ByVal optie As String, ByRef tellerSuccesvol As Integer, ByRef tellerFailed As Integer)
+        Dim Smtp As MailBee.SmtpMail.Smtp = Nothing         ' Object for sending messages.
         Try
             Dim Server As MailBee.SmtpMail.SmtpServer ' Object for defining SMTP server settings.
-            Dim Smtp As MailBee.SmtpMail.Smtp         ' Object for sending messages.
 
             Server = New SmtpServer ' Create SmtpServer object
             Server = SetSMTPSettings()
@@ -232,12 +232,13 @@ Partial Public Class frm_Mail
 
                 End If
             End If
-            'Sluit smtp-verbinding af
-            Smtp.Dispose()
 
         Catch ex As Exception
             GeneralFunctions.ErModule = "SyteRex - frm_Mail - VerzendEenMailVanSerie"
             GeneralFunctions.ErPres()
+        Finally
+            'Sluit smtp-verbinding af
+            If Smtp IsNot Nothing Then Smtp.Dispose()
         End Try
 
     End Sub
@@ -471,11 +472,6 @@ Partial Public Class frm_Mail
             'vul met een gegeven servergegevens een nieuwe afzender of
             'wijzig een mailserver-setting in een oude afzender
             GeneralFunctions.Fase = 100
-            'Eerst testen op aantal afzenders
-            If AfzLaatste >= 20 Then
-                MessageBox.Show("U kunt niet meer dan 20 afzenders bewaren. ")
-                Exit Sub
-            End If
             GeneralFunctions.Fase = 200
             ' And binds tighter than Or, so this reads ("LEEG" name, or blank name and blank
             ' server) and a sender is shown. In that case the shown slot is reused and only the
@@ -524,6 +520,11 @@ Partial Public Class frm_Mail
                 Exit Sub
             Else
                 ' No free slot was found, so the list grows by one at AfzLaatste + 1.
+                'Eerst testen op aantal afzenders
+                If AfzLaatste >= 20 Then
+                    MessageBox.Show("U kunt niet meer dan 20 afzenders bewaren. ")
+                    Exit Sub
+                End If
                 AfzLaatste += 1
                 lblAfzNr.Text = AfzLaatste.ToString
                 VulAfzender(AfzLaatste)
