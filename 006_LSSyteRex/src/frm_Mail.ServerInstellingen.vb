@@ -122,7 +122,7 @@ Partial Public Class frm_Mail
             Me.Cursor = Cursors.WaitCursor
             GeneralFunctions.Fase = 1
             cmd_SmtpSend.Text = "Moment a.u.b."
-            cmd_SmtpSend.Enabled = False
+            GoogleSignButton.Enabled = False
 
             If CheckSmtpSettings() Then
                 Select Case cmdLine
@@ -155,6 +155,7 @@ Partial Public Class frm_Mail
             ' the form locked.
             cmd_SmtpSend.Text = "Verstuur via &SMTP"
             cmd_SmtpSend.Enabled = True
+            GoogleSignButton.Enabled = True
             Me.Cursor = Cursors.Default
         Catch ex As Exception
             GeneralFunctions.ErModule = "SyteRex - frm_Mail - cmd_SmtpSend_Click"
@@ -162,6 +163,7 @@ Partial Public Class frm_Mail
             Me.Cursor = Cursors.Default
             cmd_SmtpSend.Text = "Verstuur via &SMTP"
             cmd_SmtpSend.Enabled = True
+            GoogleSignButton.Enabled = True
 
         End Try
 
