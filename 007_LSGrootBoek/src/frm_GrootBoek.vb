@@ -298,6 +298,7 @@ Public Class frm_GrootBoek
 
             ' Modal, placed 100 right and 75 down from this form's top-left corner.
             frm.ShowDialog()
+            frm.Dispose()
 
         Catch ex As Exception
             ErModule = "GrootBoek-frm_GrootBoek-cmd_VasteKoppelingen_Click"
