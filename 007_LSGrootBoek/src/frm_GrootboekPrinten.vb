@@ -221,6 +221,7 @@ Public Class frm_GrootboekPrinten
             ErModule = "GrootBoek-frm_GrootBoek-cmd_Print_Click"
             ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
 
@@ -346,7 +347,7 @@ Public Class frm_GrootboekPrinten
             Fase = 0
             ErBnaam = ""
 
-            sfd_SaveAsPdf.FileName = "Fondskoppelingen.pdf"
+            sfd_SaveAsPdf.FileName = "Grootboek.pdf"
             sfd_SaveAsPdf.Filter = "PDF bestanden (*.PDF)|*.pdf"
             sfd_SaveAsPdf.FilterIndex = 1
             'show DialogBox
