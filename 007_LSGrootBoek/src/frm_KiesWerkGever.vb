@@ -431,7 +431,7 @@ Public Class frm_KiesWerkGever
             If changeLocation Then
                 Dim currentScreen As Screen = Screen.FromControl(Me)
                 If changeLocation Then
-                    Location = New Point(Location.X, CInt(currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
+                    Location = New Point(Location.X, currentScreen.WorkingArea.Top + CInt(currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
                 End If
             End If
 
