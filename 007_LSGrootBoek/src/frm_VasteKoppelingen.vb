@@ -58,7 +58,7 @@ Public Class frm_VasteKoppelingen
         Try
             Fase = 0
             ErBnaam = ""
-            ' Only a debit or credit click sets gewijzigd; the save goes to the master or employer
+            ' Only a debit or credit click or key sets gewijzigd; the save goes to the master or employer
             ' file as masterMuteer decides.
             If gewijzigd Then
                 If MessageBox.Show("Gegevens zijn gewijzigd. Opslaan?", "LogiSal", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
@@ -92,7 +92,7 @@ Public Class frm_VasteKoppelingen
     ''' Click is used rather than SelectedIndexChanged, so a selection set by code on a topic change
     ''' does not count as a change.
     ''' </summary>
-    Private Sub lst_Debet_Click(sender As Object, e As EventArgs) Handles lst_Debet.Click
+    Private Sub lst_Debet_Click(sender As Object, e As EventArgs) Handles lst_Debet.Click, lst_Debet.KeyUp
 
         Try
             Fase = 0
@@ -110,7 +110,7 @@ Public Class frm_VasteKoppelingen
         End Try
     End Sub
 
-    Private Sub lst_Credit_Click(sender As Object, e As EventArgs) Handles lst_Credit.Click
+    Private Sub lst_Credit_Click(sender As Object, e As EventArgs) Handles lst_Credit.Click, lst_Credit.KeyUp
 
 
         Try
