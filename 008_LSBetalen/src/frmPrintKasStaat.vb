@@ -323,6 +323,7 @@ Public Class frmPrintKasStaat
         Catch objException As Exception
             SelnoDor.GeneralFunctions.ErModule = "Kasstaat - frm_PrintKasStaat - cmd_Print_Click"
             SelnoDor.GeneralFunctions.ErPres()
+            Me.Cursor = Cursors.Default
             cmd_Print.Enabled = True
         End Try
     End Sub
@@ -347,6 +348,7 @@ Public Class frmPrintKasStaat
             ' A "= Nothing" string test is also true for "", so this only turns Nothing into "" so
             ' that Trim below cannot fail.
             If kasStaatPrintOpties.sepaBestandsNaam = Nothing Then kasStaatPrintOpties.sepaBestandsNaam = ""
+            Dim sepaBijlage As String = kasStaatPrintOpties.sepaBestandsNaam
             If kasStaatPrintOpties.sepaBestandsNaam.Trim <> "" Then
                 Dim bestandsNaam As String = System.IO.Path.GetFileName(kasStaatPrintOpties.sepaBestandsNaam)
                 ' The SEPA file is copied into the employer folder with "cc" in front of its file
@@ -357,9 +359,9 @@ Public Class frmPrintKasStaat
                 ' afterwards.
                 SelnoDor.GeneralFunctions.ErBnaam = sepaBest
                 System.IO.File.Copy(kasStaatPrintOpties.sepaBestandsNaam, sepaBest, True)
-                ' From here on sepaBestandsNaam points to the copy, and the copy is what gets
+                ' From here on sepaBijlage points to the copy, and the copy is what gets
                 ' attached below.
-                kasStaatPrintOpties.sepaBestandsNaam = sepaBest
+                sepaBijlage = sepaBest
             End If
             SelnoDor.GeneralFunctions.Fase = 0
             SelnoDor.GeneralFunctions.ErBnaam = ""
@@ -444,7 +446,7 @@ Public Class frmPrintKasStaat
             If kasStaatPrintOpties.maakSepabestand = True Then
                 ' The SEPA attachment depends only on maakSepabestand, not on whether a file name
                 ' was set.
-                maildata.listAttachments.Add(kasStaatPrintOpties.sepaBestandsNaam)
+                maildata.listAttachments.Add(sepaBijlage)
             End If
             listMail.Add(maildata)
             ' The mail request is written under the login name, and SyteRex.exe is then started
@@ -567,6 +569,7 @@ Public Class frmPrintKasStaat
             SelnoDor.GeneralFunctions.ErModule = "Kasstaat - frm_PrintKasStaat - cmd_Setup_Click"
             SelnoDor.GeneralFunctions.ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
