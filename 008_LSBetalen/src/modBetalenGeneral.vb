@@ -125,7 +125,7 @@ Module modBetalenGeneral
                     ' The trailing "***" marks an IBAN whose amount is counted as cash instead of
                     ' bank.
                     werkNemerGegevens.iban = bankRegel.Substring(0, 34).Trim & "***"
-                ElseIf Double.Parse(werkNemerGegevens.bedrag) <= 0 And maakSepaBestand = True Then
+                ElseIf ConvertToDouble(werkNemerGegevens.bedrag) <= 0 And maakSepaBestand = True Then
                     ' SEPA-codes worden genegeerd als het netto bedrag nul of kleiner dan 0 is
                     werkNemerGegevens.iban = "Nul/negatief ***"
                     werkNemerGegevens.sepaOverslaan = True
