@@ -165,7 +165,7 @@ Public Class frm_04KiesWerkgever
             ' Load sets the radio buttons before the list is filled, and that raises this event.
             ' fromLoad stops a second fill during Load. Only the number button is handled, but
             ' unchecking it also fires this event, so the name button is covered too.
-            If Not fromLoad Then FillListWerkgevers()
+            If Not fromLoad Then txt_Zoek_TextChanged(sender, e)
 
 
             If rdb_WerkGeverNummer.Checked Then
@@ -258,6 +258,7 @@ Public Class frm_04KiesWerkgever
             ' List entries are built as number, space, name, so the first three characters are
             ' taken as the employer number. A blocked choice returns early and leaves WgNr, the
             ' last-opened employer and the Ok button's state as they were.
+            If lst_WerkGevers.SelectedIndex < 0 Then cmd_Ok.Enabled = False : Return
             If (instellingen.multiUser = "199959") AndAlso (((lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked1) Or
                 (lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked2) Or
                 (lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked3) Or
