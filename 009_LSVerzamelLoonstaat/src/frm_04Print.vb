@@ -230,6 +230,7 @@ Public Class frm_04Print
         Catch ex As Exception
             GeneralFunctions.ErModule = "VerzamelLoonstaat - frm_Print - cmd_Print_Click"
             GeneralFunctions.ErPres()
+            Me.cmd_Print.Enabled = True
             Me.Cursor = Cursors.Default
         End Try
     End Sub
@@ -245,6 +246,7 @@ Public Class frm_04Print
         Catch ex As Exception
             GeneralFunctions.ErModule = "VerzamelLoonstaat - frm_Print - cmd_Setup_Click"
             GeneralFunctions.ErPres()
+            Me.cmd_Setup.Enabled = True
             Me.Cursor = Cursors.Default
         End Try
     End Sub
@@ -335,6 +337,7 @@ Public Class frm_04Print
         Catch ex As Exception
             GeneralFunctions.ErModule = "VerzamelLoonstaat - frm_Print - cmd_PDF_Click"
             GeneralFunctions.ErPres()
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
     Private Sub cmd_Email_Click(sender As Object, e As System.EventArgs) Handles cmd_Email.Click
