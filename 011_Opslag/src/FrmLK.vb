@@ -112,7 +112,7 @@ Public Class FrmLK
             Fase = 19
             ' Val gives 0 for empty or non-numeric text, so those are rejected together with a
             ' literal 0.
-            If Val(GP.Text) = 0 Then
+            If Val(GP.Text.Replace(",", ".")) = 0 Then
                 Resp = MsgBox("U dient eerst een percentage in te geven.", MsgBoxStyle.OkOnly, "Invoercontrole")
                 GP.Focus()
                 Exit Sub
@@ -120,7 +120,7 @@ Public Class FrmLK
             'Bereken multiplier
             Fase = 23
             ' The percentage becomes a multiplier, e.g. 3 gives 1.03 and 2.5 gives 1.025.
-            Perc = 1 + (Val(GP.Text) / 100)
+            Perc = 1 + (Val(GP.Text.Replace(",", ".")) / 100)
             'Zitten we in een andere opslag ook de loonkode niet instellen
             LoonK = 100 + LstLK.SelectedIndex
             If ChkSchaalSal.Checked = False And LoonK < 100 Then
