@@ -187,11 +187,10 @@ Public Class FrmKies
             lst_Werknemers.Items.Clear()
 
             If listWerkNemersFromSearch Is Nothing Then
-                ' When no search result is passed, this is the cached listWerkNemers itself, not a
-                ' copy, so the department filter below removes entries from the cache. Later
-                ' searches and SetFormHeightAndControls then see the reduced list until an
-                ' employer change or CmdSortEmp reads the file again.
-                helpListWerkNemers = listWerkNemers
+                ' When no search result is passed, this is a copy of the cached listWerkNemers, so
+                ' the department filter below leaves the cache complete for later searches and
+                ' SetFormHeightAndControls.
+                helpListWerkNemers = New List(Of objListWerkNemer)(listWerkNemers)
             Else
                 helpListWerkNemers = listWerkNemersFromSearch
             End If
