@@ -69,7 +69,9 @@ Public Class InputBox
         returnValue = inputValue
 
         ' DialogResult teruggeven
-        Return dialog.DialogResult
+        Dim result As System.Windows.Forms.DialogResult = dialog.DialogResult
+        dialog.Dispose()
+        Return result
 
     End Function
 
