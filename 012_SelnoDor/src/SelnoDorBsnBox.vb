@@ -5,7 +5,7 @@ Imports System.ComponentModel
 ''' AddValue.
 ''' </summary>
 Public Class SelnoDorBsnBox
-    Private _selectAllOnFocus As Boolean
+    Private _selectAllOnFocus As Boolean = True
     Private _allowZeros As Boolean
     Private _bsnNummerAsBsnZonderPunten As String
     Private _isEmpty As Boolean
@@ -95,7 +95,7 @@ Public Class SelnoDorBsnBox
         Try
             ' Deferred so the selection is applied after the focus change has finished placing the
             ' caret.
-            BeginInvoke(New Action(AddressOf SelectAll))
+            If _selectAllOnFocus Then BeginInvoke(New Action(AddressOf SelectAll))
         Catch ex As Exception
         End Try
     End Sub
