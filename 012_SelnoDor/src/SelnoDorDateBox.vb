@@ -19,7 +19,7 @@ Public Class SelnoDorDateBox
     ''' values.
     ''' </summary>
     Private _isEmpty As Boolean
-    Private _selectAllOnFocus As Boolean
+    Private _selectAllOnFocus As Boolean = True
     Private _AllowZeros As Boolean
     Private invoerToDate As DateTime
     ''' <summary>
@@ -228,7 +228,7 @@ Public Class SelnoDorDateBox
     ''' </summary>
     Private Sub SelnoDorDateBox_Enter(sender As Object, e As EventArgs) Handles Me.Enter
         Try
-            BeginInvoke(Sub() Me.SelectAll())
+            If _selectAllOnFocus Then BeginInvoke(Sub() Me.SelectAll())
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -382,6 +382,9 @@ Public Class SelnoDorDateBox
                         Me.Text = "00-00-00"
                     End If
                 Else
+                    If Mask = "00/00/00" And tmp.Length = 10 Then
+                        tmp = tmp.Substring(0, 6) & tmp.Substring(8, 2)
+                    End If
                     Me.Text = tmp
                 End If
             Else
@@ -418,6 +421,9 @@ Public Class SelnoDorDateBox
                         Me.Text = "00-00-00"
                     End If
                 Else
+                    If Mask = "00/00/00" And invoer.Length = 10 Then
+                        invoer = invoer.Substring(0, 6) & invoer.Substring(8, 2)
+                    End If
                     Me.Text = invoer
                 End If
             Else
