@@ -48,6 +48,7 @@ Public Class SelnoDorIbanBox
         End Get
         Set(value As Integer)
             _maxLength = value
+            MyBase.MaxLength = value
         End Set
     End Property
 
@@ -67,7 +68,9 @@ Public Class SelnoDorIbanBox
     ''' </summary>
     Private Sub SelnoDorIbanBox_Enter(sender As Object, e As EventArgs) Handles Me.Enter
         Try
-            BeginInvoke(Sub() Me.SelectAll())
+            If _selectAllOnFocus Then
+                BeginInvoke(Sub() Me.SelectAll())
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "SelnoDor Iban control")
         End Try
