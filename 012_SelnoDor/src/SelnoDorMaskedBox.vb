@@ -121,6 +121,8 @@ Public Class SelnoDorMaskedBox
                 Me.Text = ""
                 Me.Focus()
                 throughCode = False
+                _internalError = foutGevonden
+                Exit Sub
             End If
 
             ' Text is read in both formats, e.g. mask "00/00" with 1234 gives "12/34" and "1234".
