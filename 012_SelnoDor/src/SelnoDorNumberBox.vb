@@ -226,8 +226,8 @@ Public Class SelnoDorNumberBox
             ' come off here to give back the bare number for editing. With both Currency and
             ' Percentage set the text reads "% € 12.00", and the two lines together remove four
             ' characters.
-            If Me._currency And Me.Text.Length <> 0 Then Me.Text = Me.Text.Substring(2)
-            If Me._percentage And Me.Text.Length <> 0 Then Me.Text = Me.Text.Substring(2)
+            If Me._percentage And Me.Text.StartsWith("% ", System.StringComparison.Ordinal) Then Me.Text = Me.Text.Substring(2)
+            If Me._currency And Me.Text.StartsWith("€ ", System.StringComparison.Ordinal) Then Me.Text = Me.Text.Substring(2)
 
             ' Each edit starts from the full MaxLength. CheckLength narrows maximaleLengte on
             ' every accepted key, and LastChecks reads it on Leave.
@@ -256,7 +256,7 @@ Public Class SelnoDorNumberBox
                 Exit Sub
             End If
 
-            If (e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.Add) And Not Me.AllowMinSign Then
+            If (e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Add) And Not Me.AllowMinSign Then
                 'Separate enter for Subtract  (e.KeyCode = Keys.Subtract Or e.KeyCode = Keys.NumLock) 
                 'and Add (key (+)), no action if AllowMinSign is false
                 cancelInvoer = True
@@ -498,8 +498,11 @@ Public Class SelnoDorNumberBox
 
             DE = 4
             ' LastChecks clears the text on invalid input and returns True. Leave then stops, and
-            ' IsEmpty and the GetalAs values keep what the previous Leave set.
-            If LastChecks(strGetal) Then Exit Sub
+            ' IsEmpty and the GetalAs values are reset as for an empty box.
+            If LastChecks(strGetal) Then
+                If Me.Text.Length = 0 Then Me.Reset()
+                Exit Sub
+            End If
 
             '
             '
@@ -600,7 +603,11 @@ Public Class SelnoDorNumberBox
                 If strGetal.Length < Me.MaxLength Then
                     'als de waarde in het veld niet de maximale lengte is dan aanvullen indien autofill
                     'looks like "0000002,58" for \GetAsFilled(10)
-                    strGetal = AddCharToString(strGetal, "0", Me.MaxLength, SelnoDorNumberBox.StartPosition.ToStart)
+                    If strGetal.StartsWith("-", System.StringComparison.Ordinal) Then
+                        strGetal = "-" & AddCharToString(strGetal.Substring(1), "0", Me.MaxLength - 1, SelnoDorNumberBox.StartPosition.ToStart)
+                    Else
+                        strGetal = AddCharToString(strGetal, "0", Me.MaxLength, SelnoDorNumberBox.StartPosition.ToStart)
+                    End If
                 End If
             End If
 
@@ -684,12 +691,6 @@ Public Class SelnoDorNumberBox
 
             'Wanneer in de huidige waarde het minteken is opgenomen en deze wordt verwijderd, dan moet de maximale lengte worden opgehoogd.
             DE = 5
-            If maximaleLengte > 0 AndAlso value.Length > maximaleLengte Then
-                DE = 63
-                ' value is ByVal, so this shortening only limits which characters the scan below
-                ' inspects.
-                value = value.Substring(0, maximaleLengte - 1)
-            End If
 
             'alle karakters overlopen controleren op toegelaten karakters
             DE = 7
