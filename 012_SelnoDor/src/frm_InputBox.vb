@@ -79,11 +79,11 @@ Public Class frm_InputBox
                 If e.KeyCode = Keys.Space Then cancelInvoer = True
             End If
             If _onlyNumbers = True Then
-                ' Main-row digits, numpad digits, the numpad decimal key and the period key pass.
-                ' Everything else is swallowed.
+                ' Main-row digits, numpad digits, the numpad decimal key and the period key pass
+                ' without Shift. Everything else is swallowed.
                 If (e.KeyCode < Keys.D0 Or e.KeyCode > Keys.D9) _
                     And (e.KeyCode < Keys.NumPad0 Or e.KeyCode > Keys.NumPad9) _
-                    And (e.KeyCode <> Keys.Decimal) And (e.KeyCode <> Keys.OemPeriod) Then
+                    And (e.KeyCode <> Keys.Decimal) And (e.KeyCode <> Keys.OemPeriod) Or e.Shift Then
                     cancelInvoer = True
                 End If
             End If
