@@ -371,7 +371,7 @@ Public Class FrmEmpKies
         Try
             ErBnaam = ""
             Fase = 0
-            If lst_WerkGevers.SelectedIndex = -1 Then
+            If lst_WerkNemers.SelectedIndex = -1 Then
                 MessageBox.Show("U dient eerst een werknemer te maken of te kiezen.", "invoercontrole", MessageBoxButtons.OK)
             Else
                 cmd_Openen_Click(sender, e)
@@ -491,6 +491,7 @@ Public Class FrmEmpKies
             ' Settings are written before the other program starts with the login name and this
             ' one quits.
             Process.Start(ErBnaam, gebruiker.loginNaam)
+            SchrijfOpenBestandenFix(False, False)
             QuitApplication()
         Catch ex As Exception
             ErModule = "SlipKill-frm_KiesWerknemer-Cmd_WgEmp-Click"
@@ -651,6 +652,8 @@ Public Class FrmEmpKies
             ' Buttons are re-enabled before ErPres, so a failure part-way through the deletion
             ' loop does not leave the form locked.
             knoppenEnabl()
+            PB1.Visible = False
+            Cursor = Cursors.Default
             ErPres()
         End Try
     End Sub
