@@ -233,7 +233,7 @@ Public Class frmKeuzePeriodeAfdeling
                         ' Verwijder works on the file loaded here, so it must be read right before
                         ' each call.
                         LeesSlipFile(WgNr, slip.werkNemerNummer)
-                        Verwijder(lgs_Periode.GetalAsInteger, slip.werkNemerNummer)
+                        Verwijder(CInt(slip.periode), slip.werkNemerNummer)
                     End If
                 Next
                 ' Searching again rebuilds both the list and the view from the rewritten files, so
