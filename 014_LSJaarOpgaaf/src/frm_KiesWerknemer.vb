@@ -497,10 +497,15 @@ Public Class frm_KiesWerknemer
       LeesLayout(WG(17))
       LeesLoonKode(wgNr)
 
+      Dim aantalOpgaven As Integer = listJaarOpgaveGegevens.Count
       If alleWerkNemers Then
         GetGegevensAlleWerknemers()
       Else
         GetGegevensEenWerkNemer()
+        If listJaarOpgaveGegevens.Count = aantalOpgaven Then
+          KnoppenAan()
+          Exit Sub
+        End If
       End If
 
       ToolStripStatusLabel1.Text = "Gegevens doorsturen naar printen op scherm. Moment a.u.b."
@@ -653,10 +658,13 @@ Public Class frm_KiesWerknemer
 
   Private Sub GetGegevensAlleWerknemers()
     Dim loopCount As Integer
+    Dim volledigeLijst As List(Of objListWerkNemer) = Nothing
 
     Try
       Fase = 0
       ErBnaam = ""
+
+      volledigeLijst = New List(Of objListWerkNemer)(JaarOpgaafGeneral.listWerkNemers)
 
       Fase = 0
       ErBnaam = ""
@@ -676,8 +684,7 @@ Public Class frm_KiesWerknemer
         Refresh()
 
         ' The loop runs backwards so RemoveAt does not skip the next entry. The removal edits the
-        ' shared employee list in place, and that list is refilled only when an employer is
-        ' selected.
+        ' shared employee list in place, and the full list is put back when the run ends.
         For loopCount = JaarOpgaafGeneral.listWerkNemers.Count - 1 To 0 Step -1
           PB1.Value += 1
           Refresh()
@@ -756,6 +763,8 @@ Public Class frm_KiesWerknemer
     Catch ex As Exception
       ErModule = "Jaaropgaaf - frmKiesWerknemer - GetGegevensAlleWerknemers"
       ErPres()
+    Finally
+      If volledigeLijst IsNot Nothing Then JaarOpgaafGeneral.listWerkNemers = volledigeLijst
     End Try
   End Sub
 
@@ -801,6 +810,7 @@ Public Class frm_KiesWerknemer
 
           ' The artist amount is capped at SL(8, 1) + SL(6, 1). For example, 500 against a sum of
           ' 300 gives 300.
+          artiestKvr = 0
           If ConvertToInt32(SL(15, 5)) > 0 Then
             artiestKvr = ConvertToDouble(SL(15, 5))
             If ConvertToDouble(SL(8, 1)) + ConvertToDouble(SL(6, 1)) < artiestKvr Then artiestKvr = ConvertToDouble(SL(8, 1)) + ConvertToDouble(SL(6, 1))
@@ -856,7 +866,7 @@ Public Class frm_KiesWerknemer
               zfw = zfw + ConvertToDouble(SL(i, 3))
             ElseIf SL(i, 5).ToUpper.IndexOf("ZVW*") <> -1 Then
               zfw = zfw + ConvertToDouble(SL(i, 3)) * -1
-            ElseIf SL(i, 15).ToUpper.IndexOf("WNSWE*") <> -1 Then
+            ElseIf SL(i, 5).ToUpper.IndexOf("WNSWE*") <> -1 Then
               WgdSocl += ConvertToDouble(SL(i, 3))
             ElseIf SL(i, 5).ToUpper.IndexOf("WA*") <> -1 Then
               WgdSocl += ConvertToDouble(SL(i, 3))
@@ -888,6 +898,7 @@ Public Class frm_KiesWerknemer
           Loop
 
           ' Wage columns 1 to 30 are summed into column 53, rounded to cents.
+          jaarLoon = 0
           For i = 1 To 30
             jaarLoon = jaarLoon + JaarOpgaafGeneral.cumulatieven(SlipTeller, i)
           Next
