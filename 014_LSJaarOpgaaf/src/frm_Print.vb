@@ -12,9 +12,9 @@ Public Class frm_Print
     Dim jaarOpgave As objJaarOpgave
     Dim listJaarOpgaves As New List(Of objJaarOpgave)
     ''' <summary>
-    ''' This is True only until the first statement is laid out by this form instance. Both layout
-    ''' methods share it, so every later statement starts with a page break, in whichever document
-    ''' it is written.
+    ''' This is True until the first statement of a document is laid out. Both layout methods share
+    ''' it, and the upload sets it to True again before each fresh document, so a page break comes
+    ''' only before later statements in the same document.
     ''' </summary>
     Dim firstTime As Boolean = True
     Dim printOpties As frm_KiesWerknemer.objPrintOpties
@@ -836,6 +836,7 @@ Public Class frm_Print
             ErModule = "Jaaropgaaf - frm_Print - cmd_Print_Click"
             ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
 
@@ -1410,7 +1411,8 @@ Public Class frm_Print
 
                 If WG(40).Substring(39, 1) = "1" Then ' wachtwoord is in WG(39) opgeslagen
 
-                    If WG(39).Trim = "" Then
+                    If WG(39).Trim <> "" Then
+                        Wachtwoord = WG(39).Trim
                     End If
 
                 Else
@@ -1926,6 +1928,7 @@ Public Class frm_Print
                     Dim reportitems As New SelnoDor.ReportLayOutItems
                     JaarOpgaafGeneral.SetGeneralSettingReport(reportFunctions, report, reportitems)
 
+                    firstTime = True
                     PrintEenJaarOpgaveNorratec(reportitems, item, report)
 
                     response = NorratecModule.UploadNorratec(item, report)
@@ -1941,6 +1944,7 @@ Public Class frm_Print
 
                 Next
             Catch ex As Exception
+                isNorratecError = True
                 If IsDeveloper() Then
                     Throw ex
                 Else
