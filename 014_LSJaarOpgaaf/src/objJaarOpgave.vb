@@ -116,7 +116,7 @@ Public Class objJaarOpgave
                 Case "3"
                     werkNemerVolledigeNaam = werkNemerAanhef + achterNaam.Trim + " " + vleten + stippen
                 Case "4"
-                    werkNemerVolledigeNaam = werkNemerAanhef + vleten + stippen + achterNaam
+                    werkNemerVolledigeNaam = werkNemerAanhef + vleten + stippen + achterNaam.Trim
                 ' Unknown codes fall back to layout 1.
                 Case Else
                     werkNemerVolledigeNaam = achterNaam.Trim + " " + vleten + stippen
