@@ -435,10 +435,11 @@ Partial Public Class GeneralFunctions
                 ' date, the result stays 0.
                 If ConvertToDate("01/01/" & CStr(AP(33)), JrAan0, "00/00/0000", False, "") Then
                     Fase = 07
-                    ' The result is always one less than the difference in years. Born in 1985
-                    ' with year 2024 gives 38, and someone born on 1 January also gets 38.
+                    ' The result is one less than the difference in years, unless the birthday
+                    ' is 1 January. Born in 1985 with year 2024 gives 38, and someone born on
+                    ' 1 January 1985 gets 39.
                     i = JrAan0.Year - Geb0.Year
-                    i = i - 1
+                    If Geb0.Month <> 1 OrElse Geb0.Day <> 1 Then i = i - 1
                     Leeftijd0101 = i
                     Exit Function
                 End If
