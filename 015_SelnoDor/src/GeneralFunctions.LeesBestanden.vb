@@ -477,6 +477,7 @@ Partial Public Class GeneralFunctions
             SendSlipMethodToDefaultIfNone()
 
             whkcnt = 352
+            SectorWhk = ""
 
             Fase = 16
             ' Controleer of whkcnt > 352 to 622 step 30
@@ -500,7 +501,7 @@ Partial Public Class GeneralFunctions
                             AndAlso lvp6(SectorI, Slipvelden).Substring(0, 3) = "HK=" _
                             Then
                                 ' For example "HK=123..." gives "123". If no block matches,
-                                ' SectorWhk keeps whatever value it had before this call.
+                                ' SectorWhk stays "".
                                 SectorWhk = lvp6(SectorI, Slipvelden).Substring(3, 3)
                                 Exit Do
                             End If
