@@ -352,9 +352,9 @@ Partial Public Class GeneralFunctions
                 stringlengte += Pos - stringlengte + 1
             End If
             ' This overwrites in place and keeps the length. For example, "ABCDEF", Pos 3, "xy"
-            ' gives "ABxyEF". If the replacement runs past the end, Right gets a negative length
-            ' and the error path returns the original string.
-            Return Left(OorsprStr, beginPos) & Vervangdoor & Right(OorsprStr, stringlengte - beginPos - Len(Vervangdoor))
+            ' gives "ABxyEF". If the replacement runs past the end, nothing of the original is
+            ' kept after it.
+            Return Left(OorsprStr, beginPos) & Vervangdoor & Right(OorsprStr, Math.Max(0, stringlengte - beginPos - Len(Vervangdoor)))
         Catch myerror As Exception
             ErModule = "GeneralFunctions - Function VervangDeelString"
             ErBnaam = OorsprStr
