@@ -116,7 +116,7 @@ Partial Public Class GeneralFunctions
                     If temp.Length >= 12 Then
                         If temp.Substring(11, 1) = "1" And isSlipFile Then
                             data(Kpos) = ""
-                        ElseIf Not isSlipFile And temp.Substring(12, 1) = "1" Then
+                        ElseIf Not isSlipFile And temp.Length > 12 AndAlso temp.Substring(12, 1) = "1" Then
                             data(Kpos) = ""
                         End If
                     End If
@@ -197,7 +197,7 @@ Partial Public Class GeneralFunctions
                 If temp.Length >= 12 Then
                     If isSlipFile And temp.Substring(11, 1) = "1" Then
                         data(Kpos) = ""
-                    ElseIf Not isSlipFile And temp.Substring(12, 1) = "1" Then
+                    ElseIf Not isSlipFile And temp.Length > 12 AndAlso temp.Substring(12, 1) = "1" Then
                         data(Kpos) = ""
                     End If
                 End If
@@ -212,7 +212,7 @@ Partial Public Class GeneralFunctions
                 If temp.Length >= 14 Then
                     If isSlipFile And temp.Substring(13, 1) = "1" Then
                         data(Lpos) = ""
-                    ElseIf Not isSlipFile And temp.Substring(14, 1) = "1" Then
+                    ElseIf Not isSlipFile And temp.Length > 14 AndAlso temp.Substring(14, 1) = "1" Then
                         data(Lpos) = ""
                     End If
                 End If
