@@ -91,9 +91,9 @@ Partial Public Class GeneralFunctions
                                                           MessageBoxIcon.Information)
                 Return False
             Else
-                ' The caller's string is rewritten only when the IBAN is valid: spaces removed and
-                ' letters uppercased.
-                input = input.Replace(" ", "").ToUpper
+                ' The caller's string is rewritten only when the IBAN is valid: spaces and dots
+                ' removed and letters uppercased.
+                input = input.Replace(" ", "").Replace(".", "").ToUpper
             End If
 
             Return True
