@@ -114,7 +114,7 @@ Partial Public Class GeneralFunctions
             myString = myString.Replace("'", " ")
             myString = myString.Replace("Ł", "l")
             'Eerst de accenten verwijderen
-            For i = 1 To myString.Length - 1
+            For i = 1 To myString.Length
                 ' Asc gives the value in the system ANSI code page, so these numeric ranges depend
                 ' on that code page.
                 achar = Asc(Mid$(myString, i, 1))
@@ -492,7 +492,7 @@ Partial Public Class GeneralFunctions
         ' The marker column is 1 in the form-info layout and 0 otherwise.
         Dim startLineFinderRowIdx As Integer = If(rowsHasFormInfo, 1, 0)
 
-        For i As Integer = startLineFinderRowIdx To ru
+        For i As Integer = startLineFinderRowIdx To UBound(slips, 1)
             If Not IsSlipPeriodStartLine(slips, i, startLineFinderRowIdx, requestedPeriod) Then Continue For
 
             'Period Found.
