@@ -83,7 +83,7 @@ Public Class ReportFunctions
                         transparant = True
                 End Select
             Else
-                backgrColor = CStr(reportItems.backColor.ToArgb)
+                backgrColor = CStr(ColorTranslator.ToOle(reportItems.backColor))
                 lineColor = "986895"
                 lineWidth = reportItems.lineWidth
                 positionLeft = 15
@@ -105,12 +105,12 @@ Public Class ReportFunctions
             document.Y = CType(CStr(positionTop) & "mm", Unit)
 
             Dim kleur As Color
-            kleur = ColorTranslator.FromOle(CInt(backgrColor))
             ' A background of "0" means no fill, so a value of 0 can never give a filled frame.
             ' The page frame is always transparent.
             If backgrColor = "XX" Or backgrColor = "0" Or transparant = True Then
                 document.Style.BackColor = Color.Transparent
             Else
+                kleur = ColorTranslator.FromOle(CInt(backgrColor))
                 document.Style.BackColor = kleur
             End If
             report.Body.Children.Add(document)
