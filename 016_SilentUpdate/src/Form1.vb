@@ -142,7 +142,9 @@ Public Class Form1
         request.Method = "HEAD"
 
         Try
-            Return DirectCast(request.GetResponse(), HttpWebResponse).StatusCode.ToString() = "OK"
+            Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+                Return response.StatusCode.ToString() = "OK"
+            End Using
         Catch
             Return False
         End Try
@@ -370,19 +372,21 @@ Public Class Form1
 #Region "Get Globals"
     Private Function GetLogisalAppPath() As String
         Dim _registryPath As String = _logisalAppName
-        Dim _objKey As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(_registryPath, True)
-        If _objKey Is Nothing Then Return String.Empty
+        Using _objKey As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(_registryPath, True)
+            If _objKey Is Nothing Then Return String.Empty
 
-        Dim _settingsKey As RegistryKey = _objKey.OpenSubKey("Settings", True)
-        If _settingsKey Is Nothing Then Return String.Empty
+            Using _settingsKey As RegistryKey = _objKey.OpenSubKey("Settings", True)
+                If _settingsKey Is Nothing Then Return String.Empty
 
-        Dim _value As Object = _settingsKey.GetValue("OpgestartIn")
-        If _value Is Nothing Then Return String.Empty
+                Dim _value As Object = _settingsKey.GetValue("OpgestartIn")
+                If _value Is Nothing Then Return String.Empty
 
-        Dim _path As String = _value.ToString.Trim
-        If _path = String.Empty Then Return String.Empty
-        If Not _path.EndsWith("\") Then _path = _path & "\"
-        Return _path
+                Dim _path As String = _value.ToString.Trim
+                If _path = String.Empty Then Return String.Empty
+                If Not _path.EndsWith("\") Then _path = _path & "\"
+                Return _path
+            End Using
+        End Using
     End Function
 
     Private Function GetDownloadZipFileName() As String
@@ -446,6 +450,7 @@ Public Class Form1
         Dim _subProgressText As String
 
         For Each entry As ZipArchiveEntry In archive.Entries
+            If String.IsNullOrEmpty(entry.Name) Then Continue For
             If _excludeFileNames.Contains(entry.Name) Then Continue For
             If thisFileNameOnly = String.Empty Or entry.Name.ToLower = thisFileNameOnly.ToLower Then
 
