@@ -14,6 +14,7 @@ Public Class frm_Copieren
     Private searchFor As String
     Private useSearch As Boolean = False
     Private VanWg As Boolean = False
+    Private zipMislukt As Boolean = False
 
 #Region "Standaard routines"
     Private Sub frm_Copieren_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -241,6 +242,7 @@ Public Class frm_Copieren
             Dim bandbreedte As Boolean
 
             Dim Antwookzip As String = "Uw opdracht is gedaan."
+            zipMislukt = False
 
             Fase = 2
             Dim SS As String = Date.Now.ToString("yyyy/MM/dd HH:mm:ss")
@@ -295,9 +297,9 @@ Public Class frm_Copieren
                     ' Een zipbestand moet worden gemaakt
                     Fase = 53
                     ErBnaam = AdministratieLijst(i).nummer
-                    ' Hour and minute are concatenated without padding, so 9:05 gives "95" and
-                    ' 10:05 gives "105".
-                    Zipnaam = Bestemming & "LogiSal" & ditJaar.ToString & "_" & AdministratieLijst(i).nummer & "_" & Date.Now.ToShortDateString.Replace("/", "-") & "_" & TimeOfDay.Hour & TimeOfDay.Minute & ".zip"
+                    ' Hour and minute are each padded to two digits, so 9:05 gives "0905" and
+                    ' 10:05 gives "1005".
+                    Zipnaam = Bestemming & "LogiSal" & ditJaar.ToString & "_" & AdministratieLijst(i).nummer & "_" & Date.Now.ToShortDateString.Replace("/", "-") & "_" & TimeOfDay.Hour.ToString("00") & TimeOfDay.Minute.ToString("00") & ".zip"
                     Fase = 54
                     ErBnaam = Zipnaam
 
@@ -346,7 +348,7 @@ Public Class frm_Copieren
                 Fase = 61
                 ' Used for a multi-administration zip. The result message stays the generic "Uw
                 ' opdracht is gedaan."
-                Zipnaam = Bestemming & "LogiSaldd" & Date.Now.ToShortDateString.Replace("/", "-") & "-" & TimeOfDay.Hour & TimeOfDay.Minute & ".zip"
+                Zipnaam = Bestemming & "LogiSaldd" & Date.Now.ToShortDateString.Replace("/", "-") & "-" & TimeOfDay.Hour.ToString("00") & TimeOfDay.Minute.ToString("00") & ".zip"
                 ErBnaam = Zipnaam
 
                 Fase = 63
@@ -361,7 +363,9 @@ Public Class frm_Copieren
 
             Me.BringToFront()
             Me.Refresh()
-            MessageBox.Show(Antwookzip, applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If Not zipMislukt Then
+                MessageBox.Show(Antwookzip, applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
 
             pb.Visible = False
 
@@ -467,6 +471,7 @@ Public Class frm_Copieren
                 CCC.CloseBatch()
             Catch ex As Exception
                 MessageBox.Show("Er is een fout opgetreden. " & ErBnaam & ".   " & Err().Description)
+                zipMislukt = True
             Finally
 
                 ' Finally ensures the batch is closed even when adding entries fails and the
@@ -570,6 +575,7 @@ Public Class frm_Copieren
             Catch ex As Exception
                 MessageBox.Show("Er is een fout opgetreden. De zip kan corrupt zijn of er is een probleem op de schijf. U kunt het nog eens proberen of met een ander zip-programma.", "LogiZip", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 probleem = True
+                zipMislukt = True
                 Err.Clear()
             End Try
 
