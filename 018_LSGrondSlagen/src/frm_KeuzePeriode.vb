@@ -376,7 +376,7 @@ Public Class frm_KeuzePeriode
                                     If telWnswe Then Continue For
                                     telWnswe = True
                                     grondslagen(jj + 10, empTeller, ConvertToInt32(Val(SL(1, 2))), 0) += Val(SL(13, 5))
-                                    If Val(SL(13, 4)) = 0 And Mid(SL(19, 2), 2, 1) = "0" And Mid(SL(19, 2), 4, 1) = "1" Then
+                                    If Val(SL(13, 5)) = 0 And Mid(SL(19, 2), 2, 1) = "0" And Mid(SL(19, 2), 4, 1) = "1" Then
                                         grondslagen(jj + 10, empTeller, ConvertToInt32(Val(SL(1, 2))), 0) += Val(SL(13, 5))
                                         grondslagen(jj + 10, empTeller, ConvertToInt32(Val(SL(1, 2))), 4) += Val(SL(13, 5))
                                     End If
