@@ -254,6 +254,7 @@ Public Class frm_KiesWerkGever
             ' naam. This only yields the employer number while numbers are exactly three
             ' characters long; a shorter item text makes Substring throw, and the error goes to
             ' ErPres.
+            If lst_WerkGevers.SelectedIndex = -1 Then Exit Sub
             WgNr = lst_WerkGevers.Items.Item(lst_WerkGevers.SelectedIndex).ToString.Substring(0, 3)
             instellingen.werkGeverLaatstGeopend = WgNr
         Catch ex As Exception
@@ -296,7 +297,7 @@ Public Class frm_KiesWerkGever
                 If changetopCenter Then
                     ' Only at the maximum height is the form centred vertically again, keeping its
                     ' X position, so the taller form stays on the screen.
-                    Me.Location = New Point(Me.Location.X, CInt((currentScreen.WorkingArea.Height / 2) - (Me.Height / 2)))
+                    Me.Location = New Point(Me.Location.X, CInt(currentScreen.WorkingArea.Top + (currentScreen.WorkingArea.Height / 2) - (Me.Height / 2)))
                 End If
             End If
         Catch ex As Exception
