@@ -547,7 +547,7 @@ Module ImpAdmGeneral
             Fase = 5
             LeesSlipFileIA(administratie.nummer, werknemer.nummer)
             For i = 0 To lsfLaatste
-                If lsf(i, 0) = "STARTSLIP" Then
+                If lsf(i, 1) = "STARTSLIP" Then
                     ' aantalBoekingen is never reset here, so it accumulates over every call.
                     aantalBoekingen += 1
                 End If
@@ -663,8 +663,8 @@ Module ImpAdmGeneral
                 Using reader As StreamReader = New StreamReader(ErBnaam)
                     For t = 1 To 30           'dertig koppelingen
                         l = reader.ReadLine
-                        ' A missing or blank code line skips the slot without reading its value
-                        ' line. This keeps the pair at slot t, so WlkLaatste counts filled slots,
+                        ' A missing code line skips the slot; a blank code line skips the slot and
+                        ' its value line. This keeps the pair at slot t, so WlkLaatste counts filled slots,
                         ' not the highest slot used. A code line without a following value line
                         ' makes Replace throw.
                         If Not l Is Nothing Then
@@ -673,6 +673,8 @@ Module ImpAdmGeneral
                                 Wlk(1, t) = l
                                 Wlk(2, t) = reader.ReadLine.Replace("""", "")
                                 tot += 1
+                            Else
+                                reader.ReadLine()
                             End If
                         End If
                     Next
@@ -786,6 +788,7 @@ Module ImpAdmGeneral
             Else
                 ' A missing file still produces a new one with ten records, so row 2 below always
                 ' has a place to go.
+                System.Array.Clear(wkr, 0, wkr.Length)
                 ttt = 10
             End If
 
