@@ -148,9 +148,9 @@ Public Class frm_01Start
                             "Importeren", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = _
                             Windows.Forms.DialogResult.Yes Then
                             ImpAdmGeneral.importSettings.bron = hoger
-                            ChDir(Pad)
                         End If
                     End If
+                    ChDir(Pad)
                 Catch ex As Exception
                 End Try
             End If
