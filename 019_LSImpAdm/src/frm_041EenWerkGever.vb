@@ -110,11 +110,11 @@ Private Sub frm_041EenWerkGever_Load(sender As System.Object, e As System.EventA
             'default alle werknemers selecteren
             SelnoDor.GeneralFunctions.Fase = 237
 
-            ' All items are selected in every mode; in SelectionMode.One each call replaces the
-            ' previous selection, so only the last employee ends up selected.
+            ' All items are selected, except for a renumbered employer, whose text asks to invert the
+            ' selection for all; in SelectionMode.One only the last employee ends up selected.
             For x = 0 To lst_Werknemers.Items.Count - 1
 
-                lst_Werknemers.SetSelected(x, True)
+                lst_Werknemers.SetSelected(x, listAdministraties(indexAdministrie).nieuw Or listAdministraties(indexAdministrie).nieuwNummer = "")
 
 
             Next
@@ -291,7 +291,7 @@ Private Sub frm_041EenWerkGever_Paint(sender As System.Object, e As System.Windo
                 End If
 
 
-            ElseIf Not ImpAdmGeneral.importSettings.importJaar = ImpAdmGeneral.importSettings.huidigJaar Then 'ander jaar
+            Else 'ander jaar of .net versie
                 If listAdministraties(indexAdministrie).nieuw Then
                     frm_05ImportOptions.SetData = listAdministraties
                     frm_05ImportOptions.Show()
