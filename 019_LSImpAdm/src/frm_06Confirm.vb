@@ -59,6 +59,7 @@ Public Class frm_06Confirm
 
             For Each adm As objAdministratie In listAdministraties
                 If adm.userSelected Then
+                    indexAdministrie = listAdministraties.IndexOf(adm)
                     lst_WerkgeversSelected.Items.Add(adm.nummer & " " & adm.naam)
                 End If
             Next
