@@ -671,9 +671,9 @@ Public Class frm_07StartImport
                     Next
 
                     Fase = 16
-                    ' The first test reads the fund name in +22, set from lvp6 above, and is not
-                    ' trimmed. The other tests read +42 and are trimmed.
-                    If AddCharToString(importGegevens(t * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Right, 0) = "WNSWA*" Then
+                    ' The first test reads the fund name in +22, set from lvp6 above. The other
+                    ' tests read +42. All tests are trimmed.
+                    If AddCharToString(importGegevens(t * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Right, 0).Trim = "WNSWA*" Then
                         importGegevens(t * 30 + 23) = AP(90).ToString
                         importGegevens(t * 30 + 24) = AP(95).ToString
                     ElseIf AddCharToString(importGegevens(t * 30 + 42), " ", 10, GeneralFunctions.StartPosition.Right, 0).Trim = "WNSWAO*" Then
@@ -1157,7 +1157,7 @@ Public Class frm_07StartImport
                 ' culture, so 1234.5 becomes "1234.5".
                 Emp(108) = toejaarloon.ToString.Replace(",", ".")
                 Fase = 261
-                If importSettings.importJaarloon = True And Emp(108) = toejaarloon.ToString Then
+                If importSettings.importJaarloon = True And Emp(108) = toejaarloon.ToString.Replace(",", ".") Then
                     'toegerekend loon
                     Emp(161) = (ConvertToInt32(Emp(161)) + toegerekendeloon).ToString
                 End If
@@ -1634,7 +1634,7 @@ Public Class frm_07StartImport
                 Erbnaam = importGegevens(Loopvar + 27) 'fonds
                 Fase = Loopvar
 
-                If importGegevens(Loopvar + 27).Length >= 5 AndAlso importGegevens(Loopvar + 27).Substring(0, 5) <> "00/00" Then
+                If importGegevens(Loopvar + 27).Length >= 15 AndAlso importGegevens(Loopvar + 27).Substring(0, 5) <> "00/00" Then
                     importGegevens(Loopvar + 5) = importGegevens(Loopvar + 27).Substring(8, 7)
                 End If
 
@@ -1881,7 +1881,7 @@ Public Class frm_07StartImport
         Dim wgOrWnCaoCode As String = wgOrWnArray(indexNumber)
 
         ' Cao codes typically have the format "1234 - TEXT"
-        If Not wgOrWnCaoCode.Contains(" - ") Then
+        If wgOrWnCaoCode Is Nothing OrElse Not wgOrWnCaoCode.Contains(" - ") Then
             Return False
         End If
 
