@@ -169,9 +169,10 @@ Public Class Frm5LAcontr
                             ErBnaam = Xp & "  =  "
                             PosStart = InStr(Xp, Str, "</")
                             Fase = 709
-                            If PosStart < 0 Then PosStart = 0
+                            If PosStart = 0 Then PosStart = Xp - 1
                             Fase = 710
                             PosEnd = InStr(PosStart + 1, Str, ">")
+                            If PosEnd = 0 Then PosEnd = Strlen
                             Fase = 711
                             If InStr(Xp, Str, "><") < PosEnd And InStr(Xp, Str, "><") <> 0 Then PosEnd = InStr(Xp, Str, "><")
                             Fase = 712
