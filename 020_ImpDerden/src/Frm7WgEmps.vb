@@ -55,6 +55,7 @@ Public Class Frm7WgEmps
     Private Sub Actief()
         Dim SofiT, SofiTT, UitdLine, Pas2020 As String
         Dim E, E2, F2 As Integer
+        Dim NieuwNr As Integer = 9000
         Dim Partjon As Boolean
         Try
             Fase = 0 : ErBnaam = ""
@@ -124,7 +125,6 @@ Public Class Frm7WgEmps
                 If TA1 > 0 Then
                     WG(8) = Mid(Ber(TA1), P1, P2 - P1)
                 End If
-                Dim NieuwNr As Integer = 9000
                 ' Zoek naar alle werknemers
                 Fase = 40
                 TA1 = ZoekInX("<TijdvakAangifte>", 1, BerLaatste)
@@ -133,7 +133,7 @@ Public Class Frm7WgEmps
                     LL.Items.Add("GEEN ELEMENT TIJDVAKAANGIFTE GEVONDEN.")
                     Waarschuwing = True
                 Else
-                    Fase = 50 : Z2 = TA1
+                    Fase = 50 : Z2 = TA1 : Z1 = TA1
                     ' Each pass starts searching at the closing tag of the previous block, so
                     ' blocks are taken in file order. The loop ends when no further
                     ' <InkomstenverhoudingInitieel> is found before TA2.
@@ -147,7 +147,7 @@ Public Class Frm7WgEmps
                                 If Z3 > 0 Then SofiTT = Mid(Ber(Z3), P1, P2 - P1) ' Interne code derden
                                 Fase = 61 : Z3 = ZoekInX("<NumIV>", Z1, Z2)
                                 If Z3 > 0 Then Pas2020 = Mid(Ber(Z3), P1, P2 - P1) ' Volgnummer
-                                Fase = 70 : Z3 = ZoekInX("<SofiNr>", Z1, Z2)
+                                Fase = 70 : SofiT = "" : Z3 = ZoekInX("<SofiNr>", Z1, Z2)
                                 If Z3 > 0 Then
                                     Oude = Mid(Ber(Z3), P1, P2 - P1)
                                     If Len(Oude) = 8 Then Oude = "0" & Oude
@@ -195,7 +195,7 @@ Public Class Frm7WgEmps
                                         Dubbel = True
                                     End If
                                     ' Duplicate or zero numbers get 9001, 9002 and so on. NieuwNr
-                                    ' is reset to 9000 for every file.
+                                    ' keeps counting over all files of this run.
                                     If Dubbel Then
                                         NieuwNr += 1 : Emp(0) = NieuwNr.ToString
                                         LL.Items.Add("WERKNEMERNR. DUBBEL OF EINDIGT OP NUL.  AANGEMAAKT ONDER  " & Emp(0))
