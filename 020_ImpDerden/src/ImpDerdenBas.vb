@@ -217,7 +217,10 @@ Module ImpDerdenBas
                     ' Quotes go before leading tabs and spaces, so a tab behind a leading quote is
                     ' removed too. Ber(n) holds line n of the file; index 0 is never written here.
                     ' A file over 100000 lines raises an error, which ErPres reports.
-                    Ber(XRegel) = TabsWeg(AanhalingstekensWeg(sr.ReadLine))
+                    Dim XTekst As String = TabsWeg(AanhalingstekensWeg(sr.ReadLine))
+                    ErBnaam = XmlBnaam
+                    Fase = XRegel
+                    Ber(XRegel) = XTekst
                     ' With Klein at most five lines are read, so BerLaatste becomes 5 or less.
                     If Klein And XRegel = 5 Then Fase = 307 : Exit Do           'alleen EmpTest
                 Loop
