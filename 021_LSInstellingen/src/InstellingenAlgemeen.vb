@@ -423,6 +423,7 @@ Module InstellingenAlgemeen
             For I = 1 To bestandsAantal
                 plaats = 0
                 positie = 0
+                eerste = False : wnswaRegel = 0
                 Erbnaam = sortArray(I, 1)
                 Using MyFile As New StreamReader(ErBnaam)
                     Do While Not MyFile.EndOfStream
