@@ -268,6 +268,7 @@ Partial Public Class frm_BrancheMasterFondsen
             GeneralFunctions.ErModule = "Instellingen - frm_BrancheMasterFondsen - cmd_Print_Click"
             GeneralFunctions.ErPres()
             Cursor = System.Windows.Forms.Cursors.Default
+            cmd_Print.Enabled = True
         End Try
 
     End Sub
