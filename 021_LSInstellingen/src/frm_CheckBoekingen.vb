@@ -265,7 +265,7 @@ Public Class frm_CheckBoekingen
             Me.Cursor = Cursors.Default : cmd_Print.Enabled = True
 
         Catch ex As Exception
-            GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - cmd_Print_Click" : GeneralFunctions.ErPres() : Me.Cursor = Cursors.Default
+            GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - cmd_Print_Click" : GeneralFunctions.ErPres() : Me.Cursor = Cursors.Default : cmd_Print.Enabled = True
         End Try
     End Sub
 
@@ -276,7 +276,7 @@ Public Class frm_CheckBoekingen
             report.PrintDialog()
             Me.Cursor = Cursors.Default : cmd_Setup.Enabled = True
         Catch ex As Exception
-            GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - cmd_Setup_Click" : GeneralFunctions.ErPres() : Me.Cursor = Cursors.Default
+            GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - cmd_Setup_Click" : GeneralFunctions.ErPres() : Me.Cursor = Cursors.Default : cmd_Setup.Enabled = True
         End Try
     End Sub
 
@@ -393,10 +393,11 @@ Public Class frm_CheckBoekingen
     End Sub
 
     Private Sub ExportCSV(ByVal eerstePeriode As Integer, ByVal laatsteperiode As Integer, ByVal boekingen As objListBoekingen, ByVal Bnaam As String)
+        Dim sw As IO.StreamWriter = Nothing
         Try
             GeneralFunctions.Fase = 3 : GeneralFunctions.ErBnaam = Bnaam
             ' The file is opened with append set to False, so an existing file is overwritten.
-            Dim sw = My.Computer.FileSystem.OpenTextFileWriter(Bnaam, False)
+            sw = My.Computer.FileSystem.OpenTextFileWriter(Bnaam, False)
 
             GeneralFunctions.Fase = 5
             Dim titels As String = "wg;Werknemer;Nw"
@@ -502,6 +503,7 @@ Public Class frm_CheckBoekingen
 
         Catch ex As Exception
             ' Errors here are only shown as a message box and are not passed to ErPres.
+            If sw IsNot Nothing Then sw.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
