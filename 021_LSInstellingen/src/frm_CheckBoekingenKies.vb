@@ -269,12 +269,13 @@ Public Class frm_CheckBoekingenKies
                 MessageBox.Show("Geen administraties bij deze groepscode gevonden.", applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 If GetBoekingenGegevens(listWerkgevers, printBoekingen, lgs_PeriodeBegin.GetalAsInteger, lgs_PeriodeEinde.GetalAsInteger) Then
-                    Dim newForm As New frm_CheckBoekingen()
-                    newForm.SetPrintGegevens = printBoekingen
-                    ' The choice form is hidden while the report dialog is open. On an exception
-                    ' it is shown again in the handler.
-                    Me.Hide()
-                    newForm.ShowDialog()
+                    Using newForm As New frm_CheckBoekingen()
+                        newForm.SetPrintGegevens = printBoekingen
+                        ' The choice form is hidden while the report dialog is open. On an exception
+                        ' it is shown again in the handler.
+                        Me.Hide()
+                        newForm.ShowDialog()
+                    End Using
                 End If
             End If
             Cursor = Cursors.Default
@@ -312,7 +313,7 @@ Public Class frm_CheckBoekingenKies
                 Call LeesEmpDex()
                 ' EmpDex is sorted before the loop so employees appear in that sorted order on the
                 ' checklist.
-                Array.Sort(EmpDex, 0, EmpLaatste)
+                Array.Sort(EmpDex, 1, EmpLaatste)
                 For e = 1 To EmpLaatste
                     Dim boekingPerWerknemer As New objBoekingenPerWerknemer
                     ' The employee number is the first four characters of the index entry. The
