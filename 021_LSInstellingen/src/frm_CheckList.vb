@@ -247,6 +247,7 @@ Public Class frm_CheckList
             ErModule = "Instellingen - frm_Checklist - cmd_Print_Click"
             ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
     Private Sub cmd_Setup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_Setup.Click
@@ -263,6 +264,7 @@ Public Class frm_CheckList
             ErModule = "Instellingen - frm_Checklist - cmd_Setup_Click"
             ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
     Private Sub cmd_Pdf_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_Pdf.Click
