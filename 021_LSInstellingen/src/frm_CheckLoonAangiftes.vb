@@ -170,6 +170,7 @@ Public Class frm_CheckLoonAangiftes
             ' shows no document.
             If GeneralFunctions.emailGemaakt Then
                 GeneralFunctions.emailGemaakt = False
+                Cursor = Cursors.Default
                 Exit Sub
             End If
             '
@@ -285,6 +286,7 @@ Public Class frm_CheckLoonAangiftes
             Cursor = Cursors.Default
             cmd_Print.Enabled = True
         Catch ex As Exception
+            cmd_Print.Enabled = True
             GeneralFunctions.ErModule = "Instellingen - frm_CheckLoonAangiftes - cmd_Print_Click"
             GeneralFunctions.ErPres()
             Cursor = Cursors.Default
@@ -303,6 +305,7 @@ Public Class frm_CheckLoonAangiftes
             Cursor = Cursors.Default
             cmd_Setup.Enabled = True
         Catch ex As Exception
+            cmd_Setup.Enabled = True
             GeneralFunctions.ErModule = "Instellingen - frm_CheckLoonAangiftes - cmd_Setup_Click"
             GeneralFunctions.ErPres()
             Cursor = Cursors.Default
