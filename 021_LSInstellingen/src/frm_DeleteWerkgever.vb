@@ -48,7 +48,7 @@ Public Class frm_DeleteWerkgever
             '
             '   Is de werkgever die is laatst geopend> Kies dan nu een andere
             '
-            If werkGeverVerwijderd = gebruiker.werkGeverLaatstGeopend Then
+            If werkGeverVerwijderd = instellingen.werkGeverLaatstGeopend Then
                 For i As Integer = 0 To lst_WerkGevers.Items.Count
                     If lst_WerkGevers.Items(i).ToString.Substring(0, 3) <> werkGeverVerwijderd Then
                         instellingen.werkGeverLaatstGeopend = lst_WerkGevers.Items(i).ToString.Substring(0, 3)
