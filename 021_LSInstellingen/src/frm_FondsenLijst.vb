@@ -31,6 +31,7 @@ Public Class frm_FondsenLijst
             SelnoDor.GeneralFunctions.ErModule = "Instellingen - frm_FondsenLijst - cmd_Print_Click"
             SelnoDor.GeneralFunctions.ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
     Private Sub frm_FondsenLijst_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -177,6 +178,7 @@ Public Class frm_FondsenLijst
         Catch ex As Exception
             SelnoDor.GeneralFunctions.ErModule = "Instellingen - frm_FondsenLijst - frm_FondsenLijst_Load"
             SelnoDor.GeneralFunctions.ErPres()
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
 
@@ -289,6 +291,7 @@ Public Class frm_FondsenLijst
             SelnoDor.GeneralFunctions.ErModule = "Instellingen - frm_FondsenLijst - cmd_Setup_Click"
             SelnoDor.GeneralFunctions.ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
