@@ -256,15 +256,15 @@ Public Class frm_JaarBestand
 
                     'persoonsSR-codes in WG zetten vanuit bedragen
                     SelnoDor.GeneralFunctions.Fase = 17
-                    ' Both lookups write the same slot. The second takes five characters after
-                    ' "SR=" with Substring, which throws if fewer than five follow.
+                    ' Both lookups write the same slot. The second takes up to five characters
+                    ' after "SR=" with Mid.
                     Dim p As Integer = InStr(UCase(SelnoDor.GeneralFunctions.lvp6(i_bnaam, 15)), "SR=")
                     If p > 0 Then
                         SelnoDor.GeneralFunctions.WG(pad * 30 + 48) = "SRCODE=" + (Mid(SelnoDor.GeneralFunctions.lvp6(i_bnaam, 15), p + 3, 5))
                     End If
                     j = (SelnoDor.GeneralFunctions.lvp6(i_bnaam, 15)).ToString().ToUpper().IndexOf("SR=")
                     If j <> -1 Then
-                        SelnoDor.GeneralFunctions.WG(pad * 30 + 48) = "SRCODE=" + (SelnoDor.GeneralFunctions.lvp6(i_bnaam, 15)).ToString().Substring(j + 3, 5)
+                        SelnoDor.GeneralFunctions.WG(pad * 30 + 48) = "SRCODE=" + Mid((SelnoDor.GeneralFunctions.lvp6(i_bnaam, 15)).ToString(), j + 4, 5)
                     End If
 
                     SelnoDor.GeneralFunctions.Fase = 18
