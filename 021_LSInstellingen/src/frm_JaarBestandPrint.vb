@@ -261,6 +261,7 @@ Public Class frm_JaarBestandPrint
             ErModule = "Instellingen - frm_JaarbestandPrint - cmdPrint_Click"
             ErPres()
             Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
     Private Sub cmdSetup_Click(sender As Object, e As EventArgs) Handles cmd_Setup.Click
