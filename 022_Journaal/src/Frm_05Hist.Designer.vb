@@ -112,6 +112,7 @@ Partial Class frm_05Hist
         Me.LstHist.FormattingEnabled = True
         Me.LstHist.Location = New System.Drawing.Point(12, 113)
         Me.LstHist.Name = "LstHist"
+        Me.LstHist.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.LstHist.Size = New System.Drawing.Size(449, 381)
         Me.LstHist.TabIndex = 88
         '
