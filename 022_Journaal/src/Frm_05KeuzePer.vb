@@ -659,6 +659,8 @@ Public Class Frm_05KeuzePer
 
     Private Sub DtpDdVan_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DtpDdVan.CloseUp
         Try
+            RemoveHandler DtpDdVan.ValueChanged, AddressOf DtpDdVan_ValueChanged
+            AddHandler DtpDdVan.ValueChanged, AddressOf DtpDdVan_ValueChanged
             DtpDdVan_ValueChanged(sender, EventArgs.Empty)
         Catch ex As Exception
         End Try
@@ -706,6 +708,8 @@ Public Class Frm_05KeuzePer
 
     Private Sub DtpDdTm_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpDdTm.CloseUp
         Try
+            RemoveHandler DtpDdTm.ValueChanged, AddressOf DtpDdTm_ValueChanged
+            AddHandler DtpDdTm.ValueChanged, AddressOf DtpDdTm_ValueChanged
             DtpDdTm_ValueChanged(sender, EventArgs.Empty)
         Catch ex As Exception
             ErModule = "Journaal(DN) - FrmKeuzePer - DtpDdTm_CloseUp"
