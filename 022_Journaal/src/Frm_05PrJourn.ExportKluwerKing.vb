@@ -328,7 +328,7 @@ Partial Public Class Frm_05PrJourn
             Else
                 Oude = ConvertDateToString(DDtm, 5)
             End If
-            Regel = Regel & Oude & Chr(4)
+            Regel = Regel & Oude & ","
 
             '-------------------------------------------------------------------
             Oude = xPerPr.ToString
@@ -445,7 +445,7 @@ Partial Public Class Frm_05PrJourn
                 MessKop = "Multivers"
                 InpBoxDefault = Oude
                 InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
-                If InpBoxAntw Is "" Then InpBoxAntw = InpBoxDefault
+                If InpBoxAntw = "" Then InpBoxAntw = InpBoxDefault
                 ExOnBkstNr = InpBoxAntw
                 '------------------------------------------------------------------
                 Regel = Regel & "boekjaar"
