@@ -181,6 +181,7 @@ Partial Public Class Frm_05PrJourn
                 hExpStr = hExpStr & Oude
                 hExpStr = hExpStr & Space(78)
 
+                hRegels = hRegels & Environment.NewLine
                 hRegels = hRegels & hExpStr
             End If
 
