@@ -429,8 +429,8 @@ Partial Public Class Frm_05PrJourn
             ErBnaam = ""
 
             Cursor = Cursors.WaitCursor
-            ' The button stays disabled while the print dialog is open. It is only re-enabled when
-            ' PrintDialog returns without an exception.
+            ' The button stays disabled while the print dialog is open. It is re-enabled afterwards,
+            ' also when PrintDialog throws.
             cmd_Setup.Enabled = False
             Refresh()
 
@@ -440,6 +440,8 @@ Partial Public Class Frm_05PrJourn
             cmd_Setup.Enabled = True
 
         Catch ex As Exception
+            Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
             ErModule = "Journaal - FrmPrJourn - CmdSetup"
             ErPres()
         End Try
@@ -496,6 +498,7 @@ Partial Public Class Frm_05PrJourn
                     MetSecurity = True
                     UserPW = frm2.txtWw.Text.Trim
                 End If
+                frm2.Dispose()
             End If
 
             Dim MailList As New List(Of objMailGegevens)
@@ -607,6 +610,7 @@ Partial Public Class Frm_05PrJourn
                         MetSecurity = True
                         UserPW = frm2.txtWw.Text.Trim
                     End If
+                    frm2.Dispose()
                 End If
 
                 Fase = 491
