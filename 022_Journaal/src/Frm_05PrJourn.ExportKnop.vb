@@ -75,7 +75,7 @@ Partial Public Class Frm_05PrJourn
             ' location.
             If Directory.Exists(string1) = False Then
                 string1 = ""
-                Oude = "Pad fout: " & Oude
+                Oude = "Pad fout: "
                 Oude = Oude & Environment.NewLine & "Pad = " & BHP(2)
                 Oude = Oude & Environment.NewLine & "U kunt zelf een opslaglocatie kiezen."
                 System.Windows.Forms.MessageBox.Show((Oude))
@@ -93,7 +93,7 @@ Partial Public Class Frm_05PrJourn
             Else
                 CD1.Filter = "CSV bestanden (*.CSV)|*.csv| TXT bestanden (*.TXT)|*.txt | ASC bestanden (*.ASC)|*.asc"
             End If
-            CD1.ShowDialog()
+            If CD1.ShowDialog() <> DialogResult.OK Then Exit Sub
             Fase = 803
             ' The chosen file name replaces the stored path, so the next export starts from this
             ' location.
@@ -220,7 +220,7 @@ Volgperiodeexp:
                 Fase = 1031
                 Oude = BHP(6)
             End If
-            s = s & Oude & ","
+            s = s & Oude.Replace(",", " ") & ","
             'Bedrag
             Fase = 16
             Getal = Aa(xY, xT, xPerPr)
