@@ -112,11 +112,11 @@ Partial Public Class Frm_05PrJourn
             ErBnaam = jBnaam
             ' Period and history number come from the same name positions Indexeer uses:
             ' characters 7-8 and 4-6.
-            Dim Periode As Integer = Convert.ToInt32(Mid(index(kol), 7, 2))
+            Dim Periode As Integer = Convert.ToInt32(Mid(System.IO.Path.GetFileName(jBnaam), 7, 2))
             Pvan = Periode
             Ptm = Periode
             ' Val drops leading zeros; "012" becomes 12.
-            HistNr = DoubleToString(Val(Mid(index(kol), 4, 3)))
+            HistNr = DoubleToString(Val(Mid(System.IO.Path.GetFileName(jBnaam), 4, 3)))
             Spec = False
             ' Using closes the parser even when a read error is caught below.
             Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(ErBnaam)
@@ -406,7 +406,7 @@ Partial Public Class Frm_05PrJourn
                 ' itself.
                 If Convert.ToInt32(SL(1, 5)) = 0 Then SL(1, 5) = "1"
                 GT = Grt2(15)
-                Aa(Convert.ToInt32(SL(1, 5)), GT, Per) = Aa(Convert.ToInt32(SL(1, 5)), GT, Per) + Convert.ToInt32(SL(4, 4))
+                Aa(Convert.ToInt32(SL(1, 5)), GT, Per) = Aa(Convert.ToInt32(SL(1, 5)), GT, Per) + Val(SL(4, 4))
                 GT = Grt2(16)
                 Aa(Convert.ToInt32(SL(1, 5)), GT, Per) = Aa(Convert.ToInt32(SL(1, 5)), GT, Per) + Val(SL(4, 4)) * -1
             End If
