@@ -104,8 +104,8 @@ Partial Public Class Frm_05PrJourn
                 Analy(3, AnalyLaatste) = SL(1, 2)
                 Analy(4, AnalyLaatste) = SL(1, 5)
                 Analy(5, AnalyLaatste) = EmpDex(Tel)
-                ' In analysis mode both subsidy lines carry the same signed amount.
-                AnalG(0, AnalyLaatste) = SubBedrag * Tek
+                ' In analysis mode the second subsidy line carries the opposite signed amount.
+                AnalG(0, AnalyLaatste) = SubBedrag * Tek * -1
             Else
                 Fase = 417
                 ErBnaam = SL(1, 5)
@@ -181,7 +181,9 @@ Partial Public Class Frm_05PrJourn
 
     Public Sub FromOle_Example(ByVal e As PaintEventArgs)
         Dim myColor As Color = ColorTranslator.FromOle(RGB(0, 255, 0))
-        e.Graphics.FillRectangle(New SolidBrush(myColor), 0, 0, 100, 100)
+        Using myBrush As New SolidBrush(myColor)
+            e.Graphics.FillRectangle(myBrush, 0, 0, 100, 100)
+        End Using
     End Sub
 
     Private Sub PrintKopTabel()
