@@ -133,6 +133,7 @@ Partial Public Class Frm_05PrJourn
               Dim nCols As Integer = 6
               ' Row 0 is the header, rows 1 to NA are accounts, and row NA+1 is Totaal.
               Dim cellText(nRows + 2, nCols) As String
+              Array.Clear(Telling, 0, Telling.Length)
               Fase = 52
 
               cellText(0, 0) = "Rekeningnr. en naam"
@@ -259,10 +260,8 @@ Partial Public Class Frm_05PrJourn
 
                 ErBnaam = Fase.ToString & " * " & nRows.ToString
 
-                ' A row is kept if it has a non-zero sum, is the header or the Totaal row, or if
-                ' the first account has a value in the second department column. In that last case
-                ' every row is kept.
-                If msgtotaal <> 0 Or CeCoLe = 0 Or UCase(cellText(CeCoLe, 0)) = "TOTAAL" Or Telling(1, 2) <> 0 Then
+                ' A row is kept if it has a non-zero sum, or is the header or the Totaal row.
+                If msgtotaal <> 0 Or CeCoLe = 0 Or UCase(cellText(CeCoLe, 0)) = "TOTAAL" Then
                   RowIndex += 1
                   For CeRoLe = 0 To nCols
                     tmp(RowIndex, CeRoLe) = cellText(CeCoLe, CeRoLe)
