@@ -35,14 +35,16 @@ Partial Public Class Frm_05PrJourn
             Fase = 0
             ErBnaam = ""
             Cursor = Cursors.WaitCursor
-            ' Printing is blocked while it runs. The button is enabled again only when Print
-            ' returns without an exception.
+            ' Printing is blocked while it runs. The button is enabled again when Print
+            ' returns or throws.
             Me.cmd_Print.Enabled = False
             Me.Refresh()
             CP.Print()
             Cursor = Cursors.Default
             Me.cmd_Print.Enabled = True
         Catch ex As Exception
+            Cursor = Cursors.Default
+            Me.cmd_Print.Enabled = True
             ErModule = "Journaal - FrmPrJourn - CmdPrint"
             ErPres()
         End Try
@@ -74,9 +76,12 @@ Partial Public Class Frm_05PrJourn
                 If InpBoxAntw Is "" Then
                     InpBoxAntw = InpBoxDefault
                 End If
-                ' An answer outside 1 to 99 ends without booking. CmdBoek stays hidden and
+                ' An answer outside 1 to 99 ends without booking. CmdBoek is shown again and
                 ' PrintIsGeboekt stays True.
-                If Val(InpBoxAntw) < 1 Or Val(InpBoxAntw) > 99 Then Exit Sub
+                If Val(InpBoxAntw) < 1 Or Val(InpBoxAntw) > 99 Then
+                    CmdBoek.Visible = True
+                    Exit Sub
+                End If
                 TVperiode = Convert.ToInt32(InpBoxAntw)
                 ' Pvan and Ptm both become the chosen period, so the check below and Vastleggen
                 ' cover that period only.
@@ -116,15 +121,19 @@ Partial Public Class Frm_05PrJourn
                         MessKop = "LogiSal Journaal"
                         MessBody = Oude
                         Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                        ' Answering No ends the click before anything is written. CmdBoek stays
-                        ' hidden and PrintIsGeboekt stays True.
-                        If Antw = DialogResult.No Then Exit Sub
+                        ' Answering No ends the click before anything is written. CmdBoek is
+                        ' shown again and PrintIsGeboekt stays True.
+                        If Antw = DialogResult.No Then
+                            CmdBoek.Visible = True
+                            Exit Sub
+                        End If
                     End If
                 End If
             Next
 
             Fase = 77
             Vastleggen()                                        'Vastleggen van Ann/Verw in PerPr
+            If VastleggenFout Then Exit Sub
 
             Fase = 99                                           'KlaarMelding:
             Oude = "Journaal is geboekt. U kunt het journaal inzien/verwijderen via Historie."
@@ -143,8 +152,11 @@ Partial Public Class Frm_05PrJourn
 
 #End Region
 
+    Private VastleggenFout As Boolean
+
     Public Sub Vastleggen()
         Dim Teller2 As Integer
+        VastleggenFout = False
         Try
             Fase = 0
             ErBnaam = ""
@@ -188,6 +200,7 @@ VolgTeller2:
             ' flag is set even when no period had entries, but not when an exception occurred.
             MeldingNietGeboekt = True
         Catch ex As Exception
+            VastleggenFout = True
             ErModule = "Journaal - FrmPrJourn - Vastleggen"
             ErPres()
         End Try
@@ -235,6 +248,7 @@ VolgTeller2:
         Dim Gevuld As Integer
         Dim Pos As Integer
         Dim XmlRegel As String = ""
+        Dim Sw As System.IO.StreamWriter = Nothing
         Try
             Fase = 0
             ErBnaam = ""
@@ -254,7 +268,7 @@ VolgTeller2:
             ErBnaam = ExpBnaam
             MailBnaam(1) = ExpBnaam
             NaamExportBestand = ExpBnaam
-            Dim Sw As System.IO.StreamWriter = System.IO.File.CreateText(ExpBnaam)
+            Sw = System.IO.File.CreateText(ExpBnaam)
             Fase = 8
             Fase = 10
             For Per = 1 To 100
@@ -351,6 +365,7 @@ VolgTeller2:
             ' it permanently.
             JRNlaatste = JRNbegin
         Catch ex As Exception
+            If Sw IsNot Nothing Then Sw.Close()
             ErModule = "Journaal - FrmPrJourn - XBoekHoudPakketExport"
             ErPres()
         End Try
