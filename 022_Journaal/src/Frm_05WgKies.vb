@@ -427,7 +427,9 @@ Public Class Frm_05WgKies
             If searchFor.Length >= 3 And useSearch Then
                 Dim oldIndex As Integer = lst_WerkGevers.SelectedIndex
                 SelnoDor.GeneralFunctions.SelectItem(Me.lst_WerkGevers, searchFor, 3)
-                lst_WerkGevers.SetSelected(oldIndex, False)
+                If oldIndex >= 0 AndAlso lst_WerkGevers.SelectedIndices.Count > 1 Then
+                    lst_WerkGevers.SetSelected(oldIndex, False)
+                End If
                 searchFor = ""
             End If
         Catch ex As Exception
@@ -440,6 +442,7 @@ Public Class Frm_05WgKies
         Try
             ' Every selection change is written to the settings at once, including the one made
             ' while filling the list.
+            If lst_WerkGevers.SelectedIndex < 0 Then Exit Sub
             SelnoDor.GeneralFunctions.WgNr = lst_WerkGevers.Text.Substring(0, 3)
             SelnoDor.GeneralFunctions.instellingen.werkGeverLaatstGeopend = SelnoDor.GeneralFunctions.WgNr
             SelnoDor.GeneralFunctions.lcSchrijfGebruikerEnInstellingen()
