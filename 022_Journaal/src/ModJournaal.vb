@@ -382,12 +382,12 @@ Module ModJournaal
                             ' 1 or 2 twice for the same file counts the booking twice.
                             If jActie = 1 Then
                                 ' The file holds "." as decimal point and it is turned into ",",
-                                ' so CSng depends on a culture that uses a decimal comma.
-                                Aa(local, Teller, LP) = Aa(local, Teller, LP) + CSng(Replace(laatsteHistregel(Ltel), ".", ","))
+                                ' so CDbl depends on a culture that uses a decimal comma.
+                                Aa(local, Teller, LP) = Aa(local, Teller, LP) + CDbl(Replace(laatsteHistregel(Ltel), ".", ","))
                             ElseIf jActie = 2 Then
-                                Aa(local, Teller, LP) = Aa(local, Teller, LP) - CSng(Replace(laatsteHistregel(Ltel), ".", ","))
+                                Aa(local, Teller, LP) = Aa(local, Teller, LP) - CDbl(Replace(laatsteHistregel(Ltel), ".", ","))
                             Else
-                                Aa(local, Teller, LP) = CSng(Replace(laatsteHistregel(Ltel), ".", ","))
+                                Aa(local, Teller, LP) = CDbl(Replace(laatsteHistregel(Ltel), ".", ","))
                             End If
                             Aa(local, Teller, LP) = Math.Round(Aa(local, Teller, LP), 2)
                             ErBnaam = "LeesJournaalBoeking Midden  LY " & Teller.ToString & " LT " & local.ToString & " P " & LP.ToString
