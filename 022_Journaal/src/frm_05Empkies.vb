@@ -264,7 +264,7 @@ Public Class frm_05Empkies
             If isScrolling = True Then ' setting location of true middle compared to the screen
                 Dim scherm As Screen = Screen.FromControl(Me)
                 If isScrolling Then
-                    Me.Location = New Point(Me.Location.X, CInt(scherm.WorkingArea.Height / 2 - Me.Height / 2))
+                    Me.Location = New Point(Me.Location.X, CInt(scherm.WorkingArea.Top + scherm.WorkingArea.Height / 2 - Me.Height / 2))
                 End If
             End If
 
@@ -302,7 +302,7 @@ Public Class frm_05Empkies
             ' Switching to Naam unchecks this button and raises this event, so the setting is also
             ' saved for a name sort.
             instellingen.werkNemerVolgorde = If(rdb_WerknemerNummer.Checked, sorteerOpNummer, sorteerOpNaam)
-            FillListWerknemers()
+            FillListWerknemers(listWerkNemers.FindAll(AddressOf FindWerkNemers))
         Catch ex As Exception
             ErModule = "Journaal - frm05empKies - rdb_WerkNemerNummer_Click"
             ErPres()
@@ -313,9 +313,9 @@ Public Class frm_05Empkies
         Try
             Fase = 0
             ErBnaam = ""
-            ' Refilling without an argument shows the full list and drops any search still in
-            ' txtZn. The sort is read from the radio button, not from the setting saved after it.
-            FillListWerknemers()
+            ' Refilling keeps applying the search still in txtZn. The sort is read from the radio
+            ' button, not from the setting saved after it.
+            FillListWerknemers(listWerkNemers.FindAll(AddressOf FindWerkNemers))
             instellingen.werkNemerVolgorde = If(rdb_WerknemerNummer.Checked, sorteerOpNummer, sorteerOpNaam)
         Catch ex As Exception
             ErModule = "Journaal - frm_05EmpKies - rdb_WerknemerNummer_Click"
@@ -331,7 +331,7 @@ Public Class frm_05Empkies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerknemers()
+            FillListWerknemers(listWerkNemers.FindAll(AddressOf FindWerkNemers))
             instellingen.werkNemerVolgorde = If(rdb_WerknemerNaam.Checked, sorteerOpNaam, sorteerOpNummer)
         Catch ex As Exception
             ErModule = "Journaal - frm_05EmpKies - rdb_WerknemerNaam_Click"
