@@ -66,7 +66,10 @@ Public Class frm_05Serie
             ' Reset to zero so that Ok refuses to continue until a script is picked.
             OptBulkKeuze = 0
         Catch ex As Exception
-
+            OptBulkKeuze = 0
+            Dim Message As String = "Journaal - Frm_05Serie - frm_05Serie_Load"
+            ErModule = Message
+            ErPres()
         End Try
     End Sub
 
@@ -310,9 +313,12 @@ Public Class frm_05Serie
             ' "C:\LogiSal" gives "C:\".
             If Trim(ExtraMap) = "" Then ExtraMap = Strings.Left(Pad, 2) & "\"
             FolderBrowserDialog1.SelectedPath = ExtraMap
-            FolderBrowserDialog1.ShowDialog()
-            ExtraMap = FolderBrowserDialog1.SelectedPath
-            txtExtraMap.Text = ExtraMap
+            If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+                ExtraMap = FolderBrowserDialog1.SelectedPath
+                txtExtraMap.Text = ExtraMap
+            Else
+                ExtraMap = txtExtraMap.Text
+            End If
 
         Catch ex As Exception
             Dim Message As String = "Journaal - Frm05Serie - CmdZA2_click"
