@@ -103,6 +103,7 @@ Public Class Frm0WgKies
     End Sub
     Private Sub List1_SelectedIndexChanged() Handles lst_Werkgevers.SelectedIndexChanged
         Try
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             If instellingen.multiUser = "199959" Then
                 Dim allowChange As Boolean = True
                 If lst_Werkgevers.Text.Substring(0, 3) = gebruiker.administratieBlocked1 Then allowChange = False
@@ -111,6 +112,7 @@ Public Class Frm0WgKies
                 If lst_Werkgevers.Text.Substring(0, 3) = gebruiker.administratieBlocked4 Then allowChange = False
                 If allowChange = False Then
                     MessageBox.Show("U heeft geen toegang tot deze administratie")
+                    lst_Werkgevers.SelectedIndex = -1
                     Me.Refresh()
                     Exit Sub
                 End If
@@ -378,6 +380,7 @@ Public Class Frm0WgKies
     End Function
     Private Sub cmdStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStart.Click
         Try
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             AllTheWay = True
             cmdStart.Enabled = False
             Me.Refresh()
