@@ -400,11 +400,12 @@ Public Class Frm3Log2
                 End If
 
                 Fase = 6
-                ' Without an LhNr the whole file loop ends and the remaining files are not read.
-                ' FataalFout is not set in this case.
+                ' Without an LhNr the file is logged and skipped, and the remaining files are
+                ' still read.
                 Zy = ZoekInX("<LhNr>", 1, BerLaatste)
                 If Zy = 0 Then
-                    Exit For
+                    If LaSerie = False Then LTe = "GEEN LHNR GEVONDEN. BESTAND WORDT OVERGESLAGEN." : LL.Items.Add(LTe)
+                    GoTo VolgendeOpgaaf
 
                 End If
                 Oude = Mid(Ber(Zy), P1, P2 - P1)
@@ -1295,10 +1296,10 @@ VolgendeOpgaaf:
             ' of the later entry move onto the employee named by the last four characters of the
             ' earlier entry, and the later employee's totals are zeroed. The employee numbers come
             ' from Right(SofiDex, 4), not from X and Y. With three equal entries at 4, 29 and 50,
-            ' pass X=4 moves 29 and 50 onto 4, then pass X=29 meets 50 again and moves its already
-            ' zeroed totals; AantIKV ends at 3, 1 and -1.
+            ' pass X=4 moves 29 and 50 onto 4, and entries already merged are not used as X again;
+            ' AantIKV ends at 3, 0 and 0.
             For X = 1 To 9999
-                If SofiDex(X) <> "" Then
+                If SofiDex(X) <> "" AndAlso AantIKV(X) > 0 Then
                     For Y = X + 1 To 9999
                         Fase = 3311
                         If Strings.Left(SofiDex(Y) & "          ", 9) = Strings.Left(SofiDex(X) & "          ", 9) Then
