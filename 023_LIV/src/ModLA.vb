@@ -161,7 +161,7 @@ Module ModLA
             'in Sofi kan val. nr.
             If Sofi.Trim = "" Then Fout = 1 : Exit Sub
             ' A plain nine-digit number passes through this step unchanged.
-            Fase = 2 : Sofi = Left(Sofi, 4) & Mid(Sofi, 5, 2) & Right(Sofi, 3)
+            Fase = 2 : If Len(Sofi) = 11 Then Sofi = Left(Sofi, 4) & Mid(Sofi, 6, 2) & Right(Sofi, 3) Else Sofi = Left(Sofi, 4) & Mid(Sofi, 5, 2) & Right(Sofi, 3)
             ' The first eight digits are weighted 9 down to 2. The remainder modulo 11 must equal
             ' the ninth digit. For example, 111222333 gives 9+8+7+12+10+8+9+6 = 69, and 69 mod 11
             ' = 3, which matches the last digit.
