@@ -110,13 +110,13 @@ Public Class Frm_Start
       Dim tekst As String
 
       Dim wc As New System.Net.WebClient
-      path = Directory.GetCurrentDirectory() + "\"
+      path = Application.StartupPath + "\"
       updatebestand = path + "\updateversie.txt"
       tekst = ""
 
       ErBnaam = updatebestand
       Try
-        ' The version file is written into the current directory. syvirio.exe and lcupdate.exe
+        ' The version file is written into the program's own folder. syvirio.exe and lcupdate.exe
         ' are also looked up there.
         wc.DownloadFile(My.Settings.UpdateAdres & "lcrypt.txt", updatebestand)
       Catch ex As Exception

@@ -137,8 +137,8 @@ Public Class SyviRioTests
 
     <Fact>
     Public Sub Update_VergelijktDeVersieVanDeServerMetDeExe()
-        File.Copy(GetType(Frm_Start).Assembly.Location, Path.Combine(map, "syvirio.exe"))
-        Directory.SetCurrentDirectory(map)
+        ' The check looks in the program's own folder, here the test runner's.
+        File.Copy(GetType(Frm_Start).Assembly.Location, Path.Combine(Application.StartupPath, "syvirio.exe"), True)
         Using server As New LokaleServer
             Global.SyviRio.My.MySettings.Default("UpdateAdres") = server.Adres
             Dim start As New Frm_Start
@@ -151,6 +151,7 @@ Public Class SyviRioTests
             server.Bestanden.Clear()
             MetMeldingenDicht(Sub() start.btnUpdate.PerformClick())
         End Using
+        File.Delete(Path.Combine(Application.StartupPath, "syvirio.exe")) : File.Delete(Path.Combine(Application.StartupPath, "updateversie.txt"))
         Assert.Equal({"SyviRio Update: Er is een nieuwere versie beschikbaar. Het updaten start nu. ",
                       "SyviRio Update: Er is geen nieuwere versie beschikbaar.",
                       "SyviRio Update: Downloaden versiefile niet gelukt. Probeert u het later nog eens."}, Gezien)
