@@ -38,11 +38,13 @@ Module modBas
             regkey2 = regkey
             ' OpenSubKey returns Nothing for a missing key, so when the key is absent the next
             ' call throws and the Catch ends the read.
-            regkey2 = regkey2.OpenSubKey("SyviRio", True)
-            regkey2 = regkey2.OpenSubKey("Settings", True)
-            CrPad = regkey2.GetValue("LaatstePad").ToString
-            CrMap = regkey2.GetValue("LaatsteMap").ToString
-            CrExt = regkey2.GetValue("Extensie").ToString
+            Using sleutel As Microsoft.Win32.RegistryKey = regkey2.OpenSubKey("SyviRio", True)
+                Using instel As Microsoft.Win32.RegistryKey = sleutel.OpenSubKey("Settings", True)
+                    CrPad = instel.GetValue("LaatstePad").ToString
+                    CrMap = instel.GetValue("LaatsteMap").ToString
+                    CrExt = instel.GetValue("Extensie").ToString
+                End Using
+            End Using
             Fase = 99
         Catch ex As Exception
 
@@ -62,13 +64,15 @@ Module modBas
             regkey = My.Computer.Registry.CurrentUser
             Fase = 3
             regkey2 = regkey
-            regkey2.CreateSubKey("SyviRio", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, Microsoft.Win32.RegistryOptions.None)
-            regkey2 = regkey2.OpenSubKey("SyviRio", True)
-            regkey2.CreateSubKey("Settings", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, Microsoft.Win32.RegistryOptions.None)
-            regkey2 = regkey2.OpenSubKey("Settings", True)
-            regkey2.SetValue("LaatstePad", CrPad)
-            regkey2.SetValue("LaatsteMap", CrMap)
-            regkey2.SetValue("Extensie", CrExt)
+            regkey2.CreateSubKey("SyviRio", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, Microsoft.Win32.RegistryOptions.None).Close()
+            Using sleutel As Microsoft.Win32.RegistryKey = regkey2.OpenSubKey("SyviRio", True)
+                sleutel.CreateSubKey("Settings", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, Microsoft.Win32.RegistryOptions.None).Close()
+                Using instel As Microsoft.Win32.RegistryKey = sleutel.OpenSubKey("Settings", True)
+                    instel.SetValue("LaatstePad", CrPad)
+                    instel.SetValue("LaatsteMap", CrMap)
+                    instel.SetValue("Extensie", CrExt)
+                End Using
+            End Using
             Fase = 99
         Catch ex As Exception
 
