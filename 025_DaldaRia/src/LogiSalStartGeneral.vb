@@ -106,11 +106,13 @@ Module LogiSalStartGeneral
             Dim productKeyName As String = $"Logisal{year}"
             Fase = 51
             With ProductKeys
-                .CreateSubKey(productKeyName, Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, Microsoft.Win32.RegistryOptions.None)
-                Dim Appkey As Microsoft.Win32.RegistryKey = .OpenSubKey(productKeyName, True)
-                Appkey.CreateSubKey("Settings", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, Microsoft.Win32.RegistryOptions.None)
-                Dim SettingsKey As Microsoft.Win32.RegistryKey = Appkey.OpenSubKey("Settings", True)
-                SettingsKey.SetValue("OpgestartIn", ConvertToUncPath(Pad))
+                .CreateSubKey(productKeyName, Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, Microsoft.Win32.RegistryOptions.None).Close()
+                Using Appkey As Microsoft.Win32.RegistryKey = .OpenSubKey(productKeyName, True)
+                    Appkey.CreateSubKey("Settings", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, Microsoft.Win32.RegistryOptions.None).Close()
+                    Using SettingsKey As Microsoft.Win32.RegistryKey = Appkey.OpenSubKey("Settings", True)
+                        SettingsKey.SetValue("OpgestartIn", ConvertToUncPath(Pad))
+                    End Using
+                End Using
             End With
             Fase = 52
         Catch ex As Exception
