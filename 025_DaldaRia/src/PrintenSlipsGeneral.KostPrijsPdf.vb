@@ -224,7 +224,7 @@ Partial Module PrintenSlipsGeneral
     End Function
 
     Private Function AskAndSavePassword() As String
-        Dim t = New frm_PdfWachtwoord()
+        Using t = New frm_PdfWachtwoord()
         t.txtWw.Text = WG(39).Trim()
         t.ShowDialog()
         t.txtWw.Text = t.txtWw.Text.Trim()
@@ -243,6 +243,7 @@ Partial Module PrintenSlipsGeneral
         If writeFile Then SchrijfWgStam()
 
         Return t.txtWw.Text
+        End Using
     End Function
 
     Public Sub SetGeneralSettingReport(ByRef thisReport As C1PrintDocument, ByRef thisReportItems As ReportLayOutItems)
@@ -327,7 +328,7 @@ Partial Module PrintenSlipsGeneral
             Do Until BoeknEind
                 BoekN = BoekN + 1
                 LeesBoeking(BoekN)
-                If SL(1, 1) = "LEEG" Then BoeknEind = True
+                If SL(1, 1) = "LEEG" Then BoeknEind = True : Exit Do
                 DSteller = DSteller + 1
                 DS(DSteller, 1) = WgNr & "EM" & EmpNr & ".dat"
                 DS(DSteller, 2) = SL(1, 4)
