@@ -300,7 +300,7 @@ Partial Module PrintenSlipsGeneral
             If Mid(SL(slipTeller, 5), 5, 1) = "1" Then
                 PR(printTeller, 3) = FormatNumber(Val(SL(slipTeller, 3).Replace(",", ".")), 2, False, False, False, 0)
             ElseIf Mid(SL(slipTeller, 5), 5, 1) = "5" Then
-                Getal = Val(SL(slipTeller, 3))
+                Getal = Val(SL(slipTeller, 3).Replace(",", "."))
                 Getal = Math.Round(Getal * 0.5, 2)
                 PR(printTeller, 3) = FormatNumber(Getal, 2, False, False, False, 0)
             End If
