@@ -59,7 +59,7 @@ Partial Module PrintenSlipsGeneral
             If Val(SL(slipTeller, 1)) = 499 Then
                 PR(printTeller, 1) = "Afrondingsverschil"
             End If
-            If Val(SL(slipTeller, 2)) <> 0 Then
+            If Val(SL(slipTeller, 2).Replace(",", ".")) <> 0 Then
                 ' Val only accepts a period as the decimal separator. Without Replace, "12,50"
                 ' would give 12. FormatNumber with these flags writes 0.5 as ".50", with no digit
                 ' grouping and a minus sign for negatives.
@@ -135,14 +135,14 @@ Partial Module PrintenSlipsGeneral
                 If SL(slipTeller, 5).PadRight(5).Substring(4, 1) = "1" Then
                     Getal = 1
                     Dim doubleValue As Double
-                    doubleValue = Val(SL(slipTeller, 3)) + Val(SL(slipTeller - 1, 3))
+                    doubleValue = Val(SL(slipTeller, 3).Replace(",", ".")) + Val(SL(slipTeller - 1, 3).Replace(",", "."))
                     doubleValue = Math.Round(doubleValue, 2)
                     PR(printTeller, 3) = FormatNumber(doubleValue, 2, False, False, False)
-                    doubleValue = Val(SL(slipTeller, 2)) + Val(SL(slipTeller - 1, 2))
+                    doubleValue = Val(SL(slipTeller, 2).Replace(",", ".")) + Val(SL(slipTeller - 1, 2).Replace(",", "."))
                     doubleValue = Math.Round(doubleValue, 2)
                     PR(printTeller, 4) = FormatNumber(doubleValue, 2, False, False, False)
                     If SL(slipTeller, 5).IndexOf("WNSZVW*") <> -1 Then
-                        doubleValue = Val(SL(slipTeller - 1, 3)) + Val(SL(slipTeller, 3))
+                        doubleValue = Val(SL(slipTeller - 1, 3).Replace(",", ".")) + Val(SL(slipTeller, 3).Replace(",", "."))
                         PR(printTeller, 6) = FormatNumber(doubleValue, 2, False, False, False)
                     End If
 
@@ -304,7 +304,7 @@ Partial Module PrintenSlipsGeneral
             End If
             PR(printTeller, 6) = FormatNumber(Val(SL(3, 5).Replace(",", ".")), 2, False, False, False)
             '1 nov2012
-            PR(printTeller - 1, 3) = FormatNumber(Val(SL(6, 5).Replace(",", ".")) + Val(SL(8, 5)), 2, False, False, False)
+            PR(printTeller - 1, 3) = FormatNumber(Val(SL(6, 5).Replace(",", ".")) + Val(SL(8, 5).Replace(",", ".")), 2, False, False, False)
             PR(printTeller, 7) = "1"
         Catch ex As Exception
             ErModule = "PrintenSlips-PrintenSlipsGeneral-NettoGegevensForReport"
@@ -362,7 +362,7 @@ Partial Module PrintenSlipsGeneral
                 printTeller += 1
                 Oude = AddCharToString(Emp(12), " ", Emp(12).Length + 18, StartPosition.Right, 0).Substring(0, 34).Trim
                 If Len(Oude) <> 0 Then
-                    Oude = AddCharToString(Emp(12), " ", Emp(12).Length + 10, StartPosition.Right, 0).Substring(0, 34).Trim
+                    Oude = AddCharToString(Emp(12), " ", Emp(12).Length + 18, StartPosition.Right, 0).Substring(0, 34).Trim
                     PR(printTeller, 1) = "Netto " & Oude
                     ' Emp(12) uses the same layout as Emp(16): a flag at character 77 and extra
                     ' text at characters 46 to 76.
