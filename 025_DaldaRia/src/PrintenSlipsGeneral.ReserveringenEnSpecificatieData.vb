@@ -11,9 +11,9 @@ Partial Module PrintenSlipsGeneral
             Fase = 0
             ErBnaam = ""
             If Val(SL(19, 3)) > 0 Then
-                ' Text shorter than five characters throws here; the catch logs it and no
-                ' deduction line is written.
-                If SL(19, 5).Substring(0, 5) = "Prost" Then
+                ' Text shorter than five characters does not match and gets the 30% deduction
+                ' line.
+                If Left(SL(19, 5), 5) = "Prost" Then
                     ' Stepping by 2 leaves an empty row above the deduction line.
                     printTeller += 2
                     PR(printTeller, 1) = "Vrijstelling 20%"
@@ -43,7 +43,7 @@ Partial Module PrintenSlipsGeneral
                     ' Reason codes below 16 are reserves; codes above 15 are time-for-time hours
                     ' and are handled in TvtGegevensForReport. Both the first and second
                     ' characters of Emp(110 + I) must be "J".
-                    If ResStam(I, 5) = "J" And Emp(110 + I).Substring(0, 1) = "J" And Emp(110 + I).Substring(1, 1) = "J" AndAlso Val(ResStam(I, 9)) < 16 Then
+                    If ResStam(I, 5) = "J" And Mid(Emp(110 + I), 1, 1) = "J" And Mid(Emp(110 + I), 2, 1) = "J" AndAlso Val(ResStam(I, 9)) < 16 Then
                         Oude = "nee"
                         For J = 20 To SlLaatste
                             If Val(SL(J, 1)) = 950 + I Then
@@ -74,10 +74,10 @@ Partial Module PrintenSlipsGeneral
                                         ' column 2 minus column 3, e.g. 100 - 40 = 60.
                                         If Val(ResStam(ConvertToInt32(SL(J, 5).Substring(SL(J, 5).Length - 1)), 9)) = 11 Then     'bij uitzend-vgl oproepkracht gebruikelijke arbeidsduur gebruiken 13 
                                             '                     veranderoorzaak 11 = Uitzendvergelijking oproepkr.
-                                            Getal = (Val(SL(J, 3)) - Val(SL(J, 2))) * -1
+                                            Getal = (Val(SL(J, 3).Replace(",", ".")) - Val(SL(J, 2).Replace(",", "."))) * -1
                                             ResM(2, ResMT) = FormatNumber(Getal, 2)
 
-                                            ResM(4, ResMT) = FormatNumber(Val(SL(J, 3)), 2)
+                                            ResM(4, ResMT) = FormatNumber(Val(SL(J, 3).Replace(",", ".")), 2)
                                         Else
                                             ResM(4, ResMT) = FormatNumber(0, 2)
                                         End If
@@ -162,9 +162,9 @@ Partial Module PrintenSlipsGeneral
                                     tvtMT += 1 : tvtM(tvtMT, 1) = ResStam(I, 2)
                                     ' Opening balance is the cumulative minus additions plus
                                     ' withdrawals, e.g. 40 - 8 - 0 + 4 = 36.
-                                    Getal = ResC(I) - Val(SL(J, 2)) - Val(SL(J, 3)) + Val(SL(J, 4))
+                                    Getal = ResC(I) - Val(SL(J, 2).Replace(",", ".")) - Val(SL(J, 3).Replace(",", ".")) + Val(SL(J, 4).Replace(",", "."))
                                     tvtM(tvtMT, 2) = FormatNumber(Getal, 2)
-                                    Getal = Val(SL(J, 2)) + Val(SL(J, 3))
+                                    Getal = Val(SL(J, 2).Replace(",", ".")) + Val(SL(J, 3).Replace(",", "."))
                                     tvtM(tvtMT, 3) = FormatNumber(Getal, 2)
                                     tvtM(tvtMT, 4) = FormatNumber(Val(SL(J, 4).Replace(",", ".")), 2)
                                     tvtM(tvtMT, 5) = FormatNumber(ResC(I), 2)
