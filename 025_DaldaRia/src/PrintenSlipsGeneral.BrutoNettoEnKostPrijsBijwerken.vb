@@ -33,7 +33,7 @@ Partial Module PrintenSlipsGeneral
                     ' Numbers 100 to 179 map to LK entries 0 to 79. A "T" at position 28 of the LK
                     ' code marks an end allocation, which this section leaves out.
                     If AFNum >= 100 And AFNum < 180 Then
-                        If LK(4, AFNum - 100).Length >= 28 Then
+                        If Not IsNothing(LK(4, AFNum - 100)) AndAlso LK(4, AFNum - 100).Length >= 28 Then
                             If LK(4, AFNum - 100).Substring(27, 1) = "T" Then '21-07-2017
                                 Einddotering = True
                             End If
@@ -108,7 +108,7 @@ Partial Module PrintenSlipsGeneral
                 AFNum = ConvertToInt32(SL(I, 1))
                 Dim Einddotering As Boolean = False
                 If AFNum >= 100 And AFNum < 180 Then
-                    If LK(4, AFNum - 100).Length >= 28 Then
+                    If Not IsNothing(LK(4, AFNum - 100)) AndAlso LK(4, AFNum - 100).Length >= 28 Then
                         If LK(4, AFNum - 100).Substring(27, 1) = "T" Then
                             Einddotering = True
                         End If
@@ -262,7 +262,7 @@ Partial Module PrintenSlipsGeneral
                 Else
                     Afkorting = True
                 End If
-                If Not Afkorting Then
+                If Not Afkorting AndAlso Not IsNothing(Concept(ConceptLineNumber, 1)) Then
                     If Val(SL(I, 2)) <> 0 Then
                         ' This column takes the raw SL text, unlike column 3, which is normalised
                         ' through Val.
