@@ -78,9 +78,6 @@ Partial Module PrintenSlipsGeneral
 
                     GeneralFunctions.Fase = 53
 
-                    If handtekening IsNot Nothing Then
-                        reportpdf.Body.Children.Add(handtekening)
-                    End If
                     CreatePdfSlipFile(reportpdf, reportItems, Item)
                     ' A False here ends the run. Files already exported for earlier items stay on
                     ' disk.
