@@ -228,14 +228,14 @@ Partial Module PrintenSlipsGeneral
             If DitIsCijferdeel Then
                 ' Only table-wide styles are set here, so each pass sets the same lines. The
                 ' bottom line is set on the last pass. If the table has no rows yet, the loop body
-                ' never runs and no border lines are set.
-                For rij = 0 To table.Rows.Count - 1
+                ' still runs once and all border lines are set.
+                For rij = 0 To Max(table.Rows.Count, 1) - 1
                     ' Removes the separator between the label and value columns.
                     table.Style.GridLines.Vert = New LineDef("0mm", Color.White)
                     table.Style.GridLines.Left = New LineDef(dikte, System.Drawing.ColorTranslator.FromOle(CType(GridKaderKleur, Integer)))
                     table.Style.GridLines.Right = New LineDef(dikte, System.Drawing.ColorTranslator.FromOle(CType(GridKaderKleur, Integer)))
 
-                    If rij = table.Rows.Count - 1 Then
+                    If rij = Max(table.Rows.Count, 1) - 1 Then
                         ' laatste rij
                         table.Style.GridLines.Bottom = New LineDef(dikte, System.Drawing.ColorTranslator.FromOle(CType(GridKaderKleur, Integer)))
                     End If
