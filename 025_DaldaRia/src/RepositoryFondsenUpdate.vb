@@ -527,7 +527,7 @@ Friend Class RepositoryFondsenUpdate
                 ' After the skipped block, the file is read as 30-line records. Offset 1 must
                 ' be "j" (any case) and offset 23 holds the fund id.
                 For x As Integer = 0 To totalLines Step 30
-                    If assetLines.Count < (x + 23) Then
+                    If assetLines.Count <= (x + 23) Then
                         Exit For
                     End If
                     If assetLines.Item(x + 1).ToLower <> "j" Then
