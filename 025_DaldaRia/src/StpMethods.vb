@@ -322,7 +322,7 @@ Friend Module StpMethods
     End Function
 
     ''' <summary>
-    ''' Returns uit-dienst date filled out if it's later than the periodEndDate, else returns the periodEndDate
+    ''' Returns uit-dienst date filled out if it's earlier than the periodEndDate, else returns the periodEndDate
     ''' </summary>
     ''' <param name="periodEndDate"></param>
     ''' <param name="uitDienstString"></param>
@@ -331,7 +331,7 @@ Friend Module StpMethods
         ' As with the start date, an unreadable or placeholder date becomes 01/01/1900, so the
         ' period end is returned.
         Dim uitDienstDate = StringToDate(uitDienstString)
-        If uitDienstDate > periodEndDate Then
+        If uitDienstDate < periodEndDate AndAlso uitDienstDate <> New Date(1900, 1, 1) Then
             Return DateToString(uitDienstDate)
         End If
         Return DateToString(periodEndDate)
