@@ -313,12 +313,12 @@ Public Class frm_01EmployerKies
         Try
             Fase = 0
             ErBnaam = ""
-            ' Because "" equals Nothing in Visual Basic, employers with an empty name never match
-            ' the search, even when their number does.
-            If werkGever.naam = Nothing Then
-                Return False
-            ElseIf werkGever.nummer.ToUpper.IndexOf(txt_ZoekWg.Text.ToUpper) <> -1 Then
+            ' Because "" equals Nothing in Visual Basic, employers with an empty name only match
+            ' the search on their number.
+            If werkGever.nummer.ToUpper.IndexOf(txt_ZoekWg.Text.ToUpper) <> -1 Then
                 Return True
+            ElseIf werkGever.naam = Nothing Then
+                Return False
             ElseIf werkGever.naam.ToUpper.IndexOf(txt_ZoekWg.Text.ToUpper) <> -1 Then
                 Return True
             Else
@@ -349,6 +349,7 @@ Public Class frm_01EmployerKies
             ' This message also appears when the save dialog was cancelled.
             MessageBox.Show("Klaar")
         Catch ex As Exception
+            VBLdoen = False
             ErModule = "PrintenSlips - frm_EmployeeKies - btn_VBLdoen"
             ErPres()
         End Try
@@ -400,9 +401,9 @@ Public Class frm_01EmployerKies
     End Function
     ''' <summary>
     ''' Fields are separated by ';' and rows by the writer's NewLine. A value is wrapped in double
-    ''' quotes only when it contains a comma. A DBNull gives an empty field, but its separator is
-    ''' still written so the columns stay aligned. An existing file is overwritten, and nothing is
-    ''' written if the dialog is cancelled.
+    ''' quotes only when it contains a comma or a ';'. A DBNull gives an empty field, but its
+    ''' separator is still written so the columns stay aligned. An existing file is overwritten, and
+    ''' nothing is written if the dialog is cancelled.
     ''' </summary>
     Public Shared Sub ToCSV(dtDataTable As DataTable)
         Dim sw As StreamWriter
@@ -425,7 +426,7 @@ Public Class frm_01EmployerKies
                 For i As Integer = 0 To dtDataTable.Columns.Count - 1
                     If Not Convert.IsDBNull(dr(i)) Then
                         Dim value As String = dr(i).ToString()
-                        If value.Contains(",") Then
+                        If value.Contains(",") OrElse value.Contains(";") Then
                             value = String.Format("""{0}""", value)
                             sw.Write(value)
                         Else
