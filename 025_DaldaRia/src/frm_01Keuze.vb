@@ -237,11 +237,11 @@ Public Class frm_01Keuze
             ' ---------------------------------------------------------------------------------------------
             ' Het listbox_click item moet in een apart for system.array (de array wordt volledig geleegd!)
             ' ---------------------------------------------------------------------------------------------
-            For Index = 1 To DSteller
-                ' KiesSlip leaves one DS row per list item, so the copy keeps that mapping while
-                ' DS is cleared and refilled below.
-                DSTemp(Index, 1) = DS(Index, 1)
-                DSTemp(Index, 2) = DS(Index, 2)
+            For Index = 1 To lvw_Slips.Items.Count
+                ' Each list item gets its row from the list itself, so the copy keeps that mapping
+                ' while DS is cleared and refilled below.
+                DSTemp(Index, 1) = Pad + WgNr + "\" + WgNr + "sl" + EmpNr + ".dat"
+                DSTemp(Index, 2) = lvw_Slips.Items(Index - 1).SubItems(5).Text
             Next
             Fase = 16
             Array.Clear(DS, 0, 9003)
