@@ -730,6 +730,7 @@ Public Class frm_01PrintKostPrijs
             ErModule = "PrintenSlips-frm_PrintKostPrijs-cmd_Print_Click"
             ErPres()
             Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
 
@@ -752,6 +753,7 @@ Public Class frm_01PrintKostPrijs
             ErModule = "PrintenSlips-frm_PrintKostPrijs-cmd_Print_Click"
             ErPres()
             Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
