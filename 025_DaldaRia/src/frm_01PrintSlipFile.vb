@@ -33,6 +33,7 @@ Public Class frm_01PrintSlipFile
             ' In this mode the form exports straight away and does not build the screen.
             ' cmd_PDF_Click closes the form when it is done.
             If LogiSalStartGeneral.VBLdoen Then
+                PrintActions()
                 Me.cmd_PDF_Click(sender, e)
                 Exit Sub
             End If
@@ -470,6 +471,8 @@ Public Class frm_01PrintSlipFile
         Catch ex As Exception
 
             GeneralFunctions.ErModule = "PrintenSlips - frm_PrintSlipFile - cmd_Setup_Click"
+            Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
 
             GeneralFunctions.ErPres()
 
@@ -537,6 +540,7 @@ Public Class frm_01PrintSlipFile
                 ' then also receives "SeriePrintenSlips".
                 If keuze = "1" Then
                     If Not PrintenSlipsGeneral.MailActiesMeerdereWerkNemers(True, listSalarisSpecs, report) Then
+                        Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
                     newFileName = "SeriePrintenSlips"
@@ -653,6 +657,7 @@ Public Class frm_01PrintSlipFile
                 End While
                 ' Position 42 in VervangDeelString is the same character as Substring(41, 1). The
                 ' employer master is written only when the choice changed.
+                If GeneralFunctions.WG(40).Length < 42 Then GeneralFunctions.WG(40) = GeneralFunctions.WG(40).PadRight(42)
                 If newString <> GeneralFunctions.WG(40).Substring(41, 1) Then
                     GeneralFunctions.WG(40) = GeneralFunctions.VervangDeelString(GeneralFunctions.WG(40), 42, newString)
                     GeneralFunctions.SchrijfWgStam()
@@ -715,6 +720,7 @@ Public Class frm_01PrintSlipFile
                                 WwWnoWgeigen = True
                                 useWwWnoWgeigen = ww.txtWw.Text.Trim
                             End If
+                            ww.Dispose()
                         End If
                     Else
                         GeneralFunctions.Fase = 2050
@@ -1135,6 +1141,8 @@ Public Class frm_01PrintSlipFile
         Catch ex As Exception
 
             GeneralFunctions.ErModule = "PrintenSlips - frm_PrintSlipFile - cmd_Print_Click"
+            Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
 
             GeneralFunctions.ErPres()
 
