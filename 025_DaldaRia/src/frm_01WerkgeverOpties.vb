@@ -130,6 +130,8 @@ Public Class frm_01WerkgeverOpties
             ' This flag decides whether WgEenPeriode or WgAlles opens the cost-price form or the
             ' slip-file form.
             PrintenSlipsGeneral.onderdeelKostPrijs = False 'Is specificatie
+            PrintenSlipsGeneral.AlleenZonderEmail = chk_GeenEmail.Checked
+            PrintenSlipsGeneral.AlleenZonderESS = chk_ZonderEss.Checked
             ' WgEenPeriode and WgAlles test DSteller = 0 after the employee loop to report "no
             ' slips", so it must start at zero for each run.
             DSteller = 0
