@@ -50,6 +50,18 @@ Public Class frm_Gebruiker
                     cmd_Assistent.Enabled = False
                     grp_Toegangen.Enabled = False
                     SetCheckBoxen(True, True, False)
+                    lgs_Administratie1.AddValue(gebruikerToEdit.administratieBlocked1)
+                    lgs_Administratie2.AddValue(gebruikerToEdit.administratieBlocked2)
+                    lgs_Administratie3.AddValue(gebruikerToEdit.administratieBlocked3)
+                    lgs_Administratie4.AddValue(gebruikerToEdit.administratieBlocked4)
+                    lgs_AdministratieToegang.AddValue(gebruikerToEdit.alleenToegangTot)
+                    txt_LoonAangifteNaam.Text = gebruikerToEdit.naamInLoonAangifte
+                    txt_LoonAangifteTelNr.Text = gebruikerToEdit.telInLoonAangifte
+                    Try
+                        txt_Email.Text = gebruikerToEdit.EmailGebruiker
+                    Catch ex As Exception
+                        txt_Email.Text = ""
+                    End Try
                     Exit Sub
                 End If
             End If
@@ -305,7 +317,7 @@ Public Class frm_Gebruiker
             ArrayPositieLetter(9) = 14
             ArrayPositieLetter(10) = 8
 
-            If gebruiker.wachtWoord.Length = 0 Then
+            If String.IsNullOrEmpty(wachtwoordGecodeerd) Then
                 Return ""
             End If
 
