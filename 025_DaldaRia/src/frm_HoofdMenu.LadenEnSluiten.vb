@@ -105,7 +105,7 @@ Partial Public Class frm_HoofdMenu
 
                     ' Answering Yes continues the start and creates openmodu.fix. Answering No
                     ' quits.
-                    File.Create(Pad & "openmodu.fix")
+                    File.Create(Pad & "openmodu.fix").Dispose()
                 Else
                     QuitApplication()
                 End If
