@@ -241,6 +241,8 @@ Partial Public Class frm_HoofdMenu
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_HoofdMenu - PrinterstandaardToolStripMenuItem_Click"
             Call ErPres()
+        Finally
+            dfPrinter.Dispose()
         End Try
     End Sub
 
@@ -361,6 +363,7 @@ Partial Public Class frm_HoofdMenu
                 fKnoppen.Left = links
             End If
             fKnoppen.ShowDialog()
+            fKnoppen.Dispose()
             InstellenKnoppenHoofdmenu()
             Me.Width = breedte
             Me.Height = hoogte
