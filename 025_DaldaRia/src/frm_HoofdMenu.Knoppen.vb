@@ -117,7 +117,7 @@ Partial Public Class frm_HoofdMenu
             End If
 
             Fase = 12
-            If NieuweVersieNummr < VersieNumBerAangever Then
+            If VersieIsOuder(NieuweVersieNummr, VersieNumBerAangever) Then
 
                 Fase = 15
                 Try
@@ -151,6 +151,7 @@ Partial Public Class frm_HoofdMenu
                                     "Bestand: " & Controlebestand & "." & Environment.NewLine &
                                     "Fout: " & Err.Description & Environment.NewLine &
                                     "U kunt wel doorwerken.")
+                    Exit Sub
                 End Try
 
                 Fase = 18
@@ -169,6 +170,15 @@ Partial Public Class frm_HoofdMenu
             ErPres()
         End Try
     End Sub
+
+    Private Function VersieIsOuder(lokaal As String, remote As String) As Boolean
+        Dim vLokaal As Version = Nothing
+        Dim vRemote As Version = Nothing
+        If Version.TryParse(lokaal.Trim, vLokaal) AndAlso Version.TryParse(remote.Trim, vRemote) Then
+            Return vLokaal < vRemote
+        End If
+        Return lokaal < remote
+    End Function
 
     Private Sub frm_HoofdMenu_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         RichtHetFormulierIn()
