@@ -951,7 +951,7 @@ Partial Class frm_HoofdMenu
         'LaatsteNieuwsOpLogisalnlToolStripMenuItem
         '
         Me.LaatsteNieuwsOpLogisalnlToolStripMenuItem.Name = "LaatsteNieuwsOpLogisalnlToolStripMenuItem"
-        Me.LaatsteNieuwsOpLogisalnlToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.N), System.Windows.Forms.Keys)
+        Me.LaatsteNieuwsOpLogisalnlToolStripMenuItem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) Or System.Windows.Forms.Keys.N), System.Windows.Forms.Keys)
         Me.LaatsteNieuwsOpLogisalnlToolStripMenuItem.Size = New System.Drawing.Size(383, 26)
         Me.LaatsteNieuwsOpLogisalnlToolStripMenuItem.Text = "Laatste nieuws op salarisweb.example"
         '
