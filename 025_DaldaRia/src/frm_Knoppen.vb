@@ -182,6 +182,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurBereken_Click(sender As Object, e As EventArgs) Handles btn_KleurBereken.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurBereken = GekozenKleur
             btn_KleurBereken.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -190,11 +191,11 @@ Public Class frm_Knoppen
     End Sub
     ''' <summary>
     ''' Shows the colour dialog and leaves the choice in GekozenKleur. If the dialog is cancelled or
-    ''' white is picked, GekozenKleur keeps its previous value, and the caller applies that value
-    ''' anyway.
+    ''' white is picked, GekozenKleur is left empty, and the caller keeps its current colour.
     ''' </summary>
     Private Sub KiesKleur()
         Try
+            GekozenKleur = ""
             If clr_KiesKleur.ShowDialog() = DialogResult.OK Then
                 ' The button text is white, so a white background would hide the label.
                 If clr_KiesKleur.Color <> Color.White Then
@@ -260,6 +261,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurPrintenSlips_Click(sender As Object, e As EventArgs) Handles btn_KleurPrintenSlips.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurPrintenSlips = GekozenKleur
             btn_KleurPrintenSlips.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -270,6 +272,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurBetalen_Click(sender As Object, e As EventArgs) Handles btn_KleurBetalen.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurBetalen = GekozenKleur
             btn_KleurBetalen.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -280,6 +283,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurWkr_Click(sender As Object, e As EventArgs) Handles btn_KleurWkr.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurWkr = GekozenKleur
             btn_KleurWkr.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -290,6 +294,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurLA_Click(sender As Object, e As EventArgs) Handles btn_KleurLA.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurLA = GekozenKleur
             btn_KleurLA.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -300,6 +305,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurJournaal_Click(sender As Object, e As EventArgs) Handles btn_KleurJournaal.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurJournaal = GekozenKleur
             btn_KleurJournaal.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -310,6 +316,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurWg_Click(sender As Object, e As EventArgs) Handles btn_KleurWg.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurWg = GekozenKleur
             btn_KleurWg.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -320,6 +327,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurEmp_Click(sender As Object, e As EventArgs) Handles btn_KleurEmp.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurEmp = GekozenKleur
             btn_KleurEmp.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -330,6 +338,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurLooncode_Click(sender As Object, e As EventArgs) Handles btn_KleurLooncode.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurLooncode = GekozenKleur
             btn_KleurLooncode.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -340,6 +349,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurVerwijder_Click(sender As Object, e As EventArgs) Handles btn_KleurVerwijder.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurVerwijderen = GekozenKleur
             btn_KleurVerwijder.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -350,6 +360,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurHelp_Click(sender As Object, e As EventArgs) Handles btn_KleurHelp.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurHelp = GekozenKleur
             btn_KleurHelp.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -360,6 +371,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurEinde_Click(sender As Object, e As EventArgs) Handles btn_KleurEinde.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurEinde = GekozenKleur
             btn_KleurEinde.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
@@ -481,6 +493,7 @@ Public Class frm_Knoppen
     Private Sub btn_KleurKnoppen_Click(sender As Object, e As EventArgs) Handles btn_KleurKnoppen.Click
         Try
             KiesKleur()
+            If GekozenKleur = "" Then Exit Sub
             kleurKnoppen = GekozenKleur
             btn_KleurKnoppen.BackColor = ColorTranslator.FromOle(ConvertToInt32(GekozenKleur))
         Catch ex As Exception
