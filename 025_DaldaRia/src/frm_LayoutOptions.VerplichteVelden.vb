@@ -213,9 +213,10 @@ Partial Public Class frm_LayoutOptions
         Try
             Fase = 0 : ErBnaam = ""
 
-            ' The colour dialog is shared and not seeded here, so it opens on whichever colour was
-            ' last set in it by any button.
+            ' The colour dialog is shared, so it is seeded with the current frame colour before it
+            ' opens.
             With clr_KiesKleur
+                .Color = cmd_KaderLijnKleur.BackColor
                 If .ShowDialog() = DialogResult.OK Then
                     ' The frame line colour is kept as this button's BackColor.
                     cmd_KaderLijnKleur.BackColor = .Color
@@ -273,7 +274,10 @@ Partial Public Class frm_LayoutOptions
 
             ' If the name or size cannot be turned into a font, the catch reports it and the
             ' dialog is not shown.
-            Dim tempFont As New Font(txt_LicFontName.Text, ConvertToInt32(txt_LicFontSize.Text), fs)
+            Dim tempFont As Font = Nothing
+            If txt_LicFontName.Text <> "XX" And txt_LicFontName.Text.Length <> 0 And txt_LicFontSize.Text <> "XX" And txt_LicFontSize.Text.Length <> 0 Then
+                tempFont = New Font(txt_LicFontName.Text, ConvertToInt32(txt_LicFontSize.Text), fs)
+            End If
 
             fnt_KiesLettertype.Font = tempFont
             If fnt_KiesLettertype.ShowDialog = DialogResult.OK Then
@@ -301,6 +305,7 @@ Partial Public Class frm_LayoutOptions
             Fase = 0 : ErBnaam = ""
 
             With clr_KiesKleur
+                .Color = cmd_LicFontColor.BackColor
                 If .ShowDialog() = DialogResult.OK Then
                     ' White is refused and the previous colour stays on the button.
                     If .Color = Color.White Then
