@@ -35,10 +35,10 @@ Partial Public Class frm_LayoutOptions
                 ' A font is built only when both the name and size boxes hold text. Otherwise
                 ' sFont stays Nothing and the dialog is not seeded from the boxes.
                 If txt_CumKopregelFontName.Text.Length <> 0 And txt_CumKopregelFontSize.Text.Length <> 0 Then
-                    ' The size text passes through ConvertToInt32 before CSng. A size of 10.5
-                    ' written back by the dialog is therefore not handed back as 10.5 the next
-                    ' time the dialog is seeded.
-                    sFont = New System.Drawing.Font(txt_CumKopregelFontName.Text, CSng(ConvertToInt32(txt_CumKopregelFontSize.Text)), fs)
+                    ' The size text is converted with CSng. A size of 10.5 written back by the
+                    ' dialog is therefore handed back as 10.5 the next time the dialog is
+                    ' seeded.
+                    sFont = New System.Drawing.Font(txt_CumKopregelFontName.Text, CSng(txt_CumKopregelFontSize.Text), fs)
                 End If
                 fnt_KiesLettertype.Font = sFont
                 ' The boxes change only on OK. Cancel leaves all four controls as they were.
@@ -68,7 +68,7 @@ Partial Public Class frm_LayoutOptions
                 ' Same rule as for the header row: both boxes must be non-empty before the dialog
                 ' is seeded.
                 If txt_CumGegevensFontName.Text.Length <> 0 And txt_CumGegevensFontSize.Text.Length <> 0 Then
-                    sFont = New System.Drawing.Font(txt_CumGegevensFontName.Text, CSng(ConvertToInt32(txt_CumGegevensFontSize.Text)), fs)
+                    sFont = New System.Drawing.Font(txt_CumGegevensFontName.Text, CSng(txt_CumGegevensFontSize.Text), fs)
                 End If
                 fnt_KiesLettertype.Font = sFont
                 If fnt_KiesLettertype.ShowDialog() = Windows.Forms.DialogResult.OK Then
