@@ -27,7 +27,7 @@ Partial Public Class frm_LayoutOptions
                 Dim slipFile As String = Pad & WgNr & "\" & WgNr & "SL" & EmpID & ".dat"
                 If LeesSlipFile(WgNr, EmpID) Then
 
-                    Dim vN As Integer
+                    Dim vN As Integer = 0
                     Do Until BoeknEind
                         vN += 1
                         LeesBoeking(vN)
