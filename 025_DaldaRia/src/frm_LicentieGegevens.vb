@@ -286,10 +286,10 @@ Public Class frm_LicentieGegevens
             End If
 
             Fase = 10
-            ' The digit positions assume ToString gives six characters. If a number has fewer,
-            ' Substring throws and the catch returns False.
+            ' The digit positions assume six characters, so the number is padded with leading
+            ' zeros to six digits.
             For i = 0 To 4
-                check = check + ConvertToInt32(beconNummer.ToString.Substring(i, 1)) * (7 - (i + 1))
+                check = check + ConvertToInt32(beconNummer.ToString("D6").Substring(i, 1)) * (7 - (i + 1))
             Next
             Fase = 20
             ' Together with the next line this is check mod 11. Example: Floor(50 / 11) * 11 = 44,
@@ -300,7 +300,7 @@ Public Class frm_LicentieGegevens
             ' A remainder of 10 cannot be matched by a single check digit, so it is compared as 0.
             If rest = 10 Then rest = 0
 
-            If rest <> ConvertToInt32(beconNummer.ToString.Substring(5, 1)) Then
+            If rest <> ConvertToInt32(beconNummer.ToString("D6").Substring(5, 1)) Then
                 Return False
             End If
             Return True
