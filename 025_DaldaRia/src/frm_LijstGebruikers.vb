@@ -155,7 +155,7 @@ Public Class frm_LijstGebruikers
                 cmd_Verwijderen.Enabled = False
             Else
                 cmd_Bewerken.Enabled = True
-                cmd_Verwijderen.Enabled = True
+                cmd_Verwijderen.Enabled = (lst_Users.SelectedIndex <> 0)
             End If
 
         Catch ex As Exception
