@@ -85,6 +85,8 @@ Public Class frm_PrinterInstellingen
         Catch ex As Exception
             ErModule = "LogiSal Hoofdmenu - frm_PrinterInstellingen - cmd_PrinterSelect_Click"
             ErPres()
+        Finally
+            prd.Dispose()
         End Try
     End Sub
     Private Sub cmd_Einde_Click(sender As Object, e As EventArgs) Handles cmd_Einde.Click
