@@ -5,6 +5,8 @@ Imports SelnoDor.GeneralFunctions
 Public Class RepositoryDownloadSilentUpdate
 
     Private _localFilePath As String
+    Private _localVersionString As String = ""
+    Private _remoteVersionString As String = ""
 
     Public Sub New()
         _localFilePath = $"{Pad}SilentUpdate.exe"
@@ -57,20 +59,23 @@ Public Class RepositoryDownloadSilentUpdate
     Private Function IsUpdateAvailable() As Boolean
         Dim localVersion As Integer = GetLocalVersion()
         Dim remoteVersion As Integer = GetRemoteVersion()
-        Return localVersion < remoteVersion
+        Return ParseVersion(_localVersionString) < ParseVersion(_remoteVersionString)
     End Function
 
     Private Function GetLocalVersion() As Integer
+        _localVersionString = ""
         If Not File.Exists(_localFilePath) Then
             Return 0
         End If
         Dim localVersion = FileVersionInfo.GetVersionInfo(_localFilePath).FileVersion
+        _localVersionString = localVersion
         Return VersionToInteger(localVersion)
 
     End Function
 
     Private Function GetRemoteVersion() As Integer
         Dim remoteVersion = ""
+        _remoteVersionString = ""
         Dim yearFromAssembly = GetAssemblyVersionYear()
         Dim remoteFilePath = $"{My.Settings.UpdateAdres}silentupdate/{yearFromAssembly}/SilentUpdate_version.txt"
         Try
@@ -87,7 +92,17 @@ Public Class RepositoryDownloadSilentUpdate
             HandleException(ex, errorMessage)
         End Try
 
+        _remoteVersionString = remoteVersion
         Return VersionToInteger(remoteVersion)
+    End Function
+
+    Private Function ParseVersion(versionString As String) As System.Version
+        Dim parsed As System.Version = Nothing
+        If versionString Is Nothing Then Return New System.Version(0, 0, 0, 0)
+        versionString = versionString.Trim()
+        If Not versionString.Contains(".") Then versionString &= ".0"
+        If Not System.Version.TryParse(versionString, parsed) Then Return New System.Version(0, 0, 0, 0)
+        Return New System.Version(parsed.Major, parsed.Minor, Math.Max(parsed.Build, 0), Math.Max(parsed.Revision, 0))
     End Function
 
     Private Function VersionToInteger(versionString As String) As Integer
