@@ -272,10 +272,11 @@ Public Class Frm1Tijdvak
             If Not LaSerie Then
                 If JaarCorr Then
                     ' The last regular period code that must already exist before a correction
-                    ' afterwards: 12 for months, 53 for four weeks, 90 for the year. Other types
-                    ' keep 12.
+                    ' afterwards: 12 for months, 53 for four weeks, 92 for half-years, 90 for the
+                    ' year.
                     Oude = "12"
                     If Strings.Left(WG(21), 1) = "1" Then Oude = "53"
+                    If Strings.Left(WG(21), 1) = "2" Then Oude = "92"
                     If Strings.Left(WG(21), 1) = "3" Then Oude = "90"
                     Fout = 1
                     For i As Integer = 1 To XLHlaatste
@@ -316,12 +317,12 @@ Public Class Frm1Tijdvak
                 End If
 
                 If JaarCorr Then
-                    ' The correction number is one above the highest period code over 80. With no
+                    ' The correction number is one above the highest correction code (81-89). With no
                     ' earlier corrections it is 81; with 81 and 82 present it is 83.
                     MaxVn = 80
                     For VNstoppen = 1 To XLHlaatste
                         'Opslingeren om het hoogste volgnummer te selecteren
-                        If Val(Mid(XLHs(VNstoppen), 21, 2)) > MaxVn Then MaxVn = ConvertToInt32(Mid(XLHs(VNstoppen), 21, 2))
+                        If Val(Mid(XLHs(VNstoppen), 21, 2)) > MaxVn And Val(Mid(XLHs(VNstoppen), 21, 2)) < 90 Then MaxVn = ConvertToInt32(Mid(XLHs(VNstoppen), 21, 2))
                     Next VNstoppen
                     XmlAangTijdvakCorr = MaxVn + 1
                 End If
@@ -344,7 +345,11 @@ Public Class Frm1Tijdvak
             For i = 1 To lstCorrTV.Items.Count - 1
                 ' Item 0 is "Niets gekozen", so item i stands for period i and goes into slot i -
                 ' 1. Selections are recorded before the "nothing chosen" check.
-                If lstCorrTV.GetSelected(i) = True Then TeKorrigerenTV(i - 1) = 4
+                If lstCorrTV.GetSelected(i) = True Then
+                    TeKorrigerenTV(i - 1) = 4
+                ElseIf TeKorrigerenTV(i - 1) = 4 Then
+                    TeKorrigerenTV(i - 1) = 0
+                End If
             Next i
 
             Fase = 2
@@ -438,6 +443,7 @@ Public Class Frm1Tijdvak
             ' AllTheWay must be set before cmdOK_Click, which starts the next step.
             AllTheWay = True
             cmdOK_Click(sender, e)
+            If Visible Then AllTheWay = False
 
         Catch Fout As Exception
             ErModule = "LA(dn) - FrmTijdvak - cmdSnel_click"
