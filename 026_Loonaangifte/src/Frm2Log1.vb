@@ -94,9 +94,9 @@ Public Class Frm2Log1
                         MessBody = Oude
                         Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If Antw = Windows.Forms.DialogResult.Yes Then
-                            Frm0WgKies.Show()
-                            Me.Close()
+                            Exit For
                         Else
+                            Frm0WgKies.Show()
                             Me.Close()
                             Exit Sub
                         End If
@@ -439,7 +439,7 @@ Public Class Frm2Log1
                         ErPres()
                     Catch ex As Exception
                         Dim ErrorCode As Integer = Err.Number
-                        Exit Sub
+                        ErPres()
                     End Try
                 End With
                 SBlaatste = li
