@@ -107,9 +107,9 @@ Partial Public Class Frm3Log2
                     TA2 = 1
                     Dim gebrSwitchLoc As Integer = ZoekInX("<GebrSwPakket>", TA2, BerLaatste)
                     If gebrSwitchLoc > 0 Then
-                        ' The value must be at least eight characters long. A shorter value throws
-                        ' in Substring, and the outer handler ends the whole step.
-                        If Mid(Ber(gebrSwitchLoc), P1, P2 - P1).Substring(0, 8) = "SWO00222" Then
+                        ' Only the first eight characters of the value are compared. A shorter
+                        ' value does not match.
+                        If Strings.Left(Mid(Ber(gebrSwitchLoc), P1, P2 - P1), 8) = "SWO00222" Then
                             staatGebrSwitch = True
                         End If
                     End If
@@ -1209,9 +1209,9 @@ Partial Public Class Frm3Log2
                     Xnr = Fnr
                     If PB1.Value < PB1.Maximum Then PB1.Value += 1
                     If TeKorrigerenTV(Xnr) = 4 Then
-                        LTe = "Periode " & IntegerToString(Xnr) & " wordt op uw verzoek geheel opnieuw aangegeven."
+                        LTe = "Periode " & IntegerToString(Xnr + 1) & " wordt op uw verzoek geheel opnieuw aangegeven."
                     ElseIf TeKorrigerenTV(Xnr) = 7 And IntrekTeller(Xnr) > 0 Then
-                        LTe = "Periode " & IntegerToString(Xnr) & " Er zijn intrekkingen."
+                        LTe = "Periode " & IntegerToString(Xnr + 1) & " Er zijn intrekkingen."
                     Else
                         'Werknemerals tewerkgesteld in een periode naast de daadwerkelijke tewerkstellings periode opgeven.
                         TvakBereikt(Xnr) = False
