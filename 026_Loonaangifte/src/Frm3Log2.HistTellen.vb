@@ -168,6 +168,7 @@ Partial Public Class Frm3Log2
         Try
             With Me
                 Dim IP As Integer = ffIP
+                AantCuWk(0, EmpX, IP) = 0
                 AantVerlU(0, EmpX, IP) = 0
                 BedrRntKstvPersl(0, EmpX, IP) = 0
                 BijdrZvw(0, EmpX, IP) = 0
