@@ -1210,8 +1210,10 @@ Partial Public Class Frm3Log2
                     If PB1.Value < PB1.Maximum Then PB1.Value += 1
                     If TeKorrigerenTV(Xnr) = 4 Then
                         LTe = "Periode " & IntegerToString(Xnr + 1) & " wordt op uw verzoek geheel opnieuw aangegeven."
+                        If Not LaSerie Then LL.Items.Add(LTe)
                     ElseIf TeKorrigerenTV(Xnr) = 7 And IntrekTeller(Xnr) > 0 Then
                         LTe = "Periode " & IntegerToString(Xnr + 1) & " Er zijn intrekkingen."
+                        If Not LaSerie Then LL.Items.Add(LTe)
                     Else
                         'Werknemerals tewerkgesteld in een periode naast de daadwerkelijke tewerkstellings periode opgeven.
                         TvakBereikt(Xnr) = False
