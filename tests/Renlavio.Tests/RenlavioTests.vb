@@ -51,6 +51,25 @@ Public Class RenlavioTests
     End Sub
 
     <Fact>
+    Public Sub Intrekking_ZonderNummer_TrektNiemandIn()
+        MaakWerkgever()
+        MetAntwoorden(Sub() MaakAangifte(Sub(tv) tv.btnIntrek.PerformClick()), "")
+        Assert.DoesNotContain("<inkomstenperiodeIntrekking>", Xml())
+    End Sub
+
+    <Fact>
+    Public Sub Reservering_MetRenlavioProduct_BreektDeAangifteNietAf()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "RESER.DAT", 25, "RENLAVIO-PPA-B")        ' reservation 1 pays into the pension product
+        Dim slips = File.ReadAllLines(Pad & Wg & Sep & Wg & "SL0001.dat").ToList
+        slips.Insert(20, "951;0;12.50;;;;;;;;;;;;")                      ' its line in the January booking
+        File.WriteAllLines(Pad & Wg & Sep & Wg & "SL0001.dat", slips)
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.Empty(Gezien)
+        Assert.Contains("<personeelsnummer>0001</personeelsnummer>", Xml())
+    End Sub
+
+    <Fact>
     Public Sub Uitvoer_PdfMetWachtwoordEnPdfPerMailViaSyteRex()
         MaakWerkgever()
         Programma("SyteRex.exe")
