@@ -27,6 +27,26 @@ Public Class AangifteTests
     End Sub
 
     <Fact>
+    Public Sub Tijdvak_AlIngediend_NeeKeertTerugEnJaGaatDoor()
+        MaakWerkgever()
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        MetAntwoorden(Sub() prla.cmdXml.PerformClick(), "Save")
+        MetAntwoorden(Sub() prla.Close())
+        ModLA.AllTheWay = False                                          ' a new start, without Snel
+        MetAntwoorden(Sub() TelSlips().cmdOK.PerformClick(), "Yes", "No")
+        Assert.NotNull(Open(Of Frm0WgKies)())
+        Assert.Null(Open(Of Frm3Log2)())
+        Open(Of Frm0WgKies)().Close()
+        MetAntwoorden(Sub()
+                          TelSlips().cmdOK.PerformClick()
+                          Wacht(Function() Open(Of Frm3Log2)() IsNot Nothing)
+                      End Sub, "Yes", "Yes")
+        Assert.NotNull(Open(Of Frm3Log2)())
+        Assert.Null(Open(Of Frm0WgKies)())
+    End Sub
+
+    <Fact>
     Public Sub Afdrukken_PdfMetWachtwoordLogiPoortWebEnVersleuteldNaarLis()
         MaakWerkgever()
         Dim prla As Frm6PrLA = Nothing
