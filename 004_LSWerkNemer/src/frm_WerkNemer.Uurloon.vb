@@ -254,15 +254,14 @@ Partial Public Class frm_WerkNemer
         Catch
         End Try
         Try
-            ' Emp(2) holds two fixed-width parts: characters 0 to 8 and 9 onward. Each part has
-            ' its own Try, so a value shorter than 9 characters or Nothing leaves EmpNaam with
-            ' just the surname.
-            EmpNaam = EmpNaam & " " & Emp(2).Substring(0, 9).Trim
+            ' Emp(2) holds two fixed-width parts: characters 0 to 8 and 9 onward. A value shorter
+            ' than 9 characters is space-padded to 9 first; Nothing leaves just the surname.
+            EmpNaam = EmpNaam & " " & Emp(2).PadRight(9).Substring(0, 9).Trim
         Catch
         End Try
 
         Try
-            EmpNaam = EmpNaam & " " & Emp(2).Substring(9).Trim
+            EmpNaam = EmpNaam & " " & Emp(2).PadRight(9).Substring(9).Trim
         Catch
         End Try
 
