@@ -70,6 +70,16 @@ Public Class RegelTests
         Assert.Equal("Jansen", File.ReadAllLines(Pad & "001/001EM0001.dat")(0).Trim(""""c))
     End Sub
 
+    <Fact>
+    Public Sub Sluiten_ZonderDatumInDienstBewaartNiets()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        Verlaat(wn, wn.lgs_DatumInDienst, "")
+        wn.txt_AchterNaam.Text = "Anders"
+        wn.Close()
+        Assert.Equal("Veld 'Datum in dienst' is verplicht.", Getoond.Single())
+        Assert.Equal("Jansen", File.ReadAllLines(Pad & "001/001EM0001.dat")(0).Trim(""""c))
+    End Sub
+
     ''' <summary>Types the value into the box and leaves it, as the user does.</summary>
     Private Shared Sub Verlaat(wn As frm_WerkNemer, vak As Control, waarde As String)
         Dim ouder As Control = vak.Parent

@@ -75,6 +75,16 @@ Public Class WerkNemerTests
     End Sub
 
     <Fact>
+    Public Sub Woonland_EenEuLandGeeftInwonerEu()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        wn.cbo_Woonland.Text = "BE - België"
+        wn.ActiveControl = wn.cbo_Woonland
+        wn.ActiveControl = wn.txt_Email
+        wn.cmd_Terug.PerformClick()
+        Assert.Equal("1", Regel("0001", 69))
+    End Sub
+
+    <Fact>
     Public Sub Looncode_ToevoegenKomtInHetLooncodebestand()
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.tbc_WerkNemer.SelectedTab = wn.tpg_LoonED
