@@ -44,6 +44,12 @@ Public Class SilentUpdateTests
     End Sub
 
     <Fact>
+    Public Sub Update_WithAFolderEntryInTheZip_ReplacesTheFiles()
+        Dim map = Bijwerken(Zip("versie.txt", "2024.1.0.0002", "docs/", "", "oud.dll", "nieuw"))
+        Assert.Equal("nieuw", File.ReadAllText(map & "oud.dll"))
+    End Sub
+
+    <Fact>
     Public Sub NoUpdateOnTheServer_JustStartsTheMainProgram()
         Dim map = Bijwerken(Nothing)
         Assert.Empty(Gezien)
