@@ -85,6 +85,15 @@ Public Class WerkNemerTests
     End Sub
 
     <Fact>
+    Public Sub Reservering_ToontEenNegatieveBeginstandNaastEenBedrag()
+        Dim res As String() = File.ReadAllLines(Pad & "001/001RESER.DAT")
+        res(0) = """J""" : res(1) = """Vakantiegeld""" : res(8) = """12"""
+        File.WriteAllLines(Pad & "001/001RESER.DAT", res)
+        Veld("001EM0001.dat", 111, "JNN  000000001250001250-")
+        Assert.Equal(-12.5, OpenWerknemer("0001").lgs_ReserveringBegin.GetalAsDouble)
+    End Sub
+
+    <Fact>
     Public Sub Looncode_ToevoegenKomtInHetLooncodebestand()
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         wn.tbc_WerkNemer.SelectedTab = wn.tpg_LoonED
