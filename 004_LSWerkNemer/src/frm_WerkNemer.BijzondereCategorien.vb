@@ -228,7 +228,7 @@ Partial Public Class frm_WerkNemer
                 If MessageBox.Show("U wijzigt ARTIEST BUITENLAND terwijl er al salarisspecificaties zijn." & Environment.NewLine & "Bij wijziging van deze status adviseren wij een nieuwe werknemer te maken." & Environment.NewLine & "Wilt u deze wijziging doorzetten?", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
                     ' Restoring the stored value raises CheckedChanged again, which re-applies the
                     ' exclusions if the stored value is true.
-                    chk_ArtiestBuitenland.Checked = Convert.ToBoolean(Emp(76))
+                    chk_ArtiestBuitenland.Checked = ConvertToInt32(Emp(76)) <> 0
                     ' Leaving here skips the reset of the deductions below.
                     Exit Sub
                 End If
@@ -258,7 +258,7 @@ Partial Public Class frm_WerkNemer
             ' changed and SlipCheck returns true.
             If Convert.ToInt32(chk_GeenLoonheffing.Checked) <> ConvertToInt32(Emp(56)) AndAlso SlipCheck() Then
                 If MessageBox.Show("U wijzigt GEEN LOONHEFFING INHOUDEN terwijl er al salarisspecificaties zijn." & Environment.NewLine & "Bij wijziging van deze status adviseren wij een nieuwe werknemer te maken." & Environment.NewLine & "Wilt u deze wijziging doorzetten?", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.No Then
-                    chk_GeenLoonheffing.Checked = Convert.ToBoolean(Emp(56))
+                    chk_GeenLoonheffing.Checked = ConvertToInt32(Emp(56)) <> 0
                 End If
             End If
         Catch ex As Exception
