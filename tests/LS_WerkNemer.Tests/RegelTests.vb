@@ -80,6 +80,17 @@ Public Class RegelTests
         Assert.Equal("Jansen", File.ReadAllLines(Pad & "001/001EM0001.dat")(0).Trim(""""c))
     End Sub
 
+    <Fact>
+    Public Sub DertigProcent_NeeNaSlipsZetHetVinkjeTerug()
+        File.WriteAllText(Pad & "001/001SL0001.dat", "")
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        Antwoord("OK", "No")
+        wn.chk_Nedeco.Checked = True
+        Verlaat(wn, wn.chk_Nedeco, wn.chk_Nedeco.Text)
+        Assert.StartsWith("U wijzigt 30%-regeling", Getoond.Last())
+        Assert.False(wn.chk_Nedeco.Checked)
+    End Sub
+
     ''' <summary>Types the value into the box and leaves it, as the user does.</summary>
     Private Shared Sub Verlaat(wn As frm_WerkNemer, vak As Control, waarde As String)
         Dim ouder As Control = vak.Parent
