@@ -145,8 +145,7 @@ Partial Public Class frm_LayoutOptions
     End Sub
     ''' <summary>
     ''' Frame colour for the header row (kopRegel True) or the body rows (False), fill or line by
-    ''' backGround. Unlike SetKaderColor, the dialog is not seeded with the button's colour, so it
-    ''' opens on the last colour chosen anywhere on the form.
+    ''' backGround. As in SetKaderColor, the dialog is seeded with the button's colour.
     ''' </summary>
     Private Sub SetColorBasisKader(ByVal kopRegel As Boolean, ByVal backGround As Boolean)
         Try
@@ -154,20 +153,24 @@ Partial Public Class frm_LayoutOptions
             If kopRegel Then
                 If backGround Then
                     ' Only OK changes the button. Cancel keeps the previous colour.
+                    clr_KiesKleur.Color = cmd_KopRegelKaderBackColor.BackColor
                     If clr_KiesKleur.ShowDialog = DialogResult.OK Then
                         cmd_KopRegelKaderBackColor.BackColor = clr_KiesKleur.Color
                     End If
                 Else
+                    clr_KiesKleur.Color = cmd_KopRegelKaderLineColor.BackColor
                     If clr_KiesKleur.ShowDialog = DialogResult.OK Then
                         cmd_KopRegelKaderLineColor.BackColor = clr_KiesKleur.Color
                     End If
                 End If
             Else
                 If backGround Then
+                    clr_KiesKleur.Color = cmd_BasisKaderBackColor.BackColor
                     If clr_KiesKleur.ShowDialog = DialogResult.OK Then
                         cmd_BasisKaderBackColor.BackColor = clr_KiesKleur.Color
                     End If
                 Else
+                    clr_KiesKleur.Color = cmd_BasisKaderLineColor.BackColor
                     If clr_KiesKleur.ShowDialog = DialogResult.OK Then
                         cmd_BasisKaderLineColor.BackColor = clr_KiesKleur.Color
                     End If
@@ -200,16 +203,18 @@ Partial Public Class frm_LayoutOptions
 
     ''' <summary>
     ''' Font colour for the header row (kopRegel True) or body rows (False), stored in the button's
-    ''' BackColor. The dialog is not seeded here either.
+    ''' BackColor. The dialog is seeded with the button's colour here too.
     ''' </summary>
     Private Sub SetColorBasisGegevensFont(ByVal kopRegel As Boolean)
         Try
             Fase = 0 : ERBnaam = ""
             If kopRegel Then
+                clr_KiesKleur.Color = cmd_KopRegelFontColor.BackColor
                 If clr_KiesKleur.ShowDialog = DialogResult.OK Then
                     cmd_KopRegelFontColor.BackColor = clr_KiesKleur.Color
                 End If
             Else
+                clr_KiesKleur.Color = cmd_BasisFontColor.BackColor
                 If clr_KiesKleur.ShowDialog = DialogResult.OK Then
                     cmd_BasisFontColor.BackColor = clr_KiesKleur.Color
                 End If
