@@ -503,14 +503,14 @@ Partial Public Class frm_LayoutOptions
     End Sub
 
     ''' <summary>
-    ''' This picker does not set clr_KiesKleur.Color first, so the dialog opens on whatever colour
-    ''' the shared dialog holds at that moment.
+    ''' This picker sets clr_KiesKleur.Color first, so the dialog opens on the button's colour.
     ''' </summary>
     Private Sub cmd_BrutoNettoGegevensRightColumnColor_Click(sender As Object, e As EventArgs) Handles cmd_BrutoNettoGegevensRightColumnColor.Click
         Try
             Fase = 0
             ErBnaam = ""
 
+            clr_KiesKleur.Color = cmd_BrutoNettoGegevensRightColumnColor.BackColor
             If clr_KiesKleur.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 cmd_BrutoNettoGegevensRightColumnColor.BackColor = clr_KiesKleur.Color
             End If
