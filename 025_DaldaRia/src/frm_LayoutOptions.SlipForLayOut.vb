@@ -58,6 +58,7 @@ Partial Public Class frm_LayoutOptions
             Fase = 0 : ErBnaam = ""
 
             ' The colour is only taken on OK. The button's BackColor holds the chosen colour.
+            clr_KiesKleur.Color = cmd_BoodschapLetterKleur.BackColor
             If clr_KiesKleur.ShowDialog() = DialogResult.OK Then
                 cmd_BoodschapLetterKleur.BackColor = clr_KiesKleur.Color
             End If
