@@ -291,7 +291,7 @@ Partial Public Class frm_LayoutOptions
                 If txt_KopRegelFontName.Text.Length <> 0 And txt_KopRegelFontSize.Text.Length <> 0 Then
                     ' If the converted size is zero or less, the Font constructor throws. That
                     ' lands in the Catch below and the dialog is never shown.
-                    tmp_Font = New Font(txt_KopRegelFontName.Text, ConvertToInt32(txt_KopRegelFontSize.Text), fs)
+                    tmp_Font = New Font(txt_KopRegelFontName.Text, CSng(txt_KopRegelFontSize.Text), fs)
                 End If
                 ' Setting the dialog font before ShowDialog is what makes it open on the current
                 ' screen values instead of the last font picked elsewhere.
@@ -321,7 +321,7 @@ Partial Public Class frm_LayoutOptions
                     fs = FontStyle.Regular
                 End If
                 If txt_BasisFontName.Text.Length <> 0 And txt_BasisFontSize.Text.Length <> 0 Then
-                    tmp_Font = New Font(txt_BasisFontName.Text, ConvertToInt32(txt_BasisFontSize.Text), fs)
+                    tmp_Font = New Font(txt_BasisFontName.Text, CSng(txt_BasisFontSize.Text), fs)
                 End If
                 fnt_KiesLettertype.Font = tmp_Font
                 If fnt_KiesLettertype.ShowDialog = DialogResult.OK Then
@@ -467,7 +467,7 @@ Partial Public Class frm_LayoutOptions
                 ' Both name and size must be non-empty before a preset font is built. Otherwise
                 ' the dialog is given Nothing.
                 If txt_BrutoNettoKopregelFontName.Text.Length <> 0 And txt_BrutoNettoKopregelFontSize.Text.Length <> 0 Then
-                    tmp_Font = New Font(txt_BrutoNettoKopregelFontName.Text, ConvertToInt32(txt_BrutoNettoKopregelFontSize.Text), fs)
+                    tmp_Font = New Font(txt_BrutoNettoKopregelFontName.Text, CSng(txt_BrutoNettoKopregelFontSize.Text), fs)
                 End If
                 ' Preloads the dialog with the current screen values. Cancel below leaves all four
                 ' controls untouched.
@@ -492,7 +492,7 @@ Partial Public Class frm_LayoutOptions
                     fs = FontStyle.Regular
                 End If
                 If txt_BrutoNettoGegevensFontName.Text.Length <> 0 And txt_BrutoNettoGegevensFontSize.Text.Length <> 0 Then
-                    tmp_Font = New Font(txt_BrutoNettoGegevensFontName.Text, ConvertToInt32(txt_BrutoNettoGegevensFontSize.Text), fs)
+                    tmp_Font = New Font(txt_BrutoNettoGegevensFontName.Text, CSng(txt_BrutoNettoGegevensFontSize.Text), fs)
                 End If
                 fnt_KiesLettertype.Font = tmp_Font
                 If fnt_KiesLettertype.ShowDialog = DialogResult.OK Then
