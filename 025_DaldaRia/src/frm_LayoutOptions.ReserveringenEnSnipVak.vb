@@ -30,8 +30,8 @@ Partial Public Class frm_LayoutOptions
                 ' Nothing and the dialog opens on its default font.
                 If txt_ReserveringKopregelFontName.Text.Length <> 0 And txt_ReserveringKopregelFontSize.Text.Length <> 0 Then
                     ' The size text written back below comes from Font.Size, which is a Single. It
-                    ' passes through ConvertToInt32 here when the dialog is reopened.
-                    f = New Font(txt_ReserveringKopregelFontName.Text, ConvertToInt32(txt_ReserveringKopregelFontSize.Text), fs)
+                    ' is read back with CSng here when the dialog is reopened.
+                    f = New Font(txt_ReserveringKopregelFontName.Text, CSng(txt_ReserveringKopregelFontSize.Text), fs)
                 End If
 
                 ' The dialog opens on the current settings. Cancel leaves all four controls
@@ -56,7 +56,7 @@ Partial Public Class frm_LayoutOptions
                     fs = FontStyle.Regular
                 End If
                 If txt_ReserveringGegevensFontName.Text.Length <> 0 And txt_ReserveringGegevensFontSize.Text.Length <> 0 Then
-                    f = New Font(txt_ReserveringGegevensFontName.Text, ConvertToInt32(txt_ReserveringGegevensFontSize.Text), fs)
+                    f = New Font(txt_ReserveringGegevensFontName.Text, CSng(txt_ReserveringGegevensFontSize.Text), fs)
                 End If
 
                 fnt_KiesLettertype.Font = f
@@ -238,7 +238,7 @@ Partial Public Class frm_LayoutOptions
                     fs = FontStyle.Regular
                 End If
                 If txt_SnipVakKopregelFontName.Text.Length <> 0 And txt_SnipVakKopregelFontSize.Text.Length <> 0 Then
-                    f = New Font(txt_SnipVakKopregelFontName.Text, ConvertToInt32(txt_SnipVakKopregelFontSize.Text), fs)
+                    f = New Font(txt_SnipVakKopregelFontName.Text, CSng(txt_SnipVakKopregelFontSize.Text), fs)
                 End If
 
                 fnt_KiesLettertype.Font = f
@@ -261,7 +261,7 @@ Partial Public Class frm_LayoutOptions
                     fs = FontStyle.Regular
                 End If
                 If txt_SnipVakGegevensFontName.Text.Length <> 0 And txt_SnipVakGegevensFontSize.Text.Length <> 0 Then
-                    f = New Font(txt_SnipVakGegevensFontName.Text, ConvertToInt32(txt_SnipVakGegevensFontSize.Text), fs)
+                    f = New Font(txt_SnipVakGegevensFontName.Text, CSng(txt_SnipVakGegevensFontSize.Text), fs)
                 End If
 
                 fnt_KiesLettertype.Font = f
