@@ -276,7 +276,7 @@ Partial Public Class frm_LayoutOptions
             ' dialog is not shown.
             Dim tempFont As Font = Nothing
             If txt_LicFontName.Text <> "XX" And txt_LicFontName.Text.Length <> 0 And txt_LicFontSize.Text <> "XX" And txt_LicFontSize.Text.Length <> 0 Then
-                tempFont = New Font(txt_LicFontName.Text, ConvertToInt32(txt_LicFontSize.Text), fs)
+                tempFont = New Font(txt_LicFontName.Text, CSng(txt_LicFontSize.Text), fs)
             End If
 
             fnt_KiesLettertype.Font = tempFont
@@ -495,7 +495,7 @@ Partial Public Class frm_LayoutOptions
                 ' When the name or size is empty, tempfont stays Nothing, so the dialog is opened
                 ' without the stored font.
                 If txt_WerkgeverFontName.Text.Length <> 0 And txt_WerkgeverFontSize.Text.Length <> 0 Then
-                    tempfont = New Font(txt_WerkgeverFontName.Text, ConvertToInt32(txt_WerkgeverFontSize.Text), fs)
+                    tempfont = New Font(txt_WerkgeverFontName.Text, CSng(txt_WerkgeverFontSize.Text), fs)
                 Else
                     'Geen lettertype is aangemaakt LogiSal heeft dit dan zelf aangemaakt. Deze kan dus niet aangepast zijn.
                 End If
@@ -529,7 +529,7 @@ Partial Public Class frm_LayoutOptions
                 End If
 
                 If txt_WerknemerFontName.Text.Length <> 0 And txt_WerknemerFontSize.Text.Length <> 0 Then
-                    tempfont = New Font(txt_WerknemerFontName.Text, ConvertToInt32(txt_WerknemerFontSize.Text), fs)
+                    tempfont = New Font(txt_WerknemerFontName.Text, CSng(txt_WerknemerFontSize.Text), fs)
                 End If
 
                 fnt_KiesLettertype.Font = tempfont
