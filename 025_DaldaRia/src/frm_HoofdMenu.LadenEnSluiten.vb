@@ -172,6 +172,7 @@ Partial Public Class frm_HoofdMenu
 
                 Fase = 3423
                 MySubForm.ShowDialog()
+                MySubForm.Dispose()
                 Fase = 3424
                 ' Width and height are captured before the buttons are rebuilt and restored
                 ' afterwards, so the rebuild cannot change the form's size.
