@@ -153,6 +153,7 @@ Partial Public Class frm_HoofdMenu
                 frmLG.Left = leftloc
             End If
             frmLG.ShowDialog()
+            frmLG.Dispose()
 
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_HoofdMenu - GebruikersToolStripMenuItem_Click"
@@ -358,6 +359,7 @@ Partial Public Class frm_HoofdMenu
                 frmabout.Left = leftloc
             End If
             frmabout.ShowDialog()
+            frmabout.Dispose()
 
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_HoofdMenu - VersieEnInformatieToolStripMenuItem_Click"
@@ -517,6 +519,7 @@ Partial Public Class frm_HoofdMenu
                 frmla.Left = leftloc
             End If
             frmla.ShowDialog()
+            frmla.Dispose()
 
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_HoofdMenu - GegevensLicentiehouderToolStripMenuItem_Click"
