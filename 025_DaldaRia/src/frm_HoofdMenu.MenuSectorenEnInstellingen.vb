@@ -241,7 +241,7 @@ Partial Public Class frm_HoofdMenu
             ' whatever was changed in it.
             SetFormCaptionAndPicture()
 
-            sbFrm = Nothing
+            sbFrm.Dispose()
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_HoofdMenu - SleutelLicentieLogiSalToolStripMenuItem_Click"
             ErPres()
@@ -290,7 +290,7 @@ Partial Public Class frm_HoofdMenu
             End If
             sbFrm.ShowDialog()
 
-            sbFrm = Nothing
+            sbFrm.Dispose()
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_HoofdMenu - WachtwoordToolStripMenuItem_Click"
             ErPres()
@@ -349,7 +349,7 @@ Partial Public Class frm_HoofdMenu
             End If
             sbFrm.ShowDialog()
 
-            sbFrm = Nothing
+            sbFrm.Dispose()
 
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_HoofdMenu - LayoutSalarisspecificatieToolStripMenuItem_Click"
