@@ -199,6 +199,35 @@ Public Class HoofdMenuTests
         Assert.Equal(sup, File.ReadAllText(Pad & "usersup.kop"))
     End Sub
 
+    <Fact>
+    Public Sub Users_OkForTheSupervisorKeepsItsEmailAndReturnContact()
+        instellingen.multiUser = "199959"
+        SchrijfUserSupervisor()
+        Dim sup As New objUser
+        sup.ReadFile(instellingen, "SUP")
+        sup.EmailGebruiker = "sup@voorbeeld.nl" : sup.naamInLoonAangifte = "Jansen" : sup.telInLoonAangifte = "0201234567"
+        sup.WriteFile()
+        gebruiker.ReadFile(instellingen, "SUP")
+        Using edit As New frm_Gebruiker With {.SetGebruikersNaam = "SUP"}, meldingen As New MeldingenSluiter
+            edit.Show()
+            edit.cmd_Ok.PerformClick()
+        End Using
+        sup = New objUser
+        sup.ReadFile(instellingen, "SUP")
+        Assert.Equal({"sup@voorbeeld.nl", "Jansen", "0201234567"}, {sup.EmailGebruiker, sup.naamInLoonAangifte, sup.telInLoonAangifte})
+    End Sub
+
+    <Fact>
+    Public Sub LicenceHolder_BeconNumberWithALeadingZeroIsKept()
+        Using lic As New frm_LicentieGegevens, meldingen As New MeldingenSluiter
+            lic.Show()
+            lic.lgs_BeconNummer.AddValue("012348")
+            GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lic.lgs_BeconNummer, {EventArgs.Empty})
+            Assert.Equal("012348", lic.lgs_BeconNummer.Text)
+            Assert.False(quitingApplication)
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Dispose()
     End Sub
