@@ -228,6 +228,22 @@ Public Class HoofdMenuTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Stp_RunOfALeaverEndsOnTheLeavingDate()
+        Dim oud As String = WG(21)
+        WG(21) = "1"
+        Dim emp(100) As String
+        For i As Integer = 0 To 100 : emp(i) = "" : Next
+        emp(14) = "01/01/2020" : emp(19) = "15/01/2024" : emp(43) = ";;;;;"
+        Dim slip(4, 14) As String
+        slip(0, 1) = "1" : slip(1, 2) = "1" : slip(4, 10) = "1000"
+        Try
+            Assert.Equal("15/01/2024", StpMethods.GetPopulatedStpEntry("0001", emp, WG, slip).run_date_end)
+        Finally
+            WG(21) = oud
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Dispose()
     End Sub
