@@ -18,6 +18,16 @@ Public Class ChecksAndBoxesTests
         Assert.False(CheckIban(fout, True))
         Assert.Equal("NL92ABNA0417164300", fout)
         Assert.False(CheckIban("NL91-ABNA", True))
+        Dim punten As String = "NL91.ABNA.0417.1643.00"
+        Assert.True(CheckIban(punten, True))
+        Assert.Equal("NL91ABNA0417164300", punten)
+    End Sub
+
+    <Fact>
+    Public Sub Leeftijd0101_CountsABirthdayOnNewYearsDay()
+        AP(33) = 2024
+        Assert.Equal(21, Leeftijd0101("01/01/2003"))
+        Assert.Equal(20, Leeftijd0101("02/01/2003"))
     End Sub
 
     <Fact>
@@ -39,6 +49,12 @@ Public Class ChecksAndBoxesTests
         Dim getal As New SelnoDorNumberBox With {.AantalDecimalen = 2}
         getal.AddValue(1234.567)
         Assert.Equal(1234.57, getal.GetalAsDouble)
+        Dim uren As New SelnoDorNumberBox With {.AantalDecimalen = 2, .MaxLength = 6}
+        uren.AddValue("8")
+        Dim toets = Sub(naam As String, a As EventArgs) GetType(Control).GetMethod(naam, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(uren, {a})
+        toets("OnKeyDown", New KeyEventArgs(Keys.OemMinus))
+        toets("OnKeyPress", New KeyPressEventArgs("-"c))
+        Assert.Equal("8.00", uren.Text)
 
         Dim datum As New SelnoDorDateBox With {.Mask = "00/00/0000"}
         datum.AddValue("25-03-2024")
