@@ -65,7 +65,7 @@ Public Class SelnoDorMaskedBox
             If Not throughCode Then
                 _internalError = False
             End If
-            Me.SelectAll()
+            If _selectAllOnFocus Then Me.SelectAll()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "SelnoDor", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
