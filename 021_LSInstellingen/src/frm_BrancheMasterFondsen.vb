@@ -289,6 +289,7 @@ Partial Public Class frm_BrancheMasterFondsen
             GeneralFunctions.ErModule = "Instellingen - frm_BrancheMasterFondsen - cmd_Setup_Click"
             GeneralFunctions.ErPres()
             Cursor = System.Windows.Forms.Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
 
     End Sub
