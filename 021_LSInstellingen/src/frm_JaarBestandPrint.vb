@@ -278,6 +278,7 @@ Public Class frm_JaarBestandPrint
             ErModule = "Instellingen - frm_JaarbestandPrint - cmdPrint_Click"
             ErPres()
             Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
