@@ -354,6 +354,8 @@ Public Class FrmPrES
             cmdSetup.Enabled = True ' BedButn
         Catch ex As Exception
             ErModule = "Eindheffing - FrmPrint - CmdSetup"
+            Me.Cursor = Cursors.Default    ' BedButn
+            cmdSetup.Enabled = True ' BedButn
             ErPres()
         End Try
     End Sub
