@@ -120,4 +120,36 @@ Public Class EindheffingTests
         Assert.Empty(Regels("SUBS.DAT"))
         Assert.Equal(0, hist.LH.Items.Count)
     End Sub
+
+    <Fact>
+    Public Sub Periodedatum_VolgtDeKalender_OokNaHemEenKeerOpenTeKlappen()
+        Dim klap = Sub(d As DateTimePicker)
+                       For Each m In {"OnDropDown", "OnCloseUp"}
+                           GetType(DateTimePicker).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d, {EventArgs.Empty})
+                       Next
+                   End Sub
+        MaakWerkgever("20")
+        Dim eh = Start()
+        klap(eh.DtpPerDatum)
+        Assert.StartsWith($"{Q}1{Q},{Q}01/05/2024{Q}", Boek(eh, 13, "1000", #5/1/2024#).Single)
+
+        MaakWerkgever("21")
+        Start()
+        Wacht(Function() Open(Of FrmSubs)() IsNot Nothing)
+        Dim subs = Open(Of FrmSubs)()
+        klap(subs.DtpPerDatum)
+        subs.DtpPerDatum.Value = #5/1/2024#
+        subs.TxtOmschr.Text = "S&O" : subs.GSubs.Text = "500" : subs.LstSubs.SelectedIndex = 10
+        MetMeldingenDicht(Sub() subs.CmdOpen.PerformClick())
+        Assert.StartsWith($"{Q}01{Q},{Q}01/05/2024{Q}", Regels("SUBS.DAT").Single)
+    End Sub
+
+    <Fact>
+    Public Sub PseudoEindheffingRvu_IsTeKiezen_EnBoekt52Procent()
+        MaakWerkgever("20")
+        Dim regel = Boek(Start(), 7, "1000").Single
+        Assert.DoesNotContain(Gezien, Function(g) g.Contains("niet meer beschikbaar"))
+        Assert.Contains($"{Q}2I Pseudo-eindheffing RVU{Q}", regel)
+        Assert.EndsWith($"{Q}52{Q},{Q}520{Q},{Q}{Q},{Q}{Q}", regel)
+    End Sub
 End Class
