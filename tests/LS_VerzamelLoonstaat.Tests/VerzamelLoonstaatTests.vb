@@ -112,4 +112,18 @@ Public Class VerzamelLoonstaatTests
         Assert.Null(Verzamelloonstaat(Sub(kp) kp.chk_AsciiExcel.Checked = True))   ' the save dialog is closed
         Assert.True(Open(Of frm_04KeuzePeriode)().cmd_Printen.Enabled)
     End Sub
+
+    <Fact>
+    Public Sub KiesWerkgever_ZoektekstBlijftGeldenBijEenAndereVolgorde()
+        MaakWerkgever()
+        File.AppendAllText(Pad & "DEXWG.KOP", "002 Ander Bedrijf" & vbCrLf) : GeneralFunctions.WGDexlaatste = 0
+        Dim hoofd As New frm_04KiesWerkgever
+        MetAntwoorden(Sub()
+                          hoofd.Show()
+                          hoofd.txt_Zoek.Text = "Test"
+                          If hoofd.rdb_WerkgeverNaam.Checked Then hoofd.rdb_WerkGeverNummer.Checked = True Else hoofd.rdb_WerkgeverNaam.Checked = True
+                      End Sub)
+        Assert.Equal({"001 Werkgever Test"}, hoofd.lst_WerkGevers.Items.Cast(Of Object).Select(Function(i) i.ToString))
+        Assert.Empty(Gezien)
+    End Sub
 End Class
