@@ -214,4 +214,18 @@ Public Class InstellTests
         Draai("30", {Stap(Of frm_BrancheMasterFondsen)(Sub(f) f.Close())})
         Assert.True(quitingApplication)
     End Sub
+
+    <Fact>
+    Public Sub Verwijderen_LaatstGeopendeWerkgever_WordtEenAndere()
+        MaakWerkgever()
+        Directory.CreateDirectory(Pad & "002")
+        File.Copy(Pad & W & "wg.dat", Pad & "002" & Sep & "002wg.dat")
+        File.WriteAllText(Pad & "002" & Sep & "002emdex.dat", "")
+        File.AppendAllText(Pad & "DEXWG.KOP", "002 Tweede Werkgever" & vbCrLf)
+        Zet("instel.kop", 8, """001""") : instellingen.ReadFile()
+        Draai("16", {Stap(Of frm_DeleteWerkgever)(Sub(f) GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lst_WerkGevers, {EventArgs.Empty})),
+                     Stap(Of frm_Reorg)(Sub(f) f.Close(), Function() Gezien.Count = 2)}, "OK", "001")
+        Assert.False(Directory.Exists(Pad & Wg))
+        Assert.Equal("""002""", File.ReadAllLines(Pad & "instel.kop")(7))
+    End Sub
 End Class
