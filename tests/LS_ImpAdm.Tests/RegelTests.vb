@@ -44,7 +44,10 @@ Public Class RegelTests
             MetAntwoorden(Sub() Klik(controle.cmd_Volgende))
         Next
         Assert.Equal({"LogiSal: Dit nummer bestaat al. Kies een ander nummer."}, Gezien)
-        Klik(Stap(Of frm_041EenWerkGever).cmd_Volgende)
+        Dim werknemers = Stap(Of frm_041EenWerkGever)()
+        Assert.Empty(werknemers.lst_Werknemers.SelectedItems)
+        Klik(werknemers.cmd_Toggle)                                         ' all employees, as the screen asks
+        Klik(werknemers.cmd_Volgende)
         Importeer()
         Assert.Equal("Bouw BV", Regels("007/007wg.dat")(0))
         Assert.True(File.Exists(Pad & "007/007EM0001.dat"))
