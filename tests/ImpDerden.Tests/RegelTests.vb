@@ -54,6 +54,15 @@ Public Class RegelTests
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(v) v.Name = "Frm7WgEmps")
     End Sub
 
+    <Fact> Sub NeemtEenOngeldigSofinummerNietOverVanDeVorigeWerknemer()
+        Dim map = Gestart(False, Bericht("123456789L01", Jansen, {"15", "1234567", "Pietersen", "2500.00"}))
+        KiesWerkgever()
+        KiesBerichten(map)
+        Importeer()
+        Assert.Equal({"1234.56.782", ""}, {Regels("001EM0001.dat")(8), Regels("001EM0002.dat")(8)})
+        Assert.Contains("Sofinummer is geen 9 posities. WORDT NIET OPGENOMEN: 1234567", F.Frm7WgEmps.LL.Items.Cast(Of String))
+    End Sub
+
     <Fact> Sub GeeftEenDubbelPersoneelsnummerEenNieuwNummer()
         Dim map = Gestart(False, Bericht("123456789L01", Jansen, {"A0012", "23456789", "Pietersen", "2500.00"}))
         KiesWerkgever()
