@@ -63,6 +63,15 @@ Public Class RegelTests
     End Sub
 
     <Fact>
+    Public Sub BestandZonderLoonheffingennummer_WordtOvergeslagenEnDeVolgendeTellen()
+        MaakWerkgever()
+        File.WriteAllLines(Pad & Wg & Sep & "LOGI123456789L01LA24010000261214.XLH", {"<?xml version=""1.0"" encoding=""ISO-8859-1""?>", "<Iets>ander</Iets>"})
+        Aangifte(2, Iv("0001", "111222333", 160, 3000))
+        Dim t = Tabel(Specificatie())
+        Assert.Equal({"0001 Jansen", "3.000,00", "160"}, {t(1)(0), t(1)(3), t(1)(4)})
+    End Sub
+
+    <Fact>
     Public Sub AangifteBuitenDeTijdvakken_StoptZonderOverzicht()
         MaakWerkgever()
         Aangifte(1, Iv("0001", "111222333", 160, 3000), maanden:=2)
