@@ -91,4 +91,18 @@ Public Class GrondSlagenTests
         Assert.EndsWith(("SyteRex.exe " & gebruiker.loginNaam).Trim, LokaleServer.Gestart(Pad).Replace("""", "").Trim)
         Assert.NotNull(Open(Of frm_KeuzePeriode)())
     End Sub
+
+    <Fact>
+    Public Sub Printen_WhkGrondslagEenKeerPerSlip()
+        MaakWerkgever()                                                     ' no Aof base (SL(13,4)), WHK base 3000 (SL(13,5))
+        Dim w As String = Pad & "001" & Sep & "001"
+        Dim wg = File.ReadAllLines(w & "wg.dat") : wg(351) = "WNSWHK*" : File.WriteAllLines(w & "wg.dat", wg)
+        Dim sl = File.ReadAllLines(w & "SL0001.dat")
+        For Each r In {12, 34} : sl(r) = ";;;;3000;;;;;;;;;;" : sl(r + 6) = ";0001;;;;;;;;;;;;;" : Next
+        File.WriteAllLines(w & "SL0001.dat", sl)
+        Dim pf As frm_PrintGrondSlag = Nothing
+        MetMeldingenDicht(Sub() pf = Print(KiesPeriode()))
+        Assert.True(Gezien.Count = 0, String.Join(" | ", Gezien))
+        Assert.Equal({"11", "", "Totaal", "6.000,00", "0,00", "0,00", "0,00", "0,00", "42"}, Tabel(pf, "Grondslagen1")(1))   ' 3000 a slip, counted once
+    End Sub
 End Class
