@@ -2179,6 +2179,7 @@ Public Class frmBetaalSlipPeriode
 
     Private Sub DtpPerDatum_CloseUp(sender As Object, e As EventArgs) Handles DtpPerDatum.CloseUp
         Try
+            AddHandler DtpPerDatum.ValueChanged, AddressOf Me.DtpPerDatum_ValueChanged
             DtpPerDatum_ValueChanged(sender, EventArgs.Empty)
 
         Catch ex As Exception
@@ -2189,8 +2190,8 @@ Public Class frmBetaalSlipPeriode
 
     Private Sub DtpPerDatum_DropDown(sender As Object, e As EventArgs) Handles DtpPerDatum.DropDown
         Try
-            ' Once dropped down, ValueChanged no longer reaches the handler and is not added back.
-            ' From then on only CloseUp copies the chosen date into the date box.
+            ' While dropped down, ValueChanged does not reach the handler; CloseUp adds it back and
+            ' copies the chosen date into the date box.
             RemoveHandler DtpPerDatum.ValueChanged, AddressOf Me.DtpPerDatum_ValueChanged
         Catch ex As Exception
             ErModule = "Kasstaat - frm_BetaalSlipPeriode - DtpPerDatum_DropDown"
