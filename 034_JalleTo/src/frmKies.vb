@@ -1072,6 +1072,7 @@ Public Class frmKies
 
   Private Sub DtpPerDatum_CloseUp(sender As Object, e As EventArgs) Handles DtpPerDatum.CloseUp
     Try
+      AddHandler Me.DtpPerDatum.ValueChanged, AddressOf Me.DtpPerDatum_ValueChanged
       DtpPerDatum_ValueChanged(sender, System.EventArgs.Empty)
     Catch ex As Exception
       ErModule = "JalleToN - FrmKies - DtpPerDatum_CloseUp" : ErPres()
@@ -1079,9 +1080,8 @@ Public Class frmKies
   End Sub
 
   ''' <summary>
-  ''' Nothing in this class adds the ValueChanged handler back after the RemoveHandler below. After
-  ''' the first drop-down, only CloseUp copies the picker's date into MebPerDatum, and later code
-  ''' that sets DtpPerDatum.Value no longer updates the masked box.
+  ''' The ValueChanged handler is taken off while the calendar is dropped down; CloseUp adds it back
+  ''' and copies the picker's date into MebPerDatum.
   ''' </summary>
   Private Sub DtpPerDatum_DropDown(sender As Object, e As EventArgs) Handles DtpPerDatum.DropDown
     Try
