@@ -368,8 +368,9 @@ Public Class Frm_KeuzePer
 
   Private Sub DtpDdVan_CloseUp(sender As Object, e As EventArgs) Handles DtpDdVan.CloseUp
     Try
-      ' ValueChanged is detached on DropDown, so the chosen date is copied here when the calendar
-      ' closes.
+      ' ValueChanged is detached on DropDown, so it is attached again and the chosen date is copied
+      ' here when the calendar closes.
+      AddHandler Me.DtpDdVan.ValueChanged, AddressOf Me.DtpDdVan_ValueChanged
       DtpDdVan_ValueChanged(sender, EventArgs.Empty)
     Catch ex As Exception
 
@@ -408,8 +409,9 @@ Public Class Frm_KeuzePer
 
   Private Sub DtpDdTm_CloseUp(sender As Object, e As EventArgs) Handles DtpDdTm.CloseUp
     Try
-      ' ValueChanged is detached on DropDown, so the chosen date is copied here when the calendar
-      ' closes.
+      ' ValueChanged is detached on DropDown, so it is attached again and the chosen date is copied
+      ' here when the calendar closes.
+      AddHandler Me.DtpDdTm.ValueChanged, AddressOf Me.DtpDdTm_ValueChanged
       DtpDdTm_ValueChanged(sender, EventArgs.Empty)
     Catch ex As Exception
       ErModule = "Journaal(DN) - FrmKeuzePer - DtpDdTm_CloseUp"
