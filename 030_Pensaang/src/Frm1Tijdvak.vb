@@ -397,6 +397,7 @@ Public Class Frm1Tijdvak
             ' AllTheWay is set before the normal OK path runs, so the following steps see it.
             AllTheWay = True
             cmdOK_Click(sender, e)
+            If Me.Visible Then AllTheWay = False
             CmdSnel.Text = "Voltooi"
         Catch ex As Exception
             ErModule = "PaSaTkp - FrmTijdvak - cmdSnel_click"
