@@ -312,6 +312,7 @@ Public Class Frm1Tijdvak
         Try
             ' AllTheWay is set before the normal path runs, so the later steps see it.
             AllTheWay = True : cmdOK_Click(sender, e)
+            If Me.Visible Then AllTheWay = False
         Catch exc As Exception
             ErModule = "UPA - FrmTijdvak - cmdSnel_click" : ErPres()
         End Try
