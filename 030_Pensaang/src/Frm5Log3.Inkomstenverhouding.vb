@@ -925,7 +925,7 @@ GewijzKerk:
             myStreamWriter.WriteLine(X)
             CheckIso8859()
         End If
-        If Oude = "C" And Not IncBerm Then
+        If Oude = "D" And Not IncBerm Then
             LTe = "FATAAL: CODE INVLOED VERZPLICHT IS DGA MAAR INKOMENSCODE IS GEEN 17."
             LL.Items.Add(LTe)
             FataalFout = True
