@@ -162,6 +162,7 @@ Volgperiodeexp:
             Fase = 75
             PerPr = xPer
             Call Vastleggen()
+            If VastleggenFout Then Exit Sub
             Fase = 73
             Call XBoekHoudPakketExport()
 
