@@ -512,7 +512,7 @@ Public Class Frm_05WgKies
                 If tooLong Then
                     ' Example: a 400-high list gives a form of 606. In a working area 1040 high,
                     ' its top becomes 520 − 303 = 217.
-                    Me.Location = New Point(Me.Location.X, CInt(currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
+                    Me.Location = New Point(Me.Location.X, CInt(currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
                 End If
             End If
 
