@@ -338,6 +338,7 @@ Public Class frm_GrootboekPrinten
             ErModule = "Grootboek-frm_GrootboekPrinten-cmd_Setup_Click"
             ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
