@@ -73,7 +73,7 @@ Partial Public Class Frm_05PrJourn
                 MessKop = "Journaalpost toekennen aan een periode"
                 InpBoxDefault = "1"
                 InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
-                If InpBoxAntw Is "" Then
+                If InpBoxAntw = "" Then
                     InpBoxAntw = InpBoxDefault
                 End If
                 ' An answer outside 1 to 99 ends without booking. CmdBoek is shown again and
