@@ -16,7 +16,7 @@ Partial Public Class Frm_05PrJourn
                 MessKop = "Exact Online"
                 InpBoxDefault = CashBoekStnr
                 InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
-                If InpBoxAntw Is "" Then
+                If InpBoxAntw = "" Then
                     InpBoxAntw = InpBoxDefault
                 End If
                 ' An empty answer closes both selection forms, and End then stops the whole
