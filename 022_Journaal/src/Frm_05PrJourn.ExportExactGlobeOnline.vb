@@ -36,7 +36,7 @@ Partial Public Class Frm_05PrJourn
                 MessKop = "Exact Globe"
                 InpBoxDefault = Oude
                 InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
-                If InpBoxAntw Is "" Then InpBoxAntw = InpBoxDefault
+                If InpBoxAntw = "" Then InpBoxAntw = InpBoxDefault
                 ExOnBkstNr = InpBoxAntw
                 BoekStNr = ExOnBkstNr
                 '
@@ -391,7 +391,7 @@ Partial Public Class Frm_05PrJourn
                 MessKop = "Exact Online"
                 InpBoxDefault = Oude
                 InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
-                If InpBoxAntw Is "" Then InpBoxAntw = InpBoxDefault
+                If InpBoxAntw = "" Then InpBoxAntw = InpBoxDefault
                 ' If the answer is still empty, both selection forms are closed and End stops the
                 ' whole application at once. Nothing after this line runs, including the rest of
                 ' this export.
