@@ -263,4 +263,61 @@ Public Class JournaalTests
         Next
         Assert.Empty(leeg)
     End Sub
+    <Fact>
+    Public Sub Historie_HerdruktEenGrootBedragTotOpDeCent()
+        MaakWerkgever()
+        File.WriteAllText(Pad & Wg & Sep & Wg & "SL0001.dat", File.ReadAllText(Pad & Wg & Sep & Wg & "SL0001.dat").Replace("100;;3000;", "100;;300000.05;"))
+        MetAntwoorden(Sub() Journaal("1", "1").CmdBoek.PerformClick())
+        Sluit()
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub()
+                          Start().cmdHist.PerformClick()
+                          Wacht(Function() Open(Of frm_05Hist)() IsNot Nothing)
+                          Open(Of frm_05Hist)().LstHist.SelectedIndex = 0
+                          Open(Of frm_05Hist)().CmdPrint.PerformClick()
+                          Wacht(Function() Open(Of Frm_05PrJourn)() IsNot Nothing)
+                          pj = Open(Of Frm_05PrJourn)()
+                      End Sub)
+        Assert.Equal({"4000Lonen en salarissen", "300.000,05", "", "", "", "", "300.000,05"}, Tabel(pj)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Historie_VerwijdertAlleGeselecteerdeBoekingen()
+        MaakWerkgever()
+        MetAntwoorden(Sub() Journaal("1", "2").CmdBoek.PerformClick())
+        Sluit()
+        MetAntwoorden(Sub()
+                          Start().cmdHist.PerformClick()
+                          Wacht(Function() Open(Of frm_05Hist)() IsNot Nothing)
+                          Dim hist = Open(Of frm_05Hist)()
+                          hist.LstHist.SetSelected(0, True) : hist.LstHist.SetSelected(1, True)
+                          hist.CmdDel.PerformClick()
+                      End Sub)
+        Assert.Empty(Jrn())
+    End Sub
+
+    <Fact>
+    Public Sub Export_AnnulerenBijDeBestandskeuzeBoektEnSchrijftNiets()
+        MaakWerkgever()
+        MetAntwoorden(Sub() Journaal("1", "1").CmdExport.PerformClick())
+        Assert.Empty(Jrn())
+        Assert.False(File.Exists(Pad & "export.csv"))
+    End Sub
+
+    <Fact>
+    Public Sub Export_RegelsHoudenHunVeldenEnRecordsGescheiden()
+        MaakWerkgever()
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("1", "1"))
+        Dim regel = Function(pakket As String)
+                        BHP(1) = pakket
+                        MetAntwoorden(Sub() pj.XPakketkeus(1, 1, 1))
+                        Return CStr(GetType(Frm_05PrJourn).GetField("ExpRegel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pj))
+                    End Function
+        For n = 8 To 50 : BHP(n) = "0" : Next
+        Assert.Equal({"2", "6"}, regel("UNIT4").Split({Environment.NewLine}, StringSplitOptions.None).Select(Function(r) Left(r, 1)))
+        Assert.Equal(11, regel("FIDURA").Split(","c).Length)
+        BHP(6) = "Salaris januari, februari"
+        Assert.Equal({"4000", "1", "31012024", "Salaris januari  februari", "3000.00", "D", ""}, regel("SYNTESS").Split(","c))
+    End Sub
 End Class
