@@ -81,6 +81,21 @@ Public Class GrootBoekTests
     End Sub
 
     <Fact>
+    Public Sub VasteKoppelingen_KeuzeMetDePijltjestoetsWordtBewaard()
+        MaakWerkgever()
+        Dim gb = OpenWerkgever()
+        Dim metToets As Action(Of Form) = Sub(f)
+                                              Dim vk = DirectCast(f, frm_VasteKoppelingen)
+                                              vk.lst_Onderwerpen.SelectedIndex = 5
+                                              vk.lst_Credit.SelectedIndex = 29            ' as the Down key moves it
+                                              GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(vk.lst_Credit, {New KeyEventArgs(Keys.Down)})
+                                              vk.cmd_Terug.PerformClick()
+                                          End Sub
+        Antwoord(Sub() gb.cmd_VasteKoppelingen.PerformClick(), metToets, "Yes")
+        Assert.Equal("""30""", File.ReadAllLines(Pad & Wg & Sep & Wg & "grt2.dat")(11))
+    End Sub
+
+    <Fact>
     Public Sub Printen_ToontSchemaEnGaatTerugNaarHetGrootboek()
         MaakWerkgever()
         instellingen.KnoppenHoofdmenu = "/KNO123456/JOU65280/"
