@@ -109,7 +109,7 @@ Partial Public Class Frm_05PrJourn
                 Fase = 1031
                 Oude = BHP(6)
             End If
-            S1 += Oude & ","
+            S1 += Oude.Replace(",", " ") & ","
 
             Fase = 16  '7 = bedrag
             Getal = Aa(xY, xT, xPerPr)
