@@ -118,7 +118,7 @@ Public Class FrmKies
         Try
             GeneralFunctions.Fase = 0
             GeneralFunctions.Erbnaam = ""
-            If Not fromLoad Then FillListWerkgevers()
+            If Not fromLoad Then txt_ZoekWg_TextChanged(sender, e)
 
 
         Catch ex As Exception
