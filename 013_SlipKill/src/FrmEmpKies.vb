@@ -797,7 +797,7 @@ Public Class FrmEmpKies
             ErBnaam = ""
 
             ' -- Sorteren gebeurt in FillListWerkGevers
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
 
             ' The click has already toggled Checked, so the saved order matches the list just
             ' filled.
@@ -813,7 +813,7 @@ Public Class FrmEmpKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
             instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
         Catch ex As Exception
             ErModule = "SlipKill - frmEmpKies - rdb_WerkgeverNaam_Click"
@@ -826,7 +826,7 @@ Public Class FrmEmpKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerknemers()
+            txt_Zoek_TextChanged(sender, e)
             instellingen.werkNemerVolgorde = If(rdb_WerknemerNummer.Checked, sorteerOpNummer, sorteerOpNaam)
         Catch ex As Exception
             ErModule = "SlipKill - frmEmpKies - rdb_WerknemerNummer_Click"
@@ -838,7 +838,7 @@ Public Class FrmEmpKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerknemers()
+            txt_Zoek_TextChanged(sender, e)
             instellingen.werkNemerVolgorde = If(rdb_WerknemerNaam.Checked, sorteerOpNaam, sorteerOpNummer)
         Catch ex As Exception
             ErModule = "SlipKill - frmEmpKies - rdb_WerknemerNaam_Click"
