@@ -313,7 +313,7 @@ Public Class frm_KiesWerkGever
             ' The click fires after Checked has changed, so the stored order matches the new
             ' choice.
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam)
-            FillListWerkgevers()
+            txt_Zoek_TextChanged(sender, e)
         Catch ex As Exception
             ErModule = "Grondslagen - frm_KiesWerkGever - rdb_WerkGeverNummer_Click"
             ErPres()
@@ -325,7 +325,7 @@ Public Class frm_KiesWerkGever
             Fase = 0
             ErBnaam = ""
             instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
-            FillListWerkgevers()
+            txt_Zoek_TextChanged(sender, e)
         Catch ex As Exception
             ErModule = "Grondslagen - frm_KiesWerkGever - rdb_WerkgeverNaam_Click"
             ErPres()
