@@ -410,7 +410,7 @@ Public Class frm_CheckBoekingenKies
             ' The chosen order is written back to the settings and the list is rebuilt in that
             ' order.
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam)
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
         Catch ex As Exception
             ErModule = "Instellingen - frm_CheckBoekingenKies - rdb_WerkGeverNummer_Click"
             Call ErPres()
@@ -421,7 +421,7 @@ Public Class frm_CheckBoekingenKies
         Try
             fase = 0 : erBnaam = ""
             instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
         Catch ex As Exception
             ErModule = "Instellingen - frm_CheckBoekingenKies - rdb_WerkgeverNaam_Click"
             Call ErPres()
