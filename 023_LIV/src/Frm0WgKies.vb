@@ -325,7 +325,7 @@ Public Class Frm0WgKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerkgevers()
+            txt_Zoek_TextChanged(sender, e)
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
         Catch ex As Exception
             ErModule = "Liv - FrmWGKies - rdb_WerkGeverNaam_Click"
@@ -336,7 +336,7 @@ Public Class Frm0WgKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerkgevers()
+            txt_Zoek_TextChanged(sender, e)
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam)
         Catch ex As Exception
             ErModule = "Liv - FrmWGKies - rdb_WerkGeverNummer_Click"
