@@ -416,7 +416,7 @@ Public Class frm_KiesWerkgever
             ' chosen.
             instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, "1", "0")
 
-            FillListWerkgevers()
+            txt_Zoek_TextChanged(sender, e)
 
         Catch ex As Exception
             ErModule = "LoonCodes-frm_KiesWerkGever-rdb_WerkgeverNaam_Click"
@@ -433,7 +433,7 @@ Public Class frm_KiesWerkgever
 
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, "0", "1")
 
-            FillListWerkgevers()
+            txt_Zoek_TextChanged(sender, e)
 
         Catch ex As Exception
             ErModule = "LoonCodes-frm_KiesWerkGever-rdb_WerkGeverNummer_Click"
