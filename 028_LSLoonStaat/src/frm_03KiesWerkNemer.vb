@@ -657,7 +657,7 @@ Public Class frm_03KiesWerkNemer
 
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, "0", "1")
 
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
 
         Catch ex As Exception
             ErModule = "LoonStaat - frm_03KiesWerkNemer - rdb_WerkGeverNummer_Click"
@@ -673,7 +673,7 @@ Public Class frm_03KiesWerkNemer
 
             instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, "1", "0")
 
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
 
         Catch ex As Exception
             ErModule = "LoonStaat - frm_03KiesWerkNemer - rdb_WerkgeverNaam_Click"
@@ -688,7 +688,7 @@ Public Class frm_03KiesWerkNemer
 
             instellingen.werkNemerVolgorde = If(rdb_WerkNemerNummer.Checked, "0", "1")
 
-            FillListWerknemers()
+            txt_Zoek_TextChanged(sender, e)
 
         Catch ex As Exception
             ErModule = "LoonStaat - frm_03KiesWerkNemer - rdb_WerkNemerNummer_Click"
@@ -702,7 +702,7 @@ Public Class frm_03KiesWerkNemer
             ErBnaam = ""
 
             instellingen.werkNemerVolgorde = If(rdb_WerkNemerNaam.Checked, "1", "0")
-            FillListWerknemers()
+            txt_Zoek_TextChanged(sender, e)
 
         Catch ex As Exception
             ErModule = "LoonStaat - frm_03KiesWerkNemer - rdb_WerkNemerNaam_Click"
