@@ -174,7 +174,7 @@ Public Class frm_KiesWerkgever
             SelnoDor.GeneralFunctions.ErBnaam = ""
 
             SelnoDor.GeneralFunctions.WerkGeverSorteer(rdb_WerkGeverNummer.Checked)
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
 
             If rdb_WerkGeverNummer.Checked Then
                 SelnoDor.GeneralFunctions.instellingen.werkGeverVolgorde = "0"
