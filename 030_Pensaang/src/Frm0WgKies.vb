@@ -512,7 +512,7 @@ Public Class Frm0WgKies
                 instellingen.werkGeverVolgorde = "1"
                 gebruiker.werkGeverVolgorde = "1"
             End If
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
         Catch ex As Exception
             ErModule = "PensioenAangifte - Frm0WgKies - OptNr0_CheckedChanged"
             ErPres()
