@@ -246,7 +246,7 @@ Public Class Frm1Wg
             ' During Load formLoad is still True, so setting the radio button does not fill the
             ' list here. Load fills it once afterwards.
             If formLoad = False Then
-                FillListWerkgevers()
+                txt_Zoek_TextChanged(sender, e)
             End If
 
             If Rdb_werkgevernummer.Checked = True Then instellingen.werkGeverVolgorde = "0" Else instellingen.werkGeverVolgorde = "1"
