@@ -133,7 +133,7 @@ Public Class frm_KiesWerkGever
             GeneralFunctions.Fase = 0
             GeneralFunctions.ErBnaam = ""
             If Not fromLoad Then
-                FillListWerkgevers()
+                txt_Zoek_TextChanged(sender, e)
             End If
 
             If rdb_WerkGeverNummer.Checked = True Then
