@@ -1146,7 +1146,7 @@ Public Class frmKies
   ''' </summary>
   Private Sub OptNr0_CheckedChanged(sender As Object, e As EventArgs) Handles OptNr0.CheckedChanged
     Try
-      FillListWerkgevers()
+      txt_ZoekWg_TextChanged(sender, e)
 
       If OptNr0.Checked Then
         instellingen.werkGeverVolgorde = "0"
