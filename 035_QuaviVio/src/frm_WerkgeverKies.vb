@@ -152,7 +152,7 @@ Public Class frm_WerkgeverKies
             ErBnaam = ""
             WerkGeverSorteer(rdb_WerkgeversNummer.Checked)
             If Not fromLoad Then
-                FillListWerkgevers()
+                txt_ZoekWg_TextChanged(sender, e)
             End If
 
             If rdb_WerkgeversNummer.Checked Then
