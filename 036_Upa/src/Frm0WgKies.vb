@@ -570,8 +570,7 @@ Public Class Frm0WgKies
             SelnoDor.GeneralFunctions.ErBnaam = ""
 
             ' Raised both when OptNr0 is checked and when it is unchecked, so this one handler
-            ' covers both options. The refill shows the full list even when txt_ZoekWg holds a
-            ' search.
+            ' covers both options. The refill keeps the search in txt_ZoekWg.
             If OptNr0.Checked Then
                 SelnoDor.GeneralFunctions.instellingen.werkGeverVolgorde = "0"
                 SelnoDor.GeneralFunctions.gebruiker.werkGeverVolgorde = "0"
@@ -580,7 +579,7 @@ Public Class Frm0WgKies
                 SelnoDor.GeneralFunctions.gebruiker.werkGeverVolgorde = "1"
             End If
 
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
 
         Catch ex As Exception
             SelnoDor.GeneralFunctions.ErModule = "UPA - Frm0WgKies - OptNr0_CheckedChanged"
