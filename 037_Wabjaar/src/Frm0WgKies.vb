@@ -408,7 +408,7 @@ Public Class Frm0WgKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerkgevers(Nothing)
+            txt_Zoek_TextChanged(sender, e)
             ' "1" means name order, matching sorteerOpNaam.
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNaam.Checked, "1", "0") 'sla laatste status op
         Catch ex As Exception
@@ -421,7 +421,7 @@ Public Class Frm0WgKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerkgevers(Nothing)
+            txt_Zoek_TextChanged(sender, e)
             ' "0" means number order, matching sorteerOpNummer.
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, "0", "1") 'sla laatste status op
         Catch ex As Exception
