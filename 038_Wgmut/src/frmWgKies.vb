@@ -626,7 +626,7 @@ Public Class frmWgKies
             ' Click fires after Checked has changed. The order is saved, then the list is
             ' refilled.
             instellingen.werkGeverVolgorde = If(Rdb_werkgevernummer.Checked, sorteerOpNummer, sorteerOpNaam)
-            Call FillListWerkgevers()
+            Call txt_Zoek_TextChanged(sender, e)
         Catch ex As Exception
             ErModule = "WG(dn) - Wgkies - Rdb_werkgevernummer_Click"
             Call ErPres()
@@ -637,7 +637,7 @@ Public Class frmWgKies
         Try
             Fase = 0 : ErBnaam = ""
             instellingen.werkGeverVolgorde = If(Rdb_werkgevernaam.Checked, sorteerOpNaam, sorteerOpNummer)
-            Call FillListWerkgevers()
+            Call txt_Zoek_TextChanged(sender, e)
         Catch ex As Exception
             ErModule = "WG(dn) - Wgkies - Rdb_werkgevernaam_Click"
             Call ErPres()
