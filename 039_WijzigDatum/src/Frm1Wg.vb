@@ -158,7 +158,7 @@ Public Class Frm1Wg
     Private Sub Rdb_werkgevernummer_CheckedChanged_1(sender As System.Object, e As System.EventArgs) Handles Rdb_werkgevernummer.CheckedChanged
         Try
             WerkGeverSorteer(Rdb_werkgevernummer.Checked)
-            Call FillListWerkgevers()
+            Call txt_ZoekWg_TextChanged(sender, e)
             If Rdb_werkgevernummer.Checked Then
                 ' Saved as "0" or "1" to match the Val check in the Load handler.
                 instellingen.werkGeverVolgorde = "0"
