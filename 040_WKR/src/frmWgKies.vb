@@ -267,7 +267,7 @@ Public Class frmWgKies
             WerkGeverSorteer(Rdb_werkgevernummer.Checked) ' opteken sorteer oplopendheid op basis van nummer
             ' CheckedChanged fires on both check and uncheck, so switching to name order also
             ' comes through here.
-            If Not formLoad Then FillListWerkgevers() ' opnieuw opbouwen lijst
+            If Not formLoad Then txt_Zoek_TextChanged(sender, e) ' opnieuw opbouwen lijst
             If Rdb_werkgevernummer.Checked Then
                 instellingen.werkGeverVolgorde = "0" ' opslaan sortering voor pesrmanent gebruik 
             Else
