@@ -161,4 +161,17 @@ Public Class OverigeTests
         Assert.Empty(Gezien)
         Assert.Equal("", Genoteerd("bijlage.sh"))
     End Sub
+
+    <Fact>
+    Public Sub Kiesscherm_ZoektekstBlijftGeldenBijEenAndereVolgorde()
+        File.AppendAllLines(Pad & "DEXWG.KOP", {"002 Ander Bedrijf"}) : GeneralFunctions.WGDexlaatste = 0
+        Dim veld = Function(naam As String) kies.Controls.Find(naam, True)(0)
+        MetInvoer(Sub()
+                      kies.Show()
+                      veld("txt_ZoekWg").Text = "Test"
+                      CType(veld(If(CType(veld("OptNr0"), RadioButton).Checked, "OptNr1", "OptNr0")), RadioButton).Checked = True
+                  End Sub)
+        Assert.Equal({"001 Testbedrijf"}, CType(veld("lst_WerkGevers"), ListBox).Items.Cast(Of Object).Select(Function(i) i.ToString))
+        Assert.Empty(Gezien)
+    End Sub
 End Class
