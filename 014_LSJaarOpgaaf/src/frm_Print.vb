@@ -856,6 +856,7 @@ Public Class frm_Print
             ErModule = "Jaaropgaaf - frm_Print - cmd_Setup_Click"
             ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
