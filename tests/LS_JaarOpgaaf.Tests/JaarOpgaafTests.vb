@@ -67,6 +67,29 @@ Public Class JaarOpgaafTests
     End Sub
 
     <Fact>
+    Public Sub Email_NaarDeWerkgeverMetHetBewaardeWachtwoordZonderTeVragen()
+        Regels("001/001wg.dat", 0, {39, "wgww"}, {40, New String("0"c, 39) & "1"})
+        LokaleServer.MaakOpnameProgramma(Pad, "SyteRex.exe")
+        Print("0001", Sub(p) p.cmd_Email.PerformClick(), "2")
+        Dim mail As String() = File.ReadAllLines(Pad & "Emeel.txt")
+        Assert.Equal("wg@example.org", mail(0))
+        Assert.Contains("/Encrypt", File.ReadAllText(mail.Last()))
+    End Sub
+
+    <Fact>
+    Public Sub WerkgeversdeelSocialeLasten_TeltDeWwPremieVanElkeSlip()
+        Dim slips As New List(Of String)
+        For Each regel In File.ReadAllLines(Pad & "001/001SL0001.dat")
+            If regel.StartsWith("410;") Then slips.Add("720;;30.50;;WNSWE*" & New String(";"c, 10))
+            slips.Add(regel)
+        Next
+        File.WriteAllLines(Pad & "001/001SL0001.dat", slips)
+        Dim cijfers As String() = Nothing
+        Print("0001", Sub(p) cijfers = Tabel(p, "JaarOpgave1"))
+        Assert.Equal("61", cijfers(Array.IndexOf(cijfers, "Werkgeversdeel soc. lasten") + 1))
+    End Sub
+
+    <Fact>
     Public Sub MailLijst_OpentDeWachtendeSerieInSyteRex()
         Assert.False(Kies().cmd_MailLijst.Visible)
         MaakWerkgever()
@@ -123,6 +146,15 @@ Public Class KeuzeRegelTests
         If zonderEmail Then Kies().chk_AlleenZonderEmail.Checked = True Else Kies().chk_NulOverslaan.Checked = True
         Print("", Sub(p) Return)
         Assert.Equal({over}, listJaarOpgaveGegevens.Select(Function(j) j.werkNemerNummer))
+    End Sub
+
+    <Fact>
+    Public Sub AlleWerknemers_NaAlleenZonderEmailWeerAllemaal()
+        Kies().chk_AlleenZonderEmail.Checked = True
+        Print("", Sub(p) Return)
+        Kies().chk_AlleenZonderEmail.Checked = False
+        Print("", Sub(p) Return)
+        Assert.Contains("0001", listJaarOpgaveGegevens.Select(Function(j) j.werkNemerNummer))
     End Sub
 
     <Fact>
