@@ -95,6 +95,18 @@ Public Class BetalenTests
     End Sub
 
     <Fact>
+    Public Sub Email_TweedeKeerHangtDezelfdeSepaKopieAan()
+        MaakWerkgever()
+        LokaleServer.MaakOpnameProgramma(Pad, "SyteRex.exe")
+        Dim pr = Betaalstaat(AddressOf Sepa, Pad & "sepa.xml")
+        gebruiker.loginNaam = "sup"
+        pr.cmd_Email.PerformClick()
+        pr.cmd_Email.PerformClick()
+        Assert.Equal(Pad & Wg & "\ccsepa.xml", File.ReadAllLines(Pad & "Emeelsup.txt").Last())
+        Assert.False(File.Exists(Pad & Wg & "\ccccsepa.xml"))
+    End Sub
+
+    <Fact>
     Public Sub TijdvakEnAfdeling_BepalenWelkeBoekingenMeetellen()
         MaakWerkgever()
         Dim pr = Betaalstaat(Sub(f)
