@@ -431,7 +431,7 @@ Public Class Frm0WgKies
                 If centerScreen = True Then
                     ' Only the vertical position changes. The horizontal one stays as set by the
                     ' CenterScreen start position.
-                    Me.Location = New Point(Me.Location.X, currentScreen.WorkingArea.Height / 2 - Me.Height / 2)
+                    Me.Location = New Point(Me.Location.X, currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2 - Me.Height / 2)
                 End If
 
             End If
