@@ -778,7 +778,7 @@ Public Class frm_KiesWerknemer
             If CentreWindow = True Then
                 Dim currentScreen As Screen = Screen.FromControl(Me)
                 If CentreWindow = True Then
-                    Me.Location = New Point(Me.Location.X, CInt(currentScreen.WorkingArea.Height / 2 - (Me.Height) / 2))
+                    Me.Location = New Point(Me.Location.X, CInt(currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2 - (Me.Height) / 2))
                 End If
             End If
         Catch ex As Exception
