@@ -317,7 +317,7 @@ Public Class frm_04KiesWerkgever
                 ThisScreen = Screen.FromControl(Me)
                 If number = True Then
                     ' Only the vertical position changes; X is kept.
-                    Me.Location = New Point(Me.Location.X, CInt(ThisScreen.WorkingArea.Height / 2 - (Me.Height / 2)))
+                    Me.Location = New Point(Me.Location.X, CInt(ThisScreen.WorkingArea.Top + ThisScreen.WorkingArea.Height / 2 - (Me.Height / 2)))
                 End If
 
             End If
