@@ -648,7 +648,7 @@ Public Class FrmKies
                 scherm = Windows.Forms.Screen.FromControl(Me)
                 If center Then
                     ' Only the vertical position changes, and only for the tallest layout.
-                    Me.Location = New System.Drawing.Point(Me.Location.X, CInt(scherm.WorkingArea.Height / 2 - Me.Height / 2))
+                    Me.Location = New System.Drawing.Point(Me.Location.X, CInt(scherm.WorkingArea.Top + scherm.WorkingArea.Height / 2 - Me.Height / 2))
                 End If
             End If
 
