@@ -782,7 +782,7 @@ Public Class FrmEmpKies
                 If maxheight Then
                     ' Only at maximum height is the form centred vertically in the working area.
                     ' The horizontal position is kept.
-                    Me.Location = New Point(Me.Location.X, CInt((currentScreen.WorkingArea.Height / 2) - (Me.Height / 2)))
+                    Me.Location = New Point(Me.Location.X, CInt((currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2) - (Me.Height / 2)))
                 End If
             End If
         Catch ex As Exception
