@@ -1274,7 +1274,7 @@ Public Class frm_KiesWerknemer
         currentScreen = System.Windows.Forms.Screen.FromControl(Me)
 
         If formMaximize Then
-          Me.Location = New System.Drawing.Point(Me.Location.X, CInt(currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
+          Me.Location = New System.Drawing.Point(Me.Location.X, CInt(currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
         End If
       End If
     Catch ex As Exception
