@@ -565,7 +565,7 @@ Public Class frm_DeleteWerkgever
                 ' Only the largest size re-centers, because CenterScreen applies only when the
                 ' form is first shown.
                 Me.Location = New Point(CInt(Screen.PrimaryScreen.WorkingArea.Width / 2 - Me.Width / 2),
-                               CInt(Screen.PrimaryScreen.WorkingArea.Height / 2 - Me.Height / 2))
+                               CInt(Screen.PrimaryScreen.WorkingArea.Top + Screen.PrimaryScreen.WorkingArea.Height / 2 - Me.Height / 2))
             End If
 
         Catch ex As Exception
