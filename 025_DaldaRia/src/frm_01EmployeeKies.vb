@@ -688,7 +688,7 @@ Public Class frm_01EmployeeKies
                 If screenHasTo Then
                     ' Only at the maximum height is the form centred vertically on the working
                     ' area of the screen it is on.
-                    Me.Location = New Drawing.Point(Me.Location.X, CInt(principalScreen.WorkingArea.Height / 2 - (Me.Height / 2)))
+                    Me.Location = New Drawing.Point(Me.Location.X, CInt(principalScreen.WorkingArea.Top + principalScreen.WorkingArea.Height / 2 - (Me.Height / 2)))
                 End If
             End If
         Catch excError As Exception
