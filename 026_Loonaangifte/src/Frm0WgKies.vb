@@ -873,7 +873,7 @@ Public Class Frm0WgKies
             'center form if listheight larger than workingarea
             If listLargerThanScreen Then
                 Dim myScreen As System.Windows.Forms.Screen = System.Windows.Forms.Screen.FromControl(Me)
-                If listLargerThanScreen Then Me.Location = New Point(Me.Location.X, CInt(myScreen.WorkingArea.Height / 2 - Me.Height / 2))
+                If listLargerThanScreen Then Me.Location = New Point(Me.Location.X, CInt(myScreen.WorkingArea.Top + myScreen.WorkingArea.Height / 2 - Me.Height / 2))
             End If
 
         Catch ex As Exception
