@@ -395,7 +395,7 @@ Public Class frm_KiesWerkgever
                 thisScreen = Screen.FromControl(Me)
                 ' Only the vertical position changes, and only when the list is at its maximum
                 ' height.
-                If centerForm Then Me.Location = New Point(Me.Location.X, CInt(thisScreen.WorkingArea.Height / 2 - (Me.Height / 2)))
+                If centerForm Then Me.Location = New Point(Me.Location.X, CInt(thisScreen.WorkingArea.Top + thisScreen.WorkingArea.Height / 2 - (Me.Height / 2)))
             End If
 
 
