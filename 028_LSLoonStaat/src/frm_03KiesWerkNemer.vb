@@ -627,7 +627,7 @@ Public Class frm_03KiesWerkNemer
                 scherm = Screen.FromControl(Me)
                 ' Centres vertically on the working area height: 1040 and a form of 609 give
                 ' CInt(520 - 304.5) = 216, as CInt rounds halves to even.
-                If fullHeight Then Me.Location = New Point(Me.Location.X, CInt(scherm.WorkingArea.Height / 2 - Me.Height / 2))
+                If fullHeight Then Me.Location = New Point(Me.Location.X, CInt(scherm.WorkingArea.Top + scherm.WorkingArea.Height / 2 - Me.Height / 2))
             End If
 
         Catch Ex As Exception
