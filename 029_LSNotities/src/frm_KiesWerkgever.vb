@@ -563,7 +563,7 @@ Public Class frm_KiesWerkgever
                 Dim wa As Screen = Screen.FromControl(Me)
                 ' Only a list capped at 400 re-centres the form vertically on its screen's working
                 ' area. The horizontal position is kept.
-                If setTopFormByCode = True Then Me.Location = New Point(Me.Location.X, CInt((wa.WorkingArea.Height / 2) - (Me.Height / 2)))
+                If setTopFormByCode = True Then Me.Location = New Point(Me.Location.X, CInt((wa.WorkingArea.Top + wa.WorkingArea.Height / 2) - (Me.Height / 2)))
             End If
 
         Catch ex As Exception
