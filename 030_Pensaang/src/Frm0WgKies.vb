@@ -469,7 +469,7 @@ Public Class Frm0WgKies
             If isBigList Then
                 Dim currentScreen As Screen = Screen.FromControl(Me)
                 If isBigList Then
-                    Location = New Point(Location.X, CInt(currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
+                    Location = New Point(Location.X, CInt(currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
                 End If
             End If
         Catch ex As Exception
