@@ -305,7 +305,7 @@ Public Class frm_KiesWerkGever
             'Set form position
             If platescherm Then
                 Dim currentScreen As Screen = Screen.FromControl(Me)
-                If platescherm Then Me.Location = New Point(Me.Location.X, currentScreen.WorkingArea.Height / 2 - Me.Height / 2)
+                If platescherm Then Me.Location = New Point(Me.Location.X, currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2 - Me.Height / 2)
             End If
 
         Catch ex As Exception
