@@ -1241,7 +1241,7 @@ Public Class frmKies
 
       If startCenterScreen = True Then
         Dim currentScreen As Screen = Screen.FromControl(Me)
-        If startCenterScreen = True Then Me.Location = New System.Drawing.Point(Me.Location.X, CInt(currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
+        If startCenterScreen = True Then Me.Location = New System.Drawing.Point(Me.Location.X, CInt(currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2 - Me.Height / 2))
       End If
 
     Catch ex As Exception
