@@ -386,7 +386,7 @@ Public Class frm_WerkgeverKies
                 Dim scr As Screen = Screen.FromControl(Me)
                 ' Recentres vertically only when the list is at its maximum of 400. Example: with
                 ' a working area of 1040 and a form height of 900, the top is 520 − 450 = 70.
-                If makeAutoScrollbar Then Me.Location = New Point(Me.Location.X, CInt(scr.WorkingArea.Height / 2 - Me.Height / 2))
+                If makeAutoScrollbar Then Me.Location = New Point(Me.Location.X, CInt(scr.WorkingArea.Top + scr.WorkingArea.Height / 2 - Me.Height / 2))
             End If
 
         Catch ex As Exception
