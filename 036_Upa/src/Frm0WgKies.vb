@@ -538,7 +538,7 @@ Public Class Frm0WgKies
                 If addScrollBar Then
                     ' Only the 400-high list re-centres vertically. On a 1040-high working area a
                     ' 608-high form gets Y = 520 - 304 = 216.
-                    Me.Location = New Point(Me.Location.X, CInt((currentScreen.WorkingArea.Height / 2) - (Me.Height / 2)))
+                    Me.Location = New Point(Me.Location.X, CInt((currentScreen.WorkingArea.Top + currentScreen.WorkingArea.Height / 2) - (Me.Height / 2)))
                 End If
             End If
 
