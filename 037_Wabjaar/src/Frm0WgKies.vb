@@ -393,7 +393,7 @@ Public Class Frm0WgKies
 
             If centerForm Then
                 Dim screenObj As Screen = Screen.FromControl(Me)
-                If centerForm Then Me.Location = New Point(Me.Location.X, CInt(screenObj.WorkingArea.Height / 2 - Me.Height / 2))
+                If centerForm Then Me.Location = New Point(Me.Location.X, CInt(screenObj.WorkingArea.Top + screenObj.WorkingArea.Height / 2 - Me.Height / 2))
             End If
 
 
