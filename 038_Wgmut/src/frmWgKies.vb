@@ -611,7 +611,7 @@ Public Class frmWgKies
                 Dim scr As Screen = Screen.FromControl(Me)
 
                 If largeList = True Then
-                    Me.Location = New Point(Me.Location.X, CInt(scr.WorkingArea.Height / 2 - Me.Height / 2))
+                    Me.Location = New Point(Me.Location.X, CInt(scr.WorkingArea.Top + scr.WorkingArea.Height / 2 - Me.Height / 2))
                 End If
             End If
         Catch ex As Exception
