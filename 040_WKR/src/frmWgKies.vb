@@ -376,7 +376,7 @@ Public Class frmWgKies
 
                 Dim scr As Screen = Screen.FromControl(Me)
                 'centreren op scherm
-                If restOfWorkingArea Then Me.Location = New Point(Me.Location.X, CInt(scr.WorkingArea.Height / 2 - Me.Height / 2))
+                If restOfWorkingArea Then Me.Location = New Point(Me.Location.X, CInt(scr.WorkingArea.Top + scr.WorkingArea.Height / 2 - Me.Height / 2))
 
             End If
 
