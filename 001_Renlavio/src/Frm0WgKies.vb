@@ -476,7 +476,7 @@ Public Class Frm0WgKies
             End If
 
 
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
         Catch ex As Exception
             SelnoDor.GeneralFunctions.ErModule = "RENLAVIO - Frm0WgKies - OptNr0_CheckedChanged"
             SelnoDor.GeneralFunctions.ErPres()
