@@ -809,7 +809,7 @@ Public Class frm_KiesWerknemer
             ' Click fires after Checked has changed, so the list is re-sorted in the new order
             ' before that order is stored. Refilling also reselects the employer and reloads its
             ' employees.
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
             instellingen.werkGeverVolgorde = IIf(rdb_WerkGeverNummer.Checked, "0", "1")
         Catch ex As Exception
             ErModule = "Werknemer - frm_KiesWerknemer - rdb_WerkGeverNummer_Click"
@@ -821,7 +821,7 @@ Public Class frm_KiesWerknemer
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(sender, e)
             instellingen.werkGeverVolgorde = IIf(rdb_WerkgeverNaam.Checked, "1", "0")
         Catch ex As Exception
             ErModule = "Werknemer - frm_KiesWerknemer - rdb_WerkgeverNaam_Click"
@@ -833,7 +833,7 @@ Public Class frm_KiesWerknemer
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerknemers() 'You will only see click when there is something to choose from.
+            txt_Zoek_TextChanged(sender, e) 'You will only see click when there is something to choose from.
             instellingen.werkNemerVolgorde = IIf(rdb_WerknemerNummer.Checked, "0", "1")
         Catch ex As Exception
             ErModule = "Werknemer - frm_KiesWerknemer - rdb_WerknemerNummer_Click"
@@ -845,7 +845,7 @@ Public Class frm_KiesWerknemer
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerknemers() 'You will only see click when there is something to choose from.
+            txt_Zoek_TextChanged(sender, e) 'You will only see click when there is something to choose from.
             instellingen.werkNemerVolgorde = IIf(rdb_WerknemerNaam.Checked, "1", "0")
         Catch ex As Exception
             ErModule = "Werknemer - frm_KiesWerknemer - rdb_WerknemerNaam_Click"
