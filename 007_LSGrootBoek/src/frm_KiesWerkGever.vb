@@ -176,7 +176,7 @@ Public Class frm_KiesWerkGever
             ' same group, so either choice raises this event.
             GeneralFunctions.WerkGeverSorteer(rdb_WerkGeverNummer.Checked)
 
-            If Not fromLoad Then FillListWerkgevers()
+            If Not fromLoad Then txt_Zoek_TextChanged(sender, e)
 
             If rdb_WerkGeverNummer.Checked Then
                 GeneralFunctions.instellingen.werkGeverVolgorde = "0"
