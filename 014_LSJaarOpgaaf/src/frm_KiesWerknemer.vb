@@ -1303,7 +1303,7 @@ Public Class frm_KiesWerknemer
 
       instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam)
 
-      FillListWerkgevers()
+      txt_ZoekWg_TextChanged(sender, e)
     Catch ex As Exception
       ErModule = "Jaaropgaaf - frmKiesWerknemer - rdb_WerkGeverNummer_Click"
       ErPres()
@@ -1317,7 +1317,7 @@ Public Class frm_KiesWerknemer
 
       instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
 
-      FillListWerkgevers()
+      txt_ZoekWg_TextChanged(sender, e)
     Catch ex As Exception
       ErModule = "Jaaropgaaf - frmKiesWerknemer - rdb_WerkgeverNaam_Click"
       ErPres()
@@ -1331,7 +1331,7 @@ Public Class frm_KiesWerknemer
 
       instellingen.werkNemerVolgorde = If(rdb_WerkNemerNaam.Checked, sorteerOpNaam, sorteerOpNummer)
 
-      FillListWerknemers()
+      txt_Zoek_TextChanged(sender, e)
     Catch ex As Exception
       ErModule = "Jaaropgaaf - frmKiesWerknemer - rdb_WerkNemerNaam_Click"
       ErPres()
@@ -1345,7 +1345,7 @@ Public Class frm_KiesWerknemer
 
       instellingen.werkNemerVolgorde = If(rdb_WerkNemerNummer.Checked, sorteerOpNummer, sorteerOpNaam)
 
-      FillListWerknemers()
+      txt_Zoek_TextChanged(sender, e)
     Catch ex As Exception
       ErModule = "Jaaropgaaf - frmKiesWerknemer - rdb_WerkNemerNummer_Click"
       ErPres()
