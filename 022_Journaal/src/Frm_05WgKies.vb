@@ -201,7 +201,7 @@ Public Class Frm_05WgKies
     Private Sub Rdb_werkgevernummer_CheckedChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Rdb_werkgevernummer.CheckedChanged
         Try
             SelnoDor.GeneralFunctions.WerkGeverSorteer(Rdb_werkgevernummer.Checked)
-            If Not fromLoad Then FillListWerkgevers()
+            If Not fromLoad Then txt_Zoek_TextChanged(sender, e)
             If Rdb_werkgevernummer.Checked = True Then
                 SelnoDor.GeneralFunctions.instellingen.werkGeverVolgorde = "0"
             Else
