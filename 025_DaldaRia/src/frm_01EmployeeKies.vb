@@ -231,7 +231,7 @@ Public Class frm_01EmployeeKies
             Fase = 0
             ErBnaam = ""
             If Me.fromLoad = False Then
-                FillListWerkgevers()
+                txt_ZoekWg_TextChanged(sender, e)
             End If
             If rdb_WerkGeverNummer.Checked Then
                 instellingen.werkGeverVolgorde = "0"
@@ -456,7 +456,7 @@ Public Class frm_01EmployeeKies
             ErBnaam = ""
             WerkNemerSorteer(rdb_WerknemerNummer.Checked)
 
-            FillListWerknemers()
+            txt_Zoek_TextChanged(sender, e)
             If rdb_WerknemerNummer.Checked Then
                 instellingen.werkNemerVolgorde = "0"
             Else
