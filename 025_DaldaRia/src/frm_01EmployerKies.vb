@@ -110,7 +110,7 @@ Public Class frm_01EmployerKies
                 ' During Load, setting Checked raises this handler before the list is filled, and
                 ' fromLoad stops it from filling twice. Checking either radio button changes this
                 ' one's Checked, so this handler covers both choices.
-                FillListWerkgevers()        'de laatst geselecteerde moet geselecteerd blijven
+                txt_ZoekWg_TextChanged(sender, e)        'de laatst geselecteerde moet geselecteerd blijven
             End If
 
             If rdb_WerkGeverNummer.Checked Then
