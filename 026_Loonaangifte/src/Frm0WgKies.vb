@@ -913,7 +913,7 @@ Public Class Frm0WgKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerkgevers()
+            txt_Zoek_TextChanged(sender, e)
             ' This is set after the list is filled. Click is raised with Checked already updated.
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNaam.Checked, "1", "0")
         Catch ex As Exception
@@ -928,7 +928,7 @@ Public Class Frm0WgKies
         Try
             Fase = 0
             ErBnaam = ""
-            FillListWerkgevers()
+            txt_Zoek_TextChanged(sender, e)
             instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, "0", "1")
         Catch ex As Exception
             ErModule = "LA(dn) - FrmWGKies - rdb_WerkGeverNummer_Click"
