@@ -242,7 +242,7 @@ Partial Module PrintenSlipsGeneral
                 If Emp(110 + Aa).Length >= 24 Then
                     If Emp(110 + Aa).Substring(Emp(110 + Aa).Length - 1, 1) = "-" Then
                         ' Negatief formaat
-                        Transfer = Emp(110 + Aa).Substring(15, 8)
+                        Transfer = Emp(110 + Aa).Substring(17, 7)
                         ResC(Aa) = Math.Round(Val(Transfer) / 100 * -1, 2)
                     Else
                         ' Positief formaat
