@@ -23,66 +23,66 @@ Partial Public Class frm_03KeuzePeriode
                     Select Case teller
                         Case 1
                             ' A trailing "-" marks a negative amount. Negative amounts are read
-                            ' from the 8 characters at position 15, positive ones from the last 7
-                            ' characters. Both are in cents: "00012345" gives -123.45.
+                            ' from the 6 digits at position 17, positive ones from the last 7
+                            ' characters. Both are in cents: "012345-" gives -123.45.
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw1 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw1 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
                             End If
                         Case 2
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw2 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw2 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
                             End If
                         Case 3
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw3 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw3 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
                             End If
                         Case 4
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw4 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw4 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
                             End If
                         Case 5
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw5 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw5 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
                             End If
                         Case 6
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw6 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw6 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
                             End If
                         Case 7
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw7 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw7 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
                             End If
                         Case 8
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw8 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw8 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
                             End If
                         Case 9
                             If Emp(110 + teller).Substring(Emp(110 + teller).Length - 1) = "-" Then
-                                cc02 = Emp(110 + teller).Substring(15, 8)
+                                cc02 = Emp(110 + teller).Substring(17, 6)
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw9 = (ConvertToDouble(cc02) / 100) * -1
                             Else
                                 grondSlagReserveringenOpbouw.ReserveringOpbouw9 = ConvertToDouble(Emp(110 + teller).Substring(Emp(110 + teller).Length - 7)) / 100
