@@ -364,7 +364,7 @@ Public Class frm_KiesWerknemer
         Try
             ErBnaam = ""
             Fase = 0
-            If lst_WerkGevers.SelectedIndex = -1 Then
+            If lst_WerkNemers.SelectedIndex = -1 Then
                 MessageBox.Show("U dient eerst een werknemer te maken of te kiezen.",
                                 "invoercontrole", MessageBoxButtons.OK)
             Else
