@@ -169,7 +169,7 @@ Partial Public Class Frm9Maak
             X = X.Replace("'", " ")
             X = X.Replace("Ł", "t")
             Dim HvTeken As String
-            For Pos As Integer = 1 To X.Length - 1
+            For Pos As Integer = 1 To X.Length
                 ' Asc returns the code in the system ANSI code page, so the ranges below depend on
                 ' that page.
                 V = Asc(Mid(X, Pos, 1))
