@@ -30,9 +30,9 @@ Partial Public Class GeneralFunctions
             Fase = 6
             If System.IO.File.Exists(ErBnaam) Then
                 Using objStream As New StreamReader(ErBnaam)
-                    ' Each loop step reads one code line and, if it is not empty, also reads its
-                    ' value line. teller counts loop steps, not lines, so at most 30 pairs are
-                    ' read. A blank code line leaves that slot empty.
+                    ' Each loop step reads one code line and its value line. teller counts loop
+                    ' steps, not lines, so at most 30 pairs are read. A blank code line leaves that
+                    ' slot empty.
                     Do
                         strRecord = objStream.ReadLine()
                         If Not strRecord Is Nothing Then
@@ -41,6 +41,8 @@ Partial Public Class GeneralFunctions
                                 Wlk(1, teller) = strKode1
                                 Wlk(2, teller) = objStream.ReadLine().Replace("""", "")
                                 loonCount += 1
+                            Else
+                                objStream.ReadLine()
                             End If
                         End If
                         teller += 1
