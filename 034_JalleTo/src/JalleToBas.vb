@@ -346,8 +346,7 @@ Module JalleToBas
             If IO.File.Exists(ErBnaam) Then
                 Using inFile As IO.StreamReader = New IO.StreamReader(ErBnaam)
                     ' The file holds pairs of lines, a code and then an amount, with at most 30
-                    ' pairs. An empty code line consumes no amount line, so the next line is read
-                    ' as a code.
+                    ' pairs. An empty code line also consumes its amount line.
                     For z = 1 To 30
                         r = inFile.ReadLine
                         If r IsNot Nothing Then
@@ -356,6 +355,8 @@ Module JalleToBas
                                 c += 1
                                 Wlk(1, c) = r
                                 Wlk(2, c) = inFile.ReadLine.Replace(ControlChars.Quote, "")
+                            Else
+                                inFile.ReadLine()
                             End If
                         End If
                     Next
