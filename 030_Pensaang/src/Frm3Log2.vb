@@ -290,9 +290,13 @@ Public Class Frm3Log2
 
                 Fase = 6
 
-                ' Without an LhNr no further file is read.
+                ' Without an LhNr the file is logged and skipped, and the remaining files are
+                ' still read.
                 Xx = ZoekInX("<LhNr>", 1, BerLaatste)
-                If Xx = 0 Then Exit For
+                If Xx = 0 Then
+                    If Not LaSerie Then LL.Items.Add("GEEN LHNR GEVONDEN. BESTAND WORDT OVERGESLAGEN.")
+                    Continue For
+                End If
                 ' Every value is cut with P1 and P2 straight after the ZoekInX that found its
                 ' line. Keep each search next to its Mid when adding fields.
                 Oude = Mid(Ber(Xx), P1, P2 - P1)
@@ -328,10 +332,11 @@ Public Class Frm3Log2
 
 
                         Z1 = ZoekInX("<DatAanvTv>", TA1, TA2)
-                        If Z1 = 0 Then Exit For
-
                         Z2 = ZoekInX("<DatEindTv>", TA1, TA2)
-                        If Z2 = 0 Then Exit For
+                        If Z1 = 0 Or Z2 = 0 Then
+                            If Not LaSerie Then LL.Items.Add("GEEN ELEMENT DatAanvTv OF DatEindTv GEVONDEN.")
+                            Continue For
+                        End If
 
                         ' 99 means no period matched. A file's period must lie wholly inside one
                         ' LaTv range, starting on or after its begin and ending on or before its
