@@ -839,10 +839,12 @@ Public Class Frm3Log2
 
                 Fase = 16
                 K = ZoekInX("<LhNr>", 1, BerLaatste)
-                ' This Exit For ends the whole file loop, so the remaining files of this employer
-                ' are not read. The same holds for a missing <DatAanvTv> or <DatEindTv> and for
-                ' the fatal period message below.
-                If K = 0 Then Exit For
+                ' Without an LhNr, <DatAanvTv> or <DatEindTv> the file is logged and skipped. The
+                ' fatal period message below ends the whole file loop.
+                If K = 0 Then
+                    If LaSerie = False Then LTe = "GEEN LHNR GEVONDEN. BESTAND WORDT OVERGESLAGEN." : LL.Items.Add(LTe)
+                    Continue For
+                End If
                 Oude = Mid(Ber(K), P1, P2 - P1)
                 If Oude <> PuntenWeg(WG(12)) Then
                     If LaSerie = False Then
@@ -866,10 +868,11 @@ Public Class Frm3Log2
                         Fase = 28
 
                         Z1 = ZoekInX("<DatAanvTv>", TA1, TA2)
-                        If Z1 = 0 Then Exit For
-
                         Z2 = ZoekInX("<DatEindTv>", TA1, TA2)
-                        If Z2 = 0 Then Exit For
+                        If Z1 = 0 Or Z2 = 0 Then
+                            If LaSerie = False Then LTe = "GEEN ELEMENT DatAanvTv OF DatEindTv GEVONDEN." : LL.Items.Add(LTe)
+                            Continue For
+                        End If
 
                         If Mid(Ber(Z1), P1, P2 - P1) = ditjaar.ToString & "-12-31" Then JaarKlaar = True
 
