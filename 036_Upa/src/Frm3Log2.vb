@@ -211,10 +211,10 @@ Public Class Frm3Log2
                     Else
                         Fase = 8
                         Z1 = ZoekInX("<DatAanvTv>", TA1, 25)
-                        If Z1 = 0 Then Exit For
+                        If Z1 = 0 Then LL.Items.Add("GEEN ELEMENT DatAanvTv GEVONDEN.") : Continue For
                         Dim AggVanTV As String = Mid(Ber(Z1), P1, P2 - P1)
                         Z2 = ZoekInX("<DatEindTv>", TA1, 25)
-                        If Z2 = 0 Then Exit For
+                        If Z2 = 0 Then LL.Items.Add("GEEN ELEMENT DatEindTv GEVONDEN.") : Continue For
                         Dim AggTotTV As String = Mid(Ber(Z2), P1, P2 - P1)
 
                         ' 99 means no period slot matched.
