@@ -114,6 +114,15 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
+    Public Sub Reserveringen_NegatiefBeginsaldoNaastEenBedrag()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "RESER.DAT", 9, "12")                                 ' a reserve of a fixed amount
+        Zet(Wg & Sep & Wg & "EM0001.dat", 111, "JJN  000000001250001250-")         ' 12,50 a period, opening balance -12,50
+        Dim doc = Loonstaat(False, "76", Nothing)
+        Assert.Equal({"Begin", "-12,50"}, Tabel(doc, "ReserveringenOpbouw1")(1).Take(2))
+    End Sub
+
+    <Fact>
     Public Sub Csv_VanDeBlokkenVoorAlleWerknemers()
         MaakWerkgever()
         Loonstaat(True, "", Sub(kp) kp.chk_AsciiBestand.Checked = True, Pad & "loonstaat.csv")
