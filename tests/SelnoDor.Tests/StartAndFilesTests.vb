@@ -59,6 +59,17 @@ Public Class StartAndFilesTests
     End Sub
 
     <Fact>
+    Public Sub LeesEmployeeLoonCodes_AnEmptyPairKeepsItsSlot()
+        MaakDataMap()
+        WgNr = "001" : EmpNr = "0001" : Directory.CreateDirectory(Pad & WgNr)
+        Array.Clear(Wlk, 0, Wlk.Length)
+        Wlk(1, 1) = "101" : Wlk(2, 1) = "3000" : Wlk(1, 3) = "102" : Wlk(2, 3) = "50"
+        SchrijfLooncodesWn()                                      ' slot 2 is written as two "" lines
+        LeesEmployeeLoonCodes()
+        Assert.Equal({"102", "50"}, {Wlk(1, 3), Wlk(2, 3)})
+    End Sub
+
+    <Fact>
     Public Sub VPMeldSchrijven_AppendsToTheImpFileWhateverItsCase()
         MaakDataMap()
         File.WriteAllText(Pad & "IMP000002.TXT", "")
