@@ -50,19 +50,7 @@ Public Class frm_Gebruiker
                     cmd_Assistent.Enabled = False
                     grp_Toegangen.Enabled = False
                     SetCheckBoxen(True, True, False)
-                    lgs_Administratie1.AddValue(gebruikerToEdit.administratieBlocked1)
-                    lgs_Administratie2.AddValue(gebruikerToEdit.administratieBlocked2)
-                    lgs_Administratie3.AddValue(gebruikerToEdit.administratieBlocked3)
-                    lgs_Administratie4.AddValue(gebruikerToEdit.administratieBlocked4)
-                    lgs_AdministratieToegang.AddValue(gebruikerToEdit.alleenToegangTot)
-                    txt_LoonAangifteNaam.Text = gebruikerToEdit.naamInLoonAangifte
-                    txt_LoonAangifteTelNr.Text = gebruikerToEdit.telInLoonAangifte
-                    Try
-                        txt_Email.Text = gebruikerToEdit.EmailGebruiker
-                    Catch ex As Exception
-                        txt_Email.Text = ""
-                    End Try
-                    Exit Sub
+                    GoTo Gegevens
                 End If
             End If
 
@@ -103,6 +91,7 @@ Public Class frm_Gebruiker
             chk_CheckList.Checked = Convert.ToBoolean(ConvertToInt32(ditRecht.Substring(45, 1)))
             chk_Opslag.Checked = Convert.ToBoolean(ConvertToInt32(ditRecht.Substring(46, 1)))
 
+Gegevens:
             Fase = 27
             lgs_Administratie1.AddValue(gebruikerToEdit.administratieBlocked1)
             Fase = 271
