@@ -142,7 +142,7 @@ Partial Public Class Frm5Log3
                         ' Substring(20, 1) is the 21st character, which is the same position that
                         ' VervangDeelString sets with index 21. The flag is written back to the
                         ' master record only when it is not already "1".
-                        If (Emp(58) & "     ").Substring(20, 1) <> "1" Then
+                        If (Emp(58) & Space(21)).Substring(20, 1) <> "1" Then
                             Emp(58) = VervangDeelString(Emp(58), 21, "1")
                             Oude = EmpNr
                             SchrijfEmpStam()
@@ -352,7 +352,7 @@ Partial Public Class Frm5Log3
                     Dim BsnVerplicht As Boolean = Not TabellenZonderBsn.Contains(Tabel)
                     ' Zeros are removed before the length test, so "000000000" counts as an empty
                     ' BSN.
-                    Dim BsnLeeg As Boolean = Oude.Replace("0", "").Trim.Length = 0
+                    Dim BsnLeeg As Boolean = Oude.Replace("0", "").Trim.Length = 0 Or Oude = "veld is leeg"
                     If BsnVerplicht And BsnLeeg Then
                         LTe = $"Voor belastingtabel {Tabel} is een BSN verplicht en die mist."
                         LL.Items.Add(LTe)
@@ -657,8 +657,8 @@ Partial Public Class Frm5Log3
                             Fase = 30
                             If Len(Oude) > 5 Then
                                 LTe = "<Huisnr> te lang (max 5). " & Oude
+                                Oude = Strings.Left(Oude, 5)
                                 If Not LaSerie Then
-                                    Oude = Strings.Left(Oude, 5)
                                     LL.Items.Add(LTe)
                                 End If
                             End If
