@@ -435,7 +435,7 @@ Partial Public Class Frm5Log3
             X = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab
             X = X & "<PrAwfUit>" & Mooigetal(PrAwfUit(1, wNemerNr, GTV)) & "</PrAwfUit>"
             myStreamWriter.WriteLine(X)
-            TotaalbedragCAO += PrAWfHz(1, wNemerNr, GTV)
+            TotaalbedragCAO += PrAwfUit(1, wNemerNr, GTV)
 
             Fase = 468
             X = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab
