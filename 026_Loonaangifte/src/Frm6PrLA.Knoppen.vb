@@ -175,7 +175,7 @@ Partial Public Class Frm6PrLA
     Private Sub CmdEinde_Click(ByVal sender As System.Object,
                      ByVal e As System.EventArgs) Handles CmdEinde.Click
         Try
-            If JopBel Then Me.Close()
+            If JopBel Then Me.Close() : Exit Sub
             If VanHist Then FrmHist.Show() : Me.Close() : Exit Sub
             If CumulatiefLA Then QuitApplication() : Exit Sub
             ' The checks run in order and the first match wins. A made return closes with
@@ -333,8 +333,8 @@ Partial Public Class Frm6PrLA
                 Else
                     If IsDate(InpBoxAntw) Then
                         GoodDate = True
-                        ' IsDate accepts many formats. Requiring exactly 10 characters keeps day
-                        ' and month at fixed places, which the file name below depends on.
+                        ' IsDate accepts many formats; only one of exactly 10 characters is taken,
+                        ' and it is kept as dd-MM-yyyy below, as the file name and MaakSepa read it.
                         If InpBoxAntw.Length <> 10 Then GoodDate = False
                     Else
                         GoodDate = False
@@ -349,7 +349,7 @@ Partial Public Class Frm6PrLA
                     End If
                 End If
             Loop Until GoodDate
-            SepaBetaalDd = InpBoxAntw
+            SepaBetaalDd = CDate(InpBoxAntw).ToString("dd-MM-yyyy")
 
             Dim IsSaveOk As Boolean = False
             Dim SaveFileName As String = ""
