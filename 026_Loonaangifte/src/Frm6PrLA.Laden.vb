@@ -321,6 +321,7 @@ Partial Public Class Frm6PrLA
                 S = S + "Hierdoor is niet gecontroleerd op mogelijke verschillen in de totalen."
                 S = S + vbCr
                 S = S + "De kans daarop is heel klein maar toch neemt u hiermee een risico."
+                MessageBox.Show(S)
             End If
 
             If Not VanHist And Not FataalFout And Not VermoedFout And Not TellingFout Then
