@@ -160,7 +160,7 @@ Partial Public Class Frm6PrLA
                     PrintTabelIntrekkingen(Co1, Co2)
                 End If
                 XcO = Co2 + 1
-            Loop Until Co1 = 0
+            Loop Until Co1 = 0 Or Co2 = 0
             JeBentInPrintCorr = False
         Catch ex As Exception
             ErModule = "LA(dn) - FrmPrLa - DoeCorrecties" : ErPres()
