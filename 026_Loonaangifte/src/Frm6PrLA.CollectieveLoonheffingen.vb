@@ -358,6 +358,7 @@ Partial Public Class Frm6PrLA
         ' in step.
         Dim tablx(rij, kol) As String
         Dim i As Integer = 0
+        Dim TotPkJong As Double = 0
         Try
             ErBnaam = ""
             Fase = 90
@@ -376,6 +377,7 @@ Partial Public Class Frm6PrLA
                 tablx(i, 0) = tijdVak(i2 + 1)
                 tablx(i, 1) = FormatNumber(ApkAgh(i2), 0, False, False, False, 0)
                 tablx(i, 2) = FormatNumber(ApkJong(i2), 0, False, False, False, 0)
+                TotPkJong += ApkJong(i2)
                 tablx(i, 3) = FormatNumber(ApkNw(i2), 0, False, False, False, 0)
                 tablx(i, 4) = FormatNumber(AVArboNP(0, i2), 0, False, False, False, 0)
                 tablx(i, 5) = FormatNumber(AVZeev(0, i2), 0, False, False, False, 0)
@@ -383,7 +385,7 @@ Partial Public Class Frm6PrLA
             Next
             i += 1
             tablx(i, 1) = FormatNumber(TAPkAgh, 0, False, False, False, 0)
-            tablx(i, 2) = FormatNumber(TAPkoud, 0, False, False, False, 0)
+            tablx(i, 2) = FormatNumber(TotPkJong, 0, False, False, False, 0)
             tablx(i, 3) = FormatNumber(TAPkNw, 0, False, False, False, 0)
             tablx(i, 4) = FormatNumber(taAVArboNP, 0, False, False, False, 0)
             tablx(i, 5) = FormatNumber(taAVZeev, 0, False, False, False, 0)
