@@ -126,9 +126,8 @@ Partial Public Class Frm6PrLA
                 Z3 = ZoekInX("<PersNr>", Z1, Z2)
                 If Z3 > 0 Then
                     Oude = Mid(Ber(Z3), P1, P2 - P1)
-                    ' Throws if the value has fewer than 5 characters; the Catch below then
-                    ' reports it and the table is not added.
-                    Per = Oude.Substring(5)
+                    ' Gives an empty string if the value has 5 characters or fewer.
+                    Per = Mid(Oude, 6)
                 End If
                 If Per = "0050" Then Fase = 123
 
