@@ -223,7 +223,7 @@ Partial Public Class Frm6PrLA
             '.........................................................................
             Fase = 0
             ErBnaam = ""
-            j = 0
+            j = Z1
             Fase = 6
             ' This first pass only counts the correction blocks, to size the array. A search
             ' result of 0 ends the scan. Searching resumes one past each match, so every tag is
@@ -260,7 +260,7 @@ Partial Public Class Frm6PrLA
                 Fase = 30
                 m(0, 0) = "Tijdvak van" : m(0, 1) = "Tijdvak t/m" : m(0, 2) = "Euro"
                 i = 0
-                ' The fill pass starts at Z1, while the count pass started at 0.
+                ' The fill pass starts at Z1, like the count pass.
                 j = Z1
                 Do
                     Fase = 41
