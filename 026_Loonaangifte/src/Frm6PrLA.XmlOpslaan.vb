@@ -457,6 +457,7 @@ Partial Public Class Frm6PrLA
                         KnoppenZien()
                     Else
                         Me.Close()
+                        Exit Sub
                     End If
                 End If
 
