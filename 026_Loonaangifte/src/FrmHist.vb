@@ -219,7 +219,7 @@ Public Class FrmHist
                 ' characters 23-26.
                 maandnr = ConvertToInt32(Mid(XLHs(regel), 21, 2))
                 xx = Mid(XLHs(regel), 23, 4) & " - "
-                If maandnr >= 90 Then
+                If maandnr >= 90 And maandnr <> 91 And maandnr <> 92 Then
                     lstHist.Items.Add(xx & "Jaar " & XLHs(regel) & " Gemaakt " & Oude)
                 ElseIf maandnr = 91 Then
                     lstHist.Items.Add(xx & MooieNaam(1) & " " & XLHs(regel) & " - Gemaakt " & Oude)
