@@ -282,7 +282,7 @@ Partial Public Class FrmLaSerie
             Fase = 7
             Fase = 9
             ' Item 0 is the "Niets gekozen" entry added by DoeKalder.
-            If lstTV.SelectedIndex = 0 Then
+            If lstTV.SelectedIndex <= 0 Then
                 MessKop = "SerieLA"
                 MessBody = "Kies eerst een tijdvak"
                 Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.OK, MessageBoxIcon.Information)
