@@ -403,10 +403,10 @@ Public Class FrmPrWebLA
             G(12, 0) = "<PrAwfUit>" : G(12, 1) = "Premie AWf uitkering"
 
             G(13, 0) = "<PrLnUfo>" : G(13, 1) = "Premieloon UFO"
-            G(13, 0) = "<PrUFO>" : G(13, 1) = "Premie UFO"
+            G(14, 0) = "<PrUFO>" : G(14, 1) = "Premie UFO"
 
 
-            AantalG = 12
+            AantalG = 14
 
             Fase = 8
 
@@ -1028,8 +1028,8 @@ Public Class FrmPrWebLA
             Dim tabel(1000, 2) As String
             Dim teller As Integer = 0
 
-            D1 = ZoekInX("<CollectieveAangifte", Z1, Z2)
-            D2 = ZoekInX("</CollectieveAangifte", Z1, Z2)
+            D1 = ZoekInX("<CollectieveAangifte", TA1, TA2)
+            D2 = ZoekInX("</CollectieveAangifte", TA1, TA2)
             Z3 = ZoekInX("<TotLnSV>", D1, D2) : Oude = "*"
             If Z3 <> 0 Then Oude = Mid(Ber(Z3), P1, P2 - P1)
 
@@ -1089,7 +1089,7 @@ Public Class FrmPrWebLA
             ' The second, third and fourth sector blocks are each searched from the end of the one
             ' before. A block is skipped when its opening or closing tag is not found.
             D3 = ZoekInX("<Wgf>", D4, D2)
-            D4 = ZoekInX("</Wgf>", D4, D2)
+            If D3 <> 0 Then D4 = ZoekInX("</Wgf>", D3, D2)
             If D3 <> 0 And D4 <> 0 Then
                 Z3 = ZoekInX("<RisGrp>", D3, D4)
                 If Z3 <> 0 Then
@@ -1118,7 +1118,7 @@ Public Class FrmPrWebLA
             End If
 
             D3 = ZoekInX("<Wgf>", D4, D2)
-            D4 = ZoekInX("</Wgf>", D4, D2)
+            If D3 <> 0 Then D4 = ZoekInX("</Wgf>", D3, D2)
             If D3 <> 0 And D4 <> 0 Then
                 Z3 = ZoekInX("<RisGrp>", D3, D4)
                 If Z3 <> 0 Then
@@ -1147,7 +1147,7 @@ Public Class FrmPrWebLA
             End If
 
             D3 = ZoekInX("<Wgf>", D4, D2)
-            D4 = ZoekInX("</Wgf>", D4, D2)
+            If D3 <> 0 Then D4 = ZoekInX("</Wgf>", D3, D2)
             If D3 <> 0 And D4 <> 0 Then
                 Z3 = ZoekInX("<RisGrp>", D3, D4)
                 If Z3 <> 0 Then
