@@ -12,6 +12,7 @@ Public Class Methods
         ffI = ffS.IndexOf(">")
         ffVal = ffS.Substring(ffI + 1)
         ffI = ffVal.IndexOf("<")
+        If ffI < 0 Then Return 0
         ffVal = ffVal.Substring(0, ffI)
         If Not IsNumeric(ffVal) Then Return 0
 
