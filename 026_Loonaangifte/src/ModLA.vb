@@ -598,8 +598,8 @@ Module ModLA
             ' branch scales by 100 and truncates to whole hundredths.
             If InStr(tekst, "E", vbBinaryCompare) > 0 Then
                 Dim Neg As Boolean = False
-                If Val(tekst) < 0 Then Neg = True
-                uitv = DoubleToString(Math.Abs(Int(Val(tekst) * 100)))
+                If Fix(invoer * 100) < 0 Then Neg = True
+                uitv = DoubleToString(Math.Abs(Fix(invoer * 100)))
                 If Val(uitv) >= 100 Then
                     uitv = Left(uitv & "     ", 3) & "." & Mid(uitv & "     ", 4, 2)
                     Mooigetal = uitv
@@ -780,6 +780,7 @@ Goed:
             WgPrAwfV = 0
             WgPrAwfFl = 0
             WgPrAwfHz = 0
+            WgPrAwfUit = 0
             WgPrWgf = 0
             WgBijdrZvw = 0
             WgWghZvw = 0
@@ -1000,6 +1001,8 @@ Goed:
                         WghZvw(h, i, j) = 0
                         WrdLn(h, i, j) = 0
                         WrknBijdrAut(h, i, j) = 0
+                        GrBijdrZvw(h, i, j) = 0
+                        PrlnWhkAnw(h, i, j) = 0
                     Next
                 Next
             Next
