@@ -115,8 +115,8 @@ Public Class frm_Geavanceerd
             ErBnaam = ""
 
             If LK4(currentLoonCode - 100).Substring(18, 1) = "K" Then
-                LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 28) & "K" & LK4(currentLoonCode - 100).Substring(29)
-                Return 15
+                LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 27) & "K" & LK4(currentLoonCode - 100).Substring(28)
+                Return 14
             ElseIf LK4(currentLoonCode - 100).Substring(27, 1) = "T" Then
                 Return 21
             ElseIf LK4(currentLoonCode - 100).Substring(25, 1) = "3" Then
@@ -593,12 +593,14 @@ Public Class frm_Geavanceerd
             ' stays. Example: Kinderopvang vergoeding (K) with Salary Split checked is saved as Y,
             ' and on reopening the type is no longer found at that position.
             LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 27) & "N" & LK4(currentLoonCode - 100).Substring(28)
-            ' Clears the type flags at 10-16 and, on the next two lines, 18-21 and 23-24. This
-            ' leaves at most one J after the selection is written. Positions 17 (kostprijs) and 22
-            ' (ORT) sit between these ranges and are written on their own further down.
+            ' Clears the type flags at 10-16 and, on the next lines, 18-21, 23-24 and a 2 or 3 at
+            ' 25 (back to the templates' R). This leaves at most one type flag after the selection
+            ' is written. Positions 17 (kostprijs) and 22 (ORT) sit between these ranges and are
+            ' written on their own further down.
             LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 10) & "NNNNNNN" & LK4(currentLoonCode - 100).Substring(17)
             LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 18) & "NNNN" & LK4(currentLoonCode - 100).Substring(22)
             LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 23) & "NN" & LK4(currentLoonCode - 100).Substring(25)
+            If LK4(currentLoonCode - 100).Substring(25, 1) = "2" Or LK4(currentLoonCode - 100).Substring(25, 1) = "3" Then LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 25) & "R" & LK4(currentLoonCode - 100).Substring(26)
 
             ' List index to storage: 1-7 set J at positions 10-16, 8-11 at 18-21, 12 at 24 and 13
             ' at 23. Index 14 writes 2 and index 21 writes 3 at position 25. The rest write one
@@ -760,6 +762,7 @@ Public Class frm_Geavanceerd
             If currentLoonCode = 100 Then
                 If MessageBox.Show("U wijzigt looncode 100! Wilt u doorgaan?", "LogiSal", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then
                     lst_Typeringen.SelectedIndex = 0
+                    throughCode = False
                     Exit Sub
                 End If
             End If
