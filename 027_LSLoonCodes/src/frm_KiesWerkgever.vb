@@ -320,6 +320,8 @@ Public Class frm_KiesWerkgever
             Fase = 0
             ErBnaam = ""
 
+            If lst_WerkGevers.SelectedIndex = -1 Then Exit Sub
+
             ' The blocked-employer checks apply only for this multiUser setting; otherwise every
             ' listed employer can be selected.
             If instellingen.multiUser = "199959" Then
@@ -329,17 +331,21 @@ Public Class frm_KiesWerkgever
                 ' up in the catch.
                 If lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked1 Then
                     MessageBox.Show("U heeft geen toegang tot deze administratie", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    lst_WerkGevers.ClearSelected()
                     ' Leaving here skips the updates below, so wgNaam, WgNr and the remembered
                     ' employer keep the values of the previous allowed selection.
                     Exit Sub
                 ElseIf lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked2 Then
                     MessageBox.Show("U heeft geen toegang tot deze administratie", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    lst_WerkGevers.ClearSelected()
                     Exit Sub
                 ElseIf lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked3 Then
                     MessageBox.Show("U heeft geen toegang tot deze administratie", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    lst_WerkGevers.ClearSelected()
                     Exit Sub
                 ElseIf lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked4 Then
                     MessageBox.Show("U heeft geen toegang tot deze administratie", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    lst_WerkGevers.ClearSelected()
                     Exit Sub
                 End If
 
