@@ -20,6 +20,7 @@ Public Class frm_Koppeling
             Fase = 0 : ErBnaam = ""
             throughCode = True
             Text = "LogiSal Koppeling."
+            KeyPreview = True
             lbl_FormTitle.Text = "Handmatig berekende premies kunnen ook gekoppeld worden aan cumulatieven." & vbNewLine _
                    & "u dient hiervoor 1 van de inhoudingen aan te wijzen waaraan deze inhouding" & vbNewLine _
                    & "gekoppeld wordt. Houdt u er rekening mee dat als de betreffende inhouding" & vbNewLine _
