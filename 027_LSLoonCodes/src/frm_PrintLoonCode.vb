@@ -413,6 +413,7 @@ Public Class frm_PrintLoonCode
             GeneralFunctions.ErPres()
 
             Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
 
         End Try
     End Sub
@@ -433,6 +434,7 @@ Public Class frm_PrintLoonCode
             GeneralFunctions.ErPres()
 
             Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
 
         End Try
     End Sub
