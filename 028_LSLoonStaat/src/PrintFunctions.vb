@@ -455,6 +455,7 @@ Module PrintFunctions
                 ' ErBnaam names the employee number, so a failure can be tied to one employee.
                 ' Fase marks the step reached.
                 ErBnaam = "Werknemer " & werkNemer.nummer
+                afdeling = ""
                 For iDiv = 0 To werkNemer.listDiversen.Count - 1
                     myDiversen = werkNemer.listDiversen(iDiv)
                     ' Comparing a String with Nothing treats Nothing as an empty string, so
