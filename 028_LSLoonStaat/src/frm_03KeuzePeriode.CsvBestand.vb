@@ -138,8 +138,8 @@ Partial Public Class frm_03KeuzePeriode
 
             For Each loonStaatWerknemer As objWerkNemer In loonStaatPrint.listLoonStaatWerknemer
                 ' Only the last entry of the employee's list is exported. An empty list throws
-                ' here, and the exception is caught below. Rows already appended stay in data, and
-                ' the caller still writes the file.
+                ' here, and the exception is caught below. It is reported and passed on, so the
+                ' caller writes no file.
                 inhoudingenWg = loonStaatWerknemer.listInhoudingenWg(loonStaatWerknemer.listInhoudingenWg.Count - 1)
 
                 data = data & loonStaatWerknemer.nummer & w & inhoudingenWg.inhouding1Wg & w & inhoudingenWg.inhouding2Wg & w & inhoudingenWg.inhouding3Wg &
@@ -194,9 +194,10 @@ Partial Public Class frm_03KeuzePeriode
 
 
         Catch ex As Exception
-            ' The error is reported here and not rethrown, so CreateCsvBestand cannot tell that
-            ' this section failed.
+            ' The error is reported here and rethrown, so CreateCsvBestand writes no file and
+            ' returns False.
             ErModule = "LoonStaat - frm_03KeuzePeriode - InhoudingenWg2Csv" : ErPres()
+            Throw
         End Try
 
     End Sub
