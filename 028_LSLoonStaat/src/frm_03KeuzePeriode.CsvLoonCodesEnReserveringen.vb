@@ -234,6 +234,8 @@ Partial Public Class frm_03KeuzePeriode
                 If werknemer.listDiversen.Count Then
 
 
+                    afdeling = ""
+                    leeftijd = ""
                     For i As Integer = 0 To werknemer.listDiversen.Count - 1
                         ld = werknemer.listDiversen(i)
                         ' In VB, comparing a String to Nothing with <> also treats "" as Nothing,
@@ -274,7 +276,7 @@ Partial Public Class frm_03KeuzePeriode
                 End If
             Next
             'totalrow
-            data = data & "Totalen" & veldscheider & veldscheider & veldscheider & r1 & veldscheider & r2 & veldscheider & veldscheider & r3 & veldscheider & r4 & veldscheider & r5 & veldscheider & 0 & veldscheider & r6 & veldscheider & Environment.NewLine
+            data = data & "Totalen" & veldscheider & veldscheider & veldscheider & veldscheider & r1 & veldscheider & r2 & veldscheider & r3 & veldscheider & r4 & veldscheider & r5 & veldscheider & 0 & veldscheider & r6 & veldscheider & Environment.NewLine
 
         Catch ex As Exception
             ErModule = "LoonStaat - frm_03KeuzePeriode - Diversen2Csv"
