@@ -33,7 +33,7 @@ Partial Public Class frm_03KeuzePeriode
                 Dim objVermExtra As New objMutaties
                 objVermExtra.periode = Integer.Parse(SelnoDor.GeneralFunctions.SL(1, 2)).ToString
                 objVermExtra.datum = SelnoDor.GeneralFunctions.SL(1, 3)
-                objVermExtra.omschrijving = "Verm Onderwijs"
+                objVermExtra.omschrijving = "Verm Extra"
                 ' The amount is negated the same way as the education reduction above.
                 objVermExtra.bedrag = SelnoDor.GeneralFunctions.ConvertToDouble(SelnoDor.GeneralFunctions.SL(12, 5)) * -1
                 loonStaatWerkNemer.listMutaties.Add(objVermExtra)
