@@ -259,7 +259,7 @@ Partial Public Class frm_03KeuzePeriode
             End If
 
             ' lookup tabel doorlopen
-            For i As Integer = 20 To (SlLaatste - 1)
+            For i As Integer = 20 To SlLaatste
                 loonCodeUitSloon = ConvertToInt32(SL(i, 1))
 
                 ' Each range is half-open, so code 200 goes to the 200-to-300 handler. Codes 400
