@@ -220,7 +220,7 @@ Partial Public Class frm_03KeuzePeriode
             ' The LK column index is the code in SL(teller, 1) minus 100, so code 100 reads index
             ' 0.
             Dim soortCode As Integer = ConvertToInt32(LK(7, ConvertToInt32(SL(teller, 1)) - CInt(100)))
-            lK05 = LK(4, ConvertToInt32(SL(teller, 1)) - CInt(100)).PadRight(25)
+            lK05 = LK(4, ConvertToInt32(SL(teller, 1)) - CInt(100)).PadRight(31)
             ' Lines with a soortCode above 900 only feed inhouding and aftrekPosten. They never
             ' reach the wage, net or cost totals below.
             Select Case soortCode
