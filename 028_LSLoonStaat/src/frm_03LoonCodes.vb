@@ -357,9 +357,18 @@ Public Class frm_03LoonCodes
                 End If
             Next
             For Each x As Integer In selected
-                ' Toevoegen aan lst_LoonCodesGeselecteerd
-                lst_LoonCodesGeselecteerd.Items.Add(CStr(x + 100) & " " & LK(2, x))
+                ' Toevoegen aan listLoonCodesSelected
+                Dim ortCode As String = CStr(x + 100) & " " & LK(2, x)
+                If Not LoonStaatGeneral.listLoonCodesSelected.Contains(ortCode) Then
+                    If LoonStaatGeneral.listLoonCodesSelected.Count >= 10 Then
+                        MessageBox.Show("U kunt maximaal 10 looncodes selecteren. Verwijder er eerst een.", "SelnoDor", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit For
+                    End If
+                    LoonStaatGeneral.listLoonCodesSelected.Add(ortCode)
+                End If
             Next
+            LoonStaatGeneral.listLoonCodesSelected.Sort()
+            FillListBoxes()
         Catch ex As Exception
             ErModule = "LoonStaat - frm_03LoonCodes - cmd_Ort_Click"
             ErPres()
