@@ -355,8 +355,7 @@ Public Class frm_03PrintLoonStaat
                 werknemerTeller = werknemerTeller + 1
 
                 ' Every employee after the first starts on a new page, so the document does not
-                ' open with a blank page. This break comes before the text, while the breaks added
-                ' after the blocks come after it, and both apply.
+                ' open with a blank page. This break comes before the text.
                 If werknemerTeller > 1 Then
                     Call PrintBeginNieuwePagina()
                 End If
@@ -433,17 +432,19 @@ Public Class frm_03PrintLoonStaat
 
                 Fase = 44
 
-                If werknemerTeller <= loonStaatPrint.listLoonStaatWerknemer.Count Then
+                ' The next employee's break-before and the totals' own break already start new
+                ' pages, so these breaks are added only when pageBreak is set.
+                If pageBreak Then
                     ' 297 is the height in mm of the A4 portrait page set in Load. The loop adds
                     ' one page break per whole page of MMteller plus one more. For example, 600 mm
                     ' gives 600 / 297 ≈ 2.02, which makes 3 breaks.
                     For i As Double = 1 To ConvertToInt32(MMteller / 297) + 1
                         Call PrintPaginaBreak()
                     Next
-
-                    ' Reset so the next employee's height is counted from zero.
-                    MMteller = 0.0
                 End If
+
+                ' Reset so the next employee's height is counted from zero.
+                MMteller = 0.0
             Next
 
             ' The totals section starts on its own page and reuses the layout items left by the
