@@ -142,6 +142,7 @@ Public Class Frm0WgKies
             ErBnaam = ""
             ' Items are "number name", so the first three characters give the employer number,
             ' e.g. "012 Naam" gives "012".
+            If lst_Werkgevers.SelectedIndex < 0 Then Return
             WgNr = lst_Werkgevers.Items(lst_Werkgevers.SelectedIndex).ToString.Substring(0, 3)
             instellingen.werkGeverLaatstGeopend = WgNr
             instellingen.WriteFile(gebruiker)
