@@ -107,7 +107,7 @@ Public Class Frm1Tijdvak
                             lstReeds.Items.Add(Oude & HJ(1))    ' Eerste periode = 1e halfjaar
                         ElseIf j = 92 Then
                             lstReeds.Items.Add(Oude & HJ(2))    ' Eerste periode = 2e halfjaar
-                        ElseIf j > 90 Then
+                        ElseIf j >= 90 Then
                             lstReeds.Items.Add(Oude & "Jaar(loonOpg)")  ' Eerste periode = hele jaar
                         ElseIf j < 13 Then
                             lstReeds.Items.Add(Oude & M(j))     ' bijv 1-1t/m hele jaar
@@ -161,7 +161,7 @@ Public Class Frm1Tijdvak
 
             Nix = 0
             For I = 1 To XLHlaatste
-                If Val(Mid(XLHs(I), 30, 4)) > Nix Then
+                If Val(Mid(XLHs(I), Inleg, Lengte)) > Nix Then
                     Nix = ConvertToInt32(Mid(XLHs(I), Inleg, Lengte))
                 End If
             Next I
@@ -231,6 +231,10 @@ Public Class Frm1Tijdvak
                 ' Half-year mode accepts only list index 1 or 2, giving "91" or "92".
                 If j = 1 Then Oude = "91" ' eerste tijdvak bepaalt HJ of heel jaar
                 If j = 2 Then Oude = "92" ' eerste tijdvak bepaalt HJ of heel jaar
+                If j <> 1 AndAlso j <> 2 Then
+                    MessageBox.Show("U dient het 1e of 2e halfjaar te kiezen!")
+                    Exit Sub
+                End If
             Else    ' eerste periode van aangifte = 1 jan.
                 Oude = "90"
             End If
