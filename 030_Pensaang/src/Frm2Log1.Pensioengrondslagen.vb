@@ -112,7 +112,7 @@ Partial Public Class Frm2Log1
             If Val(WG(18)) < 35 Or Val(WG(18)) > 40 Then
                 Oude = "Werkgever > standaard aantal uren/week moet zijn 35 t/m 40. Minder wordt (tzt) afgekeurd."
                 LL.Items.Add(Oude)
-                MessageBox.Show(Oude)
+                If LaSerie = False Then MessageBox.Show(Oude)
             End If
             AantUNormWk(EN, TN) = Val(WG(18))
             ArbDuur(EN, TN) = Val(SL(4, 2))
@@ -138,17 +138,17 @@ Partial Public Class Frm2Log1
                 'Bv 1800 t/m 1999 wordt 100 t/m 200 etc.
                 Dim PPC As Integer = 0
                 SomS = 0 : SomP = 0
-                ' The ranges share their endpoints, so the order of the branches decides: 300
-                ' gives 100 and 800 gives 100. Codes 200 to 400 are subtracted and codes 700 to
+                ' Code 300 falls in the second range and code 800 in the fourth, so both
+                ' give 0. Codes 200 to 400 are subtracted and codes 700 to
                 ' 900 are added. For example, 303 with 20.00 gives PPC 3 and SomS -20.00, and 703
                 ' with 45.50 gives PPC 3 and SomS +45.50. Any other code leaves PPC at 0.
-                If Val(SL(J, 1)) >= 200 And Val(SL(J, 1)) <= 300 Then 'Is P, kort loon, niet opslaan in PA(.
+                If Val(SL(J, 1)) >= 200 And Val(SL(J, 1)) < 300 Then 'Is P, kort loon, niet opslaan in PA(.
                     PPC = ConvertToInt32(SL(J, 1)) - 200
                     SomS += Val(SL(J, 3)) * -1
                 ElseIf Val(SL(J, 1)) >= 300 And Val(SL(J, 1)) <= 400 Then
                     PPC = ConvertToInt32(SL(J, 1)) - 300
                     SomS += Val(SL(J, 3)) * -1
-                ElseIf Val(SL(J, 1)) >= 700 And Val(SL(J, 1)) <= 800 Then
+                ElseIf Val(SL(J, 1)) >= 700 And Val(SL(J, 1)) < 800 Then
                     PPC = ConvertToInt32(SL(J, 1)) - 700
                     SomS += Val(SL(J, 3))
                 ElseIf Val(SL(J, 1)) >= 800 And Val(SL(J, 1)) <= 900 Then
@@ -212,7 +212,7 @@ Partial Public Class Frm2Log1
                             If SectorID = "053" Then
                                 'Zie ook bedr of ureruni bij verpl verzekering.
                                 If Val(SL(18, 8)) = 0 Then
-                                    If pk3 = 0 Then
+                                    If pk3 <> 0 Then
                                         LTe = "BEVEILIGING: GEEN VAST OVEREENGEKOMEN LOON IN BOEKING." '3
                                         If LaSerie = False Then LL.Items.Add(LTe)
                                         VermoedFout = True : Pft += 1 : If Pft <= 20 Then PrFouten(Pft) = EmpDex(EmpT) & "  " & LTe
@@ -273,6 +273,7 @@ Partial Public Class Frm2Log1
             ' S runs from 0 to 9, one for each ResStam entry.
             Do While S < 9
                 S = S + 1
+                SomS = 0 : SomP = 0
                 ' Codes of 4 characters or fewer are ignored.
                 If Len(Trim(ResStam(S, 25))) > 4 Then
                     PCode = Trim(ResStam(S, 25))
@@ -378,10 +379,11 @@ Partial Public Class Frm2Log1
                     If JD >= 0 And PD >= 0 Then TN = T6 : Exit Do
                     T6 = T6 + 1
                 Loop Until T6 > 12
+                If T6 > 12 Then Continue For
 
                 ' The first two characters of field 6 choose the total. 2B is recognised but not
-                ' added anywhere. Any other code shows a message unless LaSerie is set, and then
-                ' End stops the whole application.
+                ' added anywhere. Any other code shows a message unless LaSerie is set, and is
+                ' marked as a suspected error.
                 If Strings.Left(EHB(J, 6), 2) = "2B" Then
                 ElseIf Strings.Left(EHB(J, 6), 2) = "2C" Then
                     EHFeest(1, TN) = EHFeest(1, TN) + Val(EHB(J, 13))
@@ -404,7 +406,7 @@ Partial Public Class Frm2Log1
                 Else
                     '******************************************************************
                     If Not LaSerie Then MessageBox.Show("EINDHEFFING " & EHB(J, 6) & " KAN NIET WORDEN TOEGEKEND. WAARSCHUW RENVOFEN.")
-                    End
+                    VermoedFout = True
                     '******************************************************************
                 End If
             Next 'eindlipentellen
