@@ -53,7 +53,7 @@ Partial Public Class Frm2Log1
                     ErPres()
                 Catch ex As Exception
                     FoutNr = Err.Number
-                    Exit Sub
+                    Throw
                 End Try
                 SBlaatste = Regel
             End Using
@@ -70,6 +70,10 @@ Partial Public Class Frm2Log1
                         Exit For
                     End If
                 Next
+                If Periode > 12 Then
+                    MessageBox.Show("DATUM " & SB(J, 2) & " VALT IN GEEN PERIODE. REGEL " & J.ToString & " WORDT NIET TOEGEKEND.")
+                    Continue For
+                End If
                 ' Only the first two characters of the code count, in any case. For example,
                 ' "3h12" counts as "3H".
                 If UCase(Strings.Left(SB(J, 3), 2)) = "3H" Then
