@@ -298,7 +298,7 @@ Partial Public Class Frm2Log1
                 LftInMnd = AgeInMnd(CDatum(Emp(10), "00/00/0000"), CDatum(DatPeil, "00/00/0000"))
 
                 Fase = 170
-                For D = 11 To 19
+                For D = 11 To 20
                     If Mid(Emp(94), D, 1) = "1" Then
                         ' For block D the tag is at (D - 1) * 30 + 52, the active flag one field
                         ' before it and the code text 26 fields after it. Example: D = 11 gives
@@ -1069,6 +1069,7 @@ Partial Public Class Frm2Log1
                 Oude2 = Strings.Left(Oude2, 6)
 
                 N = Len(Oude2)
+                Fout = 0
                 ' Only employees whose Emp(7) starts with "NL" are checked. The postcode must be
                 ' four digits not starting with 0, followed by two letters in either case.
                 If Strings.Left(Emp(7), 2) = ("NL") Then
@@ -1124,6 +1125,10 @@ Partial Public Class Frm2Log1
                 Oude = PuntenWeg(Emp(9)) & " E" & EmpDex(EmpT)
                 Dim Tewegen As Boolean = False
                 Dim Dmimo As Boolean
+                LeesSlipFile(WgNr, EmpNr)
+                Dmimo = (lsf(1, 1) = "LEEG")
+                If IsDatum(Emp(19)) AndAlso DateDiff("d", CDatum(Emp(19), "00/00/0000"), CDatum(LaTV(AangifteTijdvak, 0), "00/00/0000")) > 0 Then Dmimo = False
+                If IsDatum(Emp(14)) AndAlso DateDiff("d", CDatum(Emp(14), "00/00/0000"), CDatum(LaTV(AangifteTijdvak, 1), "00/00/0000")) < 0 Then Dmimo = False
 
                 ' An employee counts as having figures when LnLbPh, LnSV or Reisk is non-zero in
                 ' the declaration period.
