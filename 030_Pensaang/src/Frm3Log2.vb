@@ -82,6 +82,7 @@ Public Class Frm3Log2
                     Oude = "Er is niets te korrigeren. Deze module wordt beeindigd."
                     MessageBox.Show(Oude)
                     Close()
+                    SchrijfOpenModuleFix(False, "PensioenAangifte" & gebruiker.loginNaam)
                     End
                 End If
             End If
@@ -663,7 +664,7 @@ Public Class Frm3Log2
                                     Z1 = ZoekInX("<Inkomstenverhouding", Z2, Co2)
                                     If Z1 > 0 Then
                                         Z2 = ZoekInX("</Inkomstenverhouding", Z1, Co2)
-                                        If InStr(Ber(Z2), "intrekking") <= 0 AndAlso Z2 > 0 Then
+                                        If InStr(Ber(Z2), "intrekking", CompareMethod.Text) <= 0 AndAlso Z2 > 0 Then
                                             Z3 = ZoekInX("<LbTab>", Z1, Z2)
                                             If Z3 > 0 Then
                                                 ' LbTab 940 records are matched only by PersNr
@@ -954,6 +955,7 @@ Public Class Frm3Log2
                 ' is not compared.
                 If TeKorrigerenTV(Xnr) = 4 Then
                     LTe = "Periode " & IntegerToString(Xnr) & " wordt op uw verzoek geheel opnieuw aangegeven."
+                    LL.Items.Add(LTe)
                 Else
 
                     Fase = 82
