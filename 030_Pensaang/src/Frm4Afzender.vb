@@ -171,7 +171,12 @@ Public Class Frm4Afzender
                 xTelnr = Strings.Left(xTelnr, 14)
             End If
             Fase = 20
+            XmlDatTdAan = ""
             BeginXml()
+            If XmlDatTdAan = "" Then
+                AllTheWay = False
+                Return
+            End If
 
             Fase = 211
 
@@ -595,7 +600,7 @@ Public Class Frm4Afzender
                 cmdOK_Click(sender, e)
             ElseIf AllTheWay Then
                 ' bepaal werkgever of licentiehouder
-                If Mid$(WG(40), 22, 1) = "W" Then
+                If Mid$(WG(40), 31, 1) = "W" Then
                     OptInz0.Checked = True
                 Else
                     OptInz1.Checked = True
