@@ -1080,9 +1080,8 @@ GewijzKerk:
                 jTHU = GewerkteUren(EN, Gtv) / 261 * 5
             End If
             ' This is the percentage of the norm week, rounded to two decimals: 29.885 * 100 / 40
-            ' = 74.71. The divisor is AantUNormWk(EN, Gtv), not SoMi, so it can differ from the
-            ' AantUNormWk value written above when WG(18) is filled.
-            Dbl1 = AfrondXDec((jTHU * 100) / AantUNormWk(EN, Gtv), 2)
+            ' = 74.71. The divisor is SoMi, the AantUNormWk value written above.
+            Dbl1 = AfrondXDec((jTHU * 100) / SoMi, 2)
 
             Fase = 609
 
