@@ -134,9 +134,9 @@ Partial Public Class Frm5Log3
                 myStreamWriter.WriteLine(X)
 
                 Dim SectNumber As String = "000"
-                ' The first three characters are used only when WG(14) is longer than three. Any
+                ' The first three characters are used only when WG(14) has at least three. Any
                 ' other value gives "000".
-                If WG(14).Length > 3 Then
+                If WG(14).Length >= 3 Then
                     SectNumber = WG(14).Substring(0, 3)
                 End If
                 X = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab
