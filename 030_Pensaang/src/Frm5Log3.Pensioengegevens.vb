@@ -55,6 +55,9 @@ Partial Public Class Frm5Log3
             ' nonzero base clears it.
             For RadPer = 1 To PCodelaatste
                 SelnoDor.GeneralFunctions.Fout = 1
+                BAow = False
+                AowHJMMOW = False
+                Gr = 0
                 If ProductCode(RadPer) = "U0117-1094" Then SelnoDor.GeneralFunctions.Oude = ""
                 ' A nonzero premium writes the product without any scheme or age check.
                 If PA(RadPer, 1, EN, GTV) <> 0 Then
@@ -235,9 +238,8 @@ Partial Public Class Frm5Log3
                     CheckIso8859()
                     SelnoDor.GeneralFunctions.Fase = 301
                     ' Drops the first six characters of the product code, so "TKP-S0017-1035"
-                    ' gives "017-1035". A code shorter than six characters throws here, and the
-                    ' Catch then stops all remaining products.
-                    Pcd = Pcd.Substring(6)
+                    ' gives "017-1035". A code of six characters or fewer gives an empty value.
+                    Pcd = Mid(Pcd, 7)
                     X = vbTab + vbTab + vbTab + vbTab + vbTab + vbTab
                     X = X & "<PrdctKnmrk>" & Pcd & "</PrdctKnmrk>"
                     myStreamWriter.WriteLine(X)
@@ -254,8 +256,8 @@ Partial Public Class Frm5Log3
                     CheckIso8859()
                     SelnoDor.GeneralFunctions.Fase = 322
                     ' Hours are only taken when an employer scheme carries this product code. X799
-                    ' is not cleared between products, so a product without such a scheme writes
-                    ' the value of the one before it.
+                    ' is cleared for each product, so a product without such a scheme writes 0.
+                    X799 = 0
                     For Nr = 1 To 30 '(30 looptjes: niet herhalen voor de verzekeringen van de werkgever .. t/m TPongevallenZkt)
                         If Nr < 11 Or Nr > 19 Then
                             If SelnoDor.GeneralFunctions.WG(Nr * 30 + 22) = ProductCode(RadPer) Then
