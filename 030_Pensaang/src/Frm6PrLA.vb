@@ -1160,7 +1160,9 @@ Public Class Frm6PrLA
                 MessBody = Oude
                 Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Fase = 129
-                DoelPad = SaveFileDialog1.ShowDialog().ToString
+                Using Fbd As New FolderBrowserDialog
+                    If Fbd.ShowDialog() = Windows.Forms.DialogResult.OK Then DoelPad = Fbd.SelectedPath Else KnoppenZien() : Exit Sub
+                End Using
                 Xom = DoelPad
                 MessKop = "Opslaan"
                 MessBody = "Wilt u dit bewaren?"
@@ -1200,7 +1202,7 @@ Public Class Frm6PrLA
                 End If
             End If
             If JopBel Then
-                XMLopslag = Xom + "\" + XKenmerk + ".xml"
+                XMLopslag = XKenmerk + ".xml"
             Else
                 XMLopslag = XKenmerk + ".xml"
             End If
