@@ -44,7 +44,11 @@ Public Class FrmHist
             ' List rows are 0-based and XLHs is 1-based and filled in the same order, so row 0 is
             ' XLHs(1).
             nDx = lstHist.SelectedIndex + 1
-            GeneralFunctions.ErBnaam = GeneralFunctions.Pad & GeneralFunctions.WgNr & "\" & XLHs(nDx)
+            If PAvoorAZL Then
+                GeneralFunctions.ErBnaam = GeneralFunctions.Pad & GeneralFunctions.WgNr & "\" & AZLtijdvakken(nDx, 1)
+            Else
+                GeneralFunctions.ErBnaam = GeneralFunctions.Pad & GeneralFunctions.WgNr & "\" & XLHs(nDx)
+            End If
             TeWissen = GeneralFunctions.ErBnaam
             Oude = "Aangiften die eenmaal zijn ingediend mag u NIET verwijderen. LogiSal kan dat niet controleren."
             Oude = Oude & ControlChars.Cr
@@ -217,7 +221,7 @@ Public Class FrmHist
                         GeneralFunctions.Fase = 10
                         ErBnaam = PrdTxt.ToString
 
-                        If nD >= 90 Then
+                        If nD >= 90 And nD <> 91 And nD <> 92 Then
                             GeneralFunctions.Fase = 12
                             lstHist.Items.Add(PrdTxt & "Jaar(loonOpgaaf) " & XLHs(x1) & " Gemaakt " & Oude)
                         Else
@@ -340,7 +344,11 @@ Public Class FrmHist
                 GeneralFunctions.Fase = 27
                 XDx = lstHist.SelectedIndex + 1
                 ' Drops the last four characters of the file name, so "X.XLH" gives "X".
-                XKenmerk = Strings.Left(XLHs(XDx), Len(XLHs(XDx)) - 4)
+                If PAvoorAZL Then
+                    XKenmerk = Strings.Left(AZLtijdvakken(XDx, 1), Len(AZLtijdvakken(XDx, 1)) - 4)
+                Else
+                    XKenmerk = Strings.Left(XLHs(XDx), Len(XLHs(XDx)) - 4)
+                End If
                 Xom = LicGeg(18)
             Else
                 GeneralFunctions.Fase = 29
