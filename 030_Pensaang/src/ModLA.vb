@@ -1661,14 +1661,16 @@ Module ModLA
                     ' The key is the end month. A period ending in month 12 gets "12" when its
                     ' start text begins with "01" and "13" otherwise, so it sorts after the "12"
                     ' key.
-                    sortstring = aanvang.Substring(7, 2)
+                    If aanvang.Length >= 9 Then
+                        sortstring = aanvang.Substring(7, 2)
 
-                    If aanvang.Substring(7, 2) = "12" Then
-                        If aanvang.Substring(0, 2) = "01" Then
-                            sortstring = "12"
+                        If aanvang.Substring(7, 2) = "12" Then
+                            If aanvang.Substring(0, 2) = "01" Then
+                                sortstring = "12"
 
-                        Else
-                            sortstring = "13"
+                            Else
+                                sortstring = "13"
+                            End If
                         End If
                     End If
                     AzlLaatste = AzlLaatste + 1
