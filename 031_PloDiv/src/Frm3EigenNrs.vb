@@ -257,7 +257,7 @@ Public Class Frm3EigenNrs
         Try
             If instellingen.keuzeMenu = "67" Then
                 If Len(TxtGuoInzNr.Text) = 9 Then
-                    lblEigenGuoInz.Text = "Goed" : EigenGuoInzNr = True : GuoInzNr = lblEigenGuoInz.Text : Refresh()
+                    lblEigenGuoInz.Text = "Goed" : EigenGuoInzNr = True : GuoInzNr = TxtGuoInzNr.Text : Refresh()
                 Else
                     lblEigenGuoInz.Text = "9 posities" : EigenGuoInzNr = False
                 End If
@@ -323,7 +323,7 @@ Public Class Frm3EigenNrs
             ' Only reached for codes outside 61–64 and 67, because those branches always set the
             ' flag.
             If EigenGuoInzNr = False Then
-                If MebEigenUviNr.Text.Substring(0, 3) = "001" Or MebEigenUviNr.Text.Substring(0, 3) = "014" Or MebEigenUviNr.Text.Substring(0, 3) = "016" Then
+                If Microsoft.VisualBasic.Left(MebEigenUviNr.Text, 3) = "001" Or Microsoft.VisualBasic.Left(MebEigenUviNr.Text, 3) = "014" Or Microsoft.VisualBasic.Left(MebEigenUviNr.Text, 3) = "016" Then
 
                     Resp = MsgBox("Wilt u het UviNummer nemen als inzendernummer Guo?", MsgBoxStyle.YesNo, "Guo-inzendernr fout")
                     ' Both assignments depend on Yes. The whole UVI text, including the dash, is
