@@ -181,7 +181,7 @@ Public Class Frm6Bestem
                 SaveFileDialog1.InitialDirectory = "C:\"
             End If
             Fase = 5
-            SaveFileDialog1.ShowDialog()
+            If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             Fase = 7
             Fase = 9
             ' The box now holds the full file path, and the name labels are cleared so the next
@@ -257,8 +257,8 @@ Public Class Frm6Bestem
     Private Sub txtBestem_LostFocus(sender As Object, e As EventArgs) Handles txtBestem.LostFocus
         Try
             ' The trailing backslash lets txtBestem.Text & lblNaamBestand.Text form a full path.
-            ' Empty text becomes "\".
-            If Microsoft.VisualBasic.Right(txtBestem.Text, 1) <> "\" Then txtBestem.Text = txtBestem.Text & "\"
+            ' Empty text becomes "\". A full path from the save dialog (name label empty) is left as is.
+            If lblNaamBestand.Text <> "" AndAlso Microsoft.VisualBasic.Right(txtBestem.Text, 1) <> "\" Then txtBestem.Text = txtBestem.Text & "\"
         Catch
         End Try
     End Sub
