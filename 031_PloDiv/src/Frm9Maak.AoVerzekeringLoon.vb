@@ -133,9 +133,9 @@ Partial Public Class Frm9Maak
             Oude = Strings.Right(Emp(14), 4) + Mid(Emp(14), 4, 2) + Emp(14).Substring(0, 2)
             Rec += Oude
             Oude = Strings.Right(Emp(19), 4) + Mid(Emp(19), 4, 2) + Emp(19).Substring(0, 2)
-            ' The end date is written as eight zeros unless the rewritten string passes IsDate and
-            ' does not start with "00".
-            If Not (IsDate(Oude) And Not Oude.Substring(0, 2) = "00") Then
+            ' The end date is written as eight zeros unless Emp(19) passes IsDate and the rewritten
+            ' string does not start with "00".
+            If Not (IsDate(Emp(19)) And Not Oude.Substring(0, 2) = "00") Then
                 Oude = "00000000"
             End If
             Rec += Oude
@@ -245,7 +245,7 @@ Partial Public Class Frm9Maak
             End If
             If ditJaar = 2015 Then
                 If Oude = "20150101" Then
-                    Oude = "20151229"
+                    Oude = "20141229"
                 End If
             End If
             KRegel += Oude
@@ -264,7 +264,7 @@ Partial Public Class Frm9Maak
             Oude = Strings.Right(Oude, 4) + Mid(Oude, 4, 2) + Oude.Substring(0, 2)
             If ditJaar = 2015 Then
                 If Oude = "20151231" Then
-                    Oude = "20150103"
+                    Oude = "20160103"
                 End If
             End If
             KRegel += Oude
@@ -319,9 +319,10 @@ Partial Public Class Frm9Maak
             Dim a3 As String = Oude
 
             Fase = 171
-            ' The amount is scaled by WG(18) / SL(4, 2) when SL(4, 2) is not above WG(18). For
-            ' example 1000 with SL 52 and WG 13 gives 250.
+            ' The amount is scaled by WG(18) / SL(4, 2) when SL(4, 2) is nonzero and not above
+            ' WG(18). For example 1000 with SL 52 and WG 13 gives 250.
             If Tot(EmpT, 12) > 0.0# Then ' WA+oudgediende
+                Getal = Tot(EmpT, 12)
                 If Val(SL(4, 2)) <> 0.0 Then
                     If Val(SL(4, 2)) > Val(WG(18)) Then
                         Getal = Tot(EmpT, 12)
