@@ -154,8 +154,8 @@ Partial Public Class Frm9Maak
                     For EmpTel As Integer = 1 To EmpLaatste
                         ' Een werknemersstam wordt bewerkt
                         EmpT = EmpTel
-                        PB2.Maximum = EmpLaatste + 1
-                        PB2.Value = 1
+                        PB2.Maximum = EmpLaatste + 2
+                        PB2.Value = EmpTel
 
                         Fase = 101
                         EmpNr = EmpDex(EmpT).Substring(0, 4)
@@ -263,11 +263,10 @@ Partial Public Class Frm9Maak
 
                                     Fout = 0
                                     ' Reports an entry only when the start date Emp(14) falls in
-                                    ' the half-open period from TV(...,2) up to but not including
-                                    ' TV(...,3). For a period of 01/01 to 31/01, a start on 31/01
-                                    ' is not reported.
+                                    ' the period from TV(...,2) up to and including TV(...,3).
+                                    ' For a period of 01/01 to 31/01, a start on 31/01 is reported.
                                     If DateDiff("d", CDatum(TV(PloBas.VolgNr, 2), "00/00/0000"), CDatum(Emp(14), "00/00/0000")) >= 0 AndAlso
-                                       DateDiff("d", CDatum(TV(PloBas.VolgNr, 3), "00/00/0000"), CDatum(Emp(14), "00/00/0000")) < 0 Then
+                                       DateDiff("d", CDatum(TV(PloBas.VolgNr, 3), "00/00/0000"), CDatum(Emp(14), "00/00/0000")) <= 0 Then
                                         Fout = 1
                                     End If
 
@@ -291,12 +290,12 @@ Partial Public Class Frm9Maak
                                         ' UitDiend melden
                                         Fase = 327
                                         Fout = 0
-                                        ' Uses the same half-open period test as the entry check,
+                                        ' Uses the same inclusive period test as the entry check,
                                         ' applied to the exit date Emp(19). It runs only when
                                         ' Emp(18) is 1 and Emp(19) parses as a date.
                                         If Val(Emp(18)) = 1 And IsDate(Emp(19)) = True Then
                                             If DateDiff("d", CDatum(TV(PloBas.VolgNr, 2), "00/00/0000"), CDatum(Emp(19), "00/00/0000")) >= 0 AndAlso
-                                               DateDiff("d", CDatum(TV(PloBas.VolgNr, 3), "00/00/0000"), CDatum(Emp(19), "00/00/0000")) < 0 Then
+                                               DateDiff("d", CDatum(TV(PloBas.VolgNr, 3), "00/00/0000"), CDatum(Emp(19), "00/00/0000")) <= 0 Then
                                                 Fout = 1
                                             End If
 
@@ -353,6 +352,7 @@ Partial Public Class Frm9Maak
                 Next
                 PloBas.WgSelectDexLaatste = PloBas.WgSelectDexLaatste - 1
 
+                myStreamWriter.Close()
                 Kill(PloBas.DoelPadNaam)
 
             Loop
