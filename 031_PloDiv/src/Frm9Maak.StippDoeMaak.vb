@@ -75,6 +75,8 @@ Partial Public Class Frm9Maak
             Next
             InhNr = 0
             InhNr2 = 0
+            InhNr3 = 0
+            InhNr4 = 0
             CN1 = ""
             CN2 = ""
             CN3 = ""
@@ -118,7 +120,7 @@ Partial Public Class Frm9Maak
             LeesEmpDex()
             For EmpTel As Integer = 1 To EmpLaatste
                 PB2.Maximum = EmpLaatste + 1                              '3-01-2018
-                PB2.Value = 1                                             '3-01-2018
+                If EmpTel = 1 Then PB2.Value = 1                          '3-01-2018
                 Fase = 101
                 ' The employee number is the first four characters of the index entry.
                 EmpNr = EmpDex(EmpTel).Substring(0, 4)
