@@ -88,7 +88,7 @@ Partial Public Class Frm9Maak
                 R = R & "2"
             End If
             'Postkode nederlands gedeelte
-            If UCase$(Emp(7).Substring(0, 2)) = "NL" Then
+            If UCase$(Microsoft.VisualBasic.Left(Emp(7), 2)) = "NL" Then
                 Oude = ""
                 OudeA = ""
                 For L As Integer = 1 To Len(Emp(4))
@@ -117,7 +117,7 @@ Partial Public Class Frm9Maak
             End If
             'Postkode bui 87/110
             'Pc-code
-            If UCase$(Emp(7).Substring(0, 2)) = "NL" Then
+            If UCase$(Microsoft.VisualBasic.Left(Emp(7), 2)) = "NL" Then
                 ' First four and last two characters of Emp(5), so "1234 AB" gives "1234AB".
                 Oude = Emp(5).Substring(0, 4) + Microsoft.VisualBasic.Right(Emp(5), 2)
                 Oude = Trim$(Oude)
@@ -131,7 +131,7 @@ Partial Public Class Frm9Maak
                 R = R & Oude
             End If
             'Plaatsnaam
-            If UCase$(Emp(7).Substring(0, 2)) = "NL" Then
+            If UCase$(Microsoft.VisualBasic.Left(Emp(7), 2)) = "NL" Then
                 'Code nederlandse plaatsen
                 R = R + Space(114)
             Else
@@ -358,8 +358,9 @@ Partial Public Class Frm9Maak
                     ' only the four digits: " 2025" gives "2025".
                     Oude = "000" & Str(Getal)
                     Oude = Microsoft.VisualBasic.Right(Oude, 4)
-                    ' Keeps "dd/mm/" from the birth date and appends the year plus 67.
-                    Oude = Emp(10).Substring(0, 6) + Oude
+                    ' Keeps "dd/mm/" from the birth date, the day capped at the month's last day,
+                    ' and appends the year plus 67.
+                    Oude = Microsoft.VisualBasic.Right("0" & CStr(Math.Min(CInt(Emp(10).Substring(0, 2)), Date.DaysInMonth(CInt(Oude), CInt(Emp(10).Substring(3, 2))))), 2) + Emp(10).Substring(2, 4) + Oude
                     ' Shifts the date by CInt(AP(4)) months, and the wrap adds at most one year.
                     ' For example 15/11/2025 shifted by 3 months gives 15/02/2026.
                     If Microsoft.VisualBasic.Right(Lvp6(29, 12), 2) = "AG" Then
@@ -372,7 +373,7 @@ Partial Public Class Frm9Maak
                         End If
                         Oude2 = CStr(I2)
                         If Len(Oude2) = 1 Then Oude2 = "0" + Oude2
-                        Oude = Oude.Substring(0, 3) + Oude2 + "/" + CStr(I1)
+                        Oude = Microsoft.VisualBasic.Right("0" & CStr(Math.Min(CInt(Oude.Substring(0, 2)), Date.DaysInMonth(I1, I2))), 2) + "/" + Oude2 + "/" + CStr(I1)
                     End If
                     Fase = 389
                     If IsDatum(Oude) Then
