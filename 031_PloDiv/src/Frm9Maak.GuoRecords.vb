@@ -41,14 +41,14 @@ Partial Public Class Frm9Maak
             If instellingen.keuzeMenu = "61" Then
                 ' Math.Round to two decimals and then times 100 gives cents. For example, 12.34
                 ' becomes 1234.
-                Oude = Bedrag(Int(Math.Round(PloBas.Tot(EMPT, 7), 2) * 100), 9, 0)
+                Oude = Bedrag(Int(Math.Round(Math.Round(PloBas.Tot(EMPT, 7), 2) * 100)), 9, 0)
             ElseIf instellingen.keuzeMenu = "62" Then
                 ' Caps Tot(EMPT, 7) at twelve times Tot(EMPT, 2) and stores the capped value back
                 ' into PloBas.Tot.
                 If PloBas.Tot(EMPT, 7) > (PloBas.Tot(EMPT, 2) * 12) Then
                     PloBas.Tot(EMPT, 7) = PloBas.Tot(EMPT, 2) * 12
                 End If
-                Oude = Bedrag(Int(Math.Round(PloBas.Tot(EMPT, 7), 2) * 100), 9, 0)
+                Oude = Bedrag(Int(Math.Round(Math.Round(PloBas.Tot(EMPT, 7), 2) * 100)), 9, 0)
             ElseIf instellingen.keuzeMenu = "63" Then ' uurloon voor provisie
                 Dim HoursP As Double = Val(WG(18))
                 ' An empty or zero WG(18) falls back to 40, which also avoids dividing by zero.
