@@ -254,6 +254,7 @@ Public Class FrmGeleideprint
       If instellingen.keuzeMenu = "66" Then
         PrintKopTabel()
         StippPrint()
+        ObjReader.Dispose()
       ElseIf instellingen.keuzeMenu = "67" Then
         PrintKopTabel()
         PrintLegeHoogteMM(10)
