@@ -85,6 +85,7 @@ Public Class FrmPloKies
     Private Sub cmd_Volgende_Click(sender As Object, e As EventArgs) Handles cmd_Volgende.Click
         Try
             ' Disabling the button blocks a second click while the check screen loads.
+            Dim volgendeTekst As String = cmd_Volgende.Text
             cmd_Volgende.Text = "Moment a.u.b." : cmd_Volgende.Enabled = False
             Me.Cursor = Cursors.WaitCursor : Me.Refresh()
             ' Welke 0 shows only employees with an invalid BSN and 1 shows all. Volgorde 0 sorts
@@ -94,7 +95,7 @@ Public Class FrmPloKies
 
             Frm2PrSofiCheck.Show()
 
-            cmd_Volgende.Text = "Moment a.u.b." : cmd_Volgende.Enabled = False
+            cmd_Volgende.Text = volgendeTekst : cmd_Volgende.Enabled = True
             ' Hide rather than Close, because closing this form runs QuitApplication and would end
             ' the whole application.
             Me.Cursor = Cursors.Default : Me.Hide()
