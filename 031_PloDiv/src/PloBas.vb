@@ -185,7 +185,7 @@ Module PloBas
         Try
             Fout = 0
             ' A number written as "1234.56.789" loses its two dots here, leaving nine digits.
-            If Sofi.Substring(4, 1) = "." Then
+            If Mid(Sofi, 5, 1) = "." Then
                 Sofi = Left(Sofi, 4) & Mid(Sofi, 6, 2) & Right(Sofi, 3)
             End If
             Dim somsofi As Double = 0
