@@ -79,8 +79,8 @@ Public Class Frm3Procent
                 lblSectOud.Visible = False
                 LblSectNw.Visible = False
             End If
-            ' This depends on q, so with any InhKeuze outside 0 to 4, q stays 0.
-            _isAof = (q = NrAof)
+            ' This depends on the choice, so only InhKeuze 1 uses the Aof combos.
+            _isAof = (InhKeuze = 1)
             If _isAof Then
                 PopulateAofControls()
             End If
