@@ -423,7 +423,7 @@ VolgBoeking:
                         ' ProcNw equals AP(41). Any other percentage gives "Hoog".
                         If ProcNw = AP(41) Then premieTekst = "Laag"
                         SL(Pw, 12) = premieTekst
-                        SL(Pw + 1, 12) = premieTekst
+                        If Val(Strings.Right(SL(Pw, 1), 2)) = Val(Strings.Right(SL(Pw + 1, 1), 2)) Then SL(Pw + 1, 12) = premieTekst
                     End If
 
                     SL(Pw, 3) = Oude
@@ -458,6 +458,7 @@ VolgBoeking:
                             .SelectedIndex = .Items.Count - 1
                         End With
                     Else
+                        SL(Pw, 4) = DoubleToString(ProcNw)
                         With LA
                             .Items.Add("BIJZ overgeslagen want andere inhouding")
                             .SelectedIndex = .Items.Count - 1
@@ -615,7 +616,7 @@ VolgBoeking:
 
                         ' For example, old 50.00 + 10.00 and new 44.90 + 8.98 give Cor 6.12.
                         ' SL(3,5) 1000.00 then becomes 99388, which is written as "993.88".
-                        Getal = (Val(SL(3, 5)) - Cor) * 100
+                        Getal = Math.Round((Val(SL(3, 5)) - Cor) * 100)
                         Oude = Getal.ToString
                         Do Until Len(Oude) >= 3
                             Oude = "0" & Oude
@@ -650,7 +651,7 @@ VolgBoeking:
                         SL(Ew, 3) = Oude : SL(Ew, 4) = Str(ProcNw)
                         Getal = Math.Round(Getal, 2)
 
-                        Getal = (Val(SL(3, 5)) - Cor) * 100
+                        Getal = Math.Round((Val(SL(3, 5)) - Cor) * 100)
                         Oude = Getal.ToString
                         Do Until Len(Oude) >= 3
                             Oude = "0" & Oude
