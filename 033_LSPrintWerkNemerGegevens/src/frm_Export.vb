@@ -438,7 +438,7 @@ Public Class frm_Export
                   Dim Velden() As String = Emp(ConvertToInt32(HoofdData(RegNr, 9))).Split(";"c)
                   Dim VeldNr = ConvertToInt32(HoofdData(RegNr, 10))
                   Oude = Velden(0)
-                  Oude = Velden(1)
+                  If Velden.Length > 1 Then Oude = Velden(1)
                   HelpTxt = Velden(VeldNr - 1)
                 Else
                   Fase = 260
