@@ -227,6 +227,7 @@ Public Class frm_Print
             Dim objExportGegevens As New frm_Export
             objExportGegevens.ExportGegevens = Me.werknemerList
             objExportGegevens.ShowDialog()
+            objExportGegevens.Dispose()
         Catch ex As Exception
             ErModule = "PrintWerkNemerGegevens - frm_Print - cmd_Export_Click"
             ErPres()
