@@ -639,7 +639,7 @@ Public Class frm_SorteringOpties
                     'Adds empDexNummer and VolledigeNaam
                     objWerkNemerForPrint.nummer = EmpNr
                     objWerkNemerForPrint.AddVolledigeNaam(Emp(1), Emp(2), Emp(30))
-                    If Emp(30).Trim().Length >= 35 Then
+                    If Emp(39).Trim().Length >= 35 Then
                         objWerkNemerForPrint.geboorteNaam = Emp(39).Substring(0, 25).Trim() & " " & Emp(39).Substring(25, 10).Trim()
                     Else
                         objWerkNemerForPrint.geboorteNaam = ""
