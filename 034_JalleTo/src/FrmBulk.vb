@@ -540,7 +540,7 @@ Public Class FrmBulk
                     For X = 0 To 99
                         Xfact(X) = 0
                         PtPp(X) = 0
-                        TvPp(0) = 0
+                        TvPp(X) = 0
                     Next
                     PTfactDP = 0
                     PTfactor = 0
@@ -1459,7 +1459,7 @@ Public Class FrmBulk
                                         For X = 7 To 117 Step 10
                                             PeriodeGrens = WG(21).Substring(X - 1, 5) & "/" & ditJaar.ToString
                                             If ConvDatum(PeriodeGrens) > ConvDatum(WG(28)) Then Exit For
-                                            If Emp(14) < PeriodeGrens Then PerTel = PerTel + 1
+                                            If ConvDatum(Emp(14)) < ConvDatum(PeriodeGrens) Then PerTel = PerTel + 1
                                         Next
                                     End If
                                 End If
@@ -1707,6 +1707,7 @@ Public Class FrmBulk
             scriptsForm.lgs_Scripts.Pad = Pad
 
             scriptsForm.ShowDialog()
+            scriptsForm.Dispose()
             Dim Tellertje As Integer
             For Tellertje = 1 To 5
                 LeesScript(Tellertje)
