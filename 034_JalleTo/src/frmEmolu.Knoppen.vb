@@ -114,6 +114,12 @@ Partial Public Class frmEmolu
                         Continue For
                     End If
 
+                    If WlkLaatste > 28 Then
+                        MessKop = LI
+                        MessBody = "U kunt niet meer dan 29 looncodes per persoon benoemen. "
+                        Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit For
+                    End If
                     ' A value below 10 books the reserved amount as is. The values 16 and 17 book
                     ' hours × hourly rate, and any other value books nothing.
                     If Val(ResStam(Ned, 9)) < 10 Then
@@ -214,7 +220,7 @@ Partial Public Class frmEmolu
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 ' A right-click moves the current cell to the clicked row, so the context menu
                 ' acts on that row.
-                FG2.CurrentCell = FG2.Rows.Item(e.RowIndex).Cells(1)
+                If e.RowIndex >= 0 Then FG2.CurrentCell = FG2.Rows.Item(e.RowIndex).Cells(1)
                 FG2_Click(sender, e)
             End If
         Catch ex As Exception
@@ -330,7 +336,7 @@ Partial Public Class frmEmolu
                     If LK(3, 90) = "20" Then
                         Drie = 90
                     Else
-                        Drie = 0
+                        Drie = -1
                         For Nbr = 0 To 99
                             If LK(3, Nbr) = "20" Or LK(3, Nbr) = "21" Then
                                 Drie = ConvertToInt32(Nbr)
@@ -338,7 +344,7 @@ Partial Public Class frmEmolu
                             End If
                         Next
                     End If
-                    If Drie = 0 Then
+                    If Drie = -1 Then
                         Fase = 70
                         MessageBox.Show("Maak eerst bij LOONCODE een looncode met soort 20")
                         Me.Refresh()
