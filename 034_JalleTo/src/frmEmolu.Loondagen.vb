@@ -230,10 +230,8 @@ Partial Public Class frmEmolu
                                     ElseIf Val(Emp(90)) = 2 Then
                                         DagenLoon = DagenLoon / loonDagen * Val(Emp(92))
                                     ElseIf Val(Emp(90)) = 3 Then
-                                        ' The amount is multiplied by 4 before the same divisor
-                                        ' choice, so it is scaled twice by 4 and then to a week
-                                        ' amount.
-                                        DagenLoon = DagenLoon * 4
+                                        ' The amount is multiplied by 4 in the divisor choice
+                                        ' and then scaled to a week amount.
                                         If Mid(WG(43) & "    ", 4, 1) = "0" Then
                                             DagenLoon = DagenLoon * 4 / 261 * 5
                                         ElseIf Mid(WG(43) & "    ", 4, 1) = "1" Then
@@ -275,8 +273,10 @@ Partial Public Class frmEmolu
                                         Wlk(2, j) = DoubleToString(DagenLoon)
                                         DagenLoon = Val(Guren.Text)
                                         'nieuwe aantal uren in dagloon wordt aantalgewerkteuren * verhouding nieuwe aantal loondagen/oude
-                                        UrenVanGuren = Math.Round(Val(GLD.Text) / DagenGotFocus * DagenLoon, 2)
-                                        Guren.AddValue(UrenVanGuren)
+                                        If DagenGotFocus <> 0 Then
+                                            UrenVanGuren = Math.Round(Val(GLD.Text) / DagenGotFocus * DagenLoon, 2)
+                                            Guren.AddValue(UrenVanGuren)
+                                        End If
                                         ' The focus values are reset to the new hours, so a later
                                         ' edit of Guren compares against the scaled figure and not
                                         ' the old one.
@@ -305,15 +305,17 @@ Partial Public Class frmEmolu
                                     ' Removes line j by shifting every later line up one place;
                                     ' the loop reads index i + 1 up to WlkLaatste + 2, so Wlk must
                                     ' have room past the last used line.
-                                    For i = j To WlkLaatste + 1
-                                        Wlk(1, i) = Wlk(1, i + 1)
-                                        Wlk(2, i) = Wlk(2, i + 1)
-                                        Wlk(3, i) = Wlk(3, i + 1)
-                                        Wlk(4, i) = Wlk(4, i + 1)
-                                        Wlk(0, i) = Wlk(0, i + 1)
-                                    Next i
-                                    WlkLaatste -= 1
-                                    If WlkLaatste < 0 Then WlkLaatste = 0
+                                    If j > 0 Then
+                                        For i = j To WlkLaatste + 1
+                                            Wlk(1, i) = Wlk(1, i + 1)
+                                            Wlk(2, i) = Wlk(2, i + 1)
+                                            Wlk(3, i) = Wlk(3, i + 1)
+                                            Wlk(4, i) = Wlk(4, i + 1)
+                                            Wlk(0, i) = Wlk(0, i + 1)
+                                        Next i
+                                        WlkLaatste -= 1
+                                        If WlkLaatste < 0 Then WlkLaatste = 0
+                                    End If
                                     ' "loonnul" makes the day table step below skip its question.
                                     StatusVan = "loonnul"
                                     FlexGridVul()
