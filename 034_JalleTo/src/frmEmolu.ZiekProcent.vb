@@ -117,7 +117,11 @@ Partial Public Class frmEmolu
                         Fase = 419
                         ' Continuing the example: if Emp(92) is 5, then 600 / 5 = 120 per day, and
                         ' 3 ZD days give 360.
-                        BedragPrestatieCode = BedragPrestatieCode / Val(Emp(92))
+                        If Val(Emp(92)) = 0 Then
+                            BedragPrestatieCode = 0
+                        Else
+                            BedragPrestatieCode = BedragPrestatieCode / Val(Emp(92))
+                        End If
                         TotaalZiekteLoon = ZD * BedragPrestatieCode
                         ' Full sickness over the whole period takes the original total as is, so
                         ' the day conversion cannot leave a rounding difference.
