@@ -400,7 +400,7 @@ Partial Public Class frmEmolu
             If KopTekst = "" Then
                 KopTekst = Oude
             End If
-            Me.Text = KopTekst
+            LA2.Text = KopTekst
             KopTekst = ""
 
             Fase = 230
@@ -526,7 +526,7 @@ Partial Public Class frmEmolu
                 IKP1 = 0
                 IKB = 0
                 IKS = WlkLaatste
-                Do While IKP1 <= UIlaatste And UIlaatste <> 0
+                Do While IKP1 < UIlaatste And UIlaatste <> 0
                     OudeWlk = ""
                     IKP1 = IKP1 + 1
                     ' Only import rows whose employee and employer numbers match numerically are
@@ -930,9 +930,15 @@ Partial Public Class frmEmolu
 
             Fase = 1837
             ' LoadFile(path) expects an RTF file. A missing or non-RTF file raises an exception,
-            ' which the Catch below handles, skipping the remaining steps.
+            ' which is caught here so that no note is shown and the remaining steps still run.
             Bestandje = Pad & WgNr & "\" & WgNr & "te" & EmpNr & ".dat"
-            rtbBood.LoadFile(Bestandje)
+            Try
+                rtbBood.LoadFile(Bestandje)
+            Catch exBood As System.IO.IOException
+                rtbBood.Clear()
+            Catch exBood As ArgumentException
+                rtbBood.Clear()
+            End Try
             q = Len(rtbBood.Text)
             ' More than 3 non-blank characters count as a note and turn the button yellow.
             If Len(Trim(rtbBood.Text)) > 3 Then
