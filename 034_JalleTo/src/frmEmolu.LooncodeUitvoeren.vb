@@ -163,10 +163,20 @@ Partial Public Class frmEmolu
                 If Fout = 1 Then
                     LKIdx = ConvertToInt32(Wlk(1, FG2.CurrentRow.Index + 1)) - 100 ''lk
                     Tarief = Val(LK(7, LKIdx))
-                    ' Only a rate strictly between 0 and 900 is multiplied in. Any other rate
-                    ' gives a plain hours × value product, followed by the taxable/untaxable
-                    ' split.
-                    If Tarief > 0 And Tarief < 900 Then
+                    ' Day-based (D or Z) codes use days × value. Otherwise only a rate strictly
+                    ' between 0 and 900 is multiplied in. Any other rate gives a plain
+                    ' hours × value product, followed by the taxable/untaxable split.
+                    If Mid(LK(4, LKIdx), 30, 1) = "D" Then    ''dagloon
+                        Bedrag = AfrondXDec(Val(GLD.Text) * Val(GLK.Text), 2)
+                        Wlk(3, Rwi) = GLD.Text
+                        Wlk(4, Rwi) = GLK.Text
+                        Wlk(2, Rwi) = DoubleToString(Bedrag)
+                    ElseIf Mid(LK(4, LKIdx), 30, 1) = "Z" Then ''zondaguurloon zondagdagen
+                        Bedrag = AfrondXDec((Val(GLD.Text) - Val(GZD.Text)) * Val(GLK.Text), 2)
+                        Wlk(3, Rwi) = DoubleToDecs(Val(GLD.Text) - Val(GZD.Text), 2)
+                        Wlk(4, Rwi) = GLK.Text
+                        Wlk(2, Rwi) = DoubleToString(Bedrag)
+                    ElseIf Tarief > 0 And Tarief < 900 Then
                         Fase = 143
                         Wlk(4, Rwi) = GU2.Text
                         Wlk(3, Rwi) = GLK.Text
