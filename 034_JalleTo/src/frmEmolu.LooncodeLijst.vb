@@ -347,7 +347,7 @@ AftLbl6:
             Next k
             ' The text is stored only on this line in Wlk(0). The code table LK keeps its own
             ' description.
-            If st <> Trim(LK(2, ConvertToInt32(Wlk(1, nn)) - 100)) Then
+            If st <> Trim(LK(2, ConvertToInt32(Wlk(1, nn)) - 100)) Or Wlk(0, nn) <> "" Then
                 nn = SelRow
                 Wlk(0, nn) = st
                 FlexGridVul()
