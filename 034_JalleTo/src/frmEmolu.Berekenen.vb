@@ -64,7 +64,7 @@ Partial Public Class frmEmolu
             End If
             '
             GeneralFunctions.Fase = 7
-            If GeneralFunctions.Fout = 1 Then
+            If GeneralFunctions.Fout = 3 Then
                 GeneralFunctions.Oude = "U verloont geen loon-per-tijdvak."
                 GeneralFunctions.Oude = GeneralFunctions.Oude & Environment.NewLine
                 GeneralFunctions.Oude = GeneralFunctions.Oude & "U rekent nu wel met gewone uren (linkerkant)!"
@@ -241,12 +241,15 @@ Partial Public Class frmEmolu
                 JalleToBas.MessBody = "U gaat berekenen met NUL loondagen."
                 JalleToBas.Antw = MessageBox.Show(JalleToBas.MessBody, JalleToBas.MessKop, MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
                 If JalleToBas.Antw = Windows.Forms.DialogResult.Cancel Then
+                    Me.CmdBereken.Text = "&Bereken het loon"
+                    KnoppenAan()
                     Try
                         Me.GLD.Focus()
                     Catch ex As Exception
                         ' Doe maar even niets
                         Err.Clear()
                     End Try
+                    Exit Sub
                 End If
             End If
             '
@@ -444,17 +447,16 @@ Partial Public Class frmEmolu
 
             Hvf = 0
 
-            ' Same 30-block walk, with Hvf as the position in Emp(94) and Emp(95). There is no
-            ' Exit Do, so Hvg ends with the value set by the last active block whose WG(Hvm+23) is
-            ' 40.
+            ' Same 30-block walk, with Hvf as the position in Emp(94) and Emp(95). Hvg becomes
+            ' True when any active block whose WG(Hvm+23) is 40 is not "0" in both Emp(94) and
+            ' Emp(95).
             Hvm = 50
             Do
                 Hvf = Hvf + 1
 
                 If GeneralFunctions.WG(Hvm + 1) = "J" And Val(GeneralFunctions.WG(Hvm + 23)) = 40 Then
-                    Hvg = True
-                    If Mid(GeneralFunctions.Emp(94), Hvf, 1) = "0" And Mid(GeneralFunctions.Emp(95), Hvf, 1) = "0" Then
-                        Hvg = False
+                    If Not (Mid(GeneralFunctions.Emp(94), Hvf, 1) = "0" And Mid(GeneralFunctions.Emp(95), Hvf, 1) = "0") Then
+                        Hvg = True
                     End If
                 End If
                 Hvm = Hvm + 30
