@@ -57,14 +57,14 @@ Public Class FrmRTB
 
                 ErBnaam = Rtbnaam : Fase = 801
                 ' If this load throws, the outer Catch skips the message and employer notes below.
-                RTB.LoadFile(Rtbnaam)
+                If IO.File.Exists(Rtbnaam) Then RTB.LoadFile(Rtbnaam)
             Else
                 Me.Left = frmEmolu.Left + 500
                 Me.Top = frmEmolu.Top + 500
                 Label1.Text = "Notities voor werknemer " + EmpNr + " " + Trim(Emp(1))
 
                 Fase = 801 : ErBnaam = Rtbnaam
-                RTB.LoadFile(Rtbnaam)
+                If IO.File.Exists(Rtbnaam) Then RTB.LoadFile(Rtbnaam)
 
             End If
 
