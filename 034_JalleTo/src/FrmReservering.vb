@@ -283,7 +283,7 @@ Public Class FrmReservering
                 ' Partial payouts are stored negated. For example, entering 12.5 stores Val -12.5.
                 ' An empty field gives Val 0, so a zero payout is stored and the full-payout flag
                 ' is cleared.
-                ResPay(RS) = DoubleToDecs(Val(GVrijval.Text) * -1, 2)
+                ResPay(RS) = DoubleToDecs(Val(GVrijval.Text.Replace(",", ".")) * -1, 2)
                 VrijValAlles(RS) = False
             End If
             Call FlexGridVul()
