@@ -333,6 +333,7 @@ Partial Public Class FrmSlipZien
                         GeneralFunctions.Fase = 317
                         SlipNb(SlipRegel, SlipKol) = "Netto verschil"
                     Else
+                        Zr = Zr - 1
                         Continue For
                     End If
 
@@ -698,7 +699,7 @@ SkipRegel:
                         End If
 
                     End If
-                Loop Until i + 1 >= GeneralFunctions.SlLaatste
+                Loop Until i >= GeneralFunctions.SlLaatste
                 JalleToBas.BoekWyz2 = False
             End If
 
