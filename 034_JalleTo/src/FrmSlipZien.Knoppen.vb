@@ -365,14 +365,14 @@ Partial Public Class FrmSlipZien
                     Oude = Oude & Environment.NewLine
                     Oude = Oude & ws.Emp(57)
                 End If
-                If instellingen.naamKantoor = "RENVOFEN" Or instellingen.naamKantoor = "TESTBEDRIJF" _
+                If instellingen.naamKantoor = "RENVOFEN" Or instellingen.naamKantoor.ToUpper = "TESTBEDRIJF" _
                     Then
                     Oude = Oude & Environment.NewLine
                     Oude = Oude & ws.sL(19, 15)
                     Oude = Oude & Environment.NewLine
                     If ws.sL(16, 7).Length > 4 Then
                         If ws.sL(16, 7).Substring(0, 2) = "FR" Then
-                            Getal = Val(ws.sL(16, 7).Substring(4, 10)) / 100
+                            Getal = Val(Mid(ws.sL(16, 7), 5, 10)) / 100
                             Oude = Oude & DoubleToString(Getal)
                         End If
                     End If
