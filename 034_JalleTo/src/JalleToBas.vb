@@ -383,8 +383,10 @@ Module JalleToBas
 
             If Val(Emp(91)) > 0 Then
                 maandloonMN = Val(Emp(91))
-            Else
+            ElseIf Val(Emp(93)) <> 0 Then
                 maandloonMN = Val(Wlk(2, 1)) / Val(Emp(93)) * Val(WG(18))
+            Else
+                maandloonMN = 0
             End If
 
         Catch ex As Exception
