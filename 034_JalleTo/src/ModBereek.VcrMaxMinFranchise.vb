@@ -174,7 +174,7 @@ Partial Module ModBereek
                             MaxGrsl = MaxVcr / Jaardagen * VerjaardF(X, "LD")
                         End If
                     ElseIf UCase(Left(WG(X + 4), 1)) = "U" Then
-                        MaxGrsl = AfrondXDec(MaxVcr * Jaaruren * WerkbareSVDagenHuidig * cvPtFact, 2)
+                        MaxGrsl = AfrondXDec(MaxVcr * Jaaruren / Jaardagen * WerkbareSVDagenHuidig * cvPtFact, 2)
                         If verjaard > 0 And
                         Leeftijd = Val(Left(WG(X + 13), 2)) Then
                             MaxGrsl = MaxVcr * Jaaruren / Jaardagen * VerjaardF(X, "LD")
@@ -292,7 +292,7 @@ Partial Module ModBereek
                         MinGrsl = AfrondXDec(MinVcr * Jaaruren / Jaardagen * VerdelerVoorGemLoon, 2)
                         If verjaard > 0 And
                         Leeftijd = Val(Left(WG(X + 13), 2)) Then
-                            MinGrsl = MinVcr * Jaaruren * Fact * VerjaardF(X, "LD")
+                            MinGrsl = MinVcr * Jaaruren / Jaardagen * VerjaardF(X, "LD")
                         End If
                     End If
 
@@ -338,10 +338,10 @@ Partial Module ModBereek
                             MinGrsl = MinVcr / Jaardagen * VerjaardF(X, "LD")
                         End If
                     ElseIf UCase(Left(WG(X + 16), 1)) = "U" Then
-                        MinGrsl = AfrondXDec(MinVcr * Jaaruren * WerkbareSVDagenHuidig * cvPtFact, 2)
+                        MinGrsl = AfrondXDec(MinVcr * Jaaruren / Jaardagen * WerkbareSVDagenHuidig * cvPtFact, 2)
                         If verjaard > 0 And
                         Leeftijd = Val(Left(WG(X + 13), 2)) Then
-                            MinGrsl = MinVcr * VerjaardF(X, "LD")
+                            MinGrsl = MinVcr * Jaaruren / Jaardagen * VerjaardF(X, "LD")
                         End If
                     End If
                 Else
@@ -482,10 +482,10 @@ Partial Module ModBereek
                         End If
 
                     ElseIf UCase(Left(WG(X + 3), 1)) = "U" Then
-                        Fran = AfrondXDec(FraVcr * Jaaruren * WerkbareSVDagenHuidig * cvPtFact, 2)
+                        Fran = AfrondXDec(FraVcr * Jaaruren / Jaardagen * WerkbareSVDagenHuidig * cvPtFact, 2)
                         If verjaard > 0 And
                         Leeftijd = Val(Left(WG(X + 13), 2)) Then
-                            Fran = FraVcr * Jaaruren * VerjaardF(X, "LD")
+                            Fran = FraVcr * Jaaruren / Jaardagen * VerjaardF(X, "LD")
                         End If
                     End If
                 Else
