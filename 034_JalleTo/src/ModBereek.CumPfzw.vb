@@ -423,7 +423,7 @@ Partial Module ModBereek
 
                     Case Else
                         Fase = 1125
-                        VPik = Cum(33, 2) + loonDagen * MaxVPik * XFcum
+                        VPik = (Cum(33, 2) + loonDagen) * MaxVPik * XFcum
                         If verjaard > 0 Then
                             If Leeftijd = Val(Left(WG(WgInh + 13), 2)) Then
                                 Effe = WgInh
