@@ -324,7 +324,7 @@ Partial Module ModBereek
                             If Xfact(Dj) <> 0 Then Deler = Deler + 1
                         End If
                     Next
-                    QxCum = QxCum / Deler
+                    If Deler <> 0 Then QxCum = QxCum / Deler
                 End If
             End If
 
