@@ -30,7 +30,7 @@ Partial Module ModBereek
                 tv = 0
             ElseIf OntslagenVoorPeriode And loonDagen = 0 Then
                 tv = 0
-            ElseIf WG(x + 26).Length > 5 And WG(x + 26).Substring(0, 2) <> "00" Then
+            ElseIf WG(x + 26).Length > 5 AndAlso WG(x + 26).Substring(0, 2) <> "00" Then
                 'nieuwe instroom of wegens schijnconstructie
                 Fase = 404
                 ' Only the first 5 characters of WG(x + 26) are used. The current year is appended
