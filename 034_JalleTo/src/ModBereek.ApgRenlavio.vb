@@ -233,12 +233,6 @@ Partial Module ModBereek
                     EmpDeel = AfrondXDec((Uurverschil * Perc1Em * InhUren * VermenigvuldigHW) / ApgurLoon, 2) * -1
                     Grondslag = Uurverschil
                 End If
-                If DezePeriodeAfwijkendeDagen Then
-                    ' The part-period factor is applied after rounding, and the result is rounded
-                    ' again to 2 decimals.
-                    Grondslag = Math.Round(Grondslag * DezePeriodeAfwijkendeFactor, 2)
-                    EmpDeel = Math.Round(EmpDeel * DezePeriodeAfwijkendeFactor, 2)
-                End If
                 Fase = 46 : If Mid(Emp(94), ConvertToInt32((InhX - 20) / 30), 1) = "1" Then
                     If EmpDeel = 0.0 Then
                         WgDeel = AfrondXDec((Uurverschil * Perc1Wg * InhUren * VermenigvuldigHW) / ApgurLoon, 2)
@@ -255,6 +249,12 @@ Partial Module ModBereek
                         wgGrondslag = Math.Round(wgGrondslag * DezePeriodeAfwijkendeFactor, 2)
                         WgDeel = Math.Round(WgDeel * DezePeriodeAfwijkendeFactor, 2)
                     End If
+                End If
+                If DezePeriodeAfwijkendeDagen Then
+                    ' The part-period factor is applied after rounding, and the result is rounded
+                    ' again to 2 decimals.
+                    Grondslag = Math.Round(Grondslag * DezePeriodeAfwijkendeFactor, 2)
+                    EmpDeel = Math.Round(EmpDeel * DezePeriodeAfwijkendeFactor, 2)
                 End If
             End If
             Fase = 999
