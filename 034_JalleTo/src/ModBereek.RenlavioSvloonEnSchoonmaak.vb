@@ -160,7 +160,7 @@ Partial Module ModBereek
                         Dim XPC As Double = Perc1Em + Perc1Wg
                         ' Same split as the other calculation: the rounded combined amount minus
                         ' the employee part, so no rounding difference remains between the two.
-                        WgDeel = AfrondXDec(GrSlagMax * XPC * UrBetSam, 2) + EmpDeel
+                        WgDeel = AfrondXDec(GrSlagMax * XPC * UrBetSam, 2) + AfrondXDec(GrSlagMax * Perc1Em * UrBetSam * -1, 2)
                     End If
                     wgGrondslag = GrSlagMax
                     If DezePeriodeAfwijkendeDagen Then
