@@ -248,7 +248,7 @@ Partial Module ModBereek
             If ByzDitiw > 0 And UCase(Left(WG(ditpi + 16), 1)) <> "N" Then
                 Fase = 391
                 If Val(WG(ditpi + 23)) = 29 Then
-                    If UCase(Left(WG(ditpi + 4), 1)) = "J" Then
+                    If UCase(Left(WG(ditpi + 16), 1)) = "J" Then
                         If Val(Emp(90)) = 0 Then
                             ByzDitiw = ByzDitiw / 261
                         Else
@@ -276,11 +276,11 @@ Partial Module ModBereek
                         Else
                             DByzuiw = LoonDagen * ByzDitiw * ptfHulp * TVfactDP
                         End If
-                    ElseIf UCase(Left(WG(ditpi + 4), 2)) = "U1" Then
+                    ElseIf UCase(Left(WG(ditpi + 16), 2)) = "U1" Then
                         DByzuiw = Val(SL(15, 2)) * ByzDitiw
-                    ElseIf UCase(Left(WG(ditpi + 4), 2)) = "U2" Then
+                    ElseIf UCase(Left(WG(ditpi + 16), 2)) = "U2" Then
                         DByzuiw = Val(SL(5, 4)) * ByzDitiw
-                    ElseIf UCase(Left(WG(ditpi + 4), 1)) = "T" Then
+                    ElseIf UCase(Left(WG(ditpi + 16), 1)) = "T" Then
                         DByzuiw = ByzDitiw * ptfHulp * TVfactDP
                     End If
                 End If
@@ -302,7 +302,7 @@ Partial Module ModBereek
                 Fase = 616
                 If Val(WG(ditpi + 23)) = 29 Or InStr(WG(ditpi + 2), "U0440") > 0 Then
                     Fase = 6141
-                    If UCase(Left(WG(ditpi + 4), 1)) = "J" Then
+                    If UCase(Left(WG(ditpi + 3), 1)) = "J" Then
                         If Val(Emp(90)) = 0 Then
                             ditit = ditit / 261
                         Else
