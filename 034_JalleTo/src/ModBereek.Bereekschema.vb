@@ -112,14 +112,16 @@ Partial Module ModBereek
                         Wlk(4, i) = Wlk(4, i + 1)
                     Next
                     WlkLaatste -= 1
-                    ' NW is shifted with the lines so NW(i) stays paired with line i of Wlk.
+                    ' NW and UW are shifted with the lines so NW(i) and UW(i) stay paired with line i of Wlk.
                     For i = IndexAutoup To WlkLaatste
                         NW(i) = NW(i + 1)
+                        UW(i) = UW(i + 1)
                     Next
-                    ' After the loop i equals WlkLaatste + 1, so this clears the NW slot left free
+                    ' After the loop i equals WlkLaatste + 1, so this clears the NW and UW slots left free
                     ' at the end. Example: with 5 lines and the car line at 2, WlkLaatste becomes
                     ' 4 and NW(5) is zeroed.
                     NW(i) = 0
+                    UW(i) = 0
                     AvdZmNU = True
                     ByzVerm = "NettoUurloner met Auto"
                 End If
@@ -238,7 +240,7 @@ Partial Module ModBereek
 
             ElseIf AvdZmNU Then 'uurloners met netto bedrag
                 Fase = 39
-                A32RaamNettoBruto(BNNB)
+                A32RaamNettoBruto(BNNBB)
 
                 If sectorBouw Then
                     BepaalUurLoon(False)
@@ -263,7 +265,7 @@ Partial Module ModBereek
 
             ElseIf NW(0) <> 0 And XLL = 0 Then
                 Fase = 40 'nettoloners met netto bedrag
-                A32RaamNettoBruto(BNNB)
+                A32RaamNettoBruto(BNNBB)
 
                 If sectorBouw Then
                     BepaalBterUurloon(False, 2)
