@@ -160,8 +160,8 @@ Partial Module ModBereek
                             ' dit is het code fragment 3 var SoPtProDecl funkt ptf012
                             Dim perDt As Date
                             Dim uitDt As Date
-                            If Date.TryParseExact(PerDatum, "dd/MM/yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, perDt) AndAlso
-                               Date.TryParseExact(Emp(19), "dd/MM/yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, uitDt) Then
+                            If Date.TryParseExact(PerDatum, New String() {"dd/MM/yyyy", "d/M/yyyy"}, CultureInfo.InvariantCulture, DateTimeStyles.None, perDt) AndAlso
+                               Date.TryParseExact(Emp(19), New String() {"dd/MM/yyyy", "d/M/yyyy"}, CultureInfo.InvariantCulture, DateTimeStyles.None, uitDt) Then
                                 If perDt >= uitDt Then opmDistr = False
                             ElseIf PerDatum >= Emp(19) Then
                                 opmDistr = False
