@@ -162,7 +162,7 @@ Partial Module ModBereek
             ElseIf UCase(Left(WG(X + 4), 2)) = "U1" Or UCase(Left(WG(X + 4), 2)) = "U2" Then
                 If Val(WG(X + 11)) = 0 Then
                     FactX = Val(SL(15, 2))
-                    If UCase(Left(WG(X + 3), 2)) = "U2" Then FactX = Val(SL(15, 2)) + Val(SL(15, 4))
+                    If UCase(Left(WG(X + 4), 2)) = "U2" Then FactX = Val(SL(15, 2)) + Val(SL(15, 4))
                     AGH = TerBlok * FactX / JalleToBas.Fact
                 Else
                     AGH = TerBlok * Val(WG(18)) / 5 * AP(7)
@@ -288,7 +288,7 @@ Partial Module ModBereek
 
                 ' Keeps base plus extension within the cap minus the franchise, the same limit
                 ' Fase 41 and 49 give together.
-                If Grondslag > AGH - AGHDeel Then
+                If AGH > 0 AndAlso Grondslag > AGH - AGHDeel Then
                     Grondslag = AGH - AGHDeel
                 End If
             End If
