@@ -109,7 +109,7 @@ Partial Module ModBereek
                                 UUtmp = 1
                             End If
                     End Select
-                    If Val(Emp(93)) = 0 And Val(Emp93orig2) = 0 Then UUtmp = 0
+                    If Val(Emp(93)) = 0 And Val(Emp93orig2) = 0 And Not VolTijd Then UUtmp = 0
                     OorsprUrenTwee = UUfx / 5 * 261 / 4
                 ElseIf Val(Emp(90)) = 4 Then
                     UUtmp = UUfx / 5
@@ -243,7 +243,7 @@ Partial Module ModBereek
             pru = Val(SL(8, 2))
             'Levering uren aan derden: Wel bruto uurloon berekenen 
             Fase = 15
-            If Val(SL(15, 2)) > 0 Then
+            If Val(SL(15, 2)) > 0 And wgem > 0 Then
                 pris = prue / wgem
                 pris = AfrondXDec(pris, 2)
                 ' Only a factor strictly between 0 and 1 is applied, which raises the wage, for
