@@ -344,8 +344,8 @@ Partial Module ModBereek
             Next aa
 
             If DitIsEenUurloner Then
-                ' This takes the first wage component's amount, whichever component matched.
-                EmpUurL = Val(Wlk(2, 1))
+                ' This takes the amount of the wage component that matched.
+                EmpUurL = Val(Wlk(2, aa))
             Else
                 BepaalUurLoon(False)
                 EmpUurL = AfrondXDec(EmpUurL, 2)
