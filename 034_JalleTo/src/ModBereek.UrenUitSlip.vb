@@ -183,7 +183,7 @@ Partial Module ModBereek
             'invoer alleen vast overgenomen uit eventueel de immport-file url
             If UrenImport Then
                 Dim rp As Integer = 0
-                While rp <= UIlaatste And UIlaatste <> 0
+                While rp < UIlaatste And UIlaatste <> 0
                     rp += 1
                     If Val(UI(rp, 2)) = Val(EmpNr) AndAlso Val(WgNr) = Val(UI(rp, 1)) AndAlso Val(UI(rp, 8)) <> 0 Then
                         UUvast = Val(UI(rp, 8))
