@@ -154,7 +154,7 @@ Partial Module ModBereek
                     ' Every matching import row with a nonzero column 8 overwrites UUvast, so the
                     ' last one wins. Employee and group numbers are compared by value, so "0011"
                     ' matches "11".
-                    While (YY <= UIlaatste And UIlaatste <> 0)
+                    While (YY < UIlaatste And UIlaatste <> 0)
                         YY += 1
                         If Val(UI(YY, 2)) = Val(EmpNr) Then
                             If Val(WgNr) = Val(UI(YY, 1)) Then
