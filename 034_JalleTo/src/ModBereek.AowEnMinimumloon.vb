@@ -14,6 +14,7 @@ Partial Module ModBereek
             RechtAowEindMnd = False
             RechtAowPerDatum = False
             RechtAowPerdatumMin2Jaar = False
+            RechtAowPerdatumMin5Jaar = False
             RechtVerlaagWia = False
             Fase = 5
             Fase = 7
