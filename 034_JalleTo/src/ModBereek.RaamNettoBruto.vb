@@ -87,7 +87,7 @@ Public Sub A32RaamNettoBruto(ByVal BNNB As Double)
                 If Geluk = SL(3, 5) Then Promillage -= 0.005
             End While
 
-            Oude = ""
+            Oude = "" : J = 0
             ' Stage 5: approach from below. While the gap is over 0.10, add half the gap to each
             ' line; after that add one cent per round. It ends once the gap is 0.01 or less, or
             ' the net passes the target.
@@ -105,6 +105,7 @@ Public Sub A32RaamNettoBruto(ByVal BNNB As Double)
                         Wlk(2, N) = DoubleToDecs(dbl, 2)
                     End If
                 Next
+                If J = 100 Then Exit While
                 RondjeRaamNettoBruto()
             End While
 
@@ -150,10 +151,10 @@ Public Sub A32RaamNettoBruto(ByVal BNNB As Double)
                         SL(3, 8) = DoubleToDecs(dbl, 2)
                     Else
                         ' Without such a line, the remainder is added to SL(20,3) and the result
-                        ' is written into column 4 of row 20, not column 3.
+                        ' is written back into column 3 of row 20.
                         dbl = Val(SL(20, 3)) + dbl5
                         dbl = AfrondXDec(dbl, 2)
-                        SL(20, 4) = DoubleToDecs(dbl, 2)
+                        SL(20, 3) = DoubleToDecs(dbl, 2)
                         SL(3, 5) = DoubleToDecs(NW(0), 2)
                         dbl = Val(SL(3, 8)) + dbl5 : dbl = AfrondXDec(dbl, 2)
                         SL(3, 8) = DoubleToDecs(dbl, 2)
