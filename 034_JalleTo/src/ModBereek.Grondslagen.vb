@@ -136,7 +136,7 @@ Partial Module ModBereek
                         '   bij ingevulde startdatum 201 ellegale inhoudingen terug zetten op 0 van schoolgaande
                         If Val(Emp(75)) = 1 And Val(SL(i, 1)) - 200 = HCodSch And HCodSch <> 0 Then
                             Fase = 2532
-                            Omschrijving = VervangDeelString(Omschrijving, 5, "00")
+                            Omschrijving = VervangDeelString(Omschrijving, 5, "0")
                         End If
 
                         Fase = 255
