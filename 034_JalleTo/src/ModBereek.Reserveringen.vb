@@ -126,7 +126,7 @@ Partial Module ModBereek
                 WaardePat = Val(WG(18)) / 5
                 ' uren / Week
 
-            ElseIf Val(Emp(90)) = 4 Then 'NB bug
+            ElseIf Val(Emp(90)) = 5 Then
 
                 WaardePat = (Val(WG(18)) / 5) * 261
                 ' uren / Maand
@@ -687,7 +687,7 @@ Partial Module ModBereek
                         ' ResStam(resNr, 27) = "J" makes this reservation raise the insured hours.
                         ' Example: a payout of 230.00 at EmpUurL 18.40 adds 12.50 to SL(5,4),
                         ' SL(15,2) and SL(10,5).
-                        If ResStam(resNr, 27) = "J" Then
+                        If ResStam(resNr, 27) = "J" AndAlso EmpUurL <> 0 Then
 
                             ' SL(10,5) --> Loon over verhoogde uren
                             ' SL(15,2) --> Loon verzekerd Zorg.
