@@ -599,7 +599,7 @@ Partial Module ModBereek
                             End If
 
                             GeneralFunctions.Fase = 28
-                            Z1 = ConvertToInt32(Z / 30)
+                            Z1 = ConvertToInt32((Z - 20) / 30)
 
                             ' Only Z1 values 1 to 9 write into SL(12, 6) to SL(12, 14); higher
                             ' slots write nothing there.
@@ -692,7 +692,7 @@ Partial Module ModBereek
                                 PsHUpt = PsHistUren(InhNr, 0) + InhUren
 
                                 Dim tbu As Boolean = False
-                                If (Dmid Or Dmud) And CheckKaldagenVereist(InhX) Then
+                                If (Dmid Or Dmud) And CheckKaldagenVereist(Z) Then
                                     tbu = True
                                 End If
 
@@ -700,7 +700,7 @@ Partial Module ModBereek
                                 ' sectors the VT hours are replaced below.
                                 BepaalUrenInTijdvak(True, True, tbu)
 
-                                If (Dmid Or Dmud) And CheckKaldagenVereist(InhX) Then
+                                If (Dmid Or Dmud) And CheckKaldagenVereist(Z) Then
                                     'UUvast  bevat nu de uren voor de periode
                                     InhVTUren = UUvast
                                 End If
