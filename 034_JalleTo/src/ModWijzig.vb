@@ -598,10 +598,10 @@ Module ModWijzig
                     Cum(40, 1) = Cum(40, 1) + Val(SL(12, 3))
                 ElseIf Val(Mid(SL(1, 3), 4, 2)) > 6 And Val(Mid(SL(1, 3), 4, 2)) < 10 Then
                     Cum(39, 2) = Cum(39, 2) + Val(SL(5, 1))
-                    Cum(40, 1) = Cum(40, 1) + Val(SL(12, 3))
+                    Cum(40, 2) = Cum(40, 2) + Val(SL(12, 3))
                 ElseIf Val(Mid(SL(1, 3), 4, 2)) > 9 Then
                     Cum(39, 3) = Cum(39, 3) + Val(SL(5, 1))
-                    Cum(40, 1) = Cum(40, 1) + Val(SL(12, 3))
+                    Cum(40, 3) = Cum(40, 3) + Val(SL(12, 3))
                 End If
             End If
             Fase = 36
@@ -1130,9 +1130,9 @@ Module ModWijzig
                 SectorZorg = False
             End If
             SectorPFZW = False
-            ' This loop reads every WG index from 73 to 373. The loops at 1076 read every 30th
-            ' index.
-            For x = 50 To 350
+            ' This loop reads every 30th WG index from 73 to 373. The loops at 1076 also read
+            ' every 30th index.
+            For x = 50 To 350 Step 30
                 Select Case ConvertToInt32(WG(x + 23))
                     Case 404, 402, 103, 226, 228, 297
                         SectorPFZW = True
@@ -1141,7 +1141,7 @@ Module ModWijzig
             Next
             ' SectorTandtechniek is set only when ditJaar is 2018 and is never cleared here.
             If ditJaar = 2018 Then
-                For x = 50 To 350
+                For x = 50 To 350 Step 30
                     If ConvertToInt32(WG(x + 23)) = 117 Then SectorTandtechniek = True : Exit For
                 Next
             End If
