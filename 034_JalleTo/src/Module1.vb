@@ -195,7 +195,7 @@ Module Module1
             Fase = 6
             ' Positions 3 to 5 of SL(2,1) equal to 220 or 221 use a flat rate on table plus
             ' special wage, then exit. The rate is AP(21) for 220 and AP(20) for 221.
-            If SL(2, 1).Substring(2, 3) = "220" Or SL(2, 1).Substring(2, 3) = "221" Then
+            If Mid(SL(2, 1), 3, 3) = "220" Or Mid(SL(2, 1), 3, 3) = "221" Then
                 '
                 ' Berekenen grondslagen
                 '
@@ -524,7 +524,7 @@ Module Module1
                                 LLkorting = 0
                                 JHlpA = 0
                                 If LHbyz < 0 Then
-                                    JHlpA = LHbyz
+                                    JHlpA = -LHbyz
                                     LHbyz = 0
                                 End If
                             End If
@@ -556,7 +556,7 @@ Module Module1
             End If
             ' If the table wage differs from NW(0) by exactly one cent, NW(0) is used instead.
             If Not (NW(0) = 0) Then
-                Dim TestHulp As Double = Val(SL(6, 5)) - NW(0)
+                Dim TestHulp As Double = Math.Round(Val(SL(6, 5)) - NW(0), 2)
                 If TestHulp = 0.01 Or TestHulp = -0.01 Then
                     TABL = NW(0)
                 End If
@@ -954,6 +954,7 @@ Module Module1
             If LHtotal > MaxLHB Then
                 If (LHcel + LH) > MaxLHB Then
                     LH = MaxLHB - LHcel
+                    LHbyz = 0
                     Exit Sub
                 Else
                     LHbyz = MaxLHB - LH - LHcel
