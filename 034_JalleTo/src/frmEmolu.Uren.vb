@@ -121,7 +121,7 @@ Partial Public Class frmEmolu
                     ' That value moves to column 4, and column 2 becomes hours times that value.
                     If Val(Wlk(3, i)) = 0 Then
                         If Val(Guren.Text) = 0 Then
-                            For k As Integer = FG2.CurrentRow.Index + 1 To WlkLaatste + 1
+                            For k As Integer = i To WlkLaatste + 1
                                 Wlk(0, k) = Wlk(0, k + 1)
                                 Wlk(1, k) = Wlk(1, k + 1)
                                 Wlk(2, k) = Wlk(2, k + 1)
@@ -131,6 +131,7 @@ Partial Public Class frmEmolu
                             ' The later rows were shifted up one place, so the list is one row
                             ' shorter.
                             WlkLaatste -= 1
+                            i -= 1
                         Else
                             Wlk(3, i) = Guren.Text
                             Wlk(4, i) = Wlk(2, i)
