@@ -41,8 +41,9 @@ Private Sub FrmEmolu_Activated(sender As Object, e As EventArgs) Handles Me.Acti
                 ' Only this exact text triggers the notice. Clearing it afterwards shows it once,
                 ' and the inner Try keeps a dialog failure away from the error report.
                 If BoodschapTekst = "Uurloon < MinimumUurloon" Then
-                    Dim frmBoodschap As New frmBoodschap
-                    frmBoodschap.ShowDialog(Me)
+                    Using frmBoodschap As New frmBoodschap
+                        frmBoodschap.ShowDialog(Me)
+                    End Using
                     BoodschapTekst = ""
                 End If
             Catch ex As Exception
