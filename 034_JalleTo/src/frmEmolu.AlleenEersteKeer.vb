@@ -1211,9 +1211,9 @@ Partial Public Class frmEmolu
                         Dim date1 As String = ""
                         Dim dagsta As Integer
                         dagsta = 117
-                        If Val(GeneralFunctions.Emp(90)) = 3 Then dagsta = 127
+                        If Val(GeneralFunctions.Emp(90)) = 2 Then dagsta = 127
                         ' Walks the WG(21) period slots 10 characters apart, reading 13 slots when
-                        ' Emp(90) is 3 and 12 otherwise. A slot of "00/00" stands for year end.
+                        ' Emp(90) is 2 and 12 otherwise. A slot of "00/00" stands for year end.
                         ' The walk stops at the first slot ending after WG(28).
                         For i As Integer = 7 To dagsta Step 10
                             date1 = GeneralFunctions.WG(21).Substring(i - 1, 5) & "/" & GeneralFunctions.ditJaar.ToString
