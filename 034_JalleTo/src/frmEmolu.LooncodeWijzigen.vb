@@ -180,7 +180,7 @@ Partial Public Class frmEmolu
             End If
 
             ' An empty quantity is filled in only here.
-            If Fout = 1 And Val(Wlk(2, i)) = 0 And (Val(LK(3, (ConvertToInt32((Wlk(1, i))) - 100))) = 5 Or Val(LK(4, (ConvertToInt32((Wlk(1, i))) - 100))) = 6) Then 'Zyn aantal bereken en/of vullen gebeurtenis
+            If Fout = 1 And Val(Wlk(2, i)) = 0 And (Val(LK(3, (ConvertToInt32((Wlk(1, i))) - 100))) = 5 Or Val(LK(3, (ConvertToInt32((Wlk(1, i))) - 100))) = 6) Then 'Zyn aantal bereken en/of vullen gebeurtenis
                 Fase = 601
                 ' Factors above 0.02 and below 900 multiply the hourly wage, so EmpUurL 20 with
                 ' factor 1.5 gives "30.0000". Factors below 0.02 take the monthly wage. Exactly
