@@ -25,7 +25,7 @@ Partial Module ModBereek
                 End If
             End If
 
-            If SectorID = "053" AndAlso (Val(Emp(90)) = 0 And Not Val(Emp(91)) = 0) Then
+            If SectorID = "053" AndAlso EmpUurL = 0 AndAlso (Val(Emp(90)) = 0 And Not Val(Emp(91)) = 0) Then
                 ' With Emp(91) = 3000, WG(18) = 40 and AP(7) = 261 this gives 36000 / 2088 =
                 ' 17.24. This path returns before the minimum-wage check and the fallbacks.
                 Getal = (Val(Emp(91)) * 12) / ((Val(WG(18)) / 5) * AP(7))
@@ -40,7 +40,7 @@ Partial Module ModBereek
                     ' a J at position 12 or 14 wins.
                     If (Mid(LK(4, ConvertToInt32(Wlk(1, K)) - 100), 12, 1) = "J" Or Mid(LK(4, ConvertToInt32(Wlk(1, K)) - 100), 14, 1) = "J") Then
                         If Val(Wlk(3, K)) Then
-                            EmpUurL = Val(Wlk(2, 1)) / Val(Wlk(3, K))
+                            EmpUurL = Val(Wlk(2, K)) / Val(Wlk(3, K))
                             Exit For
                         ElseIf Val(Wlk(2, K)) > 0 Then
                             EmpUurL = Val(Wlk(2, K))
@@ -134,7 +134,7 @@ Partial Module ModBereek
                         ElseIf Mid(WG(43) & "0000000", 7, 1) = "2" Then
                             EmpUurL = (EmpUurL * 4) / 260 * 5
                         ElseIf Mid(WG(43) & "0000000", 7, 1) = "3" Then
-                            EmpUurL = (EmpUurL / loonDagen) * 5
+                            EmpUurL = If(loonDagen = 0, 0, (EmpUurL / loonDagen) * 5)
                         End If
                     ElseIf Val(Emp(90)) = 4 Then 'Jaar 
                         EmpUurL = EmpUurL * 5
@@ -204,7 +204,7 @@ Foutpunt:
             Call BerekenMinimumUurloon()
             ' Only a wage exactly one cent below the minimum is raised. Lower wages stay as they
             ' are.
-            If EmpUurL = MinimumUurloon - 0.01 Then EmpUurL = MinimumUurloon
+            If Math.Round(EmpUurL, 2) = Math.Round(MinimumUurloon - 0.01, 2) Then EmpUurL = MinimumUurloon
         Catch ex As Exception
             ErModule = "JalleToN - ModBereek - DoeMinimumUurloonCheck"
             ErPres()
