@@ -143,9 +143,9 @@ Module ModSepa
             ' Uses WG(48) when it is neither blank nor "0", otherwise WG(1). The debtor name below
             ' makes the same choice.
             If (GeneralFunctions.WG(48).Trim() <> "" And GeneralFunctions.WG(48) <> "0") Then
-                mRegel = Chr(9) + Chr(9) + Chr(9) + Chr(9) + "<Nm>" + GeneralFunctions.WG(48).Trim() + "</Nm>"
+                mRegel = Chr(9) + Chr(9) + Chr(9) + Chr(9) + "<Nm>" + System.Security.SecurityElement.Escape(GeneralFunctions.WG(48).Trim()) + "</Nm>"
             Else
-                mRegel = Chr(9) + Chr(9) + Chr(9) + Chr(9) + "<Nm>" + GeneralFunctions.WG(1).Trim() + "</Nm>"
+                mRegel = Chr(9) + Chr(9) + Chr(9) + Chr(9) + "<Nm>" + System.Security.SecurityElement.Escape(GeneralFunctions.WG(1).Trim()) + "</Nm>"
             End If
             msXML(miTel) = mRegel
 
@@ -601,9 +601,9 @@ Module ModSepa
                         Diakriet += "Z"
 
                     Else
-                        ' Asc gives the character's code in the system ANSI code page, so which
-                        ' numeric branch matches depends on that code page.
-                        mAscii = Asc(mc)
+                        ' AscW gives the character's Unicode code point, so the numeric branches
+                        ' do not depend on the system code page.
+                        mAscii = AscW(mc)
 
                         If mAscii >= 224 And mAscii <= 229 Or
                         mAscii = 257 Or mAscii = 259 Or mAscii = 261 Then
@@ -797,7 +797,7 @@ Module ModSepa
                         ElseIf mAscii = 230 Then
                             Diakriet += "a"
 
-                        ElseIf mAscii = 156 Then
+                        ElseIf mAscii = 156 Or mAscii = 339 Then
                             Diakriet += "o"
 
                         ElseIf mAscii = 307 Then
@@ -809,7 +809,7 @@ Module ModSepa
                         ElseIf mAscii = 198 Then
                             Diakriet += "A"
 
-                        ElseIf mAscii = 140 Then
+                        ElseIf mAscii = 140 Or mAscii = 338 Then
                             Diakriet += "O"
 
                         ElseIf mAscii = 306 Then
