@@ -86,12 +86,12 @@ Module ModSpaww
             'Voor multiuser hier de data van het laatst geopende bedrijf overzetten naar Gebruiker
 
             If GeneralFunctions.instellingen.multiUser = "199959" Then
-                ' Mirror of the copy in SpawwStart. KnoppenHoofdmenu is copied in at start but not
-                ' copied back here.
+                ' Mirror of the copy in SpawwStart.
                 GeneralFunctions.gebruiker.werkGeverLaatstGeopend = GeneralFunctions.instellingen.werkGeverLaatstGeopend
                 GeneralFunctions.gebruiker.werkGeverVolgorde = GeneralFunctions.instellingen.werkGeverVolgorde
                 GeneralFunctions.gebruiker.werkNemerLaatstGeopend = GeneralFunctions.instellingen.werkNemerLaatstGeopend
                 GeneralFunctions.gebruiker.werkNemerVolgorde = GeneralFunctions.instellingen.werkNemerVolgorde
+                GeneralFunctions.gebruiker.knoppenHoofdmenu = GeneralFunctions.instellingen.KnoppenHoofdmenu
                 GeneralFunctions.gebruiker.startschermInstelling = GeneralFunctions.instellingen.StartSchermInstelling
             End If
 
