@@ -146,6 +146,7 @@ Public Class Frm0WgKies
             ' line, so numbers must be exactly three characters wide. The same holds for Left(…,
             ' 3) in CmdOpen_Click and CmdHist1_Click. Every selection change overwrites
             ' werkGeverLaatstGeopend, including the one made by FillListWerkgevers.
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             SelnoDor.GeneralFunctions.WgNr = lst_Werkgevers.Items(lst_Werkgevers.SelectedIndex).ToString.Substring(0, 3)
             SelnoDor.GeneralFunctions.instellingen.werkGeverLaatstGeopend = SelnoDor.GeneralFunctions.WgNr
 
@@ -347,6 +348,7 @@ Public Class Frm0WgKies
             SelnoDor.GeneralFunctions.Fase = 0
             SelnoDor.GeneralFunctions.ErBnaam = ""
 
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             SelnoDor.GeneralFunctions.WgNr = Microsoft.VisualBasic.Left(lst_Werkgevers.Text, 3)
             ModLA.WgNaam = lst_Werkgevers.Text
             SelnoDor.GeneralFunctions.instellingen.werkGeverLaatstGeopend = SelnoDor.GeneralFunctions.WgNr
@@ -481,6 +483,7 @@ Public Class Frm0WgKies
     ''' </summary>
     Private Sub CmdHist1_Click(sender As Object, e As EventArgs) Handles CmdHist1.Click
         Try
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             SelnoDor.GeneralFunctions.WgNr = Microsoft.VisualBasic.Left(lst_Werkgevers.Text, 3)
             ModLA.WgNaam = lst_Werkgevers.Text
             SelnoDor.GeneralFunctions.instellingen.werkGeverLaatstGeopend = SelnoDor.GeneralFunctions.WgNr
