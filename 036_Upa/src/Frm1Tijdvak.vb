@@ -75,9 +75,8 @@ Public Class Frm1Tijdvak
                 ' "...P41..." this gives "41".
                 n = InStr(22, XLHs(i), "P")
                 q = XLHs(i).Substring(n, 2)
-                ' Codes 40 to 54 are four-week periods (41 to 53 are produced below). strMndken is
-                ' declared outside the loop.
-                If Val(q) > 39 And Val(q) < 55 Then strMndken = " (4w)"
+                ' Codes 40 to 54 are four-week periods (41 to 53 are produced below).
+                If Val(q) > 39 And Val(q) < 55 Then strMndken = " (4w)" Else strMndken = " (Mnd)"
                 q = q & strMndken & " "
                 n = InStr(InStr(XLHs(i), "TKP") + 2, XLHs(i), "T")
                 ' Takes the four characters after the first "T" in the line, past a "TKP".
