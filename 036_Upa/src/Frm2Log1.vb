@@ -643,7 +643,7 @@ Public Class Frm2Log1
                 ' across all rows.
                 Premi = 0
                 PremiRegeling = 0
-                If Val(SL(m, 1)) >= 200 And Val(SL(m, 1)) <= 300 Then 'Premie ER
+                If Val(SL(m, 1)) >= 200 And Val(SL(m, 1)) < 300 Then 'Premie ER
                     preminr = ConvertToInt32(SL(m, 1)) - 200
                     LoonGr1 = LoonGr1 + (Val(SL(m, 3)) * -1)
                     'Premie OK
@@ -672,7 +672,7 @@ Public Class Frm2Log1
                         If Val(SL(m, 10)) > PremieMax(preminr) Then PremieMax(preminr) = Val(SL(m, 10))
                         PremieBetaald(preminr) = True
                     End If 'Premiebetaald
-                ElseIf Val(SL(m, 1)) >= 700 And Val(SL(m, 1)) <= 800 Then 'Uitk+G Premie ER
+                ElseIf Val(SL(m, 1)) >= 700 And Val(SL(m, 1)) < 800 Then 'Uitk+G Premie ER
                     preminr = ConvertToInt32(SL(m, 1)) - 700
                     LoonGr1 = LoonGr1 + Val(SL(m, 3)) 'D.w.z. (m,3). 
                     If PremieBetaald(preminr) = False Then
@@ -876,6 +876,8 @@ Public Class Frm2Log1
             iR = -1
             While iR < 9
                 iR += 1
+                LoonGr1 = 0
+                Premi = 0
                 ' Only ResStam rows 0 to 9 with more than four characters in column 25 and "J" in
                 ' column 1 are used.
                 If Len(Trim(ResStam(iR, 25))) > 4 Then
