@@ -228,7 +228,7 @@ Public Class Frm4Afzender
                     ElseIf UpaVoorPMT Then
                         ' Unlike the other funds, UpaVoorPMT compares and stores the trimmed
                         ' number.
-                        GaNaarSchermLicentiegegevens = LicGeg(34) <> txtUpaRelatienr.Text.Trim
+                        GaNaarSchermLicentiegegevens = GaNaarSchermLicentiegegevens Or LicGeg(34) <> txtUpaRelatienr.Text.Trim
                         LicGeg(34) = txtUpaRelatienr.Text.Trim
                     End If
                     ' Licence data is written once, and only if a field actually changed.
@@ -259,10 +259,10 @@ Public Class Frm4Afzender
                         SchrijfWg = True
                     End If
                     Fase = 16
-                    ' Pads WG(40) with "0" to at least 35 characters so that Substring(33, 1)
+                    ' Pads WG(40) with "0" to at least 50 characters so that Substring(33, 1)
                     ' below cannot throw. Reads use 0-based indexes 33 and 49; the writes pass 34
                     ' and 50 for the same flags.
-                    Do While WG(40).Length < 35
+                    Do While WG(40).Length < 50
                         WG(40) &= "0"
                     Loop
                     If OptInz0.Checked Then
@@ -277,9 +277,8 @@ Public Class Frm4Afzender
                         End If
                     End If
                     ' Both flag reads pad with Space(50), so a WG(40) shorter than 50 characters
-                    ' yields a space at index 49, which is neither "0" nor "1". For example, right
-                    ' after padding to 35 characters neither branch runs and the via-LIS choice is
-                    ' not stored.
+                    ' would yield a space at index 49, which is neither "0" nor "1". After the
+                    ' padding above, index 49 holds "0" when no flag was stored yet.
                     If chkViaLis.Checked And (WG(40) & Space(50)).Substring(49, 1) = "0" Then
                         WG(40) = VervangDeelString(WG(40), 50, "1")
                         SchrijfWg = True
@@ -582,6 +581,8 @@ Public Class Frm4Afzender
                 ElseIf UpaVoorCAP Then
                     lblAGHLis.Text = "U dient in het portaal van Capgemini aan te geven dat deze klant via LogiSal-LIS ingediend wordt."
                 End If
+            Else
+                lblAGHLis.Visible = False
             End If
         Catch ex As Exception
             ErModule = "UPA - - FrmAfzender - chkViaLis_CheckStateChanged"
