@@ -69,8 +69,8 @@ Partial Public Class Frm5Log3
             Oude = xUpaRelatie.Trim
             ' Leading zeros are stripped, but the loop stops once one character or none is left,
             ' so "0005" becomes "5", "000" becomes "0" and a lone "0" becomes empty. An empty
-            ' relation number throws here and ends the header early.
-            Do While Oude.Substring(0, 1) = "0"
+            ' relation number stays empty.
+            Do While Oude.StartsWith("0")
                 Oude = Oude.Substring(1)
                 If Oude.Length < 2 Then Exit Do
             Loop
