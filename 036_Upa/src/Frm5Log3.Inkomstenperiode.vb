@@ -187,7 +187,7 @@ Partial Public Class Frm5Log3
                 CdAardArbVerh = AardArbeidsverhouding(Emp(40))
                 ' A two-character code with a leading zero loses it, e.g. "05" becomes "5".
                 ' Single-character and other codes stay as they are.
-                If CdAardArbVerh.Substring(0, 1) = "0" And CdAardArbVerh.Length = 2 Then CdAardArbVerh = CdAardArbVerh.Substring(1)
+                If CdAardArbVerh.Length = 2 AndAlso CdAardArbVerh.Substring(0, 1) = "0" Then CdAardArbVerh = CdAardArbVerh.Substring(1)
                 ' 2020 Mogelijk Aard arbeidsverhouding in loon overnemen.
                 Oude = AardArbeidsverhouding(DivCod(1, employeeNo, Gtv).Substring(28, 2))
                 ' Val compares numerically, so "5" and "05" count as equal. An empty code from the
@@ -300,7 +300,7 @@ Partial Public Class Frm5Log3
                 CdAardId = ConvertToInt32(Emp(70))      ' 20220916 wnp
                 Oude = IntegerToString(CdAardId)
                 If Oude = "11" Or Oude = "13" Or Oude = "15" Or Oude = "17" Or Oude = "18" Then
-                    If CodeCao.Trim = "" Then
+                    If Trim(Emp(45)) = "" Then
                         LTe = "FATAAL: CAO code is niet gevuld. Hierop wordt vanaf medio 2019 afgekeurd. Ga naar Wg > Diversen of Werknemer > Sociaal. "
                         LL.Items.Add(LTe)
                         FataalFout = True
