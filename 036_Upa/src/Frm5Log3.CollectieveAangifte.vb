@@ -182,9 +182,8 @@ Partial Public Class Frm5Log3
 
                     Dim worden As String = RelatienummerInWg
                     ' Strips leading zeros but stops once one character is left, so "000123"
-                    ' becomes "123" and "0000" becomes "0". An empty relation number throws here
-                    ' and ends in the error handler.
-                    Do While worden.Substring(0, 1) = "0"
+                    ' becomes "123" and "0000" becomes "0". An empty relation number stays empty.
+                    Do While worden.StartsWith("0")
                         worden = worden.Substring(1)
                         If worden.Length < 2 Then Exit Do
                     Loop
@@ -200,7 +199,7 @@ Partial Public Class Frm5Log3
                     Dim _REGvariant As String = ""
                     Dim hyfen1 As Integer = InStr(_REGELING, "-")
                     Dim hyfen2 As Integer = InStr(hyfen1 + 1, _REGELING, "-")
-                    Dim hyfen3 As Integer = InStr(hyfen2 + 1, _REGELING, "-")
+                    Dim hyfen3 As Integer = If(hyfen2 > 0, InStr(hyfen2 + 1, _REGELING, "-"), 0)
 
                     If hyfen3 > 0 Then
                         ' Text between the first and third hyphen becomes the scheme mark, and
