@@ -28,9 +28,9 @@ Partial Public Class Frm5Log3
             Fase = 1206
             Dim BSN As String = PuntenWeg(Emp(9))
             Oude = BSN
-            ' Substring throws on an empty BSN, and the catch then ends this block early. A
+            ' An empty BSN passes this check without an error. A
             ' leading 8 or 9 sets FataalFout, but the number is still written below.
-            If Oude.Substring(0, 1) = "8" Or Oude.Substring(0, 1) = "9" Then    'Bsn mag niet beginnen met 8 of 9.
+            If Strings.Left(Oude, 1) = "8" Or Strings.Left(Oude, 1) = "9" Then    'Bsn mag niet beginnen met 8 of 9.
                 LTe = "BSN mag niet beginnen met 8 of 9. Dit wordt vanaf 2021 afgekeurd." & Oude
                 FataalFout = True
                 LL.Items.Add(LTe) : Pft = Pft + 1
@@ -175,7 +175,7 @@ Partial Public Class Frm5Log3
                 Oude = Emp(26).Trim
                 ' Only the first address of a semicolon-separated list is written. A leading
                 ' semicolon (InStr = 1) leaves the string whole.
-                If InStr(Emp(26).Trim, ";") > 1 Then Oude = Emp(26).Substring(0, (InStr(Emp(26).Trim, ";") - 1))
+                If InStr(Emp(26).Trim, ";") > 1 Then Oude = Emp(26).Trim.Substring(0, (InStr(Emp(26).Trim, ";") - 1))
                 ModLA.X = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab
                 ModLA.X = ModLA.X & "<Email>" & Oude & "</Email>"
                 myStreamWriter.WriteLine(ModLA.X)
