@@ -82,7 +82,7 @@ Partial Public Class Frm5Log3
                 ' first and third dash is VerlofPC and the uppercased rest is VerlMet. A code with
                 ' no dash is used whole.
                 ZZ1 = InStr(ZZ + 1, ProductCode, "-")
-                Dim ZZ2 As Int32 = InStr(ZZ1 + 1, ProductCode, "-")
+                Dim ZZ2 As Int32 = If(ZZ1 > 0, InStr(ZZ1 + 1, ProductCode, "-"), 0)
                 If ZZ2 > 0 Then
                     VerlofPC = ProductCode.Substring(ZZ, ZZ2 - ZZ - 1)
                     VerlMet = ProductCode.Substring(ZZ2).ToUpper
@@ -111,6 +111,7 @@ Partial Public Class Frm5Log3
                 GeneralFunctions.Fase = 195
                 PremieTotaal = GeneralFunctions.AfrondXDec(PA(ProductCodeNu, 1, EmpT, gewenstTijdvakNo), 2)
                 PremieWnemer = GeneralFunctions.AfrondXDec(PA(ProductCodeNu, 6, EmpT, gewenstTijdvakNo), 2)
+                PremieGrondslag = GeneralFunctions.AfrondXDec(PA(ProductCodeNu, 3, EmpT, gewenstTijdvakNo), 2)
                 '---------------------------------------
                 '      bepaling RegelingLoon 
                 Dim HulpLoon = RegLn(EmpT, gewenstTijdvakNo)
@@ -130,8 +131,8 @@ Partial Public Class Frm5Log3
                         ProdLn = PA(ProductCodeNu, 2, EmpT, gewenstTijdvakNo)
                     End If
                 ElseIf SectorGrafi And Val(GeneralFunctions.Emp(57)) <> 0 Then
-                    ' PremieGrondslag is only assigned further down the loop. Here it still holds
-                    ' the previous product code's value, or 0 on the first pass.
+                    ' PremieGrondslag holds this product code's column 3 base here, before the
+                    ' fallbacks further down the loop are applied.
                     If GewerkteUren(employeeNo, gewenstTijdvakNo) = 0 And PremieTotaal = 0 And PremieGrondslag = 0 And GeneralFunctions.sociaalInformatie.invloedVerzekeringsPlicht = 4 Then
                         ProdLn = 0
                     ElseIf Val(GeneralFunctions.Emp(90)) = 0 Then
@@ -394,9 +395,8 @@ Partial Public Class Frm5Log3
                     GeneralFunctions.Fase = 2072
                     Dim LRelNr As String = RelatienummerInWg.Trim
                     ' Leading zeros are stripped but at least one character is kept. "0012"
-                    ' becomes "12" and "000" becomes "0". An empty relation number throws on
-                    ' Substring.
-                    Do While LRelNr.Substring(0, 1) = "0"
+                    ' becomes "12" and "000" becomes "0". An empty relation number stays empty.
+                    Do While LRelNr.StartsWith("0")
                         LRelNr = LRelNr.Substring(1)
                         If LRelNr.Length < 2 Then Exit Do
                     Loop
