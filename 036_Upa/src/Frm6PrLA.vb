@@ -1754,7 +1754,7 @@ Public Class Frm6PrLA
             If Z3 > 0 Then Oude = Mid(Ber(Z3), P1, P2 - P1) Else Oude = "Geen tijdvak gevonden."
             myWGgv(8, 0) = "Datum eind tijdvak"
             myWGgv(8, 2) = Oude
-            TijdvakNaam = myWGgv(6, 2) & " tm " & myWGgv(7, 2)
+            TijdvakNaam = myWGgv(7, 2) & " tm " & myWGgv(8, 2)
 
 
             Fase = 39
@@ -1962,9 +1962,9 @@ Public Class Frm6PrLA
             If Microsoft.VisualBasic.Right(Xom, 1) <> "\" Then Xom &= "\"
             ErBnaam = "Kopieer " & Pad & WgNr & "\upaxml.tmp naar " & Xom & XKenmerk & ".xml"
             Try
-                ' Always copies the temporary file, also for a history declaration. A failed copy
-                ' restores the buttons and leaves the form open.
-                FileCopy(Pad & WgNr & "\upaxml.tmp", Xom & XKenmerk & ".xml")
+                ' Copies the history file for a history declaration, otherwise the temporary file. A
+                ' failed copy restores the buttons and leaves the form open.
+                FileCopy(If(VanHist, AangifteZien, Pad & WgNr & "\upaxml.tmp"), Xom & XKenmerk & ".xml")
             Catch ex As Exception
                 MessKop = "Fout "
                 MessBody = "Het opslaan in " & Xom & XMLopslag & " is niet gelukt. Controleer het adres en de naam.  Eventueel kunt u de XML opslaan via 1 van de knoppen Opslaan. "
