@@ -128,7 +128,7 @@ Public Class Methods
         Next
 
         'xmlElement zit tussen vbtabs en newline
-        Dim xmlElement As String = $"{tabs}<{name}>{value}</{name}>"
+        Dim xmlElement As String = $"{tabs}<{name}>{System.Security.SecurityElement.Escape(value)}</{name}>"
         sw.WriteLine(xmlElement)
     End Sub
 
