@@ -376,7 +376,7 @@ Module ModLA
                 UpaVoorPMT = True
             Else
                 MessBody = "Geen koppeling gevonden. Geef aan voor welke instantie: " & Environment.NewLine
-                MessBody = MessBody & "1 = ZW  2 = PGB  3 = AGH  4 = AZL 5 = TKP  6 = CEN  7 = SAG  8 = CAP  9 = PMT"
+                MessBody = MessBody & "1 = ZW  2 = PGB  3 = AGH  4 = AZL 5 = TKP  6 = CEN  7 = SAG  8 = CAP"
                 If ShowUpaPmt() Then MessBody = MessBody & "  9 = PMT"
 
                 MessKop = "LogiSal UPA"
@@ -695,8 +695,8 @@ Module ModLA
                     ' splits that field.
                     Dim BBcs As String() = sr.ReadLine.Replace("""", "").Split(","c)
                     ' Each line must have at least three comma-separated fields, otherwise the
-                    ' error handler runs. BBcLaatste becomes one less than the number of lines
-                    ' read, so the last row stored is not counted.
+                    ' error handler runs. BBcLaatste leaves out the last line, the end marker
+                    ' (as "0,einde,0" in bouwberoepcodes.fix).
                     n = n + 1 : BBc(n, 0) = BBcs(0) : BBc(n, 1) = BBcs(1) : BBc(n, 2) = BBcs(2)
                 End While
             End Using : BBcLaatste = n - 1
