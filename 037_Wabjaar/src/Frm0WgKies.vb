@@ -126,6 +126,7 @@ Public Class Frm0WgKies
     ''' </summary>
     Private Sub List1_SelectedIndexChanged() Handles lst_Werkgevers.SelectedIndexChanged
         Try
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             If instellingen.multiUser = "199959" Then
                 Dim toegang As Boolean = True
                 If lst_Werkgevers.Text.Substring(0, 3) = gebruiker.administratieBlocked1 Then
@@ -246,8 +247,8 @@ Public Class Frm0WgKies
                 Using sReader As StreamReader = New StreamReader(ErBnaam)
                     Do Until sReader.EndOfStream
                         velden = sReader.ReadLine.Split(CChar(";"))
+                        If i >= 500 Then Exit Do
                         i += 1
-                        If i > 500 Then Exit Do
                         FoutLA(i, 0) = velden(0)
                         FoutLA(i, 1) = velden(1)
                         FoutLA(i, 2) = velden(2)
