@@ -548,8 +548,14 @@ Public Class Frm3Log2
             PrAWfHz(0, EmpX, IPX) = 0
             AantVerlU(0, EmpX, IPX) = 0
             AantUitzU(0, EmpX, IPX) = 0
+            If CtrctUrenPWkAll(0, EmpX, IPX) > 0 Then
+                If Kaldagen(EmpX, IPX) <> AtvKaldagen Then
+                    Weging(EmpX) -= Kaldagen(EmpX, IPX) / 7
+                Else
+                    Weging(EmpX) -= CUfactor
+                End If
+            End If
             Kaldagen(EmpX, IPX) = 0
-            Weging(EmpX) = 0
             CtrctUrenPWkLg(0, EmpX, IPX) = 0
             CtrctUrenPWkAll(0, EmpX, IPX) = 0
             For xD As Integer = 1 To 366
@@ -874,7 +880,7 @@ Public Class Frm3Log2
                             Continue For
                         End If
 
-                        If Mid(Ber(Z1), P1, P2 - P1) = ditjaar.ToString & "-12-31" Then JaarKlaar = True
+                        If Mid(Ber(Z2), P1, P2 - P1) = ditjaar.ToString & "-12-31" Then JaarKlaar = True
 
                         PerX = 99
 
@@ -1665,7 +1671,7 @@ Public Class Frm3Log2
                     bsnL += 1
                     ' The first ten characters of SofiDex, trimmed, leave the BSN that comes
                     ' before " E".
-                    Bsn(bsnL, 1) = SofiDex(EmpXX).Substring(0, 10).Trim
+                    Bsn(bsnL, 1) = (SofiDex(EmpXX) & "          ").Substring(0, 10).Trim
                     Bsn(bsnL, 2) = WgNr
                     Bsn(bsnL, 3) = EmpXX.ToString
                     Bsn(bsnL, 4) = NaamDex(EmpXX)
