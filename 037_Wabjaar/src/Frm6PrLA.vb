@@ -377,6 +377,7 @@ Public Class Frm6PrLA
                         Vulww = True
                         ww = FrmWw.txtWw.Text.Trim
                     End If
+                    FrmWw.Dispose()
                 End If
 
                 If Vulww Then
@@ -465,6 +466,7 @@ Public Class Frm6PrLA
                     Vulww = True
                     ww = FrmWw.txtWw.Text.Trim
                 End If
+                FrmWw.Dispose()
             End If
 
 
