@@ -516,8 +516,7 @@ Module ModLA
 
     ''' <summary>
     ''' Collects the XLH files in the employer folder whose names are longer than 30 characters and
-    ''' carry "LA" at positions 17-18. XLHs holds at most 100 names. More matches raise an error
-    ''' that is reported and leaves XLHlaatste at 0.
+    ''' carry "LA" at positions 17-18. XLHs is enlarged when more names match than it can hold.
     ''' </summary>
     Public Sub Indexeer()
         Try
@@ -530,6 +529,7 @@ Module ModLA
                 If BestandsNaam <> "." And BestandsNaam <> ".." Then
                     If UCase(Right(BestandsNaam, 3)) = "XLH" AndAlso Len(BestandsNaam) > 30 AndAlso Mid(BestandsNaam, 17, 2) = "LA" Then
                         wg1a = wg1a + 1
+                        If wg1a > UBound(XLHs) Then ReDim Preserve XLHs(wg1a + 99)
                         XLHs(wg1a) = BestandsNaam
                     End If
                 End If
