@@ -165,6 +165,7 @@ Partial Public Class frmWgMut
             ' wins. On False, werkNemerNummer still holds the last employee tried.
             For emp As Int32 = 1 To SelnoDor.GeneralFunctions.EmpLaatste
                 werkNemerNummer = SelnoDor.GeneralFunctions.EmpDex(emp).Substring(0, 4)
+                boekingTeller = 0
                 Dim slipBestand As String = SelnoDor.GeneralFunctions.Pad & SelnoDor.GeneralFunctions.WgNr & "\" & SelnoDor.GeneralFunctions.WgNr & "SL" & werkNemerNummer & ".dat"
 
                 If SelnoDor.GeneralFunctions.LeesSlipFile(SelnoDor.GeneralFunctions.WgNr, werkNemerNummer) = True Then
@@ -304,7 +305,7 @@ Partial Public Class frmWgMut
         End Try
     End Sub
 
-    Private Sub SStab2_TabIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SStab2.TabIndexChanged
+    Private Sub SStab2_TabIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SStab2.SelectedIndexChanged
         Try
             ' Switching tabs resets all three values to 1. Each grid's GotFocus resets only its
             ' own.
