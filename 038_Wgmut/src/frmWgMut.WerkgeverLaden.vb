@@ -249,9 +249,10 @@ Partial Public Class frmWgMut
             End If
             ' This runs last, so the year decides the UVI fields and overrides whatever the sector
             ' branches set. A non-numeric ditJaar throws and ends up in the Catch.
-            MebUvi.Visible = Convert.ToInt32(ditJaar) < 2024
-            lblUvi.Visible = MebUvi.Visible
-            CmdF1An.Visible = MebUvi.Visible
+            Dim toonUvi As Boolean = Convert.ToInt32(ditJaar) < 2024
+            MebUvi.Visible = toonUvi
+            lblUvi.Visible = toonUvi
+            CmdF1An.Visible = toonUvi
 
         Catch ex As Exception
             ErModule = "WG(dn) - FrmWgMut - LadenFormLoadDeel2"
