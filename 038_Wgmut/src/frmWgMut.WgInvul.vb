@@ -226,9 +226,10 @@ Partial Public Class frmWgMut
          GeneralFunctions.Fase = 15
          txtZoeknaam.Text = GeneralFunctions.WG(32)
          ' Values shorter than 2 characters are replaced by "00" in WG(33) itself.
-         If Len(GeneralFunctions.WG(33)) < 2 Then GeneralFunctions.WG(33) = "00"
+         Dim PolisKort As Boolean = Len(GeneralFunctions.WG(33)) < 2
+         If PolisKort Then GeneralFunctions.WG(33) = "00"
          GIntPolis.Text = Microsoft.VisualBasic.Left(GeneralFunctions.WG(33), 2)
-         If GeneralFunctions.WG(33) = "" Then
+         If PolisKort Then
             If Val(GeneralFunctions.WG(73)) = 176 Then
                GIntPolis.Text = "01"   'agrarisch
             ElseIf Val(GeneralFunctions.WG(73)) = 117 Then
