@@ -310,8 +310,7 @@ Partial Public Class frmWgMut
                 CD1.Filter = "All Files (*.*)|*.*|Text Files(*.txt)|*.txt|Batch Files (*.bat)|*.bat|XML Files (*.xml)|*.xml"
             End If
             CD1.FilterIndex = 1
-            CD1.ShowDialog()
-            txtBestand.Text = CD1.FileName
+            If CD1.ShowDialog() = DialogResult.OK Then txtBestand.Text = CD1.FileName
         Catch ex As Exception
             ErModule = "WG(dn) - FrmWgMut - CmdZA_click"
             ErPres()
@@ -329,7 +328,7 @@ Partial Public Class frmWgMut
             DoelPad = txtPdfOpslag.Text
 
             If Trim(DoelPad) = "" Then DoelPad = Strings.Left(Pad, 2) & "\"
-            FolderBrowserDialog1.SelectedPath = txtPdfOpslag.Text
+            FolderBrowserDialog1.SelectedPath = DoelPad
 
             FolderBrowserDialog1.ShowDialog()
             ' On cancel the dialog keeps the path it was given, so the current folder stays.
