@@ -44,9 +44,8 @@ Partial Public Class frmWgMut
 
                     ' The reservation flag is the first character of Emp(111 + selected
                     ' reservation); the rest of the field is kept. For example, index 2 writes
-                    ' Emp(113). An empty field throws here, which ends the loop with the earlier
-                    ' employees already written.
-                    Emp(111 + ComRes.SelectedIndex) = "N" + Emp(111 + ComRes.SelectedIndex).Substring(1)
+                    ' Emp(113). An empty field becomes the flag alone.
+                    Emp(111 + ComRes.SelectedIndex) = "N" + Microsoft.VisualBasic.Mid(Emp(111 + ComRes.SelectedIndex), 2)
 
                     Call SchrijfEmpStam()
                 Next
@@ -76,7 +75,7 @@ Partial Public Class frmWgMut
                     btn_ZetAanBijEmps.Text = EmpNr
                     Call LeesEmpStam()
 
-                    Emp(111 + ComRes.SelectedIndex) = "J" + Emp(111 + ComRes.SelectedIndex).Substring(1)
+                    Emp(111 + ComRes.SelectedIndex) = "J" + Microsoft.VisualBasic.Mid(Emp(111 + ComRes.SelectedIndex), 2)
 
                     Call SchrijfEmpStam()
                 Next
@@ -137,6 +136,7 @@ Partial Public Class frmWgMut
                 quitingApplication = False
                 CloseKomtVan = "SectorWijzigen"
                 Me.Close()
+                Exit Sub
             ElseIf Antw = DialogResult.No Then
                 ' Geen logica
             Else
@@ -266,7 +266,7 @@ Partial Public Class frmWgMut
                     End If
                 Next
                 Fase = 183
-                If verzMI <> "" Then
+                If verzMI <> "" And regel <= 950 Then
                     Fase = 193
                     Fase = 193
                     InhNr = inhTeller
