@@ -386,6 +386,8 @@ Public Class FrmWgPrint
 
         Catch ex As Exception
             ErModule = "WG(dn) - FrmWgPrint - CmdPrint_Click"
+            Me.Cursor = Cursors.Default
+            cmdPrint.Enabled = True
             ErPres()
         End Try
     End Sub
@@ -409,6 +411,8 @@ Public Class FrmWgPrint
 
         Catch ex As Exception
             ErModule = "WG(dn) - FrmWgPrint - CmdSetup_Click"
+            Me.Cursor = Cursors.Default
+            cmdSetup.Enabled = True
             ErPres()
         End Try
     End Sub
