@@ -106,8 +106,7 @@ Partial Public Class frmAdvanced
             LstGrtBalans.SelectedIndex = ConvertToInt32(WG(60 + InhNr * 30))
             Fase = 14
             ' The age range must be exactly 4 characters: "1823" means 18 to 23, and "18AG" means
-            ' from 18 with ChkAG checked. Any other length clears GLeeftVan and ChkAG but leaves
-            ' GLeeftTM as it was.
+            ' from 18 with ChkAG checked. Any other length clears GLeeftVan, GLeeftTM and ChkAG.
             If Len(WG(63 + InhNr * 30)) = 4 Then
                 GLeeftVan.Text = Strings.Left(WG(63 + InhNr * 30), 2)
                 If UCase(Strings.Right(WG(63 + InhNr * 30), 2)) = "AG" Then
@@ -119,6 +118,7 @@ Partial Public Class frmAdvanced
                 End If
             Else
                 GLeeftVan.Text = ""
+                GLeeftTM.Text = ""
                 ChkAG.Checked = False
             End If
             Fase = 15
@@ -218,7 +218,7 @@ Partial Public Class frmAdvanced
             Oude = WG(52 + InhNr * 30) + "   "
             ' RENLAVIO forces period calculation and locks the choice. This runs after the slot 62
             ' selection, so it overrides that selection.
-            If Oude.Substring(0, 3) = "RENLAVIO" Then
+            If Strings.Left(Oude, 8) = "RENLAVIO" Then
                 OptRekenMethode0.Checked = True
                 FraRM.Enabled = False
                 OptRekenMethode0.Enabled = False
