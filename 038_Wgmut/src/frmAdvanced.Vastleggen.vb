@@ -47,7 +47,7 @@ Partial Public Class frmAdvanced
                     Fase = 63
                     ' When the first string is too short, both date-rate strings start again from
                     ' the zero template.
-                    If Len(WG(76 + InhNr * 30)) < 52 Then
+                    If Len(WG(76 + InhNr * 30)) < 51 Then
 
                         WG(76 + InhNr * 30) = "00/00=WG00.0000=EM00.0000=cpmWG00.0000=cpmEM00.0000"
                         WG(77 + InhNr * 30) = "00/00=WG00.0000=EM00.0000=cpmWG00.0000=cpmEM00.0000"
