@@ -141,7 +141,7 @@ Partial Public Class frmAdvanced
             Fase = 0 : ErBNaam = ""
             ' Column 0 of LvpZien holds the fund code that is stored; column 1 holds the text that
             ' btnZoek searches.
-            WG(73 + InhNr * 30) = LvpZien(LstLVP.SelectedIndex, 0)
+            If LstLVP.SelectedIndex >= 0 Then WG(73 + InhNr * 30) = LvpZien(LstLVP.SelectedIndex, 0)
         Catch ex As Exception
             ErModule = "WgMut - frmAdvanced - LstLvp-LostFocus"
             ErPres()
