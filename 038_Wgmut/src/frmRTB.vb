@@ -39,10 +39,11 @@ Public Class frmRTB
             ErBnaam = Pad & WgNr & "\" & WgNr & "TE.DAT"
             Fase = 801
             Try
-                ' A missing or non-RTF file is ignored here, so the notes simply start empty.
+                ' A missing file is ignored here, so the notes simply start empty; a non-RTF file is loaded as plain text.
                 RTB.LoadFile(ErBnaam)
             Catch ex As Exception
                 Err.Clear()
+                If System.IO.File.Exists(ErBnaam) Then RTB.LoadFile(ErBnaam, RichTextBoxStreamType.PlainText)
             End Try
 
         Catch ex As Exception
