@@ -37,7 +37,7 @@ Partial Public Class frmWgMut
                     BHP(8) = "0"
                 Case "SYNTESS"
                     BHP(4) = "0"
-                    BHP(9) = "0"
+                    BHP(5) = "0"
                     BHP(6) = "0"
                     BHP(7) = "0"
                     BHP(8) = "0"
