@@ -126,7 +126,7 @@ Partial Public Class frmWgMut
                 ChkFranUren.Checked = False
             End If
 
-            Fase = 33
+            Fase = 36
             If ResStam(ResNr, 29) = "J" Then
                 ChkAutoVrijval.Checked = True
             Else
