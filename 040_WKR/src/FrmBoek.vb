@@ -165,6 +165,8 @@ Public Class FrmBoek
             GBedrag.Visible = True
             TxtTekst.Visible = True
             CmdGo.Visible = True
+            CmdNw.Enabled = False
+            CmdDel.Enabled = False
             ' zet de vlag
             BezigMetWijzig = True
             ' wijzig is ook new maar dan de bestaande, dus
@@ -311,9 +313,9 @@ Public Class FrmBoek
         Try
             Fase = 0
             ErBnaam = ""
-            ' Keeps Z in step with the selection. This also holds while an edit is open, so a
-            ' click in the list then moves the target of the save.
-            Z = LL.SelectedIndex
+            ' Keeps Z in step with the selection, except while an edit is open, so a click in
+            ' the list then does not move the target of the save.
+            If Not BezigMetWijzig Then Z = LL.SelectedIndex
         Catch ex As Exception
             ErModule = "WKR - FrmBoek - LL_SelectedIndexChanged"
             ErPres()
@@ -357,6 +359,7 @@ Public Class FrmBoek
             CmdExit.Enabled = False
             cmdReset.Enabled = False
             Fase = 856    ' voor nieuwe semt rekening
+            BezigMetWijzig = False
             MebPerDatum.Focus()
         Catch ex As Exception
             ErModule = "WKR - FrmWkrBoek - Sub DoeNieuwe"
@@ -381,6 +384,7 @@ Public Class FrmBoek
                 MsgBox("Selecteer svp een regel", vbOKOnly, "LogiSal WKR")
                 Exit Sub
             End If
+            If BezigMetWijzig Then Exit Sub
             Z = LL.SelectedIndex
             'Boekingen verschuiven 
             For I As Integer = (Z + 11) To BoeT
