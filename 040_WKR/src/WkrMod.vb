@@ -84,14 +84,16 @@ Module WkrMod
             End Using
             LvpLaatste = lvpt
         Catch ex As Exception
-            ' After any read failure the count is 0, so the following write produces a file with
-            ' no bookings.
+            ' After any read failure the count is 0. A new empty file is written only when none
+            ' exists yet.
             BoeT = 0
             MessKop = "LogiSal WKR"
             MessBody = "Fout bij lezen WKR bestand van deze werkgever. Of bestand niet gevonden. Nieuw bestand wordt gemaakt en u kunt wel verder. Wg=" & WgNr
 
             Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            SchrijfWkr(WgNr)
+            If Not File.Exists(Pad & WgNr & "\" & WgNr & "WKR.DAT") Then
+                SchrijfWkr(WgNr)
+            End If
 
         End Try
 
