@@ -299,6 +299,7 @@ Public Class frmWgKies
         'Doel:      Openen administratie.
         '-------------------------------------------------------------------------------------------------
         Try
+            If lst_WerkGevers.SelectedIndex < 0 Then Exit Sub
             Fase = 3
             If instellingen.multiUser = "199959" Then
 
