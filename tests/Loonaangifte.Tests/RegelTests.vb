@@ -73,4 +73,25 @@ Public Class RegelTests
         Assert.Contains(Gezien, Function(g) g.Contains("IBAN van de werkgever is niet geldig"))
         Assert.Empty(Directory.GetFiles(Pad).Where(Function(f) Path.GetFileName(f).ToLower.StartsWith("sepa")))
     End Sub
+
+    <Fact>
+    Public Sub Bedrag_EenRestjeVanAftrekkenWordtNul()
+        MaakWerkgever()
+        Assert.Equal("0.00", ModLA.Mooigetal(0.3 - 0.1 - 0.2))
+    End Sub
+
+    <Fact>
+    Public Sub LegeBsn_KeurtDeAangifteAf()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "EM0001.dat", 9, "")
+        MetAntwoorden(Sub()
+                          Start().CmdOpen.PerformClick()
+                          Wacht(Function() Open(Of Frm1Tijdvak)() IsNot Nothing)
+                          Open(Of Frm1Tijdvak)().lstTV.SelectedIndex = 1
+                          Open(Of Frm1Tijdvak)().CmdSnel.PerformClick()
+                          Wacht(Function() Gezien.Any(Function(g) g.Contains("fatale fouten")))
+                      End Sub)
+        Assert.True(ModLA.FataalFout)
+        Assert.Contains(Gezien, Function(g) g.Contains("Het xml-bestand kan NIET worden gemaakt"))
+    End Sub
 End Class
