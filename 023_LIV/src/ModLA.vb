@@ -312,8 +312,8 @@ Module ModLA
             ' as 1E-05 gives "0.00".
             If InStr(gz, "E") > 0 Then
                 negatief = False
-                If Val(gz) < 0 Then negatief = True
-                gw = DoubleToString(Math.Abs(Int(Val(gz) * 100)))
+                If Fix(invoer * 100) < 0 Then negatief = True
+                gw = DoubleToString(Math.Abs(Fix(invoer * 100)))
                 If Val(gw) >= 100 Then
                     gw = Left(gw & "     ", 3) & "." & Mid(gw & "     ", 4, 2) : Mooigetal = gw
                     If negatief Then Mooigetal = "-" & Mooigetal
