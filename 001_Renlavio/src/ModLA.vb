@@ -384,11 +384,11 @@ Module ModLA
             ' rebuilt from the value times 100, cut to a whole number.
             If InStr(s, "E") > 0 Then
                 Dim Negatief As Boolean = False
-                If Val(s) < 0 Then
+                If Fix(invoer * 100) < 0 Then
                     Negatief = True
                 End If
 
-                s = DoubleToString(Math.Abs(Int(Val(s) * 100)))
+                s = DoubleToString(Math.Abs(Fix(invoer * 100)))
                 If Val(s) >= 100 Then
                     s = Left(s & "     ", 3) + "." + Mid(s & "     ", 4, 2) : Return If(Negatief, "-" & s, s)
                 End If
