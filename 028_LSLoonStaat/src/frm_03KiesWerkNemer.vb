@@ -57,8 +57,8 @@ Public Class frm_03KiesWerkNemer
 			ErBnaam = ""
 
 			' KeyPreview is on, so this sees keys before the focused control; Enter moves focus
-			' like Tab.
-			If e.KeyCode = Keys.Enter Then
+			' like Tab, except in the employee search box, whose own handler takes it.
+			If e.KeyCode = Keys.Enter AndAlso Not txt_Zoek.Focused Then
 				SendKeys.Send("{TAB}")
 				e.Handled = True
 			ElseIf e.KeyCode = Keys.F1 Or e.KeyCode = Keys.F2 Then
@@ -135,6 +135,11 @@ Public Class frm_03KiesWerkNemer
 
 			If lst_WerkNemers.SelectedItems.Count = 0 Then
 				MessageBox.Show("U dient eerst een werknemer te kiezen.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
+				Exit Sub
+			End If
+
+			If Not WerkGeverIsGekozen() Then
+				MessageBox.Show("U heeft geen toegang tot deze administratie", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
 				Exit Sub
 			End If
 
@@ -505,6 +510,11 @@ Public Class frm_03KiesWerkNemer
 			Fase = 0
 			ErBnaam = ""
 
+			If Not WerkGeverIsGekozen() Then
+				MessageBox.Show("U heeft geen toegang tot deze administratie", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
+				Exit Sub
+			End If
+
 			LeesWgStam()
 			LeesLoonKode(WgNr)
 			LeesReserveringen(WgNr)
@@ -751,6 +761,12 @@ Public Class frm_03KiesWerkNemer
             ErPres()
             Return False
         End Try
+    End Function
+    ''' <summary>
+    ''' False when the highlighted employer is not the one WgNr holds, as after a blocked choice.
+    ''' </summary>
+    Private Function WerkGeverIsGekozen() As Boolean
+        Return lst_WerkGevers.SelectedItem Is Nothing OrElse lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = WgNr
     End Function
     Private Sub frm_03KiesWerkNemer_MouseClick(sender As Object, e As MouseEventArgs) Handles MyBase.MouseClick
     End Sub
