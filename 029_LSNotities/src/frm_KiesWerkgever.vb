@@ -206,6 +206,7 @@ Public Class frm_KiesWerkgever
             ' waittype
 
             If CheckIfToegang() = False Then
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
