@@ -133,6 +133,27 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
+    Public Sub Diversen_TweedeWerknemerZonderAfdelingEnTotalenOnderHunKoppen()
+        MaakWerkgever()
+        Dim slips = Pad & Wg & Sep & Wg & "SL000"                                 ' 0002's slips carry no department
+        File.WriteAllLines(slips & "2.dat", File.ReadAllLines(slips & "1.dat").Select(Function(r) r.Replace(";Afd A;", ";;")))
+        Dim doc = Loonstaat(True, "", Sub(kp)
+                                        kp.chk_LoonstaatWettelijk.Checked = False
+                                        kp.chk_Diversen.Checked = True
+                                        kp.chk_AsciiBestand.Checked = True
+                                    End Sub, Pad & "loonstaat.csv")
+        Assert.Equal({"0001 Jansen", "Afd A"}, Tabel(doc, "DiversenTotalen")(1).Take(2))
+        Assert.Equal({"0002 Pietersen", ""}, Tabel(doc, "DiversenTotalen")(2).Take(2))
+        Dim regels = File.ReadAllLines(Pad & "loonstaat.csv").Select(Function(r) r.Split(";"c)).ToArray
+        Assert.Equal({"0001", "Afd A"}, regels(1).Take(2))
+        Assert.Equal({"0002", "", ""}, regels(2).Take(3))
+        Assert.Equal({"Totalen", "", "", ""}, regels(3).Take(4))
+        For k = 4 To 8                                                            ' Ziektedagen to Overuren
+            Assert.Equal(CDbl(regels(1)(k)) + CDbl(regels(2)(k)), CDbl(regels(3)(k)))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Uitvoer_PdfMetWachtwoordEnPerMailViaSyteRex()
         MaakWerkgever()
         File.WriteAllText(Pad & "SyteRex.exe", "#!/bin/sh" & vbLf & "echo ""$0"" > " & Pad & "gestart.txt" & vbLf)
