@@ -58,6 +58,33 @@ Public Class LoonCodesTests
     End Sub
 
     <Fact>
+    Public Sub Geavanceerd_LeestKinderopvangEnWistEenOudeNetto3eBankrekening()
+        MaakWerkgever()
+        Dim regels = LoonCodes()
+        regels(1) = Regel(1, "Bankrek", "00", "0000000001NNNNNNNNNNNNNNN2RNPR0")
+        regels(2) = Regel(2, "Opvang", "00", "0000000001NNNNNNNNKNNNNNNRRNPR0")
+        File.WriteAllLines(Pad & Lk, regels)
+        MetVensters(Sub()
+                        Dim lc = Open()
+                        Kies(lc, 1) : lc.cmd_Geavanceerd.PerformClick()
+                        Kies(lc, 2) : lc.cmd_Geavanceerd.PerformClick()
+                        lc.Close()
+                    End Sub, CType(Sub(f As Form)
+                                       Dim g = CType(f, frm_Geavanceerd)
+                                       Assert.Equal("Netto 3e bankrek.", g.lst_Typeringen.Text)
+                                       g.lst_Typeringen.SelectedIndex = 1 : Doe(g.lst_Typeringen, "Click")
+                                       g.cmd_OK.PerformClick()
+                                   End Sub, Action(Of Form)), CType(Sub(f As Form)
+                                                                        Dim g = CType(f, frm_Geavanceerd)
+                                                                        Assert.Equal("Kinderopvang vergoeding", g.lst_Typeringen.Text)
+                                                                        g.cmd_OK.PerformClick()
+                                                                    End Sub, Action(Of Form)), "Yes")
+        Dim vlag = Function(i As Integer) Lijn(Lk, i).Split(";"c)(3).Trim(""""c)
+        Assert.Equal("JR", vlag(1)(10) & vlag(1)(25))                          ' Bruto loon p periode, no 3rd bank account left
+        Assert.Equal("NK", vlag(2)(18) & vlag(2)(27))
+    End Sub
+
+    <Fact>
     Public Sub Koppeling_HandmatigePremieKoppeltAanEenInhoudingMaarNietAanEenWerknemersverzekering()
         MaakWerkgever()
         MetVensters(Sub()
