@@ -35,6 +35,25 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
+    Public Sub GeblokkeerdeWerkgever_DruktGeenLoonstaatVanDeVorige()
+        MaakWerkgever()
+        File.AppendAllText(Pad & "DEXWG.KOP", "002 Zuid" & vbCrLf)                        ' after 001 by number and by name
+        Try
+            MetAntwoorden(Sub()
+                              Dim hoofd = Hoofdscherm()
+                              instellingen.multiUser = "199959" : gebruiker.administratieBlocked1 = "002"
+                              hoofd.lst_WerkGevers.SelectedIndex = hoofd.lst_WerkGevers.FindString("002")
+                              hoofd.cmd_EenWerkNemer.PerformClick()
+                              hoofd.cmd_MeerWerkNemers.PerformClick()
+                          End Sub)
+        Finally
+            instellingen.multiUser = "" : gebruiker.administratieBlocked1 = ""
+        End Try
+        Assert.Equal(Enumerable.Repeat("LogiSal: U heeft geen toegang tot deze administratie", 3), Gezien)
+        Assert.Null(Open(Of frm_03KeuzePeriode)())
+    End Sub
+
+    <Fact>
     Public Sub Loonstaat_EenWerknemer_DruktElkGekozenBlokAf()
         MaakWerkgever()
         Dim doc = Loonstaat(False, "", AddressOf AlleBlokken)
