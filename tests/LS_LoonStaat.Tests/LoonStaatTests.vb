@@ -104,6 +104,21 @@ Public Class LoonStaatTests
     End Sub
 
     <Fact>
+    Public Sub Loonstaat_TweeWerknemersEnTotalen_GeenLegePaginas()
+        MaakWerkgever()
+        Dim slips = Pad & Wg & Sep & Wg & "SL000"
+        File.Copy(slips & "1.dat", slips & "2.dat")                              ' 0002 gets the same slips
+        Dim doc = Loonstaat(True, "", AddressOf AlleBlokken)
+        doc.Generate()
+        Dim veld = Function(o As Object, naam As String) o.GetType.GetField(naam, Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o)
+        Dim paginas = CType(veld(doc, "Pages"), IList).Cast(Of Object).Select(
+            Function(p) CType(veld(p, "Items"), IList).Cast(Of Object).SelectMany(Function(i) CType(veld(i, "Text"), String())).Where(Function(t) t.Trim <> "").ToList).ToList
+        Dim kopEnVoet = paginas.Aggregate(Function(a, b) a.Intersect(b).ToList)     ' what header and footer put on every page
+        Assert.True(paginas.Count > 4)
+        Assert.DoesNotContain(paginas, Function(p) p.All(AddressOf kopEnVoet.Contains))
+    End Sub
+
+    <Fact>
     Public Sub Loonstaat_AlleWerknemers_PerWerknemerEnTotalen()
         MaakWerkgever()
         Dim doc = Loonstaat(True, "", Sub(kp) kp.chk_SpecificatieInhoudingen.Checked = True)
