@@ -256,14 +256,14 @@ Public Class frm_04KiesWerkgever
             ErBnaam = ""
 
             ' List entries are built as number, space, name, so the first three characters are
-            ' taken as the employer number. A blocked choice returns early and leaves WgNr, the
-            ' last-opened employer and the Ok button's state as they were.
+            ' taken as the employer number. A blocked choice returns early with Ok disabled and
+            ' leaves WgNr and the last-opened employer as they were.
             If lst_WerkGevers.SelectedIndex < 0 Then cmd_Ok.Enabled = False : Return
             If (instellingen.multiUser = "199959") AndAlso (((lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked1) Or
                 (lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked2) Or
                 (lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked3) Or
                 (lst_WerkGevers.SelectedItem.ToString.Substring(0, 3) = gebruiker.administratieBlocked4))) Then
-                MessageBox.Show("U heeft geen toegang tot deze administratie", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information) : Return
+                MessageBox.Show("U heeft geen toegang tot deze administratie", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information) : cmd_Ok.Enabled = False : Return
             Else
                 'admin nummer wordt opgeslagen in publieke variabele.
                 WgNr = lst_WerkGevers.SelectedItem.ToString.Substring(0, 3)
