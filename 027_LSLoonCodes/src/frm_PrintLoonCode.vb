@@ -152,6 +152,7 @@ Public Class frm_PrintLoonCode
             Me.Cursor = Cursors.WaitCursor
             SetToolTips()
             Me.Text = "Print looncodes"
+            Me.KeyPreview = True
 
             reportFunctions.SetPreviewControlButtons(cpp_PrintPreview)
             GeneralFunctions.GetReportPosition(Me)
