@@ -47,6 +47,7 @@ Public Class frm_Knoppen
         Try
 
             Me.Text = "Aanpassen knoppen hoofdmenu " & ditJaar.ToString
+            Me.KeyPreview = True
             ' The size shown in the intro text is read from the live main menu button, not from
             ' the stored string. It is shown as width x height.
             Dim strHooogte As String = frm_HoofdMenu.btnBereken.Height.ToString
