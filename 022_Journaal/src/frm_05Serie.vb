@@ -29,6 +29,7 @@ Public Class frm_05Serie
 
 
             Fase = 1
+            KeyPreview = True
             Oude = "U kunt een script kiezen." & Environment.NewLine
             Oude = Oude & "De opgenomen werkgevers worden dan weergegeven." & Environment.NewLine
             Oude = Oude & "LogiSal maakt een journaalpost > boekt deze > en print deze naar de map die is aangegeven bij Werkgever > Export > PDF. "
