@@ -44,6 +44,7 @@ Public Class frm_JaarBestand
             SelnoDor.GeneralFunctions.ErBnaam = ""
 
             Application.EnableVisualStyles()
+            KeyPreview = True
 
             InstellingenAlgemeen.LeesFondsen()
             ' The book year is read once at load and used in every start-date check during Start.
