@@ -26,6 +26,24 @@ Public Class LoonCodesTests
     End Sub
 
     <Fact>
+    Public Sub GeblokkeerdeWerkgever_OpentNietDeVorige()
+        MaakWerkgever()
+        File.AppendAllText(Pad & "DEXWG.KOP", """002 Zuid""" & vbCrLf)
+        Try
+            MetVensters(Sub()
+                            Dim kies As New frm_KiesWerkgever : kies.Show()
+                            instellingen.multiUser = "199959" : gebruiker.administratieBlocked1 = "002"
+                            kies.lst_WerkGevers.SelectedIndex = kies.lst_WerkGevers.FindString("002")
+                            kies.cmd_Openen.PerformClick()
+                        End Sub, "OK", "OK")
+        Finally
+            instellingen.multiUser = "" : gebruiker.administratieBlocked1 = ""
+        End Try
+        Assert.Equal({"LogiSal: U heeft geen toegang tot deze administratie", "LogiSal: Selecteer de administratie die geopend moet worden."}, Gezien)
+        Assert.Empty(Application.OpenForms.OfType(Of frm_LoonCode))
+    End Sub
+
+    <Fact>
     Public Sub Master_SchrijftMaslkFixEnLaatDeWerkgeverStaan()
         MaakWerkgever()
         MetVensters(Sub()
