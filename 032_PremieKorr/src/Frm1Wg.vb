@@ -23,6 +23,7 @@ Public Class Frm1Wg
 
         Try
 
+            If lst_WerkGevers.SelectedIndex < 0 Then Exit Sub
             If instellingen.multiUser = "199959" Then
                 ' True als de gebruiker deze administratie mag zien.
                 Dim isTeZien = True
