@@ -182,4 +182,33 @@ Public Class PloDivTests
         Assert.Contains({"0001 JansenJ.", "01", "0", "15000"}, Cellen(print.CP))
         Assert.Equal("""00001""", File.ReadAllLines(Pad & w & "WG.dat")(30))             ' next file gets 00002
     End Sub
+    <Fact>
+    Public Sub Melding_InDienstOpLaatsteDagVanHetTijdvakMetEinddatum()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "EM0001.dat", 14, "29/02/2024") : Zet(Wg & Sep & Wg & "EM0001.dat", 19, "31/12/2024")
+        MetAntwoorden(Sub()
+                          BsnLijst().CmdVolgende.PerformClick()
+                          Dim nrs = Scherm(Of Frm3EigenNrs)()
+                          nrs.MebEigenLBnr.Text = "1112.22.333.L.01" : nrs.TxtGuoInzNr.Text = "987654321"
+                          nrs.cmd_Volgende.PerformClick()
+                          Dim kies = Scherm(Of Frm4SelectWg)()
+                          kies.OptLevering1.Checked = True
+                          kies.cmd_Volgende.PerformClick()
+                          Scherm(Of Frm50Inzender)().cmd_Volgende.PerformClick()
+                          Dim adres = Scherm(Of Frm51Adres)()
+                          adres.txtAdres.Text = "Kerkstraat 1" : adres.txtWpl.Text = "1234 AB Utrecht"
+                          adres.cmd_Volgende.PerformClick()
+                          Dim bestem = Scherm(Of Frm6Bestem)()
+                          bestem.txtBestem.Text = Pad & "uit\"
+                          bestem.cmd_Volgende.PerformClick()
+                          Scherm(Of Frm7Overzicht)().cmd_Volgende.PerformClick()
+                          Dim tijdvak = Scherm(Of Frm8Tijdvak)()
+                          tijdvak.txtPerNr.Text = "2"
+                          tijdvak.cmd_Volgende.PerformClick()
+                          Scherm(Of Frm9Maak)().cmdStart.PerformClick()
+                      End Sub)
+        ' a start on the period's last day (29/02) is reported, with the contract's end date
+        Dim j = Regels().Single(Function(x) x(12) = "J"c)
+        Assert.Contains("20240229" & "20241231", j)
+    End Sub
 End Class
