@@ -211,4 +211,28 @@ Public Class PloDivTests
         Dim j = Regels().Single(Function(x) x(12) = "J"c)
         Assert.Contains("20240229" & "20241231", j)
     End Sub
+    <Fact>
+    Public Sub Stipp_WerknemerZonderLandGaatInHetBestand()
+        MaakWerkgever("66")
+        Dim w = Wg & Sep & Wg
+        Zet(w & "wg.dat", 30, "950-12345678-02-01") : Zet(w & "wg.dat", 28, "31/12")
+        Zet(w & "wg.dat", 73, "130") : Zet(w & "wg.dat", 78, "UITZCN=01")
+        Zet(w & "EM0001.dat", 7, "")                                                 ' no country entered
+        Dim sl = File.ReadAllLines(Pad & w & "SL0001.dat")
+        sl(40) = "201;150.00;;;;;;;;;;;;;" : File.WriteAllLines(Pad & w & "SL0001.dat", sl)
+        MetAntwoorden(Sub()
+                          BsnLijst().CmdVolgende.PerformClick()
+                          Scherm(Of Frm4SelectWg)().cmd_Volgende.PerformClick()
+                          Dim bestem = Scherm(Of Frm6Bestem)()
+                          bestem.txtBestem.Text = Pad & "uit\"
+                          bestem.cmd_Volgende.PerformClick()
+                          Scherm(Of Frm7Overzicht)().cmd_Volgende.PerformClick()
+                          Dim tijdvak = Scherm(Of Frm81TijdvakStipp)()
+                          tijdvak.txtStipluPerNr.Text = "2" : tijdvak.MebDdVan.Text = "01/02" : tijdvak.MebDdTm.Text = "29/02"
+                          tijdvak.cmd_Volgende.PerformClick()
+                          Scherm(Of Frm9Maak)().cmdStart.PerformClick()
+                      End Sub)
+        Assert.DoesNotContain(Gezien, Function(g) g.Contains("Foutmelding"))
+        Assert.StartsWith("29501234567801022024111222333JANSEN", Regels()(1))
+    End Sub
 End Class
