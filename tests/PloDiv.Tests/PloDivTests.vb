@@ -235,4 +235,19 @@ Public Class PloDivTests
         Assert.DoesNotContain(Gezien, Function(g) g.Contains("Foutmelding"))
         Assert.StartsWith("29501234567801022024111222333JANSEN", Regels()(1))
     End Sub
+    <Fact>
+    Public Sub Vorige_TerugNaarHetStartschermKanWeerVerder()
+        MaakWerkgever()
+        Dim start As FrmPloKies = Nothing
+        MetAntwoorden(Sub()
+                          BsnLijst().CmdVolgende.PerformClick()
+                          For keer = 1 To 2                                              ' back to the start form, on and back again
+                              Scherm(Of Frm3EigenNrs)().CmdVorige.PerformClick()
+                              start = Scherm(Of FrmPloKies)()
+                              If keer = 1 Then start.cmd_Volgende.PerformClick() : Scherm(Of Frm2PrSofiCheck)().CmdVolgende.PerformClick()
+                          Next
+                      End Sub)
+        Assert.True(start.cmd_Volgende.Enabled)
+        Assert.Equal(New FrmPloKies().cmd_Volgende.Text, start.cmd_Volgende.Text)
+    End Sub
 End Class
