@@ -234,4 +234,18 @@ Public Class PremieKorrTests
         MetAntwoord(DialogResult.No, Sub() start.cmd_Volgende.PerformClick())
         Assert.True(quitingApplication)
     End Sub
+    <Fact>
+    Public Sub Werkgever_ZoekenZonderTreffer_OpenenGaatNietDoor()
+        MaakWerkgever()
+        Dim start As New Frm0Start
+        start.Show()
+        MetAntwoord(DialogResult.Yes, Sub() start.cmd_Volgende.PerformClick())
+        Dim kies = Scherm(Of Frm1Wg)()
+        kies.txt_Zoek.Text = "Bakkerij"
+        Assert.Equal(0, kies.lst_WerkGevers.Items.Count)
+        Gezien.Clear()
+        MetAntwoord(DialogResult.OK, Sub() kies.CmdOpen.PerformClick())
+        Assert.Null(Scherm(Of Frm2Inhoud)())
+        Assert.Equal("001", instellingen.werkGeverLaatstGeopend)
+    End Sub
 End Class
