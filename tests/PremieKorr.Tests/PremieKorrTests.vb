@@ -248,4 +248,14 @@ Public Class PremieKorrTests
         Assert.Null(Scherm(Of Frm2Inhoud)())
         Assert.Equal("001", instellingen.werkGeverLaatstGeopend)
     End Sub
+    <Fact>
+    Public Sub Inhouding_BijzVanEenAndereInhouding_PremieEnPercentageNieuw()
+        MaakWerkgever()
+        Dim rijen = File.ReadAllLines(Pad & Slips)
+        rijen(20) = "802;1500.00;50.00;2.94;;;;;;;;;;;" : rijen(27 + 20) = rijen(20)         ' the line after 701 belongs to deduction 2
+        File.WriteAllLines(Pad & Slips, rijen)
+        Corrigeer(Sub(k) k.LstInhn.SelectedIndex = 0, Sub(p) p.GProcNw.Text = "2.64")
+        Assert.Equal({"701", "3000.00", "89.79", "2.64"}, Rij(19).Take(4))
+        Assert.Equal({"802", "1500.00", "50.00", "2.94"}, Rij(20).Take(4))
+    End Sub
 End Class
