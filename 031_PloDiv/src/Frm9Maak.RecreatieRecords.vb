@@ -464,7 +464,7 @@ Partial Public Class Frm9Maak
             Rec += "000"
             ' Cents are truncated, not rounded. Example: 12.345 gives 1234, written as
             ' "000001234".
-            Oude = Bedrag(Int(Tot(EmpT, 7) * 100), 9, 0)
+            Oude = Bedrag(Int(Math.Round(Tot(EmpT, 7) * 100, 2)), 9, 0)
             Rec += Oude
             Rec += "000000000"
             Rec += "000000000"
