@@ -203,7 +203,7 @@ Partial Public Class Frm9Maak
             Fase = 2
             ' Uvb
             Getal = a2
-            Getal = Tot(EmpT, 7) * 100 'bedrag uvb
+            Getal = Math.Round(Tot(EmpT, 7) * 100, 2) 'bedrag uvb
             ' The cap applies only for WG(13) prefixes "057" and "056". The limit is a2 times 750
             ' cents, e.g. a2 "04" gives 3000, and at most 15000 when Vierweken is set.
             If WG(13).Substring(0, 3) = "057" Or WG(13).Substring(0, 3) = "056" Then
@@ -270,7 +270,7 @@ Partial Public Class Frm9Maak
             KRegel += Oude
             ' premievrijloon
             If Emp(43).Substring(0, 4) = "0011" Then
-                Getal = Val(Tot(EmpT, 13)) * 100
+                Getal = Math.Round(Val(Tot(EmpT, 13)) * 100, 2)
                 Oude = Bedrag(Getal, 5, 0)
             Else
                 Oude = "00000"
@@ -298,7 +298,7 @@ Partial Public Class Frm9Maak
                 Fase = 1674
                 ' Wlk is read only after LeesEmployeeLoonCodes has run.
                 Oude = Wlk(2, 1)
-                Getal = Val(Wlk(2, 1)) * 100 ' WAO-bedrag werknemer
+                Getal = Math.Round(Val(Wlk(2, 1)) * 100, 2) ' WAO-bedrag werknemer
                 If Val(Oude) > 40 Then
                     Oude = "00000"
                 Else
