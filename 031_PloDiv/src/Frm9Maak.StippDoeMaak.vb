@@ -190,7 +190,7 @@ Partial Public Class Frm9Maak
                                 ' The premium is written in cents and truncated, not rounded, so
                                 ' 123.456 becomes 12345.
                                 GrPens(GrNr) = GrPens(GrNr) * 100
-                                GrPens(GrNr) = Int(GrPens(GrNr))
+                                GrPens(GrNr) = Int(Math.Round(GrPens(GrNr), 2))
                                 ERlaatste = ERlaatste + 1
                                 PrGeg(ERlaatste, 0) = EmpNr & " " & Trim(Emp(1)) & Trim(Emp(2))
                                 PrGeg(ERlaatste, 1) = Suren(GrNr)                                        '11/08/2020
