@@ -219,7 +219,7 @@ Public Class PloDivTests
         Zet(w & "wg.dat", 73, "130") : Zet(w & "wg.dat", 78, "UITZCN=01")
         Zet(w & "EM0001.dat", 7, "")                                                 ' no country entered
         Dim sl = File.ReadAllLines(Pad & w & "SL0001.dat")
-        sl(40) = "201;150.00;;;;;;;;;;;;;" : File.WriteAllLines(Pad & w & "SL0001.dat", sl)
+        sl(40) = "201;140.14;;;;;;;;;;;;;" : File.WriteAllLines(Pad & w & "SL0001.dat", sl)
         MetAntwoorden(Sub()
                           BsnLijst().CmdVolgende.PerformClick()
                           Scherm(Of Frm4SelectWg)().cmd_Volgende.PerformClick()
@@ -234,6 +234,7 @@ Public Class PloDivTests
                       End Sub)
         Assert.DoesNotContain(Gezien, Function(g) g.Contains("Foutmelding"))
         Assert.StartsWith("29501234567801022024111222333JANSEN", Regels()(1))
+        Assert.Contains(" 000000000000014014", Regels()(1))                           ' 140.14 in cents, none lost
     End Sub
     <Fact>
     Public Sub Vorige_TerugNaarHetStartschermKanWeerVerder()
