@@ -477,10 +477,10 @@ Partial Public Class Frm9Maak
             Uitstring = Uitstring & "0000000000"
             Uitstring = Uitstring & Space(14)
             Uitstring = Uitstring & "00000"
-            ' The call throws unless Emp(7) has at least two characters, and at least five when it
-            ' does not start with "NL". The first five characters are skipped and up to fifteen
-            ' are kept.
-            If GeneralFunctions.Emp(7).Substring(0, 2) <> "NL" Then
+            ' An Emp(7) of five characters or fewer (no country entered) counts as "NL". Otherwise,
+            ' when it does not start with "NL", the first five characters are skipped and up to
+            ' fifteen are kept.
+            If Len(GeneralFunctions.Emp(7)) > 5 AndAlso GeneralFunctions.Emp(7).Substring(0, 2) <> "NL" Then
                 GeneralFunctions.Oude = Microsoft.VisualBasic.Right(GeneralFunctions.Emp(7), Len(GeneralFunctions.Emp(7)) - 5)
                 GeneralFunctions.Oude = GeneralFunctions.Oude & Space(15)
                 GeneralFunctions.Oude = GeneralFunctions.Oude.Substring(0, 15)
