@@ -186,6 +186,7 @@ Public Class PloDivTests
     Public Sub Melding_InDienstOpLaatsteDagVanHetTijdvakMetEinddatum()
         MaakWerkgever()
         Zet(Wg & Sep & Wg & "EM0001.dat", 14, "29/02/2024") : Zet(Wg & Sep & Wg & "EM0001.dat", 19, "31/12/2024")
+        Zet(Wg & Sep & Wg & "EM0001.dat", 7, "")                                   ' no country entered
         MetAntwoorden(Sub()
                           BsnLijst().CmdVolgende.PerformClick()
                           Dim nrs = Scherm(Of Frm3EigenNrs)()
@@ -210,6 +211,7 @@ Public Class PloDivTests
         ' a start on the period's last day (29/02) is reported, with the contract's end date
         Dim j = Regels().Single(Function(x) x(12) = "J"c)
         Assert.Contains("20240229" & "20241231", j)
+        Assert.DoesNotContain(Gezien, Function(g) g.Contains("Foutmelding"))
     End Sub
     <Fact>
     Public Sub Stipp_WerknemerZonderLandGaatInHetBestand()
