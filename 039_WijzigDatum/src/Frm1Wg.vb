@@ -10,11 +10,11 @@ Public Class Frm1Wg
     End Sub
     Private Sub CmdOpen_Click(sender As System.Object, e As System.EventArgs) Handles CmdOpen.Click
         Try
+            If lst_WerkGevers.SelectedIndex < 0 Then Exit Sub
             If instellingen.multiUser = "199959" Then
                 Dim toegang As Boolean = True
                 ' Items read "nummer naam", so the first three characters are the employer number
-                ' checked against the blocked administrations. With no selection Text is empty,
-                ' Substring throws and the Catch below reports it.
+                ' checked against the blocked administrations.
                 If lst_WerkGevers.Text.Substring(0, 3) = gebruiker.administratieBlocked1 Then
                     toegang = False
                 End If
