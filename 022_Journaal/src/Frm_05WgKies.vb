@@ -226,6 +226,7 @@ Public Class Frm_05WgKies
 
     Private Sub CmdOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOpen.Click
         Try
+            If lst_WerkGevers.SelectedIndex < 0 Then Exit Sub
             Dim willDoOpen As Boolean = True
             Serie = False
             'Openen Journaal
