@@ -47,7 +47,7 @@ Public Class frmKies
   Private Sub FrmKies_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
     Try
       GeneralFunctions.Fase = 0 : GeneralFunctions.ErBnaam = ""
-      If e.KeyCode = Keys.Enter Then
+      If e.KeyCode = Keys.Enter And Not LstEmp.Focused Then
         SendKeys.Send("{TAB}")
         e.SuppressKeyPress = True
       ElseIf e.KeyCode = Keys.F1 Or e.KeyCode = Keys.F2 Then
@@ -146,6 +146,7 @@ Public Class frmKies
         Dim BulkScherm As New FrmBulk
         BulkScherm.Show()
         Me.Close()
+        Exit Sub
       End If
 
       Fase = 40
@@ -686,7 +687,7 @@ Public Class frmKies
       ' Bnaam is set again after CheckBestandOpen, so SchrijfOpenBestandenFix gets this employee's
       ' file whatever the check left in it.
       Bnaam = Pad & WgNr & "\" & WgNr & "EM" & EmpNr & ".dat"
-      If CheckBestandOpen() = True Then Exit Sub
+      If CheckBestandOpen() = True Then CmdBereken.Enabled = True : Exit Sub
       Bnaam = Pad & WgNr & "\" & WgNr & "EM" & EmpNr & ".dat"
       SchrijfOpenBestandenFix(True, False)
 
@@ -1515,6 +1516,7 @@ Public Class frmKies
       Dim t As Integer
 
       Fase = 2
+      Fout = 0
       'Leegmaken van tabel voor Uren Import
       For t = 1 To 1000
         For j = 1 To 8
@@ -1716,7 +1718,7 @@ Public Class frmKies
         Fase = 220
         For Regel = 1 To laatsteRegel
           For Kolom = 1 To 7
-            UI(Regel, Kolom) = Temp3(Regel, Kolom).Replace(",", ".")
+            UI(Regel, Kolom) = (Temp3(Regel, Kolom) & "").Replace(",", ".")
           Next
         Next
         UIlaatste = laatsteRegel
@@ -1728,7 +1730,7 @@ Public Class frmKies
       Oude = ""
 
       Fase = 230
-      Fout = 0
+      If Fout <> 7 Then Fout = 0
       ' Check 1: column 1 must be 1 to 999, column 2 must be 1 to 9999, and column 4 must be 100
       ' to 959. iU1 keeps the first failing row, and Fout ends at the last failing field, which is
       ' the number shown as "Veld".
@@ -1767,11 +1769,11 @@ Public Class frmKies
 
         'controle 2 : bedragen mogen niet meer dan 1 punt bevatten
         Fase = 1810
-        ErBnaam = Temp3(Regel, 6)
-        If InStr(Temp3(Regel, 6), ".") > 0 Then
+        ErBnaam = UI(Regel, 6)
+        If InStr(UI(Regel, 6), ".") > 0 Then
           Fase = 1811
 
-          If Temp3(Regel, 6).IndexOf(".") <> Temp3(Regel, 6).LastIndexOf(".") Then
+          If UI(Regel, 6).IndexOf(".") <> UI(Regel, 6).LastIndexOf(".") Then
             Fout = 6
           End If
 
