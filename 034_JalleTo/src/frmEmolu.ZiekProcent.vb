@@ -97,8 +97,6 @@ Partial Public Class frmEmolu
                         ElseIf Val(Emp(90)) = 3 Then
                             'Wekelijker
                             Fase = 417
-                            BedragPrestatieCode = BedragPrestatieCode * 4
-
                             If Mid$(WG(43) & "    ", 4, 1) = "0" Then
                                 BedragPrestatieCode = (BedragPrestatieCode) * 4 / 261 * 5
                             ElseIf Mid$(WG(43) & "    ", 4, 1) = "1" Then
@@ -349,7 +347,6 @@ Partial Public Class frmEmolu
 
                 ElseIf Val(Emp(90)) = 3 Then
                     'Wekelijks arbeider
-                    BrutoLoonPerPeriodeEmpl = BrutoLoonPerPeriodeEmpl * 4
                     If Mid$(WG(43) & "    ", 4, 1) = "0" Then
                         BrutoLoonPerPeriodeEmpl = (BrutoLoonPerPeriodeEmpl) * 4 / 261 * 5
                     ElseIf Mid$(WG(43) & "    ", 4, 1) = "1" Then
