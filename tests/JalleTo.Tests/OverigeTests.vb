@@ -45,6 +45,19 @@ Public Class OverigeTests
     End Sub
 
     <Fact>
+    Public Sub Urenimport_LeestOokEenRegelZonderLaatsteScheidingsteken()
+        File.WriteAllLines(Pad & "uren.csv", {"001;0001;X;100;;3200,50"})
+        MetInvoer(Sub()
+                      kies.Show()
+                      Klik(kies, "cmdUrenImport_Click")
+                      Klik(kies, "CmdBereken_Click")
+                      Klik(Scherm(Of frmEmolu)(), "CmdBereken_Click")
+                  End Sub, Pad & "uren.csv")
+        Assert.Equal({"LogiSal Import Uren: Import uren gelukt"}, Gezien)
+        Assert.Equal({"100", "3200.50"}, {SL(20, 1), SL(20, 3)})
+    End Sub
+
+    <Fact>
     Public Sub Scripts_SlaatDeGekozenWerkgeversOpInHetScriptbestand()
         MetInvoer(Sub()
                       kies.Show()
