@@ -410,7 +410,7 @@ Partial Public Class frm_WerkNemer
             If e.Button = MouseButtons.Right Then
                 ' Moving the current cell to the clicked row makes the following handler act on
                 ' that row.
-                dgv_LoonCodes.CurrentCell = dgv_LoonCodes.Rows(e.RowIndex).Cells(1)
+                If e.RowIndex >= 0 Then dgv_LoonCodes.CurrentCell = dgv_LoonCodes.Rows(e.RowIndex).Cells(1)
                 dgv_LoonCodes_Click(sender, e)
             End If
         Catch ex As Exception
