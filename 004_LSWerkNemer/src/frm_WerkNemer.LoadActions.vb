@@ -377,7 +377,13 @@ Partial Public Class frm_WerkNemer
             ' The notes file uses "te" in its name where the employee file uses "EM", e.g.
             ' "0012te0005.dat".
             ErBnaam = Pad & WgNr & "\" & WgNr & "te" & EmpNr & ".dat"
-            rtb_Notities.LoadFile(ErBnaam)
+            Try
+                rtb_Notities.LoadFile(ErBnaam)
+            Catch exNotities As System.IO.IOException
+                rtb_Notities.Clear()
+            Catch exNotities As ArgumentException
+                rtb_Notities.Clear()
+            End Try
             'Lezen reserveringen
             LeesReserveringen(WGnr)
 
