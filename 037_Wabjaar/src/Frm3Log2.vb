@@ -687,15 +687,15 @@ Public Class Frm3Log2
     End Sub
     ''' <summary>
     ''' Keeps one return per slot, plus every return whose code is outside the mapped ranges, and
-    ''' then sorts the names kept. Pers, Srt and XLHs hold at most 100 names.
+    ''' then sorts the names kept. Pers and Srt hold as many names as XLHs.
     ''' </summary>
     Private Sub SelecteerAangiften()
         Try
             Fase = 21
             Dim X1 As Integer
             Dim X2 As Integer
-            Dim Pers(100) As String
-            Dim Srt(100) As String
+            Dim Pers(UBound(XLHs)) As String
+            Dim Srt(UBound(XLHs)) As String
             Dim Aantal As Integer
             Dim blnGedaxx(13) As Boolean
 
