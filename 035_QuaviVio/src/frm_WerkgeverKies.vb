@@ -324,6 +324,7 @@ Public Class frm_WerkgeverKies
         Try
             Fase = 0
             ErBnaam = ""
+            If lst_Werkgevers.SelectedIndex = -1 Then Exit Sub
             ' The blocked-administration check runs only when multiUser holds exactly this value.
             If instellingen.multiUser = "199959" Then
                 ' A match against any of the four blocked administrations exits before WgNr and
