@@ -460,6 +460,7 @@ Public Class Frm6PrLA
                         metWw = True
                         Ww = frm_PdfWw.txtWw.Text.Trim
                     End If
+                    frm_PdfWw.Dispose()
                 End If
 
                 If metWw Then
@@ -594,6 +595,7 @@ Public Class Frm6PrLA
                     metWw = True
                     Ww = frm_PdfWw.txtWw.Text.Trim
                 End If
+                frm_PdfWw.Dispose()
             End If
 
             If metWw Then
