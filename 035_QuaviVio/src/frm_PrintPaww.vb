@@ -803,6 +803,7 @@ Public Class frm_PrintPaww
                             vraagwachtwoord = True
                             wachtwoord = PdfWachtwoord.txtWw.Text.Trim
                         End If
+                        PdfWachtwoord.Dispose()
                     End If
                     ' The zip is made only when a non-blank password is known. The XML is never
                     ' encrypted itself.
