@@ -152,6 +152,33 @@ Public Class UpaTests
     End Sub
 
     <Fact>
+    Public Sub Werknemer_ZonderBsn_WordtAangegevenZonderSofiNr()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "EM0001.dat", 9, "")
+        Dim prla As Frm6PrLA = Nothing
+        MetAntwoorden(Sub() prla = MaakAangifte())
+        Assert.Empty(Gezien)
+        Assert.NotNull(prla)
+        Assert.Matches("<PersNr>0001</PersNr>\s*<NatuurlijkPersoon>\s*<Voorl>", Xml())
+        Assert.Contains("</NatuurlijkPersoon>", Xml())
+    End Sub
+
+    <Fact>
+    Public Sub Zoeken_ZonderTreffer_OpentGeenWerkgever()
+        MaakWerkgever()
+        MetAntwoorden(Sub()
+                          Dim hoofd = Start()
+                          hoofd.txt_ZoekWg.Text = "zzz"
+                          hoofd.CmdOpen.PerformClick()
+                          hoofd.CmdHist1.PerformClick()
+                          Application.DoEvents()
+                      End Sub)
+        Assert.Empty(Gezien)
+        Assert.Null(Open(Of Frm1Tijdvak)())
+        Assert.Null(Open(Of FrmHist)())
+    End Sub
+
+    <Fact>
     Public Sub Regels_BedragenAfgekaptTekensGecontroleerdEnAardArbeidsverhouding()
         Assert.Equal({"12.50", "7.00", "2.99"}, {ModLA.Mooigetal(12.5), ModLA.Mooigetal(7), ModLA.Mooigetal(2.999)})
         Assert.Equal({"01", "FF", "00"}, {ModLA.AardArbeidsverhouding("01"), ModLA.AardArbeidsverhouding("05"), ModLA.AardArbeidsverhouding("1")})
