@@ -46,6 +46,17 @@ Public Class RegelTests
     End Sub
 
     <Fact>
+    Public Sub MeerDan100Aangiften_LaatsteVanHetTijdvakTelt()
+        MaakWerkgevers()
+        Werknemer("001", "0001", "Jansen", "111222333", "15/03/1980")
+        For k = 1 To 100 : Aangifte("001", 1, Iv("001", "0001", "111222333", 20, 130, 3000)) : Next
+        Aangifte("001", 1, Iv("001", "0001", "111222333", 20, 140, 3100))
+        Dim pr = Toets(0)
+        Assert.True(Gezien.Count = 0, String.Join("|", Gezien))
+        Assert.Equal({"3.100,00", "140,00"}, Tabel(pr, 1)(1).Skip(1).Take(2))
+    End Sub
+
+    <Fact>
     Public Sub GeblokkeerdeAdministratie_StartGeweigerd()
         MaakWerkgevers()
         Werknemer("002", "0001", "Jansen", "111222333", "15/03/1980")
