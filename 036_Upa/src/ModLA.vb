@@ -601,9 +601,10 @@ Module ModLA
             Do While KrijgIndex <> ""
                 If KrijgIndex <> "." And KrijgIndex <> ".." Then
                     ' The name must start with UPA and end with _UPA.XLH. Only the first name from
-                    ' Dir is upper-cased. XLHs has room for 100 names, at indexes 1 to 100.
+                    ' Dir is upper-cased. XLHs is enlarged when more names match than it can hold.
                     If KrijgIndex.Substring(0, 3) = "UPA" And Microsoft.VisualBasic.Right(KrijgIndex.ToUpper, 8) = "_UPA.XLH" Then
-                        N = N + 1 : XLHs(N) = KrijgIndex
+                        N = N + 1 : If N > UBound(XLHs) Then ReDim Preserve XLHs(N + 99)
+                        XLHs(N) = KrijgIndex
                     End If
                 End If
                 KrijgIndex = Dir()
