@@ -86,7 +86,7 @@ Public Class Frm3Log2
     Public Sub Log2Actief()
         Try
             Dim xE As Integer, x As Integer, x1 As Integer, x3 As Integer, x9 As Integer
-            Dim XLHBewaard(100) As String, XLHSort(100) As String
+            Dim XLHBewaard(UBound(XLHs)) As String, XLHSort(UBound(XLHs)) As String
             Dim XLHstap As Integer
             Dim XLHDaan(99) As Boolean
             Dim Xn As Integer
