@@ -661,9 +661,9 @@ Public Class frmBetaalSlipPeriode
             ' chk_SepaBestand_CheckedChanged checks the same rule. This copy is not passed through
             ' Diakriet; the debtor name at 1353 is.
             If WG(48).Trim <> "" And WG(48) <> "0" Then
-                sepaText = vbTab & vbTab & vbTab & vbTab & "<Nm>" & WG(48).Trim & "</Nm>"
+                sepaText = vbTab & vbTab & vbTab & vbTab & "<Nm>" & System.Security.SecurityElement.Escape(WG(48).Trim) & "</Nm>"
             Else
-                sepaText = vbTab & vbTab & vbTab & vbTab & "<Nm>" & WG(1).Trim & "</Nm>"
+                sepaText = vbTab & vbTab & vbTab & vbTab & "<Nm>" & System.Security.SecurityElement.Escape(WG(1).Trim) & "</Nm>"
             End If
             sepaMemo(sepaTeller) = sepaText
 
@@ -756,9 +756,9 @@ Public Class frmBetaalSlipPeriode
             Fase = 121
             sepaTeller += 1
             If WG(48).Trim <> "" And WG(48) <> "0" Then
-                sepaText = vbTab & vbTab & vbTab & vbTab & "<Nm>" & WG(48).Trim & "</Nm>"
+                sepaText = vbTab & vbTab & vbTab & vbTab & "<Nm>" & System.Security.SecurityElement.Escape(WG(48).Trim) & "</Nm>"
             Else
-                sepaText = vbTab & vbTab & vbTab & vbTab & "<Nm>" & WG(1).Trim & "</Nm>"
+                sepaText = vbTab & vbTab & vbTab & vbTab & "<Nm>" & System.Security.SecurityElement.Escape(WG(1).Trim) & "</Nm>"
             End If
 
             sepaMemo(sepaTeller) = Diakriet(sepaText)
@@ -1953,7 +1953,7 @@ Public Class frmBetaalSlipPeriode
     End Sub
 
     ''' <summary>
-    ''' Replaces accented Latin letters with plain ones, first by explicit characters, then by Asc
+    ''' Replaces accented Latin letters with plain ones, first by explicit characters, then by AscW
     ''' code. Each character maps to exactly one, so the length never changes. An empty string is
     ''' returned as is, and after an exception the part built so far is returned.
     ''' </summary>
@@ -2010,7 +2010,7 @@ Public Class frmBetaalSlipPeriode
                     ElseIf inChar = "Ž" Then
                         temp = temp & "Z"
                     Else
-                        c = Asc(inChar)
+                        c = AscW(inChar)
                         If (c >= 224 And c <= 229) Or c = 257 Or c = 259 Or c = 261 Then
                             temp = temp & "a"
                         ElseIf (c >= 192 And c <= 197) Or c = 256 Or c = 258 Or c = 260 Then
@@ -2089,7 +2089,7 @@ Public Class frmBetaalSlipPeriode
                             temp = temp & "Z"
                         ElseIf c = 230 Then
                             temp = temp & "a"
-                        ElseIf c = 156 Then
+                        ElseIf c = 156 Or c = 339 Then
                             temp = temp & "o"
                         ElseIf c = 307 Then
                             temp = temp & "y"
@@ -2097,7 +2097,7 @@ Public Class frmBetaalSlipPeriode
                             temp = temp & "s"
                         ElseIf c = 198 Then
                             temp = temp & "A"
-                        ElseIf c = 140 Then
+                        ElseIf c = 140 Or c = 338 Then
                             temp = temp & "O"
                         ElseIf c = 306 Then
                             temp = temp & "Y"
