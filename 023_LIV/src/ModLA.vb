@@ -273,10 +273,10 @@ Module ModLA
             Bestand = Dir(Pad & WgNr & "\", FileAttribute.Normal)
             Do While Bestand <> ""
                 ' Keeps only file names longer than 30 characters that end in XLH and have "LA" at
-                ' positions 17 and 18. XLHs holds at most 100 names. An extra name throws, and
-                ' XLHlaatste then stays 0.
+                ' positions 17 and 18. XLHs is enlarged when more names match than it can hold.
                 If Bestand <> "." And Bestand <> ".." AndAlso UCase(Right(Bestand, 3)) = "XLH" AndAlso Len(Bestand) > 30 AndAlso Mid(Bestand, 17, 2) = "LA" Then
-                    T2 = T2 + 1 : XLHs(T2) = Bestand
+                    T2 = T2 + 1 : If T2 > UBound(XLHs) Then ReDim Preserve XLHs(T2 + 99)
+                    XLHs(T2) = Bestand
                 End If
                 ' Dir() continues the listing started above. Any other Dir call inside this loop
                 ' would restart it.
