@@ -136,7 +136,7 @@ Public Class Frm3Log2
             ' - Optellen per werknemer en per tijdvak, ook de tijdvakcorrecties.
             ' ---------------------------------------------------------------------------------------------------------
 
-            Dim XLHsWit(100), XLHsReal(100) As String
+            Dim XLHsWit(UBound(XLHs)), XLHsReal(UBound(XLHs)) As String
             Dim LRWit, XX, JJ, GG, X As Integer
             Dim HetTijdvak(13) As Boolean
             ' Fase values repeat in this method (901, 22 and 72 occur more than once), so a
@@ -268,8 +268,8 @@ Public Class Frm3Log2
 
 
             ' XLHs is cleared and refilled with the filtered list for the main loop, while
-            ' XLHsReal keeps the full list so it can be put back afterwards. Both arrays are used
-            ' at indexes 1 to 100, so XLHlaatste must not exceed 100.
+            ' XLHsReal keeps the full list so it can be put back afterwards. Both arrays are as
+            ' large as XLHs.
             For S = 1 To XLHlaatste
                 XLHsReal(S) = XLHs(S)
             Next S
