@@ -308,6 +308,7 @@ Public Class Frm0WgKies
     Private Sub CmdOpen_Click(sender As Object, e As EventArgs) Handles CmdOpen.Click
         Try
             SelnoDor.GeneralFunctions.Fase = 0 : SelnoDor.GeneralFunctions.ErBnaam = ""
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             SelnoDor.GeneralFunctions.WgNr = Microsoft.VisualBasic.Left(lst_Werkgevers.Text, 3)
             WgNaam = lst_Werkgevers.Text
             SelnoDor.GeneralFunctions.instellingen.werkGeverLaatstGeopend = SelnoDor.GeneralFunctions.WgNr
@@ -378,6 +379,7 @@ Public Class Frm0WgKies
 
 
             ' Unlike CmdOpen, this path does not write the settings file before moving on.
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             SelnoDor.GeneralFunctions.WgNr = Microsoft.VisualBasic.Left(lst_Werkgevers.Text, 3)
             WgNaam = lst_Werkgevers.Text
             SelnoDor.GeneralFunctions.instellingen.werkGeverLaatstGeopend = SelnoDor.GeneralFunctions.WgNr
