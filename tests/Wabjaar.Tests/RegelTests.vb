@@ -57,6 +57,23 @@ Public Class RegelTests
     End Sub
 
     <Fact>
+    Public Sub Werkgevers_AllemaalUitgevinkt_GeenFout()
+        MaakWerkgevers()
+        MetMeldingenDicht(Sub()
+                              Dim hoofd = Global.Wabjaar.My.MyProject.Forms.Frm0WgKies
+                              hoofd.Show()
+                              Wacht(Function() hoofd.Visible)
+                              hoofd.lst_Werkgevers.SetSelected(1, True)
+                              For k = 0 To hoofd.lst_Werkgevers.Items.Count - 1
+                                  hoofd.lst_Werkgevers.SetSelected(k, False)
+                              Next
+                              Application.DoEvents()
+                          End Sub)
+        Assert.Empty(Gezien)
+        Assert.False(quitingApplication)
+    End Sub
+
+    <Fact>
     Public Sub GeblokkeerdeAdministratie_StartGeweigerd()
         MaakWerkgevers()
         Werknemer("002", "0001", "Jansen", "111222333", "15/03/1980")
