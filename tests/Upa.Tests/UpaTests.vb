@@ -164,6 +164,17 @@ Public Class UpaTests
     End Sub
 
     <Fact>
+    Public Sub Productcode_MetEenKoppelteken_StaatInAangifte()
+        MaakWerkgever()
+        File.WriteAllText(Pad & "fondsen.fix", File.ReadAllText(Pad & "fondsen.fix").Replace("UPATKP-P0001-1001", "UPATKP-P0001"))
+        Zet(Wg & Sep & Wg & "wg.dat", 52, "UPATKP-P0001")
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.Empty(Gezien)
+        Assert.Matches("<RelNrAansl>123456</RelNrAansl>\s*<RegKnmrk>P0001</RegKnmrk>\s*<TotRegLn>", Xml())
+        Assert.Matches("<RelNrAansl>123456</RelNrAansl>\s*<RegKnmrk>P0001</RegKnmrk>\s*<RegLn>", Xml())
+    End Sub
+
+    <Fact>
     Public Sub Zoeken_ZonderTreffer_OpentGeenWerkgever()
         MaakWerkgever()
         MetAntwoorden(Sub()
