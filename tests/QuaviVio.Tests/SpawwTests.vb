@@ -82,6 +82,17 @@ Public Class SpawwTests
     End Sub
 
     <Fact>
+    Public Sub Sepa_WerkgeversnaamMetEnTekenEnAccenten_GeeftGeldigeXml()
+        MaakWerkgever()
+        Zet(1, "Jansen & Łódź")
+        Dim pr = Staat(AddressOf Periode1)
+        MetAntwoorden(Sub() pr.btnSepa.PerformClick(), "15-03-2030", Pad & "sepa.xml")
+        Dim doc = XDocument.Load(Pad & "sepa.xml")
+        Assert.Equal("Jansen & Łódź", doc.Descendants(Ns + "InitgPty").Single.Element(Ns + "Nm").Value)
+        Assert.Equal("Jansen  Lodz", doc.Descendants(Ns + "Dbtr").Single.Element(Ns + "Nm").Value)
+    End Sub
+
+    <Fact>
     Public Sub SepaZip_VraagtHetWachtwoordEnBewaartHetMetNietMeerVragen()
         MaakWerkgever()
         Zet(40, New String("0"c, 40))
