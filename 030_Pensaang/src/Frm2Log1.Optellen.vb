@@ -326,10 +326,10 @@ Partial Public Class Frm2Log1
       End While
       Fase = 35
       If SectCode = "" Then
-        ' Used only when the slip gave no sector code. Emp(94) positions 11..19 map to WG entries
+        ' Used only when the slip gave no sector code. Emp(94) positions 11..20 map to WG entries
         ' (pos - 1) * 30 + 52, e.g. 11 → 352. The last match wins, and SRcodeWG is the final
         ' fallback.
-        For Tel2 = 11 To 19
+        For Tel2 = 11 To 20
           If Mid$(Emp(94), Tel2, 1) = "1" Then
             Tel = (Tel2 - 1) * 30 + 52
             If WG(Tel) = "WNSWA*" AndAlso WG(Tel - 1) = "J" Then
