@@ -901,7 +901,7 @@ Correcties:
                                     Z2 = ZoekInX("</Inkomstenverhouding", Z1, Co2)
                                     ' A block whose closing line contains "intrekking" is skipped
                                     ' and adds nothing.
-                                    If InStr(Ber(Z2), "intrekking") > 0 Then
+                                    If InStr(Ber(Z2), "intrekking", CompareMethod.Text) > 0 Then
                                         Fase = 1234
                                     Else
                                         Fase = 483
