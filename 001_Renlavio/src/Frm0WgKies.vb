@@ -120,6 +120,7 @@ Public Class Frm0WgKies
             SelnoDor.GeneralFunctions.Fase = 0 : SelnoDor.GeneralFunctions.ErBnaam = ""
             ' The first three characters of an item are the employer number, because items are
             ' built as nummer followed by a space and naam.
+            If lst_Werkgevers.SelectedIndex < 0 Then Return
             SelnoDor.GeneralFunctions.WgNr = lst_Werkgevers.Items(lst_Werkgevers.SelectedIndex).ToString.Substring(0, 3)
             SelnoDor.GeneralFunctions.instellingen.werkGeverLaatstGeopend = SelnoDor.GeneralFunctions.WgNr
 
