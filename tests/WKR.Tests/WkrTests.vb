@@ -56,6 +56,34 @@ Public Class WkrTests
     End Sub
 
     <Fact>
+    Public Sub Boekingen_KlikInLijstTijdensWijzigen_WijzigtDeGekozenRegel()
+        Gestart()
+        File.WriteAllLines(Pad & "001/001WKR.DAT", Enumerable.Repeat(Rij("", "", ""), 10).Concat({Rij("10/01", "20", "Lunch"), Rij("15/02", "500", "Fiets")}))
+        Dim hfd = OpenHfd()
+        hfd.CmdBoek.PerformClick()
+        Dim boek = Open(Of FrmBoek)()
+        boek.LL.SelectedIndex = 0
+        boek.CmdChange.PerformClick()
+        boek.LL.SelectedIndex = 1
+        boek.GBedrag.Text = "25"
+        boek.CmdGo.PerformClick()
+        boek.CmdExit.PerformClick()
+        Application.DoEvents()
+        Assert.Equal({Rij("10-01", "25", "Lunch"), Rij("15/02", "500", "Fiets")}, Regels("001/001WKR.DAT").Skip(10))
+    End Sub
+
+    <Fact>
+    Public Sub Lezen_KorteRegelInWkrBestand_BewaartDeBoekingen()
+        Gestart()
+        Dim oud = Enumerable.Repeat(Rij("", "", ""), 10).Concat({Rij("10/01", "20", "Lunch"), Rij("kort")}).ToArray
+        File.WriteAllLines(Pad & "001/001WKR.DAT", oud)
+        Dim hfd = OpenHfd()
+        Assert.Contains(Gezien, Function(g) g.Contains("Fout bij lezen WKR bestand"))
+        hfd.CmdTerug.PerformClick()
+        Assert.Equal(oud, Regels("001/001WKR.DAT"))
+    End Sub
+
+    <Fact>
     Public Sub Reset_MaaktLeegWkrBestand()
         Gestart()
         File.WriteAllLines(Pad & "001/001WKR.DAT", Enumerable.Repeat(Rij("x", "1", "y"), 12))
