@@ -153,6 +153,23 @@ Public Class PensaangTests
     End Sub
 
     <Fact>
+    Public Sub Tijdvak_Centric_NummertDoorNaHetHoogsteVolgnummer()
+        MaakWerkgever()
+        Zet("instel.kop", 10, """82""") : GeneralFunctions.instellingen.ReadFile()
+        Zet("fondsen.fix", 4, "4;Centric pensioen;;PACEN-PENS;;;;;;;;;;;;;;;;;;;;" & vbCrLf & "0;einde;;;;;;;;;;;;;;;;;;;;;;")
+        Zet(Wg & Sep & Wg & "wg.dat", 52, "PACEN-PENS")
+        File.WriteAllText(Pad & Wg & Sep & "LOGI123456789L01PACENT24010520240201.XLH", "")
+        File.WriteAllText(Pad & Wg & Sep & "LOGI123456789L01PACENT24020320240301.XLH", "")
+        Try
+            MetAntwoorden(Sub() MaakAangifte(), "Yes")
+        Finally
+            ModLA.PAvoorCENTRIC = False
+        End Try
+        Assert.StartsWith("Controle op tijdvak: Voor dit tijdvak is reeds een aangifte samengesteld.", Gezien(0))
+        Assert.Contains("<IdBer>K6788W001J24T06L123456789L01</IdBer>", Xml())
+    End Sub
+
+    <Fact>
     Public Sub Afzender_ContactEnTelefoonnummerWordenGecontroleerd()
         MaakWerkgever()
         Zet("licgeg.kop", 3, "")
