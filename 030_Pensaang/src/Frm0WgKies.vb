@@ -357,6 +357,7 @@ Public Class Frm0WgKies
         Try
             Fase = 0
             ErBnaam = ""
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             ' The first three characters of the selected text are the employer number.
             WgNr = Strings.Left(lst_Werkgevers.Text, 3)
             WgNaam = lst_Werkgevers.Text
