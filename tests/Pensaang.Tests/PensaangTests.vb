@@ -21,6 +21,21 @@ Public Class PensaangTests
     End Sub
 
     <Fact>
+    Public Sub Kiezen_ZoekenZonderTreffer_OpentNiets()
+        MaakWerkgever()
+        Dim hoofd As Frm0WgKies = Nothing
+        MetAntwoorden(Sub()
+                          hoofd = Start()
+                          hoofd.txt_ZoekWg.Text = "Niemand"
+                          hoofd.CmdOpen.PerformClick()
+                      End Sub)
+        Assert.Empty(Gezien)
+        Assert.Null(Open(Of Frm1Tijdvak)())
+        Assert.False(hoofd.IsDisposed)
+        Assert.Equal("001", GeneralFunctions.instellingen.werkGeverLaatstGeopend)
+    End Sub
+
+    <Fact>
     Public Sub Aangifte_SchrijftPensioenXmlEnPrintPerWerknemer()
         MaakWerkgever()
         Dim prla As Frm6PrLA = Nothing
