@@ -279,4 +279,14 @@ Public Class WerkgeverTests
         MetDialogen(Sub() Doe(mut.FGsf, "OnDoubleClick"), Sub(f) CType(f, frmAdvanced).cmdExit.PerformClick())
         Assert.Equal(0.1, Val(WG(656)))                                  ' PAWW employee part
     End Sub
+    <Fact>
+    Public Sub Paww_DetailsSluitenHoudtDeCpmPercentagesVanDeDatumregel()
+        Gestart()                                                        ' employer 001 made from ALGEMEEN.BRA
+        ZetRegel("001/001WG.dat", 676, "01/07=WG01.0000=EM02.0000=cpmWG03.0000=cpmEM04.0000")
+        Dim mut = OpenWerkgever("001")
+        mut.SStab1.SelectedTab = mut.TabInhoudingen : mut.SStab2.SelectedTab = mut.SubTabInhSocF
+        Application.DoEvents()
+        MetDialogen(Sub() Doe(mut.FGsf, "OnDoubleClick"), Sub(f) CType(f, frmAdvanced).cmdExit.PerformClick())
+        Assert.Equal("01/07=WG01.0000=EM02.0000=cpmWG03.0000=cpmEM04.0000", WG(676))
+    End Sub
 End Class
