@@ -111,4 +111,18 @@ Public Class PrintTests
         Assert.Contains(Gezien, Function(m) m.Contains("ExpEmpLayout.kop niet gevonden"))
         Assert.False(File.Exists(Pad & "geen.csv"))
     End Sub
+
+    <Fact>
+    Public Sub Lijst_met_een_lange_voornaam_en_zonder_geboortenaam_neemt_alle_werknemers()
+        Dim em = File.ReadAllLines(Pad & "001/001EM0002.dat")
+        em(29) = """Johannes Wilhelmus Maria Theodorus Hendrik"""
+        File.WriteAllLines(Pad & "001/001EM0002.dat", em)
+        Dim sort = SorteerScherm()
+        sort.rdb_Nummer.Checked = True
+        sort.chk_OntslagenWerknemers.Checked = False
+        Dim lijst As New List(Of objWerkNemerForPrint)
+        MetMeldingenDicht(Sub() sort.GetGegevens(lijst))
+        Assert.Equal("0001 0002", String.Join(" ", lijst.Select(Function(w) w.nummer)))
+        Assert.Empty(Gezien)
+    End Sub
 End Class
