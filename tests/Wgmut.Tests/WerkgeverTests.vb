@@ -289,4 +289,19 @@ Public Class WerkgeverTests
         MetDialogen(Sub() Doe(mut.FGsf, "OnDoubleClick"), Sub(f) CType(f, frmAdvanced).cmdExit.PerformClick())
         Assert.Equal("01/07=WG01.0000=EM02.0000=cpmWG03.0000=cpmEM04.0000", WG(676))
     End Sub
+
+    <Fact>
+    Public Sub Reservering_UitEnAanBijAlleWerknemersOokMetLeegVeld()
+        Gestart()
+        Werknemer()                                                      ' its reservation fields are empty
+        ZetRegel("001/001RESER.DAT", 1, "J")                             ' reservation 1 active
+        Dim mut = OpenWerkgever("001")
+        mut.ComRes.SelectedIndex = 0
+        MetDialogen(Sub() Klik(mut.btn_ZetUitBijEmps), Antwoord(DialogResult.Yes))
+        Assert.Equal("N", Regels("001/001EM0001.dat")(110))
+        MetDialogen(Sub() Klik(mut.btn_ZetAanBijEmps), Antwoord(DialogResult.Yes))
+        Assert.Equal("J", Regels("001/001EM0001.dat")(110))
+        Assert.Equal(4, Gezien.Count)
+        Assert.StartsWith("Reservering: Deze reservering is bij alle werknemers aan gezet", Gezien.Last)
+    End Sub
 End Class
