@@ -715,10 +715,9 @@ Module ModLA
             Dim Getal As String = invoer.ToString
             If InStr(Getal, "E") > 0 Then ' Voorkom E+17 bij sort (datagridview.sort)
                 Dim Negatief As Boolean = False
-                If Val(Getal) < 0 Then Negatief = True
-                ' A tiny value such as 1E-05 gives Int(0.001) = 0 here, so the result is 0.00,
-                ' with a minus sign if the value is negative.
-                Dim tx As String = DoubleToString(Math.Abs(Int(Val(Getal) * 100)))
+                If Fix(invoer * 100) < 0 Then Negatief = True
+                ' A tiny value such as 1E-05 gives Fix(0.001) = 0 here, so the result is 0.00.
+                Dim tx As String = DoubleToString(Math.Abs(Fix(invoer * 100)))
                 If Val(tx) >= 100 Then
                     tx = Strings.Left(tx & "     ", 3) & "." & Mid((tx & "     "), 4, 2)
                     Mooigetal = tx : If Negatief = True Then Mooigetal = "-" & Mooigetal
