@@ -564,12 +564,12 @@ Module ModLA
             ORet = invoer.ToString
             Dim ivr As String
             Dim i1, i2 As Integer
-            ' Values that ToString writes in exponent form are rebuilt from Int(value*100), so no
+            ' Values that ToString writes in exponent form are rebuilt from Fix(value*100), so no
             ' "E" reaches the output.
             If InStr(ORet, "E") > 0 Then
                 Dim Neg As Boolean = False
-                If Val(ORet) < 0 Then Neg = True
-                ivr = DoubleToString(Math.Abs((Int(Val(ORet) * 100))))
+                If Fix(invoer * 100) < 0 Then Neg = True
+                ivr = DoubleToString(Math.Abs((Fix(invoer * 100))))
                 If Val(ivr) >= 100 Then
                     ivr = Left(ivr & "     ", 3) + "." + Mid(ivr & "     ", 4, 2)
                     ORet = ivr
