@@ -721,8 +721,8 @@ Public Class frm_PrintPaww
                 Else
                     If IsDate(InpBoxAntw) Then
                         JuisteDatum = True
-                        ' IsDate alone accepts short forms such as "5-3-2025". The length check
-                        ' forces the DD-MM-JJJJ layout that the file name relies on.
+                        ' IsDate alone accepts short forms such as "5-3-2025". Only 10 characters are
+                        ' taken, kept as DD-MM-JJJJ below, as the file name and MaakSepa read it.
                         If InpBoxAntw.Length <> 10 Then
                             JuisteDatum = False
                         End If
@@ -739,14 +739,14 @@ Public Class frm_PrintPaww
                     End If
                 End If
             Loop Until JuisteDatum
-            StortDatum = InpBoxAntw
+            StortDatum = CDate(InpBoxAntw).ToString("dd-MM-yyyy")
             Dim SepaBestandNaamOk As Boolean = False
             Dim SepaBestandsNaam As String = ""
             SaveFileDialog1.InitialDirectory = WG(36)
             SaveFileDialog1.Title = "Sepa bestand"
             SaveFileDialog1.Filter = "XML bestanden (*.XML)|*.XML"
             SaveFileDialog1.FilterIndex = 1
-            ' The date was checked to be exactly 10 characters, so characters 1–2 and 4–5 are the
+            ' The date is kept as DD-MM-JJJJ (10 characters), so characters 1–2 and 4–5 are the
             ' day and month. For example, "05-03-2025" gives "SEPA" & WgNr & "PAWW0503.XML".
             SaveFileDialog1.FileName = "SEPA" & WgNr & "PAWW" & StortDatum.Substring(0, 2) & StortDatum.Substring(3, 2) & ".XML"
             If SaveFileDialog1.ShowDialog = DialogResult.OK Then
