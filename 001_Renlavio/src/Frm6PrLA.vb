@@ -328,6 +328,7 @@ Partial Public Class Frm6PrLA
                         wachtWoord = frmpdfWw.txtWw.Text.Trim
 
                     End If
+                    frmpdfWw.Dispose()
                 End If
                 If metWachtwoord Then
                     Fase = 18
@@ -446,6 +447,7 @@ Partial Public Class Frm6PrLA
                     wachtWoord = frmpdfWw.txtWw.Text.Trim
 
                 End If
+                frmpdfWw.Dispose()
             End If
 
             If metWachtwoord Then
