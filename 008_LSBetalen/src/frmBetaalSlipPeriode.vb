@@ -357,6 +357,7 @@ Public Class frmBetaalSlipPeriode
                         versleutel = True
                         wachtwoord = nieuwewachtwoord.txtWw.Text.Trim
                     End If
+                    nieuwewachtwoord.Dispose()
                 End If
             End If
 
