@@ -414,6 +414,7 @@ Public Class frmPrintKasStaat
                     heeftPw = True
                     pw = fPdfPw.txtWw.Text.Trim
                 End If
+                fPdfPw.Dispose()
             End If
 
             Dim listMail As New List(Of SelnoDor.objMailGegevens)
@@ -528,6 +529,7 @@ Public Class frmPrintKasStaat
                         heeftPw = True
                         pw = fPdfPw.txtWw.Text.Trim
                     End If
+                    fPdfPw.Dispose()
                 End If
 
                 If heeftPw = True Then
