@@ -310,6 +310,7 @@ Public Class frm_04Print
                         blnVraagWachtwoord = True
                         strWachtwoord = frmW.txtWw.Text.Trim
                     End If
+                    frmW.Dispose()
                 End If
                 If blnVraagWachtwoord = True Then
                     Fase = 18
@@ -387,6 +388,7 @@ Public Class frm_04Print
                     blnVraagWachtwoord = True
                     strWachtwoord = frmW.txtWw.Text.Trim
                 End If
+                frmW.Dispose()
             End If
             If blnVraagWachtwoord = True Then
                 Fase = 18
