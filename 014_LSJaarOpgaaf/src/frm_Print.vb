@@ -1201,6 +1201,7 @@ Public Class frm_Print
                     WwGebruiken = True
                     WwZetten = frmWachtWoord.txtWw.Text.Trim
                 End If
+                frmWachtWoord.Dispose()
 
             End If
 
@@ -1450,6 +1451,7 @@ Public Class frm_Print
                         Wachtwoord = frmWachtWoord.txtWw.Text.Trim ' wachtwoord bewaren
 
                     End If
+                    frmWachtWoord.Dispose()
 
                 End If
 
@@ -1593,6 +1595,7 @@ Public Class frm_Print
                         WwGebruiken = True
                         WwZetten = frmWachtWoord.txtWw.Text.Trim
                     End If
+                    frmWachtWoord.Dispose()
 
                 End If
 
