@@ -594,6 +594,7 @@ Public Class frm_01PrintKostPrijs
                                 SaveWithPw = True
                                 ffWW = WwForm.txtWw.Text.Trim
                             End If
+                            WwForm.Dispose()
                         End If
                         Fase = 2060
                         ' welkePassword is passed as GeenWachtwoord, so it is True when no
