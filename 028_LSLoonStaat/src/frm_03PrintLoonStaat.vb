@@ -623,6 +623,7 @@ Public Class frm_03PrintLoonStaat
                         toonWwForm = True
                         pdfWachtwoord = ww.txtWw.Text.Trim
                     End If
+                    ww.Dispose()
                 End If
 
                 Fase = 491
@@ -719,6 +720,7 @@ Public Class frm_03PrintLoonStaat
                     toonWwForm = True
                     pdfWachtwoord = ww.txtWw.Text.Trim
                 End If
+                ww.Dispose()
             End If
 
             Dim mailGegevens As List(Of objMailGegevens) = New List(Of objMailGegevens)
