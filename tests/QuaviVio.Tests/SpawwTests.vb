@@ -93,6 +93,14 @@ Public Class SpawwTests
     End Sub
 
     <Fact>
+    Public Sub Sepa_BetaaldatumMetJaarVoorop_StaatGoedInHetBestand()
+        MaakWerkgever()
+        Dim pr = Staat(AddressOf Periode1)
+        MetAntwoorden(Sub() pr.btnSepa.PerformClick(), "2030-03-15", Pad & "sepa.xml")
+        Assert.Equal("2030-03-15", Waarde("ReqdExctnDt"))
+    End Sub
+
+    <Fact>
     Public Sub SepaZip_VraagtHetWachtwoordEnBewaartHetMetNietMeerVragen()
         MaakWerkgever()
         Zet(40, New String("0"c, 40))
