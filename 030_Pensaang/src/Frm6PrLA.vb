@@ -1448,8 +1448,7 @@ Public Class Frm6PrLA
 
     Private Sub CmdEinde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEinde.Click
         Try
-            ' JopBel closes the form but does not leave the method. The checks below still run.
-            If JopBel Then Me.Close()
+            If JopBel Then Me.Close() : Exit Sub
             If VanHist Then
                 FrmHist.Show()
                 Me.Close()
