@@ -399,6 +399,7 @@ Public Class Frm6PrLA
                         pdfMetWw = True
                         Pw = Ww.txtWw.Text.Trim
                     End If
+                    Ww.Dispose()
                 End If
 
                 If pdfMetWw Then
@@ -524,6 +525,7 @@ Public Class Frm6PrLA
                     pdfMetWw = True
                     Pw = Ww.txtWw.Text.Trim
                 End If
+                Ww.Dispose()
             End If
 
             If pdfMetWw Then
