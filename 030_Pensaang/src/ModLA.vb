@@ -866,16 +866,16 @@ Module ModLA
             Dim Puntjes As Integer
             Dim ts As String = invoer.ToString
             ' ToString switches to exponent notation for very small magnitudes, so this branch
-            ' works from whole cents. For example, 5E-05 becomes Int(0.005) = 0, giving "0.00".
+            ' works from whole cents. For example, 5E-05 becomes Fix(0.005) = 0, giving "0.00".
             If InStr(ts, "E") > 0 Then
                 Dim Negatief As Boolean
                 Dim Conv As String
                 Negatief = False
-                If Val(ts) < 0 Then
+                If Fix(invoer * 100) < 0 Then
                     Negatief = True
                 End If
 
-                Conv = DoubleToString(Math.Abs(Int((Val(ts)) * 100)))
+                Conv = DoubleToString(Math.Abs(Fix(invoer * 100)))
                 If Val(Conv) >= 100 Then
                     Conv = Left(Conv & "     ", 3) & "." & Mid(Conv & "     ", 4, 2)
 
