@@ -228,4 +228,10 @@ Public Class PensaangTests
                       End Sub)
         Assert.StartsWith("Waarschuw Renvofen: Teken nr. 11", Gezien.Single)
     End Sub
+
+    <Fact>
+    Public Sub Bedrag_EenRestjeVanAftrekkenWordtNul()
+        MaakWerkgever()
+        Assert.Equal("0.00", ModLA.Mooigetal(0.3 - 0.1 - 0.2))
+    End Sub
 End Class
