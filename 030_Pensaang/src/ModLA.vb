@@ -674,8 +674,8 @@ Module ModLA
 #Region "Indexeer"
     ''' <summary>
     ''' Builds XLHs from the files in Pad + WgNr whose name ends in XLH (any case) and contains
-    ''' UitvoerderKenmerk after the first character, then sorts them. XLHs and Mnr hold at most 100
-    ''' names. More matching files throw and end in the Catch with the list only partly built.
+    ''' UitvoerderKenmerk after the first character, then sorts them. XLHs and Mnr are enlarged
+    ''' when more names match than they can hold.
     ''' </summary>
     Public Sub Indexeer()
         Try
@@ -699,6 +699,7 @@ Module ModLA
                 If Not XLH = "." And Not XLH = ".." Then
                     If UCase(Right(XLH, 3)) = "XLH" Then
                         Teller = Teller + 1
+                        If Teller > UBound(XLHs) Then ReDim Preserve XLHs(Teller + 99)
                         XLHs(Teller) = XLH
                     End If
                 End If
@@ -715,6 +716,7 @@ Module ModLA
                 X8851 = InStr(XLHs(T), TypeGev)
                 If X8851 > 1 Then
                     Teller2 = Teller2 + 1
+                    If Teller2 > UBound(Mnr) Then ReDim Preserve Mnr(Teller2 + 99)
                     Mnr(Teller2) = XLHs(T)
 
                 End If
@@ -723,7 +725,7 @@ Module ModLA
             Fase = 14
             ' The whole list is cleared before the filtered names go back, so no unfiltered names
             ' remain above XLHlaatste.
-            For T = 1 To 100
+            For T = 1 To UBound(XLHs)
                 XLHs(T) = ""
             Next T
             For T = 1 To Teller3
@@ -1635,6 +1637,7 @@ Module ModLA
         Try
             ' Om AZL te dwingen dat zij ZELF UITSLUITEND van januari tm december aangeven!
             AzlLaatste = 0
+            ReDim AZLtijdvakken(UBound(XLHs), 2)
             Dim sortstring As String
             Dim T As Integer
             If XLHlaatste > 0 Then
