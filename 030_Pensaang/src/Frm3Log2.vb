@@ -99,7 +99,7 @@ Public Class Frm3Log2
         Dim TvX, TvY, Xx, Xw, Xyz As Integer
         Dim Emergency As Integer
         Dim Last As Boolean
-        Dim XLH(100), TTX(100) As String
+        Dim XLH(UBound(XLHs)), TTX(UBound(XLHs)) As String
         Dim Xgezet(100) As Boolean
         Dim Zoek As String
         Dim Xl As Integer
@@ -124,8 +124,8 @@ Public Class Frm3Log2
 
             Fase = 21
 
-            ' XLH and TTX use indexes 1 to 100, so XLHlaatste must not exceed 100. XLH keeps the
-            ' full list, and it is copied back into XLHs after the file loop.
+            ' XLH and TTX are as large as XLHs. XLH keeps the full list, and it is copied back
+            ' into XLHs after the file loop.
             For Xw = 1 To XLHlaatste
                 XLH(Xw) = XLHs(Xw)
             Next
