@@ -234,4 +234,13 @@ Public Class PensaangTests
         MaakWerkgever()
         Assert.Equal("0.00", ModLA.Mooigetal(0.3 - 0.1 - 0.2))
     End Sub
+
+    <Fact>
+    Public Sub Aangifte_MetMeerDan100LoonaangiftenInDeMap()
+        MaakWerkgever()
+        For k = 1 To 101 : File.WriteAllText(Pad & Wg & Sep & $"LOGI123456789L01LA24{k:000}20240201.XLH", "") : Next
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.Empty(Gezien)
+        Assert.Contains("<IdBer>K6788W001J24T0001L123456789L01</IdBer>", Xml())
+    End Sub
 End Class
