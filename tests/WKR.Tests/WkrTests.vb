@@ -19,6 +19,18 @@ Public Class WkrTests
     End Sub
 
     <Fact>
+    Public Sub Kiezen_ZoekenZonderTrefferMetMeerGebruikers_OpentNiets()
+        Gestart()
+        instellingen.multiUser = "199959"
+        Kies.Show()
+        Kies.txt_Zoek.Text = "Niemand"
+        MetAntwoorden(Sub() Kies.CmdOpen.PerformClick())
+        Assert.Empty(Gezien)
+        Assert.Null(Open(Of FrmWkrHfd)())
+        Assert.True(Kies.Visible)
+    End Sub
+
+    <Fact>
     Public Sub Jaaroverzicht_TeltLoonWkrCodesEnVrijeRuimte()
         Gestart()
         Dim hfd = OpenHfd()
