@@ -389,10 +389,10 @@ Public Class Frm2Log1
                 ElseIf Strings.Left(EHB(i, 6), 2) = "2K" Then
                     EHGebrAuto(1, periodNr) += Val(EHB(i, 13)) 'uitk betaalbaar
                 Else
-                    ' End runs for any unknown code, with or without the message, and stops the
-                    ' application at once.
+                    ' Any unknown code shows a message unless LaSerie is set, and is marked as a
+                    ' suspected error.
                     If Not LaSerie Then MessageBox.Show("EINDHEFFING " & EHB(i, 6) & " KAN NIET WORDEN TOEGEKEND. WAARSCHUW RENVOFEN.")
-                    End
+                    VermoedFout = True
                 End If
             Next
             Fase = 500
