@@ -1304,7 +1304,7 @@ Public Class Frm3Log2
                                     If Z1 > 0 Then
                                         Fase = 482
                                         Z2 = ZoekInX("</Inkomstenverhouding", Z1, Co2)
-                                        If InStr(Ber(Z2), "intrekking") > 0 Then
+                                        If InStr(Ber(Z2), "intrekking", CompareMethod.Text) > 0 Then
                                             Fase = 1234
                                         Else
                                             Fase = 483
