@@ -745,9 +745,9 @@ Partial Public Class Frm5Log3
                 X = X & "<DatEindSect>" & Oude & "</DatEindSect>"
                 myStreamWriter.WriteLine(X)
                 Dim Seccod As String = "000"
-                ' The first three characters of WG(14) are used only when it is longer than three
-                ' characters; a shorter value, or one of exactly three, leaves "000".
-                If WG(14).Length > 3 Then
+                ' The first three characters of WG(14) are used only when it has at least three
+                ' characters; a shorter value leaves "000".
+                If WG(14).Length >= 3 Then
                     Seccod = WG(14).Substring(0, 3)
                 End If
                 X = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab
