@@ -74,10 +74,10 @@ Partial Public Class Frm5Log3
                 myStreamWriter.WriteLine(X)
 
                 Dim worden As String = "000"
-                ' Only a value longer than three characters supplies the sector code, namely its
-                ' first three characters. Anything three characters or shorter is written as
+                ' Only a value of at least three characters supplies the sector code, namely its
+                ' first three characters. Anything shorter is written as
                 ' "000".
-                If WG(14).Length > 3 Then worden = WG(14).Substring(0, 3)
+                If WG(14).Length >= 3 Then worden = WG(14).Substring(0, 3)
                 X = Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9)
                 X = X & "<Sect>" & worden & "</Sect>"
                 myStreamWriter.WriteLine(X)
