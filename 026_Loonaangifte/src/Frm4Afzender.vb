@@ -141,6 +141,11 @@ Public Class Frm4Afzender
             If Len(XTelnr) > 14 Then XTelnr = Strings.Left(XTelnr, 14)
             Fase = 20
             BeginXml()
+            ' BeginXml stops after "LOGI" when the wage-tax number is too long.
+            If XKenmerk = "LOGI" Then
+                AllTheWay = False
+                Exit Sub
+            End If
             Fase = 211
             Fase = 212
             'directory vaststellen
