@@ -585,6 +585,7 @@ Public Class Frm0WgKies
         Try
             Fase = 0
             ErBnaam = ""
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
 
             Fase = 5
             If instellingen.multiUser = "199959" Then
@@ -692,6 +693,7 @@ Public Class Frm0WgKies
     Private Sub CmdHist1_Click(sender As Object, e As EventArgs) Handles CmdHist1.Click
         Dim BC As Boolean
         Try
+            If lst_Werkgevers.SelectedIndex < 0 Then Exit Sub
             If instellingen.multiUser = "199959" Then
                 BC = True
                 If lst_Werkgevers.Text.Substring(0, 3) = gebruiker.administratieBlocked1 Then BC = False
