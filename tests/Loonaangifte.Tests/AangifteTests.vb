@@ -199,4 +199,19 @@ Public Class AangifteTests
         ' the period form stays while the program runs on after the main form has closed
         Assert.Equal(5, tijdvakOpen)
     End Sub
+
+    <Fact>
+    Public Sub Kiezen_ZoekenZonderTreffer_OpentNiets()
+        MaakWerkgever()
+        Dim hoofd As Frm0WgKies = Nothing
+        MetAntwoorden(Sub()
+                          hoofd = Start()
+                          hoofd.txt_Zoek.Text = "Niemand"
+                          hoofd.CmdOpen.PerformClick()
+                      End Sub)
+        Assert.Empty(Gezien)
+        Assert.Null(Open(Of Frm1Tijdvak)())
+        Assert.False(hoofd.IsDisposed)
+        Assert.Equal("001", GeneralFunctions.instellingen.werkGeverLaatstGeopend)
+    End Sub
 End Class
