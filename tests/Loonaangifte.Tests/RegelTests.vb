@@ -94,4 +94,15 @@ Public Class RegelTests
         Assert.True(ModLA.FataalFout)
         Assert.Contains(Gezien, Function(g) g.Contains("Het xml-bestand kan NIET worden gemaakt"))
     End Sub
+
+    <Fact>
+    Public Sub OnbekendeEindheffing_IsEenVermoedelijkeFoutEnHetTellenGaatDoor()
+        MaakWerkgever()
+        File.WriteAllText(Pad & Wg & Sep & Wg & "EINDH.DAT", "1,15/01/2024,,,,2X,,,,,,,150" & vbCrLf)
+        Dim log1 As Frm2Log1 = Nothing
+        MetAntwoorden(Sub() log1 = TelSlips())
+        Assert.Contains(Gezien, Function(g) g.Contains("EINDHEFFING 2X KAN NIET WORDEN TOEGEKEND"))
+        Assert.True(ModLA.VermoedFout)
+        Assert.True(log1.cmdOK.Enabled)
+    End Sub
 End Class
