@@ -105,4 +105,21 @@ Public Class RegelTests
         Assert.True(ModLA.VermoedFout)
         Assert.True(log1.cmdOK.Enabled)
     End Sub
+
+    <Fact>
+    Public Sub TeLangLoonheffingennummer_MaaktGeenAangifte()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "wg.dat", 12, "1234567890L01")
+        MetAntwoorden(Sub()
+                          Start().CmdOpen.PerformClick()
+                          Wacht(Function() Open(Of Frm1Tijdvak)() IsNot Nothing)
+                          Open(Of Frm1Tijdvak)().lstTV.SelectedIndex = 1
+                          Open(Of Frm1Tijdvak)().CmdSnel.PerformClick()
+                          Wacht(Function() Gezien.Any(Function(g) g.Contains("Loonbelastingnummer is te lang")))
+                      End Sub)
+        Assert.Contains(Gezien, Function(g) g.Contains("Loonbelastingnummer is te lang"))
+        Assert.Null(Open(Of Frm5Log3)())
+        Assert.Null(Open(Of Frm6PrLA)())
+        Assert.NotNull(Open(Of Frm4Afzender)())
+    End Sub
 End Class
