@@ -99,6 +99,7 @@ Public Class FrmPr1
 
             ErBnaam = ""
             Fase = 0
+            KeyPreview = True
 
             ReportFunctions.SetPreviewControlButtons(Prev)
             ' The position read here is stored again by SetReportPosition in FormClosed.
