@@ -126,6 +126,7 @@ Public Class FrmPrWebLA
     Private Sub FrmPrWebLA_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Try
             ErBnaam = "" : Fase = 0
+            KeyPreview = True
 
 
             ' The preview buttons and position are set before the margins and colours. The
