@@ -309,8 +309,8 @@ Public Class Frm0WgKies
                 Using Rreader As New StreamReader(ErBnaam)
                     While Rreader.EndOfStream = False
                         Lijn = Rreader.ReadLine.Split(";")
+                        If Boog >= 500 Then Exit While
                         Boog = Boog + 1
-                        If Boog > 500 Then Exit While
                         FoutLA(Boog, 0) = Lijn(0)
                         FoutLA(Boog, 1) = Lijn(1)
                         FoutLA(Boog, 2) = Lijn(2)
