@@ -553,8 +553,8 @@ Module ModLA
                         If Len(bestand) > 30 Then
                             If Mid(bestand, 17, 2) = "LA" Then
                                 Li = Li + 1
-                                ' XLHs holds 100 entries. A 101st match throws, ErPres reports it,
-                                ' and XLHlaatste stays 0 from the reset above.
+                                ' XLHs is enlarged when more names match than it can hold.
+                                If Li > UBound(XLHs) Then ReDim Preserve XLHs(Li + 99)
                                 XLHs(Li) = bestand
                             End If
                         End If
