@@ -8,10 +8,9 @@ Partial Public Class Frm3Log2
 
     Public Sub Log2Actief()
         Try ' OPEN FORM (Zie Form_Open)
-            ' Both arrays are used from index 1 up to XLHlaatste, so at most 100 filed returns can
-            ' be handled.
-            Dim XLHx(100) As String 'liggen op volgorde van lastwijziging
-            Dim XLHt(100) As String 'liggen op volgorde van lastwijziging
+            ' Both arrays are used from index 1 up to XLHlaatste, so they are as large as XLHs.
+            Dim XLHx(UBound(XLHs)) As String 'liggen op volgorde van lastwijziging
+            Dim XLHt(UBound(XLHs)) As String 'liggen op volgorde van lastwijziging
             Dim Inr, Lnr, Lfnr, Fnr, Cnr, Mnr As Integer
             Dim Xlaatste As Integer
             Dim TijdvakGebruikt(13) As Boolean
