@@ -252,6 +252,7 @@ Partial Public Class Frm6PrLA
                     If frmPwd.txtWw.Text.Trim <> "" Then
                         Fase = 16 : Bewaakt = True : Pwd = frmPwd.txtWw.Text.Trim
                     End If
+                    frmPwd.Dispose()
                 End If
 
                 If Bewaakt Then
@@ -307,6 +308,7 @@ Partial Public Class Frm6PrLA
                 If frmPwd.txtWw.Text.Trim <> "" Then
                     Fase = 16 : Bewaakt = True : Pwd = frmPwd.txtWw.Text.Trim
                 End If
+                frmPwd.Dispose()
             End If
 
             Dim Alist As New List(Of objMailGegevens)
