@@ -414,6 +414,7 @@ Partial Public Class Frm6PrLA
                             SepaXmlWw = True
                             PdfWw = frm_PdfWachtwoord.txtWw.Text.Trim
                         End If
+                        frm_PdfWachtwoord.Dispose()
                     End If
                     If SepaXmlWw And Not (PdfWw.Trim = "") Then
                         Fase = 500
