@@ -214,4 +214,26 @@ Public Class AangifteTests
         Assert.False(hoofd.IsDisposed)
         Assert.Equal("001", GeneralFunctions.instellingen.werkGeverLaatstGeopend)
     End Sub
+
+    <Fact>
+    Public Sub Openen_MetMeerDan500SignalenVanDeBelastingdienst()
+        MaakWerkgever()
+        File.WriteAllLines(Pad & "FOUTENLA.FIX", Enumerable.Range(1, 501).Select(Function(n) "99999999" & n.ToString("000") & "L01;1;Signaal " & n))
+        MetAntwoorden(Sub()
+                          Start().CmdOpen.PerformClick()
+                          Wacht(Function() Open(Of Frm1Tijdvak)() IsNot Nothing)
+                      End Sub)
+        Assert.NotNull(Open(Of Frm1Tijdvak)())
+    End Sub
+
+    <Fact>
+    Public Sub Aangifte_MetMeerDan100OpgeslagenAangiften()
+        MaakWerkgever()
+        For n = 1 To 101
+            File.WriteAllText(Pad & Wg & Sep & "LOGI123456789L01LA2412" & n.ToString("0000") & "2400000.XLH", "")
+        Next
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.DoesNotContain(Gezien, Function(g) g.Contains("onverwachte fout"))
+        Assert.Contains("<TotLnLbPh>3000</TotLnLbPh>", TempXml())
+    End Sub
 End Class
