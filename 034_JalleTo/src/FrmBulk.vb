@@ -849,7 +849,7 @@ Public Class FrmBulk
 
                             Fase = 537
                             'UI array staat op dit moment geladen met de werknemer abv loopvariabele x.
-                            While X <= UIlaatste And UIlaatste <> 0
+                            While X < UIlaatste And UIlaatste <> 0
                                 X = X + 1
 
                                 If Val(UI(X, 2)) = Val(EmpNr) Then
