@@ -272,7 +272,7 @@ Partial Module ModBereek
             Fase = 12
             ' Folds the second set into the first, then subtracts the amount from bases 5 and 7.
             ' Only base 5 is floored at zero, so base 7 can go negative.
-            If SL(2, 1).Substring(2, 3) = "220" Or SL(2, 1).Substring(2, 3) = "221" Or Val(Emp(72)) = 1 Or Val(Emp(76)) = 1 Then
+            If Mid(SL(2, 1), 3, 3) = "220" Or Mid(SL(2, 1), 3, 3) = "221" Or Val(Emp(72)) = 1 Or Val(Emp(76)) = 1 Then
                 For j = 1 To 10
                     GrondsHulp(j) = GrondsHulp(j) + GrondsHulp(j + 10)
                     GrondsHulp(j + 10) = 0
