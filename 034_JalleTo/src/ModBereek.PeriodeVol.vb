@@ -299,7 +299,7 @@ Partial Module ModBereek
             Fase = 3188
             'Inhoudinggrondslag terughakken naar evalue
             'AMH en SOB-grondslag
-            If lvp6(InhFondsnr, 4).Length > 3 AndAlso lvp6(InhFondsnr, 4).Substring(0, 3) = "RENLAVIO" Then
+            If Left(lvp6(InhFondsnr, 4), 8) = "RENLAVIO" Then
                 InhGrondslagNa = AfrondXDec(Grondslag / JalleToBas.Fact, 2)
                 InhGrondslagVoor = Val(Emp(57))
             End If
