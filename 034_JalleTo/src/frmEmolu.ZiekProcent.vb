@@ -312,7 +312,7 @@ Partial Public Class frmEmolu
                     ' gives 1500.
                     If ffkaldag Then
                         Dim VtkBasisLoon As Double = Val(Emp(91))
-                        If VtkBasisLoon = 0 Then
+                        If VtkBasisLoon = 0 AndAlso Val(Emp(93)) <> 0 Then
                             VtkBasisLoon = (BrutoLoonPerPeriodeEmpl / Val(Emp(93))) * Val(WG(18))
                         End If
                         Dim pd As String = PerBeginDdVoorCorrInDienst
