@@ -56,15 +56,14 @@ Public Class FrmRTB
                 Me.Top = frmKies.Top + 50
 
                 ErBnaam = Rtbnaam : Fase = 801
-                ' If this load throws, the outer Catch skips the message and employer notes below.
-                If IO.File.Exists(Rtbnaam) Then RTB.LoadFile(Rtbnaam)
+                If IO.File.Exists(Rtbnaam) Then LaadNotitie(RTB, Rtbnaam)
             Else
                 Me.Left = frmEmolu.Left + 500
                 Me.Top = frmEmolu.Top + 500
                 Label1.Text = "Notities voor werknemer " + EmpNr + " " + Trim(Emp(1))
 
                 Fase = 801 : ErBnaam = Rtbnaam
-                If IO.File.Exists(Rtbnaam) Then RTB.LoadFile(Rtbnaam)
+                If IO.File.Exists(Rtbnaam) Then LaadNotitie(RTB, Rtbnaam)
 
             End If
 
@@ -76,7 +75,7 @@ Public Class FrmRTB
                 ' A missing employer file is ignored and the box stays empty; closing then saves
                 ' it.
                 Fase = 806 : ErBnaam = RtbWgnaam
-                RtbWg.LoadFile(RtbWgnaam)
+                LaadNotitie(RtbWg, RtbWgnaam)
             Catch ex As Exception
             End Try
         Catch ex As Exception
@@ -84,6 +83,16 @@ Public Class FrmRTB
             Err.Clear()
         End Try
 
+    End Sub
+
+    Private Sub LaadNotitie(Box As RichTextBox, Naam As String)
+        ' A note file that is not RTF is loaded as plain text, so closing saves its text back
+        ' instead of an empty box.
+        Try
+            Box.LoadFile(Naam)
+        Catch ex As Exception
+            If IO.File.Exists(Naam) Then Box.LoadFile(Naam, RichTextBoxStreamType.PlainText)
+        End Try
     End Sub
 
 End Class
