@@ -56,14 +56,14 @@ Public Class FrmRTB
                 Me.Top = frmKies.Top + 50
 
                 ErBnaam = Rtbnaam : Fase = 801
-                If IO.File.Exists(Rtbnaam) Then LaadNotitie(RTB, Rtbnaam)
+                LaadNotitie(RTB, Rtbnaam)
             Else
                 Me.Left = frmEmolu.Left + 500
                 Me.Top = frmEmolu.Top + 500
                 Label1.Text = "Notities voor werknemer " + EmpNr + " " + Trim(Emp(1))
 
                 Fase = 801 : ErBnaam = Rtbnaam
-                If IO.File.Exists(Rtbnaam) Then LaadNotitie(RTB, Rtbnaam)
+                LaadNotitie(RTB, Rtbnaam)
 
             End If
 
