@@ -316,8 +316,8 @@ Public Class frm_01Datum
             GeneralFunctions.Fase = 0
             GeneralFunctions.ErBnaam = ""
 
-            Dim Xwnr As String = CType(lgs_ProductieDatum.Text, String)
-            Dim PDdTm As String = CType(lgs_ProductieDdTm.Text, String)
+            Dim Xwnr As String = lgs_ProductieDatum.Text
+            Dim PDdTm As String = lgs_ProductieDdTm.Text
 
             Dim TermijnStart As String
 

@@ -829,7 +829,7 @@ Public Class frm_01EmployeeKies
 
     Private Sub btn_VBLdoen_Click(sender As Object, e As EventArgs) Handles btn_VBLdoen.Click
         Try
-            periodeKeuze = CInt(GPeriode.GetalAsInteger)
+            periodeKeuze = GPeriode.GetalAsInteger
             ' Periods outside 1 to 99 end the click without a message.
             If periodeKeuze < 1 Or periodeKeuze > 99 Then
                 Exit Sub
@@ -893,7 +893,7 @@ Public Class frm_01EmployeeKies
                     GPeriode.Text = "01"
                 End If
                 GPeriode.Focus()
-                periodeKeuze = CInt(GPeriode.GetalAsInteger)
+                periodeKeuze = GPeriode.GetalAsInteger
             End If
         Catch excError As Exception
             ErModule = "PrintenSlips - frm_EmployeeKies - gperiode.lostfocus"

@@ -841,7 +841,7 @@ Public Class frm_01PrintKostPrijs
             End If
             ' For example, login "user1" gives "user1 SeriePrintenKostPrijs" for the per-employee
             ' choice and just "user1" otherwise.
-            choiceMulti = CStr(gebruiker.loginNaam + " " + choiceMulti).Trim
+            choiceMulti = (gebruiker.loginNaam + " " + choiceMulti).Trim
 
             Fase = 40
             ErBnaam = Pad & "SyteRex.exe"

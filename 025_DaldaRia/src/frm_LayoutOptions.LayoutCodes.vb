@@ -61,7 +61,7 @@ Partial Public Class frm_LayoutOptions
                 If gebruiker.layOutCode <> Nothing Then
                     ' A stored code of 3 selects index 2, shown as 103. A code outside 1 to 30
                     ' would give an invalid index.
-                    lst_LayoutCodes.SelectedIndex = CType(gebruiker.layOutCode, Integer) - 1
+                    lst_LayoutCodes.SelectedIndex = gebruiker.layOutCode - 1
                 Else
                     lst_LayoutCodes.SelectedIndex = 0 'Default Layout 1
                     ' With no stored code, layout 1 is written back so later code - 1 arithmetic
@@ -70,7 +70,7 @@ Partial Public Class frm_LayoutOptions
                 End If
             Else
                 If instellingen.layOutCode <> Nothing Then
-                    lst_LayoutCodes.SelectedIndex = CType(instellingen.layOutCode, Integer) - 1
+                    lst_LayoutCodes.SelectedIndex = instellingen.layOutCode - 1
                 Else
                     lst_LayoutCodes.SelectedIndex = 0 'Default Layout 1
                     instellingen.layOutCode = 1
