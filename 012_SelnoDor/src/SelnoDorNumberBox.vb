@@ -658,7 +658,7 @@ Public Class SelnoDorNumberBox
                     Exit For
                 Else
                     If getal.IndexOf("0") = 0 And getal.IndexOf(decimalSeperator) <> 1 Then
-                        getal = CType(getal.Substring(1, getal.Length - 1), String)
+                        getal = getal.Substring(1, getal.Length - 1)
                     End If
                 End If
             Next index
