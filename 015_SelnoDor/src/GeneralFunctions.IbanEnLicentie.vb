@@ -579,8 +579,7 @@ Partial Public Class GeneralFunctions
 
     Public Shared Function GetOSVersion() As String
         Try
-            Dim version As String = (Environment.OSVersion).ToString()
-            Return version
+            Return (Environment.OSVersion).ToString()
 
         Catch ex As Exception
             ErModule = "LogiSalClasses - GeneralFunctions - GetOSVersion"
