@@ -285,8 +285,7 @@ Partial Public Class frm_HoofdMenu
             Fase = 806
             ErBnaam = Pad & "checkUpdate.txt"
             Using file As System.IO.StreamReader = New System.IO.StreamReader(ErBnaam)
-                Dim regel As String = file.ReadLine
-                Return regel
+                Return file.ReadLine
             End Using
         Catch ex As Exception
             ErModule = "LS_LogiSalStart - frm_HoofdMenu - LeesUpdateFile"
