@@ -308,10 +308,9 @@ Public Class SelnoDorNumberBox
                     Exit Sub
                 End If
 
-                ' Codes 48–57 are Keys.D0–D9 and 96–105 are Keys.NumPad0–NumPad9. Only Decimal and
-                ' OemPeriod pass as separator keys, so Oemcomma is cancelled here even when
-                ' decimals are allowed.
-                If (CInt(e.KeyCode) < 48 Or CInt(e.KeyCode) > 57) AndAlso (CInt(e.KeyCode) < 96 Or CInt(e.KeyCode) > 105) _
+                ' Only Decimal and OemPeriod pass as separator keys, so Oemcomma is cancelled here
+                ' even when decimals are allowed.
+                If (e.KeyCode < Keys.D0 Or e.KeyCode > Keys.D9) AndAlso (e.KeyCode < Keys.NumPad0 Or e.KeyCode > Keys.NumPad9) _
                     AndAlso ((e.KeyCode <> Keys.Decimal) And (e.KeyCode <> Keys.OemPeriod)) Then
                     'alleen invoeren van alfa toetsen o0..9, 96..105 numeriek, . seperator.
                     cancelInvoer = True
