@@ -134,8 +134,8 @@ Partial Public Class GeneralFunctions
             Dim mTelefoon As String = Emp(8).Trim
             If mTelefoon.Length = 0 Then
                 mTelefoon = "@"
-            ElseIf mTelefoon.Length > Slipvelden Then
-                mTelefoon = mTelefoon.Substring(0, Slipvelden)
+            ElseIf mTelefoon.Length > 15 Then
+                mTelefoon = mTelefoon.Substring(0, 15)
             End If
             vpMeld &= """" & mTelefoon & """;" '22 emp.tel()
             Fase = 23
@@ -223,7 +223,7 @@ Partial Public Class GeneralFunctions
                     vpMeld &= "@;" 'wnToDateExecution()
                 End If
 
-                Fase = Slipvelden
+                Fase = 15
                 Dim mSchaal As String = Emp(40).Trim
                 ' Zero or non-numeric gives "@", and a single digit is zero-padded, so "7" becomes
                 ' "07".
