@@ -685,14 +685,14 @@ Public Class frm_01PrintKostPrijs
                     ' Opening the file needs ffWW. Editing content and annotations is blocked,
                     ' copying stays allowed, and ShowOptions False suppresses the exporter's own
                     ' options dialog.
-                    Dim xls As PdfExporter = TryCast(ExportProviders.PdfExportProvider.NewExporter(), PdfExporter)
-                    xls.Document = report
-                    xls.Security.UserPassword = ffWW
-                    xls.Security.AllowEditContent = False
-                    xls.Security.AllowEditAnnotations = False
-                    xls.Security.AllowCopyContent = True
-                    xls.ShowOptions = False
-                    xls.Export(FileNaam)
+                    Dim pdfExport As PdfExporter = TryCast(ExportProviders.PdfExportProvider.NewExporter(), PdfExporter)
+                    pdfExport.Document = report
+                    pdfExport.Security.UserPassword = ffWW
+                    pdfExport.Security.AllowEditContent = False
+                    pdfExport.Security.AllowEditAnnotations = False
+                    pdfExport.Security.AllowCopyContent = True
+                    pdfExport.ShowOptions = False
+                    pdfExport.Export(FileNaam)
                 Else
                     Fase = 9
                     report.Export(FileNaam)
