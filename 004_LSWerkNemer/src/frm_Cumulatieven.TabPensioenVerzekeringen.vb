@@ -164,7 +164,7 @@ Partial Public Class frm_Cumulatieven
                 SendKeys.Send("{TAB}")
                 e.SuppressKeyPress = True
             ElseIf e.KeyCode = Keys.F2 Or e.KeyCode = Keys.F1 Then
-                Help.ShowHelp(CType(Me, Control), "https://help.example/kennisbank/cumulatieven")
+                Help.ShowHelp(Me, "https://help.example/kennisbank/cumulatieven")
                 e.SuppressKeyPress = True
             End If
         Catch ex As Exception
