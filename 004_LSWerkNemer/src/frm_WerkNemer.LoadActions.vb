@@ -85,7 +85,7 @@ Partial Public Class frm_WerkNemer
                 origEmpNr = EmpNr
                 orignaam = BNaam
 
-                EmpNr = CStr(EmpDex(reqMw).Substring(0, 4))
+                EmpNr = EmpDex(reqMw).Substring(0, 4)
                 ' Employee file path, e.g. WgNr "0012" and EmpNr "0005" give Pad &
                 ' "0012\0012EM0005.dat".
                 BNaam = Pad & WgNr & "\" & WgNr & "EM" & EmpNr & ".dat"
