@@ -43,33 +43,33 @@ Partial Public Class frm_WerkNemer
             If Emp(86).Length = 0 Then Exit Sub
             ' Emp(86) holds up to seven 4-digit day fields in hundredths of an hour. For example,
             ' "0800" gives 8.00 hours. A non-numeric field counts as 0 through Val.
-            Uren = CDbl(Val(Emp(86).Substring(0, 4))) / 100
+            Uren = Val(Emp(86).Substring(0, 4)) / 100
             If Uren > 0 Then Dagen += 1
             ' A field is read only when the string is long enough for it. A length of 4 to 7 reads
             ' just the first day.
             If Emp(86).Length >= 8 Then
-                Uren += CDbl(Val(Emp(86).Substring(4, 4))) / 100
-                If (CDbl(Val(Emp(86).Substring(4, 4))) / 100) > 0 Then Dagen += 1
+                Uren += Val(Emp(86).Substring(4, 4)) / 100
+                If (Val(Emp(86).Substring(4, 4)) / 100) > 0 Then Dagen += 1
             End If
             If Emp(86).Length >= 12 Then
-                Uren += CDbl(Val(Emp(86).Substring(8, 4))) / 100
-                If (CDbl(Val(Emp(86).Substring(8, 4))) / 100) > 0 Then Dagen += 1
+                Uren += Val(Emp(86).Substring(8, 4)) / 100
+                If (Val(Emp(86).Substring(8, 4)) / 100) > 0 Then Dagen += 1
             End If
             If Emp(86).Length >= 16 Then
-                Uren += CDbl(Val(Emp(86).Substring(12, 4))) / 100
-                If (CDbl(Val(Emp(86).Substring(12, 4))) / 100) > 0 Then Dagen += 1
+                Uren += Val(Emp(86).Substring(12, 4)) / 100
+                If (Val(Emp(86).Substring(12, 4)) / 100) > 0 Then Dagen += 1
             End If
             If Emp(86).Length >= 20 Then
-                Uren += CDbl(Val(Emp(86).Substring(16, 4))) / 100
-                If (CDbl(Val(Emp(86).Substring(16, 4))) / 100) > 0 Then Dagen += 1
+                Uren += Val(Emp(86).Substring(16, 4)) / 100
+                If (Val(Emp(86).Substring(16, 4)) / 100) > 0 Then Dagen += 1
             End If
             If Emp(86).Length >= 24 Then
-                Uren += CDbl(Val(Emp(86).Substring(20, 4))) / 100
-                If (CDbl(Val(Emp(86).Substring(20, 4))) / 100) > 0 Then Dagen += 1
+                Uren += Val(Emp(86).Substring(20, 4)) / 100
+                If (Val(Emp(86).Substring(20, 4)) / 100) > 0 Then Dagen += 1
             End If
             If Emp(86).Length >= 28 Then
-                Uren += CDbl(Val(Emp(86).Substring(24, 4))) / 100
-                If (CDbl(Val(Emp(86).Substring(24, 4))) / 100) > 0 Then Dagen += 1
+                Uren += Val(Emp(86).Substring(24, 4)) / 100
+                If (Val(Emp(86).Substring(24, 4)) / 100) > 0 Then Dagen += 1
             End If
             ' Days are capped at 5. For example, six fields of "0800" give 48 hours but 5 days.
             If Dagen > 5 Then Dagen = 5
