@@ -246,11 +246,11 @@ Public Class frm_PrintWerknemer
             cpp_PrintPreview.RightToolStripPanel.BackColor = Color.White
 
             cpp_PrintPreview.TopToolStripPanel.BackColor = Color.White
-            DirectCast(cpp_PrintPreview.ToolBars.Navigation, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            DirectCast(cpp_PrintPreview.ToolBars.File, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            DirectCast(cpp_PrintPreview.ToolBars.Page, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            DirectCast(cpp_PrintPreview.ToolBars.Text, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            DirectCast(cpp_PrintPreview.ToolBars.Zoom, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.Navigation.ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.File.ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.Page.ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.Text.ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.Zoom.ToolStrip.BackColor = Color.White
 
             cpp_PrintPreview.BottomToolStripPanel.BackColor = Color.White
             cpp_PrintPreview.ContentPanel.BackColor = Color.White
