@@ -301,7 +301,7 @@ Partial Public Class frm_Mail
                 End If
                 ' A sender number of 0 falls back to sender 1.
                 If Defaultje = 0 Then Defaultje = 1 'Log LogiSalWin Bug 5156
-                Call VulAfzender(CInt(Defaultje))
+                Call VulAfzender(Defaultje)
             Else
             End If 'AFzenders compleet initialisatie
         Catch ex As Exception
