@@ -85,18 +85,18 @@ Partial Public Class frm_Mail
                     While afzStream.EndOfStream = False
                         afzs = afzStream.ReadLine.Split(","c)
                         Lnr = Lnr + 1
-                        Afzenders(Lnr, 1) = CStr(afzs(0))
-                        Afzenders(Lnr, 2) = CStr(afzs(1))
-                        Afzenders(Lnr, 3) = CStr(afzs(2))
-                        Afzenders(Lnr, 4) = CStr(afzs(3))
-                        Afzenders(Lnr, 5) = CStr(afzs(4))
-                        Afzenders(Lnr, 6) = CStr(afzs(5))
-                        Afzenders(Lnr, 7) = CStr(afzs(6))
-                        Afzenders(Lnr, 8) = CStr(afzs(7))
-                        Afzenders(Lnr, 9) = CStr(afzs(8))
-                        Afzenders(Lnr, 10) = CStr(afzs(9))
-                        Afzenders(Lnr, 11) = CStr(afzs(10))
-                        Afzenders(Lnr, 12) = CStr(afzs(11))
+                        Afzenders(Lnr, 1) = afzs(0)
+                        Afzenders(Lnr, 2) = afzs(1)
+                        Afzenders(Lnr, 3) = afzs(2)
+                        Afzenders(Lnr, 4) = afzs(3)
+                        Afzenders(Lnr, 5) = afzs(4)
+                        Afzenders(Lnr, 6) = afzs(5)
+                        Afzenders(Lnr, 7) = afzs(6)
+                        Afzenders(Lnr, 8) = afzs(7)
+                        Afzenders(Lnr, 9) = afzs(8)
+                        Afzenders(Lnr, 10) = afzs(9)
+                        Afzenders(Lnr, 11) = afzs(10)
+                        Afzenders(Lnr, 12) = afzs(11)
                     End While
                 End Using
                 AfzLaatste = Lnr
