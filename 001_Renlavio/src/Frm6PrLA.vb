@@ -528,7 +528,7 @@ Partial Public Class Frm6PrLA
         Try
             ErBnaam = ""
             Fase = 0
-            CP.DefaultUnit = 3 ' 3: C1.C1Preview.UnitTypeEnum.Mm
+            CP.DefaultUnit = C1.C1Preview.UnitTypeEnum.Mm
             Fase = 711 : CP.DocumentInfo.Title = "LogiSal " : CP.DocumentInfo.Subject = "Pensioenaangifte"
             Prev.PreviewPane.PrintOptions.PageScaling = C1.C1Preview.PageScalingEnum.ActualSize
             CP.PageLayout.PageSettings.Landscape = False
