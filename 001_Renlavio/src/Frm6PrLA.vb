@@ -290,7 +290,7 @@ Partial Public Class Frm6PrLA
                 If WG(40).Length < 40 Then WG(40) += Space(40)
                 ' With the flag set to "1", no dialog is shown. The stored password is used when
                 ' there is one, otherwise the PDF is plain.
-                If CStr(WG(40)).Substring(39, 1) = "1" Then
+                If WG(40).Substring(39, 1) = "1" Then
                     If WG(39).Trim = "" Then
                         metWachtwoord = False
                     Else
@@ -307,7 +307,7 @@ Partial Public Class Frm6PrLA
                     If frmpdfWw.ChkNietVragen.Checked Then
                         nieuw = "1"
                     End If
-                    If CStr(WG(40)).Substring(39, 1) <> nieuw Then
+                    If WG(40).Substring(39, 1) <> nieuw Then
                         WG(40) = VervangDeelString(WG(40), 40, nieuw)
                         instelChanged = True
                     End If
@@ -414,7 +414,7 @@ Partial Public Class Frm6PrLA
             ' This password handling follows the same rules as CmdPDF_Click, so keep the two in
             ' step.
             If WG(40).Length < 40 Then WG(40) += Space(40)
-            If CStr(WG(40)).Substring(39, 1) = "1" Then
+            If WG(40).Substring(39, 1) = "1" Then
                 If WG(39).Trim = "" Then
                     metWachtwoord = False
                 Else
@@ -430,7 +430,7 @@ Partial Public Class Frm6PrLA
                 If frmpdfWw.ChkNietVragen.Checked Then
                     nieuw = "1"
                 End If
-                If CStr(WG(40)).Substring(39, 1) <> nieuw Then
+                If WG(40).Substring(39, 1) <> nieuw Then
                     WG(40) = VervangDeelString(WG(40), 40, nieuw)
                     instelChanged = True
                 End If
