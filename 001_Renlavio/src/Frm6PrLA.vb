@@ -636,9 +636,9 @@ Partial Public Class Frm6PrLA
             With T1
                 .X = "20mm"
                 .Style.Font = New Drawing.Font(CP.Style.Font.FontFamily, 9)
-                .Style.TextAlignVert = 1   ' Middle
-                .Cols(0).Style.TextAlignHorz = 2  '     Right
-                .Cols(2).Style.TextAlignHorz = 0  '     Left
+                .Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
+                .Cols(0).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Right
+                .Cols(2).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
 
                 .CellStyle.Padding.All = "1mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.FitChildren
@@ -1133,8 +1133,8 @@ Partial Public Class Frm6PrLA
                 .X = "20mm"
                 .Y = "prev.bottom + 7mm"
                 .Style.Font = New Drawing.Font(CP.Style.Font.FontFamily, 7)
-                .Style.TextAlignVert = 1   ' Middle
-                .Style.TextAlignHorz = 0   ' left
+                .Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
+                .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
                 ' A WG(40) shorter than 17 characters reads as not "1", so the header row is
                 ' shaded.
                 If Mid$(WG(40), 17, 1) <> "1" Then
@@ -1225,8 +1225,8 @@ Partial Public Class Frm6PrLA
                     .X = "20mm"
                     .Y = "prev.bottom + 1mm"
                     .Style.Font = New Drawing.Font(CP.Style.Font.FontFamily, 7)
-                    .Style.TextAlignVert = 1   ' Middle
-                    .Style.TextAlignHorz = 0   ' left
+                    .Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
+                    .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
                     If Mid$(WG(40), 17, 1) <> "1" Then
                         .Rows(0).Style.BackColor = Color.LightGray
                     End If
@@ -1316,15 +1316,15 @@ Partial Public Class Frm6PrLA
                 .X = "20mm"
                 .Y = "prev.bottom + 2mm"
                 .Style.Font = New Drawing.Font(CP.Style.Font.FontFamily, 7)
-                .Style.TextAlignVert = 1   ' Middle
-                .Style.TextAlignHorz = 2   ' Right
+                .Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
+                .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Right
                 If Mid$(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
                 .CellStyle.Padding.All = "1mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.FitChildren
                 .Width = C1.C1Preview.Unit.Auto
                 .Cols(0).Width = "35mm" : .Cols(1).Width = "15mm" : .Cols(2).Width = "18mm" : .Cols(3).Width = "18mm"
                 .Cols(4).Width = "20mm" : .Cols(5).Width = "20mm" : .Cols(6).Width = "18mm" : .Cols(7).Width = "14mm"
-                .Cols(0).Style.TextAlignHorz = 0   ' Left
+                .Cols(0).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
                 .Style.GridLines.All = New C1.C1Preview.LineDef(("0.5pt"), Color.Gray)
                 .RowGroups(0, 1).Header = C1.C1Preview.TableHeaderEnum.Page
                 For row = 0 To Tb.Count - 1
@@ -1378,14 +1378,14 @@ Partial Public Class Frm6PrLA
                 .X = "20mm"
                 .Y = "prev.bottom + 2mm"
                 .Style.Font = New Drawing.Font(CP.Style.Font.FontFamily, 7)
-                .Style.TextAlignVert = 1   ' Middle
-                .Style.TextAlignHorz = 2   ' Right
+                .Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
+                .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Right
                 If Mid$(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
                 .CellStyle.Padding.All = "1mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.FitChildren
                 .Width = C1.C1Preview.Unit.Auto
                 For col = 0 To 3 : .Cols(col).Width = "25mm" : Next
-                .Cols(0).Style.TextAlignHorz = 0   ' Left
+                .Cols(0).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
                 .Style.GridLines.All = New C1.C1Preview.LineDef(("0.5pt"), Color.Gray)
                 .RowGroups(0, 1).Header = C1.C1Preview.TableHeaderEnum.Page
                 For row = 0 To Tb.Count - 1
