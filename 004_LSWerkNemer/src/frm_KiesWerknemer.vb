@@ -613,10 +613,10 @@ Public Class frm_KiesWerknemer
     ''' </summary>
     Sub FormLoadActions(sender As Object, e As EventArgs)
         Try
-            rdb_WerkGeverNummer.Checked = IIf(instellingen.werkGeverVolgorde <> "0", 0, 1)
-            rdb_WerkgeverNaam.Checked = IIf(instellingen.werkGeverVolgorde <> "1", 0, 1)
-            rdb_WerknemerNummer.Checked = IIf(instellingen.werkNemerVolgorde <> "0", 0, 1)
-            rdb_WerknemerNaam.Checked = IIf(instellingen.werkNemerVolgorde <> "1", 0, 1)
+            rdb_WerkGeverNummer.Checked = IIf(instellingen.werkGeverVolgorde <> sorteerOpNummer, 0, 1)
+            rdb_WerkgeverNaam.Checked = IIf(instellingen.werkGeverVolgorde <> sorteerOpNaam, 0, 1)
+            rdb_WerknemerNummer.Checked = IIf(instellingen.werkNemerVolgorde <> sorteerOpNummer, 0, 1)
+            rdb_WerknemerNaam.Checked = IIf(instellingen.werkNemerVolgorde <> sorteerOpNaam, 0, 1)
 
             FillListWerkgevers()
 
@@ -810,7 +810,7 @@ Public Class frm_KiesWerknemer
             ' before that order is stored. Refilling also reselects the employer and reloads its
             ' employees.
             txt_ZoekWg_TextChanged(sender, e)
-            instellingen.werkGeverVolgorde = IIf(rdb_WerkGeverNummer.Checked, "0", "1")
+            instellingen.werkGeverVolgorde = IIf(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam)
         Catch ex As Exception
             ErModule = "Werknemer - frm_KiesWerknemer - rdb_WerkGeverNummer_Click"
             ErPres()
@@ -822,7 +822,7 @@ Public Class frm_KiesWerknemer
             Fase = 0
             ErBnaam = ""
             txt_ZoekWg_TextChanged(sender, e)
-            instellingen.werkGeverVolgorde = IIf(rdb_WerkgeverNaam.Checked, "1", "0")
+            instellingen.werkGeverVolgorde = IIf(rdb_WerkgeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
         Catch ex As Exception
             ErModule = "Werknemer - frm_KiesWerknemer - rdb_WerkgeverNaam_Click"
             ErPres()
@@ -834,7 +834,7 @@ Public Class frm_KiesWerknemer
             Fase = 0
             ErBnaam = ""
             txt_Zoek_TextChanged(sender, e) 'You will only see click when there is something to choose from.
-            instellingen.werkNemerVolgorde = IIf(rdb_WerknemerNummer.Checked, "0", "1")
+            instellingen.werkNemerVolgorde = IIf(rdb_WerknemerNummer.Checked, sorteerOpNummer, sorteerOpNaam)
         Catch ex As Exception
             ErModule = "Werknemer - frm_KiesWerknemer - rdb_WerknemerNummer_Click"
             ErPres()
@@ -846,7 +846,7 @@ Public Class frm_KiesWerknemer
             Fase = 0
             ErBnaam = ""
             txt_Zoek_TextChanged(sender, e) 'You will only see click when there is something to choose from.
-            instellingen.werkNemerVolgorde = IIf(rdb_WerknemerNaam.Checked, "1", "0")
+            instellingen.werkNemerVolgorde = IIf(rdb_WerknemerNaam.Checked, sorteerOpNaam, sorteerOpNummer)
         Catch ex As Exception
             ErModule = "Werknemer - frm_KiesWerknemer - rdb_WerknemerNaam_Click"
             ErPres()
