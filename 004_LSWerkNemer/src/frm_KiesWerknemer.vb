@@ -66,7 +66,7 @@ Public Class frm_KiesWerknemer
                     SendKeys.Send("{TAB}")
                     e.SuppressKeyPress = True
                 End If
-            ElseIf e.KeyCode = 113 Or e.KeyCode = 112 Then
+            ElseIf e.KeyCode = Keys.F2 Or e.KeyCode = Keys.F1 Then
                 Help.ShowHelp(Me, "https://support.example/kennisbank/werknemer-algemeen-logisal")
                 e.SuppressKeyPress = True
             End If
@@ -206,7 +206,7 @@ Public Class frm_KiesWerknemer
         Try
             Fase = 0
             ErBnaam = ""
-            If e.KeyCode = 38 Or e.KeyCode = 40 Or e.KeyCode = 37 Or e.KeyCode = 39 Or e.KeyCode = 34 Or e.KeyCode = 33 Or e.KeyCode = 36 Or e.KeyCode = 35 Then
+            If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Or e.KeyCode = Keys.PageDown Or e.KeyCode = Keys.PageUp Or e.KeyCode = Keys.Home Or e.KeyCode = Keys.End Then
                 useSearch = False
             Else
                 useSearch = True
@@ -290,7 +290,7 @@ Public Class frm_KiesWerknemer
         Try
             Fase = 0
             ErBnaam = ""
-            If e.KeyCode = 13 Then
+            If e.KeyCode = Keys.Enter Then
                 cmd_Openen.PerformClick()
             End If
         Catch ex As Exception
@@ -700,9 +700,9 @@ Public Class frm_KiesWerknemer
         Try
             Fase = 0
             ErBnaam = ""
-            If e.KeyCode = 38 Or e.KeyCode = 40 Or e.KeyCode = 37 Or e.KeyCode = 39 Or e.KeyCode = 34 Or e.KeyCode = 33 Or e.KeyCode = 36 Or e.KeyCode = 35 Then
+            If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Or e.KeyCode = Keys.PageDown Or e.KeyCode = Keys.PageUp Or e.KeyCode = Keys.Home Or e.KeyCode = Keys.End Then
                 useSearch = False
-            ElseIf e.KeyCode = 13 Then
+            ElseIf e.KeyCode = Keys.Enter Then
                 useSearch = False
                 cmd_Openen.PerformClick()
             Else

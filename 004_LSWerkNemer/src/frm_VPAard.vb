@@ -65,7 +65,7 @@ Public Class frm_VPAard
                 ' instead of pressing OK.
                 Windows.Forms.SendKeys.Send("{TAB}")
                 e.SuppressKeyPress = True
-            ElseIf e.KeyCode = 113 Or e.KeyCode = 112 Then '112=F1  113=F2
+            ElseIf e.KeyCode = Keys.F2 Or e.KeyCode = Keys.F1 Then
 
                 'Help
                 Windows.Forms.Help.ShowHelp(Me, "https://support.example/kennisbank/werknemer-algemeen-logisal")
