@@ -79,11 +79,11 @@ Public Class FrmKies
             ' Not x <> "0" is the same as x = "0". A stored order other than "0" or "1" leaves
             ' both buttons unchecked, and the list is then sorted as by name because OptNr0 is
             ' unchecked.
-            Me.OptNr0.Checked = Not SelnoDor.GeneralFunctions.instellingen.werkGeverVolgorde <> "0"
-            Me.OptNr1.Checked = Not SelnoDor.GeneralFunctions.instellingen.werkGeverVolgorde <> "1"
+            Me.OptNr0.Checked = Not SelnoDor.GeneralFunctions.instellingen.werkGeverVolgorde <> sorteerOpNummer
+            Me.OptNr1.Checked = Not SelnoDor.GeneralFunctions.instellingen.werkGeverVolgorde <> sorteerOpNaam
 
-            Me.rdb_WerknemerNummer.Checked = Not SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde <> "0"
-            Me.rdb_WerknemerNaam.Checked = Not SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde <> "1"
+            Me.rdb_WerknemerNummer.Checked = Not SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde <> sorteerOpNummer
+            Me.rdb_WerknemerNaam.Checked = Not SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde <> sorteerOpNaam
 
             ' Filling the list sets SelectedIndex, which loads the employees while fromLoad is
             ' still True. This keeps the remembered employee, so fromLoad must only be cleared
@@ -318,9 +318,9 @@ Public Class FrmKies
             GeneralFunctions.Erbnaam = ""
 
             If Me.rdb_WerknemerNummer.Checked Then
-                SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde = "0"
+                SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde = sorteerOpNummer
             Else
-                SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde = "1"
+                SelnoDor.GeneralFunctions.instellingen.werkNemerVolgorde = sorteerOpNaam
             End If
 
             GeneralFunctions.Fase = 88
