@@ -280,7 +280,7 @@ Public Class FrmEmpKies
 
             ' Setting Checked here raises CheckedChanged, not the Click handlers below, so the
             ' list is not refilled. WerkNemerSorteer is called instead.
-            If instellingen.werkNemerVolgorde = "0" Then
+            If instellingen.werkNemerVolgorde = sorteerOpNummer Then
                 rdb_WerknemerNummer.Checked = True
             Else
                 rdb_WerknemerNaam.Checked = True
