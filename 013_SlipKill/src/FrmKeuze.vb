@@ -1,6 +1,6 @@
 ''' <summary>
-''' Written for SelnoDor: FrmEmpKies opens it for one employee, with the slip file in lsf and the
-''' employee marked open. It lists the bookings and deletes the chosen ones from the slip file.
+''' FrmEmpKies opens it for one employee, with the slip file in lsf and the employee marked open.
+''' It lists the bookings and deletes the chosen ones from the slip file.
 ''' </summary>
 Public Class FrmKeuze
 
