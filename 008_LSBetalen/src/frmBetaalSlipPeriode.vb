@@ -1175,12 +1175,12 @@ Public Class frmBetaalSlipPeriode
                         ' employees 10 and 20 share an IBAN, the pass for 10 adds 20's item and
                         ' the pass for 20 adds 10's, so both appear in the message.
                         If werkNemerNummerVorige <> werkNemerNummer Then
-                            Dim aap = temp.FindAll(Function(x) ((x.iban = iBan) And (x.nummer <> werkNemerNummer)))
+                            Dim zelfdeIban = temp.FindAll(Function(x) ((x.iban = iBan) And (x.nummer <> werkNemerNummer)))
 
                             ' Only the first other item with that IBAN is added per checked
                             ' employee.
-                            If aap.Count >= 1 Then
-                                dubbel.Add(aap.Item(0))
+                            If zelfdeIban.Count >= 1 Then
+                                dubbel.Add(zelfdeIban.Item(0))
                             End If
 
                         End If
