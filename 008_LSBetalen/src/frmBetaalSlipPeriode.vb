@@ -1205,8 +1205,7 @@ Public Class frmBetaalSlipPeriode
             Next
             melding &= Environment.NewLine & "Wilt u toch doorgaan?"
 
-            Dim antwoord As DialogResult = MessageBox.Show(melding, "IBAN check", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
-            If antwoord = DialogResult.Yes Then Return True Else Return False
+            If MessageBox.Show(melding, "IBAN check", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes Then Return True Else Return False
 
         Catch ex As Exception
             ErModule = "Kasstaat - frm_BetaalSlipPeriode - CheckDubbeleIBAN"
