@@ -99,8 +99,7 @@ Public Class frm_VasteKoppelingen
             ErBnaam = ""
             If lst_Debet.SelectedIndex <> -1 Then
                 ' Stored 1-based as text, the same form as in the file.
-                Dim n As Integer = lst_Debet.SelectedIndex + 1
-                grootBoek2(((lst_Onderwerpen.SelectedIndex + 1) * 2) - 1) = n.ToString
+                grootBoek2(((lst_Onderwerpen.SelectedIndex + 1) * 2) - 1) = (lst_Debet.SelectedIndex + 1).ToString
                 gewijzigd = True
             End If
 
