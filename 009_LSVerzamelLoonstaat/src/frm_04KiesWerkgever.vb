@@ -300,8 +300,7 @@ Public Class frm_04KiesWerkgever
                 lst_WerkGevers.Height = 400
                 number = True
             Else
-                Dim result As Integer = (listWerkGevers.Count - 9)
-                lst_WerkGevers.Height = (147 + (Verhouding * result))
+                lst_WerkGevers.Height = (147 + (Verhouding * (listWerkGevers.Count - 9)))
                 number = False
             End If
 
