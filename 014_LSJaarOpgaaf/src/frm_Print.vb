@@ -1508,8 +1508,9 @@ Public Class frm_Print
             s.listAttachments.Add(ErBnaam)
             MailList.Add(s)
 
-            ' A single mail is written with mode 4, while the per-employee list uses 3.
-            s.WriteFile(MailList, 4, gebruiker.loginNaam)
+            ' A single mail is written as EnkeleMail, while the per-employee list uses
+            ' SerieJaarOpgaves.
+            s.WriteFile(MailList, SelnoDor.objMailGegevens.eOptie.EnkeleMail, gebruiker.loginNaam)
             Fase = 40
             SelnoDor.GeneralFunctions.ErBnaam = Pad & "SyteRex.exe"
             Process.Start(SelnoDor.GeneralFunctions.ErBnaam, gebruiker.loginNaam)
@@ -1633,7 +1634,7 @@ Public Class frm_Print
                 EenvandeMails.Add(MailGegevens)
 
 
-                MailGegevens.WriteFile(EenvandeMails, 4, gebruiker.loginNaam)
+                MailGegevens.WriteFile(EenvandeMails, SelnoDor.objMailGegevens.eOptie.EnkeleMail, gebruiker.loginNaam)
                 Fase = 40
                 ErBnaam = Pad & "SyteRex.exe"
                 Process.Start(ErBnaam, gebruiker.loginNaam)
@@ -1750,7 +1751,7 @@ Public Class frm_Print
                 Dim s As New SelnoDor.objMailGegevens
                 ' The list is written once, after every PDF exists. The helper is then started
                 ' with the extra argument "SerieJo".
-                s.WriteFile(mailgroot, 3, gebruiker.loginNaam)
+                s.WriteFile(mailgroot, SelnoDor.objMailGegevens.eOptie.SerieJaarOpgaves, gebruiker.loginNaam)
 
 
 
