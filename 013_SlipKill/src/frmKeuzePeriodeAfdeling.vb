@@ -255,7 +255,7 @@ Public Class frmKeuzePeriodeAfdeling
             Dim Teller As Integer
             Dim z As Integer
             ' Rows 1 to 10000 and columns 1 to 15 are used; index 0 stays empty.
-            Dim lsfHulp(10000, 15) As String
+            Dim lsfHulp(10000, Slipvelden) As String
             Dim SlipTeller As Integer
             BoeknEind = False
             Fase = 6
@@ -276,7 +276,7 @@ Public Class frmKeuzePeriodeAfdeling
                     Fase = 75
                     For Teller = 1 To SlLaatste
                         I = I + 1
-                        For z = 1 To 15
+                        For z = 1 To Slipvelden
                             lsfHulp(I, z) = SL(Teller, z)
                         Next z
                     Next Teller
@@ -284,7 +284,7 @@ Public Class frmKeuzePeriodeAfdeling
             Loop
             Fase = 9
             For Teller = 1 To I
-                For z = 1 To 15
+                For z = 1 To Slipvelden
                     lsf(Teller, z) = lsfHulp(Teller, z)
                 Next z
             Next Teller
