@@ -6,7 +6,7 @@ Public Class frm_GrootBoek
     ''' <summary>
     ''' Account number being edited (1 to 99); 0 until a line is chosen.
     ''' </summary>
-    Private selectedIndex As Integer
+    Private rekeningNummer As Integer
     ''' <summary>
     ''' True once any description has been changed and not yet saved.
     ''' </summary>
@@ -109,9 +109,9 @@ Public Class frm_GrootBoek
                 lst_Rekeningen.Items.Add(i & " = " & grootBoek(i))
             Next
 
-            If selectedIndex <> 0 Then
+            If rekeningNummer <> 0 Then
                 ' Puts the selection back on the account that was just edited.
-                lst_Rekeningen.SelectedIndex = selectedIndex - 1
+                lst_Rekeningen.SelectedIndex = rekeningNummer - 1
             End If
 
         Catch ex As Exception
@@ -129,7 +129,7 @@ Public Class frm_GrootBoek
 
             ' List position 0 holds account 1, so this stores the account number (1 to 99); 0
             ' means nothing is selected.
-            selectedIndex = lst_Rekeningen.SelectedIndex + 1
+            rekeningNummer = lst_Rekeningen.SelectedIndex + 1
 
             SetControls(False)
 
@@ -157,7 +157,7 @@ Public Class frm_GrootBoek
 
 
     ''' <summary>
-    ''' True restores browse mode; False opens the editor for selectedIndex.
+    ''' True restores browse mode; False opens the editor for rekeningNummer.
     ''' </summary>
     Private Sub SetControls(ByVal defaultSetting As Boolean)
 
@@ -176,14 +176,14 @@ Public Class frm_GrootBoek
                 cmd_Printen.Enabled = True
                 cmd_VasteKoppelingen.Enabled = True
             Else
-                lbl_GrootBoek.Text = "Geef de gewenste tekst voor nr. " & selectedIndex
-                txt_GrootBoek.Text = grootBoek(selectedIndex)
+                lbl_GrootBoek.Text = "Geef de gewenste tekst voor nr. " & rekeningNummer
+                txt_GrootBoek.Text = grootBoek(rekeningNummer)
                 lbl_GrootBoek.Visible = True
                 txt_GrootBoek.Visible = True
                 cmd_Ok.Visible = True
                 cmd_Cancel.Visible = True
 
-                ' While editing, the list and the navigation buttons stay locked, so selectedIndex
+                ' While editing, the list and the navigation buttons stay locked, so rekeningNummer
                 ' cannot change before Ok writes the text back.
                 lst_Rekeningen.Enabled = False
                 cmd_Terug.Enabled = False
@@ -208,7 +208,7 @@ Public Class frm_GrootBoek
             ' Set on every Ok, even when the text is unchanged, so leaving the form will always
             ' ask whether to save.
             gewijzigd = True
-            grootBoek(selectedIndex) = txt_GrootBoek.Text
+            grootBoek(rekeningNummer) = txt_GrootBoek.Text
             FillListBox()
             ' Must follow FillListBox: restoring the selection there raises SelectedIndexChanged,
             ' which reopens the editor, so this call closes it again.
