@@ -285,7 +285,7 @@ Public Class frm_04KiesWerkgever
     Private Sub SetFormHeightControls()
 
         Dim Verhouding As Integer = 12
-        Dim number As Boolean = False
+        Dim changeLocation As Boolean = False
         Try
             Fase = 0
             ErBnaam = ""
@@ -295,13 +295,13 @@ Public Class frm_04KiesWerkgever
             ' give 147 + 132 = 279.
             If lst_WerkGevers.Items.Count < 11 Then
                 lst_WerkGevers.Height = 147
-                number = False
+                changeLocation = False
             ElseIf lst_WerkGevers.Items.Count >= 30 Then
                 lst_WerkGevers.Height = 400
-                number = True
+                changeLocation = True
             Else
                 lst_WerkGevers.Height = (147 + (Verhouding * (listWerkGevers.Count - 9)))
-                number = False
+                changeLocation = False
             End If
 
             ' Both option groups sit 20 pixels below the list, and the form ends 125 pixels below
@@ -310,11 +310,11 @@ Public Class frm_04KiesWerkgever
             grp_WerknemersPrint.Top = lst_WerkGevers.Top + lst_WerkGevers.Height + 20
             Me.Height = grp_Werkgevers.Top + 125
 
-            If number = True Then
+            If changeLocation = True Then
                 Dim ThisScreen As Screen
 
                 ThisScreen = Screen.FromControl(Me)
-                If number = True Then
+                If changeLocation = True Then
                     ' Only the vertical position changes; X is kept.
                     Me.Location = New Point(Me.Location.X, CInt(ThisScreen.WorkingArea.Top + ThisScreen.WorkingArea.Height / 2 - (Me.Height / 2)))
                 End If
