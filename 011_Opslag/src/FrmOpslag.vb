@@ -131,8 +131,8 @@ Public Class FrmOpslag
             Dim tekst As String
             Dim WlP As Integer
             Dim Post As Integer
-            Dim WxDx As String
-            Dim wg As Boolean = False
+            Dim verslagRegel As String
+            Dim gevonden As Boolean = False
             Fase = 61
 
             ' Each call adds one Toev row, even when nothing changes.
@@ -142,7 +142,7 @@ Public Class FrmOpslag
             tekst = Trim(Emp(1))
             Fase = 65
             Toev(ToevNr, 1) = EmpNr + " " + tekst
-            WxDx = Toev(ToevNr, 1)
+            verslagRegel = Toev(ToevNr, 1)
             Fase = 67
             If SchaalSalVerh = True Then
                 Fase = 71
@@ -151,7 +151,7 @@ Public Class FrmOpslag
                     ' The old amount is kept in column 2 before Emp(91) is overwritten, so the
                     ' report can show old and new side by side.
                     Toev(ToevNr, 2) = Emp(91)
-                    WxDx = WxDx + "  " + Emp(91) + " wordt "
+                    verslagRegel = verslagRegel + "  " + Emp(91) + " wordt "
                     Getal *= Perc
                     If afrondenHeleEuros = False Then
                         ' Rounding to four places first takes off floating-point noise before
@@ -175,11 +175,11 @@ Public Class FrmOpslag
                     Toev(ToevNr, 3) = Str(Getal)
                     Emp(91) = Str(Getal)
                     SchrijfEmpStam()
-                    WxDx = WxDx + Emp(91)
+                    verslagRegel = verslagRegel + Emp(91)
                 End If
                 ' This is set even when the salary was zero or not numeric, so the scale path
                 ' never reports "loonkode niet gevonden".
-                wg = True
+                gevonden = True
             Else
                 Fase = 82
                 LeesEmployeeLoonCodes()
@@ -193,7 +193,7 @@ Public Class FrmOpslag
                 Fase = 88
                 If Post <> 0 Then
                     Toev(ToevNr, 2) = Wlk(2, Post)
-                    WxDx = WxDx + " " + Wlk(2, Post) + " wordt "
+                    verslagRegel = verslagRegel + " " + Wlk(2, Post) + " wordt "
                     Getal = Val(Wlk(2, Post))
                     Getal *= Perc
                     If afrondenHeleEuros = False Then
@@ -209,17 +209,17 @@ Public Class FrmOpslag
                     End If
                     Wlk(2, Post) = Str(Getal)
                     Toev(ToevNr, 3) = Wlk(2, Post)
-                    WxDx = WxDx + Wlk(2, Post)
+                    verslagRegel = verslagRegel + Wlk(2, Post)
                     Oude = "LKemp"
                     SchrijfLooncodesWn()
-                    wg = True
+                    gevonden = True
                 End If
             End If
-            If wg = False Then
-                WxDx = WxDx + " loonkode niet gevonden"
+            If gevonden = False Then
+                verslagRegel = verslagRegel + " loonkode niet gevonden"
             End If
 
-            LL.Items.Add(WxDx)
+            LL.Items.Add(verslagRegel)
         Catch ex As Exception
             ErModule = "OpslagDN - FrmOpslag - VoorElkeSlip" : ErPres()
         End Try
