@@ -1896,9 +1896,7 @@ Public Class frmBetaalSlipPeriode
             ' The tooltip appears 1.5 cursor heights below the pointer for 2 seconds.
             v.Y += CInt(Me.Cursor.Size.Height * 1.5)
 
-            Dim dit As String = "Hier vult u een geheugensteun voor u zelf in."
-
-            ToolTip1.Show(dit, Me, Me.PointToClient(v), 2000)
+            ToolTip1.Show("Hier vult u een geheugensteun voor u zelf in.", Me, Me.PointToClient(v), 2000)
         Catch ex As Exception
             ErModule = "WG(dn) - FrmWgMut - txtMeldNweEmp_MouseHover"
             ErPres()
