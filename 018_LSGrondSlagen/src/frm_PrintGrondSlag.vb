@@ -3,8 +3,7 @@ Imports SelnoDor
 Imports System.Drawing.Printing
 Imports SelnoDor.GeneralFunctions
 ''' <summary>
-''' Preview of the bases and premiums overview, written for this part after the sibling print forms
-''' (007 frm_GrootboekPrinten). It is built once at load from the GrondSlagenGeneral arrays that
+''' Preview of the bases and premiums overview. It is built once at load from the GrondSlagenGeneral arrays that
 ''' frm_KeuzePeriode.GetGegevens filled: the employer totals, the totals per employee and the
 ''' bookings per period, as chosen on frm_KeuzePeriode. Print, printer choice, PDF and e-mail use it.
 ''' </summary>
