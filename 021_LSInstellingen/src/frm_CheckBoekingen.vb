@@ -138,11 +138,11 @@ Public Class frm_CheckBoekingen
             cpp_PrintPreview.PreviewThumbnailView.BackColor = Color.White
             cpp_PrintPreview.RightToolStripPanel.BackColor = Color.White
             cpp_PrintPreview.TopToolStripPanel.BackColor = Color.White
-            CType(cpp_PrintPreview.ToolBars.Navigation, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(cpp_PrintPreview.ToolBars.File, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(cpp_PrintPreview.ToolBars.Page, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(cpp_PrintPreview.ToolBars.Text, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(cpp_PrintPreview.ToolBars.Zoom, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.Navigation.ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.File.ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.Page.ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.Text.ToolStrip.BackColor = Color.White
+            cpp_PrintPreview.ToolBars.Zoom.ToolStrip.BackColor = Color.White
             cpp_PrintPreview.BottomToolStripPanel.BackColor = Color.White
             cpp_PrintPreview.ContentPanel.BackColor = Color.White
 
