@@ -86,7 +86,6 @@ Public Class Frm1Wgkies
     End Sub
 
     Private Sub cmd_Volgende_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Volgende.Click
-        Dim Ixi As Integer
         '============================================================================1
         '= Veld : Werkgever : aanwezigheids kontrolle
         '============================================================================
