@@ -75,7 +75,7 @@ Public Class frm_KiesWerkgever
 
             ' "0" means order by number and anything else means order by name, matching
             ' sorteerOpNummer and sorteerOpNaam.
-            If instellingen.werkGeverVolgorde = "0" Then
+            If instellingen.werkGeverVolgorde = sorteerOpNummer Then
                 rdb_WerkGeverNummer.Checked = True
                 rdb_WerkgeverNaam.Checked = False
             Else
@@ -420,7 +420,7 @@ Public Class frm_KiesWerkgever
 
             ' Click fires after Checked has changed, so the stored order matches the button just
             ' chosen.
-            instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, "1", "0")
+            instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
 
             txt_Zoek_TextChanged(sender, e)
 
@@ -437,7 +437,7 @@ Public Class frm_KiesWerkgever
             Fase = 0
             ErBnaam = ""
 
-            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, "0", "1")
+            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam)
 
             txt_Zoek_TextChanged(sender, e)
 
