@@ -665,7 +665,7 @@ Public Class frm_03KiesWerkNemer
             Fase = 0
             ErBnaam = ""
 
-            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, "0", "1")
+            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam)
 
             txt_ZoekWg_TextChanged(sender, e)
 
@@ -681,7 +681,7 @@ Public Class frm_03KiesWerkNemer
             Fase = 0
             ErBnaam = ""
 
-            instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, "1", "0")
+            instellingen.werkGeverVolgorde = If(rdb_WerkgeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
 
             txt_ZoekWg_TextChanged(sender, e)
 
@@ -696,7 +696,7 @@ Public Class frm_03KiesWerkNemer
             Fase = 0
             ErBnaam = ""
 
-            instellingen.werkNemerVolgorde = If(rdb_WerkNemerNummer.Checked, "0", "1")
+            instellingen.werkNemerVolgorde = If(rdb_WerkNemerNummer.Checked, sorteerOpNummer, sorteerOpNaam)
 
             txt_Zoek_TextChanged(sender, e)
 
@@ -711,7 +711,7 @@ Public Class frm_03KiesWerkNemer
             Fase = 0
             ErBnaam = ""
 
-            instellingen.werkNemerVolgorde = If(rdb_WerkNemerNaam.Checked, "1", "0")
+            instellingen.werkNemerVolgorde = If(rdb_WerkNemerNaam.Checked, sorteerOpNaam, sorteerOpNummer)
             txt_Zoek_TextChanged(sender, e)
 
         Catch ex As Exception
