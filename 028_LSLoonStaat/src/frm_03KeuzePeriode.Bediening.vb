@@ -273,7 +273,7 @@ Partial Public Class frm_03KeuzePeriode
                 lgs_TijdvakVan.AddValue("01/01", False)
                 ' Only the first five characters of WG(28) are used. A shorter value throws here,
                 ' and the error goes to ErPres.
-                lgs_TijdvakTM.AddValue(CStr(WG(28)).Substring(0, 5), False)
+                lgs_TijdvakTM.AddValue(WG(28).Substring(0, 5), False)
                 lgs_TijdvakVan.Enabled = True
                 lgs_TijdvakTM.Enabled = True
                 lgs_PeriodeVan.Reset()
@@ -329,7 +329,7 @@ Partial Public Class frm_03KeuzePeriode
             If alleWerkNemers = True Then
                 ' The progress bar is only shown when all employees are processed, and its range
                 ' is EmpLaatste + 2.
-                ProgressBar1.Maximum = CInt(EmpLaatste + 2)
+                ProgressBar1.Maximum = EmpLaatste + 2
                 ProgressBar1.Minimum = 0
                 ProgressBar1.Visible = True
             End If

@@ -219,8 +219,8 @@ Partial Public Class frm_03KeuzePeriode
             End If
             ' The LK column index is the code in SL(teller, 1) minus 100, so code 100 reads index
             ' 0.
-            Dim soortCode As Integer = ConvertToInt32(LK(7, ConvertToInt32(SL(teller, 1)) - CInt(100)))
-            lK05 = LK(4, ConvertToInt32(SL(teller, 1)) - CInt(100)).PadRight(31)
+            Dim soortCode As Integer = ConvertToInt32(LK(7, ConvertToInt32(SL(teller, 1)) - 100))
+            lK05 = LK(4, ConvertToInt32(SL(teller, 1)) - 100).PadRight(31)
             ' Lines with a soortCode above 900 only feed inhouding and aftrekPosten. They never
             ' reach the wage, net or cost totals below.
             Select Case soortCode
@@ -330,10 +330,10 @@ Partial Public Class frm_03KeuzePeriode
 
             ' "T" at position 27 books the amount negated and takes precedence over the "J" at
             ' position 17. If neither flag is set, kostPrijs is left unchanged.
-            If LK(4, ConvertToInt32(SL(teller, 1)) - CInt(100)).Substring(27, 1) = "T" Then
+            If LK(4, ConvertToInt32(SL(teller, 1)) - 100).Substring(27, 1) = "T" Then
                 loonStaatGrondSlagen.kostPrijs = dblTemp * -1
             Else
-                If LK(4, ConvertToInt32(SL(teller, 1)) - CInt(100)).Substring(17, 1) = "J" Then
+                If LK(4, ConvertToInt32(SL(teller, 1)) - 100).Substring(17, 1) = "J" Then
                     loonStaatGrondSlagen.kostPrijs = dblTemp
                 End If
             End If
