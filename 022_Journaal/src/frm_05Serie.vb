@@ -68,8 +68,7 @@ Public Class frm_05Serie
             OptBulkKeuze = 0
         Catch ex As Exception
             OptBulkKeuze = 0
-            Dim Message As String = "Journaal - Frm_05Serie - frm_05Serie_Load"
-            ErModule = Message
+            ErModule = "Journaal - Frm_05Serie - frm_05Serie_Load"
             ErPres()
         End Try
     End Sub
@@ -84,8 +83,7 @@ Public Class frm_05Serie
             DoeBulkKeuze()
 
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm_05Serie - OptBulkKeuze1_CheckedChanged"
-            ErModule = Message
+            ErModule = "Journaal - Frm_05Serie - OptBulkKeuze1_CheckedChanged"
             ErPres()
         End Try
     End Sub
@@ -127,8 +125,7 @@ Public Class frm_05Serie
             End If
             Fase = 100
         Catch ex As Exception
-            Dim Message As String = "LA(dn) - FrmLaSerie - DoeBulkKeuze"
-            ErModule = Message
+            ErModule = "LA(dn) - FrmLaSerie - DoeBulkKeuze"
             ErPres()
 
         End Try
@@ -143,8 +140,7 @@ Public Class frm_05Serie
 
             DoeBulkKeuze()
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm_05Serie - OptBulkKeuze2_CheckedChanged"
-            ErModule = Message
+            ErModule = "Journaal - Frm_05Serie - OptBulkKeuze2_CheckedChanged"
             ErPres()
         End Try
 
@@ -159,8 +155,7 @@ Public Class frm_05Serie
             OptBulkKeuze = 3
             DoeBulkKeuze()
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm_05Serie - OptBulkKeuze3_CheckedChanged"
-            ErModule = Message
+            ErModule = "Journaal - Frm_05Serie - OptBulkKeuze3_CheckedChanged"
             ErPres()
         End Try
     End Sub
@@ -175,8 +170,7 @@ Public Class frm_05Serie
 
             DoeBulkKeuze()
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm_05Serie - OptBulkKeuze4_CheckedChanged"
-            ErModule = Message
+            ErModule = "Journaal - Frm_05Serie - OptBulkKeuze4_CheckedChanged"
             ErPres()
         End Try
     End Sub
@@ -191,8 +185,7 @@ Public Class frm_05Serie
 
             DoeBulkKeuze()
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm_05Serie - OptBulkKeuze5_CheckedChanged"
-            ErModule = Message
+            ErModule = "Journaal - Frm_05Serie - OptBulkKeuze5_CheckedChanged"
             ErPres()
         End Try
     End Sub
@@ -209,8 +202,7 @@ Public Class frm_05Serie
                 Me.Close()
             End If
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm_05Serie - BtnOk_Click"
-            ErModule = Message
+            ErModule = "Journaal - Frm_05Serie - BtnOk_Click"
             ErPres()
         End Try
     End Sub
@@ -266,8 +258,7 @@ Public Class frm_05Serie
             DoeBulkKeuze()
 
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm_05Serie - BtnScripts_Click"
-            ErModule = Message
+            ErModule = "Journaal - Frm_05Serie - BtnScripts_Click"
             ErPres()
         End Try
     End Sub
@@ -298,8 +289,7 @@ Public Class frm_05Serie
                 e.Cancel = True
             End If
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm05Serie - txtExtraMap_Validating"
-            ErModule = Message
+            ErModule = "Journaal - Frm05Serie - txtExtraMap_Validating"
             ErPres()
         End Try
     End Sub
@@ -322,8 +312,7 @@ Public Class frm_05Serie
             End If
 
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm05Serie - CmdZA2_click"
-            ErModule = Message
+            ErModule = "Journaal - Frm05Serie - CmdZA2_click"
             ErPres()
         End Try
 
@@ -342,8 +331,7 @@ Public Class frm_05Serie
             End If
 
         Catch ex As Exception
-            Dim Message As String = "Journaal - Frm05Serie - txtSerieBnaam_LostFocus"
-            ErModule = Message
+            ErModule = "Journaal - Frm05Serie - txtSerieBnaam_LostFocus"
             ErPres()
 
         End Try
@@ -361,8 +349,7 @@ Public Class frm_05Serie
             MyToolTip.SetToolTip(txtSerieBnaam, "Als dit niet wijzigt wordt Pvan en Ptm later ingevuld door LogiSal. Als u wel wijzigt dan vevalt dit en dient u eventuele periodenummers e.d. zelf te bepalen.")
 
         Catch ex As Exception
-            Dim Message As String = "JournaaL(dn) - Frm05Serie - SetToolTips"
-            ErModule = Message
+            ErModule = "JournaaL(dn) - Frm05Serie - SetToolTips"
             ErPres()
         End Try
     End Sub
