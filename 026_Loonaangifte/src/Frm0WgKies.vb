@@ -917,7 +917,7 @@ Public Class Frm0WgKies
             ErBnaam = ""
             txt_Zoek_TextChanged(sender, e)
             ' This is set after the list is filled. Click is raised with Checked already updated.
-            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNaam.Checked, "1", "0")
+            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNaam.Checked, sorteerOpNaam, sorteerOpNummer)
         Catch ex As Exception
             ErModule = "LA(dn) - FrmWGKies - rdb_WerkGeverNaam_Click"
             ErPres()
@@ -931,7 +931,7 @@ Public Class Frm0WgKies
             Fase = 0
             ErBnaam = ""
             txt_Zoek_TextChanged(sender, e)
-            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, "0", "1")
+            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam)
         Catch ex As Exception
             ErModule = "LA(dn) - FrmWGKies - rdb_WerkGeverNummer_Click"
             ErPres()
