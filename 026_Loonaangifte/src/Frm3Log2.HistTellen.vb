@@ -53,106 +53,106 @@ Partial Public Class Frm3Log2
             ' Val reads only the leading numeric part and always uses "." as the decimal
             ' separator, whatever the culture. For example, "1234.56" gives 1234.56 and "abc"
             ' gives 0.
-            If Z3 <> 0 Then LnLbPh(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then LnLbPh(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 4
             Z3 = ZoekInX("<LnSV>", Z1, Z2)
             If Z3 <> 0 Then
-                LnSV(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+                LnSV(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
                 ' The LTe text is built only when LaSerie is False.
                 If LaSerie = False Then LTe = "LoonSV " & DoubleToString(LnSV(0, EmpX, PerX))
             End If
             Fase = 6
             Z3 = ZoekInX("<LnTabBB>", Z1, Z2)
             If Z3 <> 0 Then
-                LnTabBB(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+                LnTabBB(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             End If
             Fase = 8
             Z3 = ZoekInX("<VakBsl>", Z1, Z2)
-            If Z3 <> 0 Then VakBsl(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then VakBsl(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 10
             Z3 = ZoekInX("<OpgRchtVakBsl>", Z1, Z2)
-            If Z3 <> 0 Then OpgRchtVakbsl(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then OpgRchtVakbsl(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 10
             Z3 = ZoekInX("<OpnAvwb>", Z1, Z2)
-            If Z3 <> 0 Then OpnAvwb(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then OpnAvwb(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Z3 = ZoekInX("<OpbAvwb>", Z1, Z2)
-            If Z3 <> 0 Then OpbAvwb(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then OpbAvwb(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 16
             Z3 = ZoekInX("<LnInGld>", Z1, Z2)
-            If Z3 <> 0 Then LnInGld(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then LnInGld(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 18
             Z3 = ZoekInX("<WrdLn>", Z1, Z2)
-            If Z3 <> 0 Then WrdLn(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then WrdLn(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 20
             Z3 = ZoekInX("<LnOwrk>", Z1, Z2)
-            If Z3 <> 0 Then LnOwrk(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then LnOwrk(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 20
             Z3 = ZoekInX("<VerstrAanv>", Z1, Z2)
-            If Z3 <> 0 Then VerstrAanv(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then VerstrAanv(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 22
             Z3 = ZoekInX("<IngLbPh>", Z1, Z2)
-            If Z3 <> 0 Then IngLbPh(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then IngLbPh(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 23
             Z3 = ZoekInX("<WrdPrGebrAut>", Z1, Z2)
-            If Z3 <> 0 Then PrGebrAut(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then PrGebrAut(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 24
             Z3 = ZoekInX("<PrAofLg>", Z1, Z2)
-            If Z3 <> 0 Then PrAofLg(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then PrAofLg(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Z3 = ZoekInX("<PrAofHg>", Z1, Z2)
-            If Z3 <> 0 Then PrAofHg(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then PrAofHg(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Z3 = ZoekInX("<PrAofUit>", Z1, Z2)
-            If Z3 <> 0 Then PrAofUit(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then PrAofUit(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Z3 = ZoekInX("<OpslWko>", Z1, Z2)
-            If Z3 <> 0 Then OpslWko(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then OpslWko(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 26
             Z3 = ZoekInX("<PrGediffWhk>", Z1, Z2)
-            If Z3 <> 0 Then PrWgaWhk(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then PrWgaWhk(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 28
             Z3 = ZoekInX("<PrAwfLg>", Z1, Z2)
             ' The four Awf premiums are reset to 0 when their tag is absent. Most other fields
             ' keep their earlier value when their tag is missing.
-            If Z3 <> 0 Then PrAwfLg(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1)))) Else PrAwfLg(0, EmpX, PerX) = 0
+            If Z3 <> 0 Then PrAwfLg(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1))) Else PrAwfLg(0, EmpX, PerX) = 0
             Fase = 281
             Z3 = ZoekInX("<PrAwfHg>", Z1, Z2)
-            If Z3 <> 0 Then PrAwfHg(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1)))) Else PrAwfHg(0, EmpX, PerX) = 0
+            If Z3 <> 0 Then PrAwfHg(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1))) Else PrAwfHg(0, EmpX, PerX) = 0
             Fase = 282
             Z3 = ZoekInX("<PrAwfHz>", Z1, Z2)
-            If Z3 <> 0 Then PrAWfHz(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1)))) Else PrAWfHz(0, EmpX, PerX) = 0
+            If Z3 <> 0 Then PrAWfHz(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1))) Else PrAWfHz(0, EmpX, PerX) = 0
             Fase = 283
             Z3 = ZoekInX("<PrAwfUit>", Z1, Z2)
-            If Z3 <> 0 Then PrAwfUit(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1)))) Else PrAwfUit(0, EmpX, PerX) = 0
+            If Z3 <> 0 Then PrAwfUit(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1))) Else PrAwfUit(0, EmpX, PerX) = 0
             Fase = 30
             Z3 = ZoekInX("<BijdrZvw>", Z1, Z2)
-            If Z3 <> 0 Then BijdrZvw(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then BijdrZvw(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 32
             Z3 = ZoekInX("<WghZvw>", Z1, Z2)
-            If Z3 <> 0 Then WghZvw(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then WghZvw(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 34
             Z3 = ZoekInX("<Reisk>", Z1, Z2)
-            If Z3 <> 0 Then Reisk(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then Reisk(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 36
             Z3 = ZoekInX("<VerrArbKrt>", Z1, Z2)
-            If Z3 <> 0 Then VerrArbKrt(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then VerrArbKrt(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 40
             Z3 = ZoekInX("<AantVerlU>", Z1, Z2)
-            If Z3 <> 0 Then AantVerlU(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then AantVerlU(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 411
             Z3 = ZoekInX("<Ctrctln>", Z1, Z2)
-            If Z3 <> 0 Then CtrctLn(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then CtrctLn(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 412
             Fase = 416
             ' EmpAgg(EmpX, PerX) is always True here because it was set at the start of this sub.
             ' Only ErIsBoeking therefore decides whether the count goes to slot 0 or slot 1.
             If ErIsBoeking(EmpX, PerX) = True And EmpAgg(EmpX, PerX) = True Then
                 Z3 = ZoekInX("<AantCtrcturenPWk>", Z1, Z2)
-                If Z3 <> 0 Then AantCuWk(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+                If Z3 <> 0 Then AantCuWk(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Else
                 Z3 = ZoekInX("<AantCtrcturenPWk>", Z1, Z2)
-                If Z3 <> 0 Then AantCuWk(1, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+                If Z3 <> 0 Then AantCuWk(1, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             End If
             Fase = 413
             Z3 = ZoekInX("<BedrRntKstvPersl>", Z1, Z2)
-            If Z3 <> 0 Then BedrRntKstvPersl(0, EmpX, PerX) = CDbl(Val(Mid(Ber(Z3), P1, (P2 - P1))))
+            If Z3 <> 0 Then BedrRntKstvPersl(0, EmpX, PerX) = Val(Mid(Ber(Z3), P1, (P2 - P1)))
             Fase = 42
         Catch ex As Exception
             ErModule = "LA(dn) - FrmLog2 - Sub HistTellen"
