@@ -362,7 +362,7 @@ Partial Public Class Frm5Log3
                     Fase = 210
                     If NietOpgeven = True Then
                         If LaSerie = False Then
-                            LTe = CStr(EmpDex(wNemrTeller)) & " Wordt aangegeven in dit tijdvak"
+                            LTe = EmpDex(wNemrTeller) & " Wordt aangegeven in dit tijdvak"
                             Me.LL.Items.Add(LTe)
                             Me.Refresh()
                         End If
@@ -371,7 +371,7 @@ Partial Public Class Frm5Log3
                         LaNominatief(AangifteTijdvak)
                     Else
                         If LaSerie = False Then
-                            LTe = CStr(EmpDex(wNemrTeller)) & " Wordt niet aangegeven in dit tijdvak"
+                            LTe = EmpDex(wNemrTeller) & " Wordt niet aangegeven in dit tijdvak"
                             Me.LL.Items.Add(LTe)
                         End If
                     End If
