@@ -124,7 +124,7 @@ Partial Public Class Frm6PrLA
                 With tT
                     .BreakAfter = BreakEnum.Page 'nieuwe pagina anders even door 
                     .CellStyle.Padding.All = "1mm"
-                    CType(.Cols(0), TableVector).Style.TextAlignHorz = AlignHorzEnum.Left
+                    .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Left
                     .Cols(0).Width = "25mm"
                     ' Row 0 is the header row and repeats on every page the table spans.
                     .RowGroups(0, 1).Header = TableHeaderEnum.All 'headers
@@ -138,7 +138,7 @@ Partial Public Class Frm6PrLA
                     .Y = "prev.bottom + 1mm"
                     ' If WG(40) is shorter than 17 characters, Mid returns an empty string, so the
                     ' header row is shaded.
-                    If Mid(WG(40), 17, 1) <> "1" Then CType(.Rows(0), TableVector).Style.BackColor = Color.LightGray
+                    If Mid(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
                     For j = 1 To 10
                         .Cols(j).Width = "17mm"
                         Dim te As String = m(3, j)
@@ -190,7 +190,7 @@ Partial Public Class Frm6PrLA
                 .Style.Font = New Font(CP.Style.Font.FontFamily, 7.0F)
                 .Style.TextAlignVert = AlignVertEnum.Center
                 .Style.TextAlignHorz = AlignHorzEnum.Left
-                If Mid(WG(40), 17, 1) <> "1" Then CType(.Rows(0), TableVector).Style.BackColor = Color.LightGray
+                If Mid(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
                 .CellStyle.Padding.All = "1mm"
                 .RowSizingMode = TableSizingModeEnum.GrowToContent
                 .Width = Unit.Auto
@@ -291,9 +291,9 @@ Partial Public Class Frm6PrLA
                     .Style.TextAlignHorz = AlignHorzEnum.Left
                     ' Column 2 holds amounts, so it is right-aligned while the rest stays
                     ' left-aligned.
-                    CType(.Cols(2), TableVector).Style.TextAlignHorz = AlignHorzEnum.Right
+                    .Cols(2).Style.TextAlignHorz = AlignHorzEnum.Right
                     .CellStyle.Padding.All = "1mm"
-                    If Mid(WG(40), 17, 1) <> "1" Then CType(.Rows(0), TableVector).Style.BackColor = Color.LightGray
+                    If Mid(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
                     .RowSizingMode = TableSizingModeEnum.GrowToContent
                     .Width = Unit.Auto
                     .Cols(0).Width = "30mm"
@@ -345,9 +345,9 @@ Partial Public Class Frm6PrLA
                 .Y = "prev.bottom + 7mm"
                 .Style.Font = New Font(CP.Style.Font.FontFamily, 7.0F)
                 .Style.TextAlignVert = AlignVertEnum.Center
-                If Mid(WG(40), 17, 1) <> "1" Then CType(.Rows(0), TableVector).Style.BackColor = Color.LightGray
-                CType(.Cols(0), TableVector).Style.TextAlignHorz = AlignHorzEnum.Left
-                CType(.Cols(1), TableVector).Style.TextAlignHorz = AlignHorzEnum.Right
+                If Mid(WG(40), 17, 1) <> "1" Then .Rows(0).Style.BackColor = Color.LightGray
+                .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Left
+                .Cols(1).Style.TextAlignHorz = AlignHorzEnum.Right
                 .CellStyle.Padding.All = "1mm"
                 .RowSizingMode = TableSizingModeEnum.GrowToContent
                 .Width = Unit.Auto
