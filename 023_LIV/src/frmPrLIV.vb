@@ -742,17 +742,17 @@ Public Class FrmPrLiv
                 End If
 
                 .Width = C1.C1Preview.Unit.Auto
-                .Cols(0).Width = CType("30mm", C1.C1Preview.Unit)
-                .Cols(1).Width = CType("5mm", C1.C1Preview.Unit)
-                .Cols(2).Width = CType("5mm", C1.C1Preview.Unit)
-                .Cols(3).Width = CType("16mm", C1.C1Preview.Unit)
+                .Cols(0).Width = "30mm"
+                .Cols(1).Width = "5mm"
+                .Cols(2).Width = "5mm"
+                .Cols(3).Width = "16mm"
                 For Z = 4 To 14
-                    .Cols(Z).Width = CType("10mm", C1.C1Preview.Unit)
+                    .Cols(Z).Width = "10mm"
                 Next
                 ' These two widths must follow the loop, which first sets columns 4 to 14 to 10mm.
-                .Cols(12).Width = CType("14mm", C1.C1Preview.Unit)
-                .Cols(14).Width = CType("14mm", C1.C1Preview.Unit)
-                .CellStyle.Padding.All = CType("1mm", C1.C1Preview.Unit)
+                .Cols(12).Width = "14mm"
+                .Cols(14).Width = "14mm"
+                .CellStyle.Padding.All = "1mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.AutoHeight
                 table1.Cols(0).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
 
@@ -818,10 +818,10 @@ Public Class FrmPrLiv
                 End If
 
                 .Width = C1.C1Preview.Unit.Auto
-                .Cols(0).Width = CType("20mm", C1.C1Preview.Unit)
-                .Cols(1).Width = CType("20mm", C1.C1Preview.Unit)
-                .Cols(2).Width = CType("20mm", C1.C1Preview.Unit)
-                .CellStyle.Padding.All = CType("1mm", C1.C1Preview.Unit)
+                .Cols(0).Width = "20mm"
+                .Cols(1).Width = "20mm"
+                .Cols(2).Width = "20mm"
+                .CellStyle.Padding.All = "1mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.AutoHeight
                 .Style.GridLines.All = New C1.C1Preview.LineDef("0.5pt", Color.Gray)
                 For RijNu = 0 To RijAant
