@@ -69,8 +69,7 @@ Public Class frm_PrintLoonCode
 
             ' kijk of inhoud of gehele scherm wordt gesloten
             If Not quitingApplication Then
-                Dim StartForm As Form = Application.OpenForms.Item("frm_LoonCode")
-                StartForm.Visible = True
+                Application.OpenForms.Item("frm_LoonCode").Visible = True
             End If
 
         Catch ex As Exception
