@@ -418,7 +418,7 @@ Public Class Frm0WgKies
             Fase = 8
 
             Indexeer()
-            If WG(21).ToString.Substring(0, 1) = "1" Then
+            If WG(21).Substring(0, 1) = "1" Then
                 AangifteTijdvak = 13
             Else
                 AangifteTijdvak = 12
