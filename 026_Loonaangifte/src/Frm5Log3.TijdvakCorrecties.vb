@@ -82,8 +82,7 @@ Partial Public Class Frm5Log3
 
                 Fase = 63
                 X = vbTab & vbTab & vbTab & vbTab & vbTab
-                Dim d63 As Double = PrlnAofAnwLg(1, 0, TvTeller)
-                X = X & "<TotPrlnAofAnwLg>" & DoubleToString(Afkap(d63, 0)) & "</TotPrlnAofAnwLg>"
+                X = X & "<TotPrlnAofAnwLg>" & DoubleToString(Afkap(PrlnAofAnwLg(1, 0, TvTeller), 0)) & "</TotPrlnAofAnwLg>"
                 myStreamWriter.WriteLine(X)
                 CheckIso8859()
 
