@@ -21,7 +21,6 @@ Public Class Methods
             Return dblExcl
         End If
 
-        Dim dblIncl As Double = Math.Truncate(dblExcl)
-        Return dblIncl
+        Return Math.Truncate(dblExcl)
     End Function
 End Class
