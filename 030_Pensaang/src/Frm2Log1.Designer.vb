@@ -1,6 +1,5 @@
-' The layout of Frm2Log1, which the part lacks; written after Frm5Log3's layout in this part. The
-' controls cmdX, cmdOK, Button1, PB1, ToolStripStatusLabel1 (Frm2Log1.5.vb) and LL (Frm2Log1.4.vb)
-' are declared there.
+' The layout of Frm2Log1. The controls cmdX, cmdOK, Button1, PB1, ToolStripStatusLabel1
+' (Frm2Log1.Afdrachtverminderingen.vb) and LL (Frm2Log1.Pensioengrondslagen.vb) are declared there.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Frm2Log1
     Inherits System.Windows.Forms.Form
