@@ -469,10 +469,10 @@ Partial Module ModBereek
                 SL(r, 3) = Wlk(2, i)
                 SL(r, 4) = Wlk(3, i)
                 SL(r, 5) = ""
-                Dim vv As Integer = InStr(Wlk(4, i) & "", "Vrijval")
-                If vv > 0 Then
-                    SL(r, 2) = Left(Wlk(4, i), vv - 1)
-                    SL(r, 5) = Mid(Wlk(4, i), vv + 7)
+                Dim VrijvalPos As Integer = InStr(Wlk(4, i) & "", "Vrijval")
+                If VrijvalPos > 0 Then
+                    SL(r, 2) = Left(Wlk(4, i), VrijvalPos - 1)
+                    SL(r, 5) = Mid(Wlk(4, i), VrijvalPos + 7)
                 End If
             Next
             SlLaatste = 19 + WlkLaatste
