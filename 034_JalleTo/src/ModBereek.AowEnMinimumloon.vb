@@ -338,7 +338,7 @@ Partial Module ModBereek
             ElseIf Xteller >= 11 And Xteller <= 20 Then ' inhoudingen 11 t/m 20, momenteel geen interne inhoudingen
                 ' Slots 11 to 20 are filled only when the code two places after ffInh in WG is
                 ' SPAWW. Otherwise GrI is left unchanged.
-                If WG(CInt(ffInh) + 2).ToUpper = "SPAWW" Then
+                If WG(ffInh + 2).ToUpper = "SPAWW" Then
                     Oude = "PI" & DoubleToString(Xteller - 1) & "=" & Oude
                     GrI(Xteller - 1) = Oude   ' inhti (18) t/m 131 *** afgesplitst 29-03-2010
                 End If

@@ -398,7 +398,7 @@ Partial Module ModBereek
             ' computed net of 1500 give 1700, while Netto keeps 1500 for A32RaamNettoBruto.
             NW(0) += Val(SL(3, 5))
             For w = 1 To WlkLaatste
-                If CDbl(NW(w)) <> 0 Then
+                If NW(w) <> 0 Then
                     ' The blanked lines are refilled from NW and UW with two decimals, not from
                     ' their earlier text.
                     Wlk(2, w) = DoubleToDecs(NW(w), 2)

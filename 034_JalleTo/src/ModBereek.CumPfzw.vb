@@ -45,11 +45,11 @@ Partial Module ModBereek
             Fase = 614
             WgWoonWerk = False
             ' These scheme numbers in WG field 23 select the home-work weighting used below.
-            If CDbl(Val(WG(WgInh + 23))) = 405 Then WgWoonWerk = True ' UFC-nr = 405
-            If CDbl(Val(WG(WgInh + 23))) = 104 Then WgWoonWerk = True
-            If CDbl(Val(WG(WgInh + 23))) = 230 Then WgWoonWerk = True
-            If CDbl(Val(WG(WgInh + 23))) = 298 Then WgWoonWerk = True
-            If CDbl(Val(WG(WgInh + 23))) = 403 Then WgWoonWerk = True
+            If Val(WG(WgInh + 23)) = 405 Then WgWoonWerk = True ' UFC-nr = 405
+            If Val(WG(WgInh + 23)) = 104 Then WgWoonWerk = True
+            If Val(WG(WgInh + 23)) = 230 Then WgWoonWerk = True
+            If Val(WG(WgInh + 23)) = 298 Then WgWoonWerk = True
+            If Val(WG(WgInh + 23)) = 403 Then WgWoonWerk = True
 
 
             ' 0 and 100 leave the regular wage unchanged. For example, 3000 at 70 becomes 2100.
@@ -61,8 +61,8 @@ Partial Module ModBereek
             End If
             '------------------------------------------------------------------------------------------
 
-            MaxIdmP = CDbl(Val(Mid(WG(WgInh + 4), 3, 10)))
-            MaxVPik = CDbl(Val(Mid(WG(WgInh + 3), 3, 10)))
+            MaxIdmP = Val(Mid(WG(WgInh + 4), 3, 10))
+            MaxVPik = Val(Mid(WG(WgInh + 3), 3, 10))
 
             If Len(WG(WgInh + 16)) < 10 Then
                 WG(WgInh + 16) = "NN00000000000000000000"
@@ -440,8 +440,8 @@ Partial Module ModBereek
 
                 Fase = 632
                 ' Scheme 54 also raises the franchise by the same surcharge.
-                If CDbl(Val(WG(WgInh + 23))) = 54 AndAlso Val(WG(WgInh + 29)) > 0 Then
-                    VPik = VPik * CDbl(Val("1." + WG(WgInh + 29).Trim))
+                If Val(WG(WgInh + 23)) = 54 AndAlso Val(WG(WgInh + 29)) > 0 Then
+                    VPik = VPik * Val("1." + WG(WgInh + 29).Trim)
                 End If
 
                 VPik = AfrondXDec(VPik, 2)

@@ -73,7 +73,7 @@ Partial Module ModBereek
                     Fase = 103
                     'default is: 
                     Oude = "312831303130313130313031"
-                    If DateTime.IsLeapYear(CInt(ditJaar)) Then Oude = "312931303130313130313031"
+                    If DateTime.IsLeapYear(ditJaar) Then Oude = "312931303130313130313031"
                     If ditJaar = 2024 Then Oude = "312931303130313130313031"
                     Dim MaandNummer As Integer = ConvertToInt32(Mid(SL(1, 3), 4, 2))
                     ' Each month takes two characters from Oude, so month n reads the characters

@@ -335,7 +335,7 @@ Partial Module ModBereek
                 For Ct = 1 To SlLaatste
                     Newteller += 1
                     For Pt = 1 To 15
-                        lsfstring = CStr(SL(Ct, Pt))
+                        lsfstring = SL(Ct, Pt)
                         If lsfstring Is Nothing Then lsfstring = ""
                         Lsfa(Newteller, Pt) = lsfstring
                         If foundstart = False AndAlso Pt = 1 Then foundstart = True
