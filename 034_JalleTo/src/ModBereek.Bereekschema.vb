@@ -378,7 +378,7 @@ Partial Module ModBereek
             ' Lines with a net amount are blanked so this first pass computes the net of the other
             ' lines only.
             For w = 1 To WlkLaatste
-                If CDbl(NW(w)) <> 0 Then
+                If NW(w) <> 0 Then
                     Wlk(2, w) = ""
                     Wlk(3, w) = ""
                 End If
