@@ -1,4 +1,4 @@
-' Period step of the wizard for every fund except Stipp (66), laid out after Frm81TijdvakStipp.
+' Period step of the wizard for every fund except Stipp (66).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Frm8Tijdvak
     Inherits System.Windows.Forms.Form
