@@ -622,7 +622,7 @@ Partial Public Class frmEmolu
             ' ########################################################################
             ' FASE 75 - FASE 75 - FASE 75
             GeneralFunctions.Fase = 75
-            Dim TempA(4, 30) As String
+            Dim HlpWlk(4, 30) As String
             Dim HlpWlkLaatste As Integer
             HlpWlkLaatste = 0
             For X = 1 To GeneralFunctions.WlkLaatste
@@ -630,7 +630,7 @@ Partial Public Class frmEmolu
                 If Val(GeneralFunctions.Wlk(2, X)) <> 0 Then
                     HlpWlkLaatste = HlpWlkLaatste + 1
                     For F = 0 To 4
-                        TempA(F, HlpWlkLaatste) = GeneralFunctions.Wlk(F, X)
+                        HlpWlk(F, HlpWlkLaatste) = GeneralFunctions.Wlk(F, X)
                         ' Only the kept source lines are blanked; dropped lines are left as they
                         ' were. With 10, 0, 5, 0, slot 3 ends up empty but slot 4 still holds the
                         ' old zero line, so only slots up to WlkLaatste are valid.
@@ -640,7 +640,7 @@ Partial Public Class frmEmolu
             Next
             For X = 1 To HlpWlkLaatste
                 For F = 0 To 4
-                    GeneralFunctions.Wlk(F, X) = TempA(F, X)
+                    GeneralFunctions.Wlk(F, X) = HlpWlk(F, X)
                 Next
             Next
             GeneralFunctions.WlkLaatste = HlpWlkLaatste
