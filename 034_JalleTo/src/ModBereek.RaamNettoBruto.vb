@@ -117,13 +117,13 @@ Public Sub A32RaamNettoBruto(ByVal BNNB As Double)
             dbl = Val(SL(3, 5))
             ' The rounded remainder between target and net is booked directly, so the shown net
             ' equals NW(0) exactly.
-            Dim dbl5 = NW(0) - dbl
-            dbl5 = AfrondXDec(dbl5, 2)
+            Dim NettoVerschil = NW(0) - dbl
+            NettoVerschil = AfrondXDec(NettoVerschil, 2)
             Fase = 223
-            If dbl5 = 0 Then
+            If NettoVerschil = 0 Then
             Else
                 Fase = 224
-                If dbl5 <> 0 Then
+                If NettoVerschil <> 0 Then
                     Germbod = False : Fase = 225
                     ' Looks for a wage line coded 100-199 whose LK(4) flag at position 12, 13, 14
                     ' or 16 is "J". After Exit For, J still points at that SL row.
@@ -143,20 +143,20 @@ Public Sub A32RaamNettoBruto(ByVal BNNB As Double)
                     Next
                     Fase = 226
                     If Germbod Then
-                        dbl = Val(SL(J, 3)) + dbl5
+                        dbl = Val(SL(J, 3)) + NettoVerschil
                         dbl = AfrondXDec(dbl, 2)
                         SL(J, 3) = DoubleToDecs(dbl, 2)
                         SL(3, 5) = DoubleToDecs(NW(0), 2)
-                        dbl = Val(SL(3, 8)) + dbl5 : dbl = AfrondXDec(dbl, 2)
+                        dbl = Val(SL(3, 8)) + NettoVerschil : dbl = AfrondXDec(dbl, 2)
                         SL(3, 8) = DoubleToDecs(dbl, 2)
                     Else
                         ' Without such a line, the remainder is added to SL(20,3) and the result
                         ' is written back into column 3 of row 20.
-                        dbl = Val(SL(20, 3)) + dbl5
+                        dbl = Val(SL(20, 3)) + NettoVerschil
                         dbl = AfrondXDec(dbl, 2)
                         SL(20, 3) = DoubleToDecs(dbl, 2)
                         SL(3, 5) = DoubleToDecs(NW(0), 2)
-                        dbl = Val(SL(3, 8)) + dbl5 : dbl = AfrondXDec(dbl, 2)
+                        dbl = Val(SL(3, 8)) + NettoVerschil : dbl = AfrondXDec(dbl, 2)
                         SL(3, 8) = DoubleToDecs(dbl, 2)
                     End If
                 End If
