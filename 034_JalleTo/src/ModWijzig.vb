@@ -371,7 +371,7 @@ Module ModWijzig
             Dim Grondslag As Double = 0
             Dim X As Integer
             Dim G As Integer
-            Dim Var1 As Integer
+            Dim LaatsteBoekingsregel As Integer
             Dim POS1, POS2, POS3 As Integer
             Dim Pos20 As Integer
             Dim Res, Reservering As Integer
@@ -380,7 +380,7 @@ Module ModWijzig
             Fase = 2
             ' Booking lines run from row 20 to the row before the last one. The last row is the
             ' "EINDESLIP" terminator added by ToevoegenLaatsteRegelSlipfile.
-            Var1 = SlLaatste - 1
+            LaatsteBoekingsregel = SlLaatste - 1
             If V2N = True Then Fase = 2
 
             Cum(33, 1) = Cum(33, 1) + Val(SL(8, 5)) + Val(SL(6, 5))
@@ -428,20 +428,20 @@ Module ModWijzig
                                 Dim code As String = "20" & DoubleToString(G)
                                 If code = "2010" Then code = "210"
                                 Dim C As Integer = 0
-                                For R = 20 To Var1
+                                For R = 20 To LaatsteBoekingsregel
                                     If SL(R, 1) = code Then C = R : Exit For
                                 Next R
                                 If C = 0 Then
                                     code = "30" & DoubleToString(G)
                                     If code = "3010" Then code = "310"
-                                    For R = 20 To Var1
+                                    For R = 20 To LaatsteBoekingsregel
                                         If SL(R, 1) = code Then C = R : Exit For
                                     Next R
                                 End If
                                 If C = 0 Then
                                     code = "70" & DoubleToString(G)
                                     If code = "7010" Then code = "710"
-                                    For R = 20 To Var1
+                                    For R = 20 To LaatsteBoekingsregel
                                         If SL(R, 1) = code Then C = R : Exit For
                                     Next R
                                 End If
@@ -449,7 +449,7 @@ Module ModWijzig
                                 If C = 0 Then
                                     code = "80" & DoubleToString(G)
                                     If code = "8010" Then code = "810"
-                                    For R = 20 To Var1
+                                    For R = 20 To LaatsteBoekingsregel
                                         If SL(R, 1) = code Then C = R : Exit For
                                     Next R
                                 End If
@@ -484,7 +484,7 @@ Module ModWijzig
                     Fase = 339
                     Dim code1 As String = DoubleToString(G)
                     Dim C As Integer = 0
-                    For R = 20 To Var1
+                    For R = 20 To LaatsteBoekingsregel
                         If SL(R, 1).Substring(1, 2) = code1 And Val(SL(R, 1)) > 200 Then C = R : Exit For
                     Next R
                     GrIcum(G - 1) = GrIcum(G - 1) + Val(Mid(SL(16, 4), POS1 + 4, 10)) / 100
@@ -502,7 +502,7 @@ Module ModWijzig
                 Fase = 43
                 Dim SC2 As String = "2" & DoubleToString(G)
                 Dim C As Integer = 0
-                For R = 20 To Var1
+                For R = 20 To LaatsteBoekingsregel
                     If SL(R, 1) = SC2 Then C = R : Exit For
                 Next R
                 If SL(C, 15).ToUpper = "SPAWW" Then
@@ -522,7 +522,7 @@ Module ModWijzig
                 Fase = 440
                 SC2 = "3" & DoubleToString(G)
                 C = 0
-                For R = 20 To Var1
+                For R = 20 To LaatsteBoekingsregel
                     If SL(R, 1) = SC2 Then C = R : Exit For
                 Next R
                 If SL(C, 15).ToUpper = "SPAWW" Then
@@ -698,7 +698,7 @@ Module ModWijzig
 
             Fase = 73
             Fase = 101
-            For R = 20 To Var1
+            For R = 20 To LaatsteBoekingsregel
                 Fase = 198
                 ' The code range picks the totals. For 1xx, LK(7) above 900 picks Cum row X - 900:
                 ' column 4 when LK(4) position 24 is "N", otherwise column 3. 2xx adds to Cum
@@ -796,7 +796,7 @@ Module ModWijzig
             ' groups 1 to 10 and 21 to 30 are used. For example, code "221" gives group 21, and
             ' "212" (group 12) is ignored.
             Dim KsHit(31) As Boolean
-            For R = 20 To Var1
+            For R = 20 To LaatsteBoekingsregel
                 If SL(R, 1).Substring(0, 1) = "2" Or SL(R, 1).Substring(0, 1) = "3" Or SL(R, 1).Substring(0, 1) = "7" Or SL(R, 1).Substring(0, 1) = "8" Then
                     Dim Ks As Integer = ConvertToInt32(SL(R, 1).Substring(1, 2))
                     If Ks > 0 And Ks < 11 Or Ks > 20 And Ks < 31 Then
@@ -835,7 +835,7 @@ Module ModWijzig
                         ' number at positions 11 to 13 of column 5. For example, reserve 3 gives
                         ' "953". The loop at 753 reads this tag, so the tagging must come first.
                         PsCode = ConvertToDouble(ResStam(Res, 15))
-                        For R = 20 To Var1
+                        For R = 20 To LaatsteBoekingsregel
                             Oude = Right(SL(R, 5), 3)
                             Oude = Left(Oude, 2)
                             If Val(SL(R, 1)) = PsCode And Oude <> "95" Then
@@ -848,7 +848,7 @@ Module ModWijzig
             Next Res
             Fase = 40
             If V2N = False Then
-                For R = 20 To Var1
+                For R = 20 To LaatsteBoekingsregel
                     If Len(SL(R, 5)) >= 13 Then
                         Oude = Mid(SL(R, 5), 11, 3)
                         If Val(Oude) >= 951 And Val(Oude) <= 959 Then
@@ -897,7 +897,7 @@ Module ModWijzig
             If Val(SL(12, 5)) > 0 Then Cum(34, 2) = Cum(34, 2) + 1
             Cum(34, 3) = Cum(34, 3) + 1
             Fase = 64
-            For R = 20 To Var1
+            For R = 20 To LaatsteBoekingsregel
                 If Val(SL(R, 1)) >= 100 And Val(SL(R, 1)) < 200 Then
                     Oude = LK(3, ConvertToInt32(SL(R, 1)) - 100)
                     If LK(3, ConvertToInt32(SL(R, 1)) - 100) = "11" Then HistLL = True
@@ -913,7 +913,7 @@ Module ModWijzig
             Next R
 
             Fase = 1655
-            For R = 20 To Var1
+            For R = 20 To LaatsteBoekingsregel
                 If Right(SL(R, 5), 8) = "WNSZVWV*" Then
                     HistZvwV = True
                 ElseIf Right(SL(R, 5), 7) = "WNSZVW*" Then
@@ -926,7 +926,7 @@ Module ModWijzig
             ' A 3xx basis is added only when no 2xx line for the same group was met earlier in
             ' this scan. Only groups below 10 count toward GrPrcum.
             Dim PeriodeMetVoorloop As Boolean() = New Boolean(30) {}
-            For R = 20 To Var1
+            For R = 20 To LaatsteBoekingsregel
                 Dim A As Integer = 0
                 If Val(SL(R, 1)) >= 200 And Val(SL(R, 1)) < 300 Then
                     A = CInt(SL(R, 1)) - 200
