@@ -1130,8 +1130,7 @@ Module ModWijzig
                 SectorZorg = False
             End If
             SectorPFZW = False
-            ' This loop reads every 30th WG index from 73 to 373. The loops at 1076 also read
-            ' every 30th index.
+            ' This loop reads every 30th WG index from 73 to 373.
             For x = 50 To 350 Step 30
                 Select Case ConvertToInt32(WG(x + 23))
                     Case 404, 402, 103, 226, 228, 297
