@@ -42,12 +42,12 @@ Public Class Frm81TijdvakStipp
                 Exit Sub
             End If
 
-            Dim Helper As Double = Val(StipluPerNr)
+            Dim PerNr As Double = Val(StipluPerNr)
             ' This pads to two digits, for example 7 becomes "07".
-            If Helper < 10 Then
-                StipluPerNr = "0" & Helper.ToString
+            If PerNr < 10 Then
+                StipluPerNr = "0" & PerNr.ToString
             Else
-                StipluPerNr = Helper.ToString
+                StipluPerNr = PerNr.ToString
             End If
 
 
