@@ -42,7 +42,7 @@ Public Class Frm0WgKies
             aantal = 0
             For Each Wj As objListWerkGever In actListWerkGevers
                 aantal = aantal + 1
-                lst_Werkgevers.Items.Add(CStr(Wj.nummer) & " " & CStr(Wj.naam))
+                lst_Werkgevers.Items.Add(Wj.nummer & " " & Wj.naam)
                 ' tellerUp stays 0 when the last opened employer is not in the list, so the first
                 ' item is then selected.
                 If Wj.nummer = instellingen.werkGeverLaatstGeopend Then tellerUp = aantal - 1
