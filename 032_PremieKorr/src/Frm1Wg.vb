@@ -1,4 +1,4 @@
-Imports LogiSal, LogiSal.GeneralFunctions
+Imports SelnoDor, SelnoDor.GeneralFunctions
 
 Public Class Frm1Wg
     Dim listWerkGevers As New List(Of objListWerkGever)
