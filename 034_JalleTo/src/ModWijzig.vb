@@ -213,8 +213,7 @@ Module ModWijzig
                         ' example, kept bookings of 30 and 25 rows give lsfLaatste = 55.
                         Niveau = Niveau + 1
                         For LKolom = 1 To 15
-                            Dim SNwk As String = SL(LRegel, LKolom)
-                            BoekWijz(Niveau, LKolom) = SNwk
+                            BoekWijz(Niveau, LKolom) = SL(LRegel, LKolom)
                         Next LKolom
                     Next LRegel
                 End If
