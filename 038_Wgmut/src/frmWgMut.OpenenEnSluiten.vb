@@ -222,7 +222,7 @@ Partial Public Class frmWgMut
                 e.SuppressKeyPress = True
 
             ElseIf e.KeyCode = Keys.F2 Or e.KeyCode = Keys.F1 Then 'F2/F1 help
-                Help.ShowHelp(CType(Me, System.Windows.Forms.Control), "https://support.example/kennisbank/werkgever-logisal")
+                Help.ShowHelp(Me, "https://support.example/kennisbank/werkgever-logisal")
                 e.SuppressKeyPress = True
             End If
         Catch ex As Exception
