@@ -36,7 +36,7 @@ Partial Public Class frmWgMut
             Nieuw(8) = txtTelnr.Text 'naam 126-135 (numer 10)
             Nieuw(9) = txtFaxnr.Text 'naam 136-145 (numeriek 10)
             Nieuw(10) = Trim(txtEmail.Text) 'naam 146-195 (tekst 50)
-            Oude = CType(lgs_Iban, TextBox).Text 'laten staan zodat vb voor blz 3 ook online betalen op grond van Iban/Bban
+            Oude = lgs_Iban.Text 'laten staan zodat vb voor blz 3 ook online betalen op grond van Iban/Bban
             ' Pads the IBAN to 34 characters so the BIC always starts at position 35, then pads to
             ' 45. An 18-character IBAN gets 16 spaces before the BIC.
             While Len(Oude) < 34 : Oude = Oude & " " : End While
@@ -54,30 +54,30 @@ Partial Public Class frmWgMut
             Else
                 Nieuw(17) = BtnLayoutNr.Text & ";" & LogoInfo 'logo informatie LOS (inc layout nummer) 
             End If
-            Nieuw(18) = CType(GUren, TextBox).Text 'naam 303-305 (numeriek 3)
+            Nieuw(18) = GUren.Text 'naam 303-305 (numeriek 3)
             Nieuw(19) = txtMeldNweEmp.Text 'annummering vanaf
             Nieuw(20) = txtKvk.Text 'naam 321-350 (tekst 30)
 
             Nieuw(21) = CStr(lstLaTv.SelectedIndex) 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin0, MaskedTextBox).Text & CType(MebLaTvEind0, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin1, MaskedTextBox).Text & CType(MebLaTvEind1, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin2, MaskedTextBox).Text & CType(MebLaTvEind2, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin3, MaskedTextBox).Text & CType(MebLaTvEind3, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin4, MaskedTextBox).Text & CType(MebLaTvEind4, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin5, MaskedTextBox).Text & CType(MebLaTvEind5, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin6, MaskedTextBox).Text & CType(MebLaTvEind6, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin7, MaskedTextBox).Text & CType(MebLaTvEind7, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin8, MaskedTextBox).Text & CType(MebLaTvEind8, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin9, MaskedTextBox).Text & CType(MebLaTvEind9, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin10, MaskedTextBox).Text & CType(MebLaTvEind10, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin11, MaskedTextBox).Text & CType(MebLaTvEind11, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
-            Nieuw(21) = Nieuw(21) & CType(MebLaTvBegin12, MaskedTextBox).Text & CType(MebLaTvEind12, MaskedTextBox).Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin0.Text & MebLaTvEind0.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin1.Text & MebLaTvEind1.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin2.Text & MebLaTvEind2.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin3.Text & MebLaTvEind3.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin4.Text & MebLaTvEind4.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin5.Text & MebLaTvEind5.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin6.Text & MebLaTvEind6.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin7.Text & MebLaTvEind7.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin8.Text & MebLaTvEind8.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin9.Text & MebLaTvEind9.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin10.Text & MebLaTvEind10.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin11.Text & MebLaTvEind11.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
+            Nieuw(21) = Nieuw(21) & MebLaTvBegin12.Text & MebLaTvEind12.Text 'naam 351-782 (tekst 432 = 12 x 36 car)
             ' Dashes from the masked date fields become slashes across the whole string, including
             ' the list index in front.
             Nieuw(21) = Nieuw(21).Replace("-", "/")
 
             If SectorID = "035" Or SectorID = "054" Or PFZW Then 'naam 783-822 (tekst 40 = 2 x 20 car) bij ph het aantal max uren!
-                Nieuw(22) = CType(GMaxUurlORT, TextBox).Text 'naam 783-822 (tekst 40 = 2 x 20 car)
+                Nieuw(22) = GMaxUurlORT.Text 'naam 783-822 (tekst 40 = 2 x 20 car)
             Else
                 Nieuw(22) = txtCaoAgra.Text
             End If
@@ -104,11 +104,11 @@ Partial Public Class frmWgMut
             ' Same layout as field 11: account in 1-34, BIC from 35, padded to 45, then the GGrek
             ' text padded to 65.
             Dim uitAfwijkend As String = ""  'naam 1366-1415 (4 x 50)
-            uitAfwijkend = CType(lgs_Grek, TextBox).Text
+            uitAfwijkend = lgs_Grek.Text
             While Len(uitAfwijkend) < 34 : uitAfwijkend = uitAfwijkend & " " : End While
             uitAfwijkend = uitAfwijkend & txtGBic.Text
             While Len(uitAfwijkend) < 45 : uitAfwijkend = uitAfwijkend & " " : End While
-            uitAfwijkend = uitAfwijkend & CType(GGrek, TextBox).Text
+            uitAfwijkend = uitAfwijkend & GGrek.Text
             While Len(uitAfwijkend) < 65 : uitAfwijkend = uitAfwijkend & " " : End While
             Nieuw(37) = uitAfwijkend
 
@@ -146,7 +146,7 @@ Partial Public Class frmWgMut
             uit40 = uit40 & BoolNaarCijfer(ChkPrPtf.Checked) 'Persoonlijke afdruk ipv PDF bestand 
             If ChkLaPrEmps.Checked = False Then uit40 = uit40 & "2" Else uit40 = uit40 & "1"
             'indien PDF afdrukken Groepscode meenemen
-            Dim VGC As String = CType(GGroepscode, TextBox).Text.Trim
+            Dim VGC As String = GGroepscode.Text.Trim
             ' The group code is always two characters: "" or anything longer becomes "00", and "7"
             ' becomes "07".
             If VGC.Length = 0 Then VGC = "00"
@@ -163,7 +163,7 @@ Partial Public Class frmWgMut
             uit40 = VervangDeelString(uit40, 40, BoolNaarCijfer(ChkWwVragen.Checked)) ' vraag of WW-uitk verschuldigd?
             uit40 = VervangDeelString(uit40, 41, BoolNaarCijfer(chkGeenBSN.Checked))
             uit40 = VervangDeelString(uit40, 44, BoolNaarCijfer(chkUrenSlip.Checked))
-            Oude = CType(GStartPeriodeLA, TextBox).Text
+            Oude = GStartPeriodeLA.Text
             ' The start period is cut to two characters and one digit is left-padded, so "3"
             ' becomes "03".
             If Oude.Length > 2 Then Oude = Oude.Substring(0, 2)
@@ -171,11 +171,11 @@ Partial Public Class frmWgMut
             uit40 = VervangDeelString(uit40, 48, Oude)
             '###################################################################################
             Nieuw(40) = uit40 'naam 1746-1805 numeriek 60 (header)
-            Nieuw(41) = CType(GZD, TextBox).Text
+            Nieuw(41) = GZD.Text
             ' Field 41 is six characters: three from GZD (any other length falls back to "103")
             ' followed by three from GZP.
             If Len(Nieuw(41)) <> 3 Then Nieuw(41) = "103"
-            Oude = CType(GZP, TextBox).Text
+            Oude = GZP.Text
             ' GZP is left-padded with zeros, so "5" becomes "005". More than three characters
             ' falls back to "100".
             While Len(Oude) < 3 : Oude = "0" & Oude : End While
@@ -223,7 +223,7 @@ Partial Public Class frmWgMut
 
             'alleen schrijven per bestand
             BHP(2) = txtBestand.Text
-            BHP(3) = CType(GGrtPos, TextBox).Text
+            BHP(3) = GGrtPos.Text
             If OptBRtekst0.Checked Then BHP(6) = "0"
             If OptBRtekst1.Checked Then BHP(6) = "1"
             If OptBRtekst2.Checked Then BHP(6) = "2"
@@ -267,7 +267,7 @@ Partial Public Class frmWgMut
             BHP(1) = LstBP.Text
             'alleen schrijven per bestand
             BHP(2) = txtBestand.Text
-            BHP(3) = CType(GGrtPos, TextBox).Text
+            BHP(3) = GGrtPos.Text
             If OptBRtekst0.Checked Then BHP(6) = "0"
             If OptBRtekst1.Checked Then BHP(6) = "1"
             If OptBRtekst2.Checked Then BHP(6) = "2"
