@@ -410,8 +410,7 @@ Public Class Frm0WgKies
             Fase = 0
             ErBnaam = ""
             txt_Zoek_TextChanged(sender, e)
-            ' "1" means name order, matching sorteerOpNaam.
-            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNaam.Checked, "1", "0") 'sla laatste status op
+            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNaam.Checked, sorteerOpNaam, sorteerOpNummer) 'sla laatste status op
         Catch ex As Exception
             ErModule = "WabJaar - FrmWGKies - rdb_WerkGeverNaam_Click"
             ErPres()
@@ -423,8 +422,7 @@ Public Class Frm0WgKies
             Fase = 0
             ErBnaam = ""
             txt_Zoek_TextChanged(sender, e)
-            ' "0" means number order, matching sorteerOpNummer.
-            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, "0", "1") 'sla laatste status op
+            instellingen.werkGeverVolgorde = If(rdb_WerkGeverNummer.Checked, sorteerOpNummer, sorteerOpNaam) 'sla laatste status op
         Catch ex As Exception
             ErModule = "WabJaar - FrmWGKies - rdb_WerkGeverNummer_Click"
             ErPres()
