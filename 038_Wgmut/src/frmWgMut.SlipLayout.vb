@@ -305,7 +305,7 @@ Partial Public Class frmWgMut
         End Try
     End Sub
 
-    Private Sub SStab2_TabIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SStab2.SelectedIndexChanged
+    Private Sub SStab2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SStab2.SelectedIndexChanged
         Try
             ' Switching tabs resets all three values to 1. Each grid's GotFocus resets only its
             ' own.
