@@ -166,11 +166,11 @@ Public Class Frm6PrLA
             Me.Prev.PreviewThumbnailView.BackColor = Color.White
             Me.Prev.RightToolStripPanel.BackColor = Color.White
             Me.Prev.TopToolStripPanel.BackColor = Color.White
-            DirectCast(Me.Prev.ToolBars.Navigation, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            DirectCast(Me.Prev.ToolBars.File, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            DirectCast(Me.Prev.ToolBars.Page, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            DirectCast(Me.Prev.ToolBars.Text, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            DirectCast(Me.Prev.ToolBars.Zoom, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.Navigation.ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.File.ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.Page.ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.Text.ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.Zoom.ToolStrip.BackColor = Color.White
             Me.Prev.BottomToolStripPanel.BackColor = Color.White
             Me.Prev.ContentPanel.BackColor = Color.White
             Fase = 10
