@@ -222,7 +222,7 @@ Public Class frm_PrintPaww
             Fase = 29
 
             With rt
-                .X = CType("20mm", C1.C1Preview.Unit)
+                .X = "20mm"
                 .Style.Font = New Font(CP.Style.Font.FontFamily, 9)
                 .Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
 
@@ -230,21 +230,21 @@ Public Class frm_PrintPaww
                 .Cols(0).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Right
                 .Cols(2).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
                 ' paddings
-                .CellStyle.Padding.All = CType("1mm", C1.C1Preview.Unit)
+                .CellStyle.Padding.All = "1mm"
                 ' row sizing
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.AutoSize
                 .Width = C1.C1Preview.Unit.Auto
                 ' column widths
-                .Cols(0).Width = CType("70mm", C1.C1Preview.Unit)
+                .Cols(0).Width = "70mm"
                 ' Column 1 is an empty 5 mm spacer between label and value.
-                .Cols(1).Width = CType("5mm", C1.C1Preview.Unit)
-                .Cols(2).Width = CType("90mm", C1.C1Preview.Unit)
+                .Cols(1).Width = "5mm"
+                .Cols(2).Width = "90mm"
 
                 ' grid lines
-                .Style.GridLines.All = New C1.C1Preview.LineDef(CType("0mm", C1.C1Preview.Unit), Color.Gray)
+                .Style.GridLines.All = New C1.C1Preview.LineDef("0mm", Color.Gray)
 
                 For RI = 0 To RijMax
-                    .Rows(RI).Height = CType("6mm", C1.C1Preview.Unit)
+                    .Rows(RI).Height = "6mm"
                 Next
 
                 ' fill in table data
@@ -515,8 +515,8 @@ Public Class frm_PrintPaww
             Fase = 402
             With RT
                 .BreakAfter = C1.C1Preview.BreakEnum.Line
-                .X = CType("10mm", C1.C1Preview.Unit)
-                .Y = CType("prev.bottom + 2mm", C1.C1Preview.Unit)
+                .X = "10mm"
+                .Y = "prev.bottom + 2mm"
                 .Style.Font = New Font(CP.Style.Font.FontFamily, 9)
                 .Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
                 .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Right
@@ -524,22 +524,22 @@ Public Class frm_PrintPaww
                 .Cols(0).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Right
                 .Cols(4).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
                 ' paddings
-                .CellStyle.Padding.All = CType("1mm", C1.C1Preview.Unit)
+                .CellStyle.Padding.All = "1mm"
                 ' row sizing
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.AutoSize
                 .Width = C1.C1Preview.Unit.Auto
                 ' column widths
-                .Cols(0).Width = CType("10mm", C1.C1Preview.Unit)
-                .Cols(1).Width = CType("20mm", C1.C1Preview.Unit)
-                .Cols(2).Width = CType("20mm", C1.C1Preview.Unit)
-                .Cols(3).Width = CType("10mm", C1.C1Preview.Unit)
-                .Cols(4).Width = CType("120mm", C1.C1Preview.Unit)
+                .Cols(0).Width = "10mm"
+                .Cols(1).Width = "20mm"
+                .Cols(2).Width = "20mm"
+                .Cols(3).Width = "10mm"
+                .Cols(4).Width = "120mm"
                 ' grid lines
-                .Style.GridLines.All = New C1.C1Preview.LineDef(CType("0mm", C1.C1Preview.Unit), Color.Gray)
+                .Style.GridLines.All = New C1.C1Preview.LineDef("0mm", Color.Gray)
                 For MI = 1 To RijMax
-                    .Rows(MI).Height = CType("6mm", C1.C1Preview.Unit)
+                    .Rows(MI).Height = "6mm"
                 Next
-                .Rows(0).Height = CType("12mm", C1.C1Preview.Unit)
+                .Rows(0).Height = "12mm"
                 .Rows(0).Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Top
 
                 ' fill in table data
@@ -562,7 +562,7 @@ Public Class frm_PrintPaww
                 ' The gap is measured from the bottom of the previous element. A single vbCr gives
                 ' the element a line to occupy.
                 .Y = CType("prev.bottom + " & Milm.ToString & "mm", C1.C1Preview.Unit)
-                .X = CType("20mm", C1.C1Preview.Unit)
+                .X = "20mm"
                 .Text = vbCr
             End With
             CP.Body.Children.Add(rt)
