@@ -155,11 +155,11 @@ Public Class frm_GrootboekPrinten
                 .PreviewThumbnailView.BackColor = Color.White
                 .RightToolStripPanel.BackColor = Color.White
                 .TopToolStripPanel.BackColor = Color.White
-                CType(.ToolBars.Navigation, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-                CType(.ToolBars.File, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-                CType(.ToolBars.Page, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-                CType(.ToolBars.Text, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-                CType(.ToolBars.Zoom, C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
+                .ToolBars.Navigation.ToolStrip.BackColor = Color.White
+                .ToolBars.File.ToolStrip.BackColor = Color.White
+                .ToolBars.Page.ToolStrip.BackColor = Color.White
+                .ToolBars.Text.ToolStrip.BackColor = Color.White
+                .ToolBars.Zoom.ToolStrip.BackColor = Color.White
                 .BottomToolStripPanel.BackColor = Color.White
                 .ContentPanel.BackColor = Color.White
             End With
