@@ -158,11 +158,11 @@ Public Class frm_04Print
             Me.cpp_PrintPreview.PreviewThumbnailView.BackColor = Color.White
             Me.cpp_PrintPreview.RightToolStripPanel.BackColor = Color.White
             Me.cpp_PrintPreview.TopToolStripPanel.BackColor = Color.White
-            CType(Me.cpp_PrintPreview.ToolBars.Navigation, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(Me.cpp_PrintPreview.ToolBars.File, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(Me.cpp_PrintPreview.ToolBars.Page, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(Me.cpp_PrintPreview.ToolBars.Text, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(Me.cpp_PrintPreview.ToolBars.Zoom, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
+            Me.cpp_PrintPreview.ToolBars.Navigation.ToolStrip.BackColor = Color.White
+            Me.cpp_PrintPreview.ToolBars.File.ToolStrip.BackColor = Color.White
+            Me.cpp_PrintPreview.ToolBars.Page.ToolStrip.BackColor = Color.White
+            Me.cpp_PrintPreview.ToolBars.Text.ToolStrip.BackColor = Color.White
+            Me.cpp_PrintPreview.ToolBars.Zoom.ToolStrip.BackColor = Color.White
             Me.cpp_PrintPreview.BottomToolStripPanel.BackColor = Color.White
             Me.cpp_PrintPreview.ContentPanel.BackColor = Color.White
 
