@@ -1,7 +1,5 @@
 Imports C1.C1Preview
-Imports SelnoDor
 Imports System.Drawing.Printing
-Imports SelnoDor.GeneralFunctions
 ''' <summary>
 ''' Preview of the bases and premiums overview. It is built once at load from the GrondSlagenGeneral arrays that
 ''' frm_KeuzePeriode.GetGegevens filled: the employer totals, the totals per employee and the
