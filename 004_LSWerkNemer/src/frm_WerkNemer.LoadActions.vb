@@ -382,7 +382,9 @@ Partial Public Class frm_WerkNemer
             Catch exNotities As System.IO.IOException
                 rtb_Notities.Clear()
             Catch exNotities As ArgumentException
-                rtb_Notities.Clear()
+                ' A note file that is not RTF is loaded as plain text, so saving the employee
+                ' writes its text back instead of an empty box.
+                rtb_Notities.LoadFile(ErBnaam, RichTextBoxStreamType.PlainText)
             End Try
             'Lezen reserveringen
             LeesReserveringen(WGnr)
