@@ -602,7 +602,7 @@ Module JalleToBas
 
             End If
 
-            Fase = Slipvelden
+            Fase = 15
 
             ' The later of the two change dates wins. Emp(62) applies once WG(28) lies after
             ' Emp(63), then Emp(64) once WG(28) lies after Emp(65). The dates are stored as dd/MM
