@@ -565,7 +565,7 @@ namespace C1.Win.C1InputPanel
 			{
 				Point location = panel.PointToClient(source.PointToScreen(e.Location));
 				MouseEventArgs args = new MouseEventArgs(e.Button, e.Clicks, location.X, location.Y, e.Delta);
-				panel.RouteMouseMove(this.inputComponent, args);
+				panel.RouteMouseDown(this.inputComponent, args);
 			}
 		}
 
@@ -576,7 +576,7 @@ namespace C1.Win.C1InputPanel
 			{
 				Point location = panel.PointToClient(source.PointToScreen(e.Location));
 				MouseEventArgs args = new MouseEventArgs(e.Button, e.Clicks, location.X, location.Y, e.Delta);
-				panel.RouteMouseDown(this.inputComponent, args);
+				panel.RouteMouseUp(this.inputComponent, args);
 			}
 		}
 
@@ -587,7 +587,7 @@ namespace C1.Win.C1InputPanel
 			{
 				Point location = panel.PointToClient(source.PointToScreen(e.Location));
 				MouseEventArgs args = new MouseEventArgs(e.Button, e.Clicks, location.X, location.Y, e.Delta);
-				panel.RouteMouseUp(this.inputComponent, args);
+				panel.RouteMouseMove(this.inputComponent, args);
 			}
 		}
 

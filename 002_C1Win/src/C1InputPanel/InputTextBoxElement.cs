@@ -344,17 +344,17 @@ namespace C1.Win.C1InputPanel
 
 		private void TextBox_MouseDown(object sender, MouseEventArgs e)
 		{
-			this.ForwardMouseUp(e, this.GetTextBox());
+			this.ForwardMouseDown(e, this.GetTextBox());
 		}
 
 		private void TextBox_MouseMove(object sender, MouseEventArgs e)
 		{
-			this.ForwardMouseDown(e, this.GetTextBox());
+			this.ForwardMouseMove(e, this.GetTextBox());
 		}
 
 		private void TextBox_MouseUp(object sender, MouseEventArgs e)
 		{
-			this.ForwardMouseMove(e, this.GetTextBox());
+			this.ForwardMouseUp(e, this.GetTextBox());
 			
 			if(e.Button == MouseButtons.Left && IsChecked())
 			{

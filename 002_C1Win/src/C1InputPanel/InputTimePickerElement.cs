@@ -1354,7 +1354,7 @@ namespace C1.Win.C1InputPanel
 
 		private void InnerControl_MouseDown(object sender, MouseEventArgs e)
 		{
-			this.ForwardMouseUp(e, this.EditBox);
+			this.ForwardMouseDown(e, this.EditBox);
 			this.SetCollapsed(false);
 			if (e.Button == MouseButtons.Left)
 			{
@@ -1385,12 +1385,12 @@ namespace C1.Win.C1InputPanel
 
 		private void InnerControl_MouseMove(object sender, MouseEventArgs e)
 		{
-			this.ForwardMouseDown(e, this.EditBox);
+			this.ForwardMouseMove(e, this.EditBox);
 		}
 
 		private void InnerControl_MouseUp(object sender, MouseEventArgs e)
 		{
-			this.ForwardMouseMove(e, this.EditBox);
+			this.ForwardMouseUp(e, this.EditBox);
 			if (this.IsPinned() && e.Button == MouseButtons.Left)
 			{
 				this.SetPinned(false);
