@@ -839,11 +839,10 @@ Public Class frm_01EmployeeKies
             'Benodigdheden starten = JALLETO
             Oude = WgNr
             ' Arguments take the form "VBLDOEN <period> <employer>", e.g. "VBLDOEN 3 012".
-            ' Process.Start does not wait for the program to exit, so the steps below run while it
-            ' may still be busy.
+            ' The steps below wait until the program has exited, so they read the slips it booked.
             Process.Start(New ProcessStartInfo() With {.FileName = Pad & "JALLETO.EXE",
                                                        .Arguments = "VBLDOEN " & periodeKeuze.ToString & " " & WgNr,
-                                                       .WindowStyle = ProcessWindowStyle.Hidden})
+                                                       .WindowStyle = ProcessWindowStyle.Hidden}).WaitForExit()
 
             'Layoutfile lezen
             LeesLayoutSlips()
