@@ -198,8 +198,8 @@ Partial Module PrintenSlipsGeneral
         End Try
     End Sub
     ''' <summary>
-    ''' Returns True only when a row was added. The cumulative column is still filled when the row
-    ''' is hidden.
+    ''' Returns True only when a row was added. A hidden row with a cumulative amount still gets a
+    ''' row, with only the cumulative column filled.
     ''' </summary>
     Private Function LoongegevensForReport(ByRef printTeller As Integer, slipTeller As Integer) As Boolean
         Dim belnLeeg As Boolean = False
@@ -259,6 +259,8 @@ Partial Module PrintenSlipsGeneral
                 End If
                 Fase = 25
                 If Mid(SL(slipTeller, 5), 5, 1) = "1" Then 'Cumulatief
+                    ' A hidden row gets a row of its own for its cumulative amount.
+                    If Not belnLeeg Then printTeller += 1 : belnLeeg = True
                     PR(printTeller, 3) = FormatNumber(Val(SL(slipTeller, 3).Replace(",", ".")), 2, False, False, False, 0)
                 End If
             End If
