@@ -160,7 +160,7 @@ Partial Module PrintenSlipsGeneral
             ' is added to the body just before dtGrid2.
             dtGrid2.Y = "prev.bottom"
 
-            GridInstellingen(dtGrid2, SV(126), SV(126), SV(123), True)
+            GridInstellingen(dtGrid2, SV(126), SV(127), SV(123), True)
 
             dtGrid2.Style.FontName = SV(120)
             dtGrid2.Style.FontSize = ConvertToInt32(SV(121))
@@ -377,7 +377,7 @@ Partial Module PrintenSlipsGeneral
             End If
 
             Fase = 103
-            GridInstellingen(dtGrid, SV(168), SV(169), SV(145), False)
+            GridInstellingen(dtGrid, SV(168), SV(169), SV(165), False)
 
             Fase = 14
             dtGrid.Rows(0).Height = "5mm"
