@@ -197,6 +197,8 @@ Partial Public Class Frm5Log3
                 Fase = 30
                 If Len(Oude) > 5 Then Oude = Strings.Left(Oude, 5)
                 Writer.WriteLine(Tabs(6) & "<huisnummer>{0}</huisnummer>", Oude)
+                If Len(Oude2) > 4 Then Oude2 = Strings.Left(Oude2, 4)
+                If Len(Oude2) > 0 Then Writer.WriteLine(Tabs(6) & "<huisnummertoevoeging>{0}</huisnummertoevoeging>", TekenCheck(Oude2, 4))
 
                 Fase = 1241
                 Oude2 = ""

@@ -238,6 +238,13 @@ Partial Public Class Frm5Log3
                 ModLA.X = ModLA.X & "<HuisNr>" & Oude & "</HuisNr>"
                 myStreamWriter.WriteLine(ModLA.X)
                 CheckIso8859()
+                If Len(Oude2) > 0 Then
+                    ModLA.X = vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab
+                    ModLA.X = ModLA.X & "<HuisNrToev>" & Oude2 & "</HuisNrToev>"
+                    ModLA.X = TekenCheck(ModLA.X, 4)
+                    myStreamWriter.WriteLine(ModLA.X)
+                    CheckIso8859()
+                End If
                 Fase = 1241
                 ' Pc
                 Oude2 = ""

@@ -167,6 +167,16 @@ Public Class RenlavioTests
     End Sub
 
     <Fact>
+    Public Sub Adres_HuisnummerMetToevoeging_SchrijftDeToevoeging()
+        For Each huisnummer In {"12-A", "12b"}
+            MaakWerkgever()
+            Zet(Wg & Sep & Wg & "EM0001.dat", 4, huisnummer)
+            MetAntwoorden(Sub() MaakAangifte())
+            Assert.Matches("<huisnummer>12</huisnummer>\s*<huisnummertoevoeging>" & huisnummer.Substring(huisnummer.Length - 1) & "</huisnummertoevoeging>\s*<postcode>1234AB</postcode>", Xml())
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Xmlwaarden_TweeDecimalenZonderAfrondenEnAlleenIso8859()
         Assert.Equal({"12.50", "7.00", "2.99"}, {ModLA.Mooigetal(12.5), ModLA.Mooigetal(7), ModLA.Mooigetal(2.999)})
         Gezien.Clear()

@@ -164,6 +164,16 @@ Public Class UpaTests
     End Sub
 
     <Fact>
+    Public Sub Adres_HuisnummerMetToevoeging_SchrijftDeToevoeging()
+        For Each huisnummer In {"12-A", "12b"}
+            MaakWerkgever()
+            Zet(Wg & Sep & Wg & "EM0001.dat", 4, huisnummer)
+            MetAntwoorden(Sub() MaakAangifte())
+            Assert.Matches("<HuisNr>12</HuisNr>\s*<HuisNrToev>" & huisnummer.Substring(huisnummer.Length - 1) & "</HuisNrToev>\s*<Pc>1234AB</Pc>", Xml())
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Productcode_MetEenKoppelteken_StaatInAangifte()
         MaakWerkgever()
         File.WriteAllText(Pad & "fondsen.fix", File.ReadAllText(Pad & "fondsen.fix").Replace("UPATKP-P0001-1001", "UPATKP-P0001"))
