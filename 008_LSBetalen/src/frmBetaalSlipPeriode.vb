@@ -1421,6 +1421,7 @@ Public Class frmBetaalSlipPeriode
                         nieuw.omschrijving = SepaBetaalInfo & " periode " & nieuw.periode
 
                         ClieOfSepa(kasStaatGegevens, nieuw, AddCharToString(nieuw.iban, " ", 44, GeneralFunctions.StartPosition.ToEnd, 0), maakSepaBestand)
+                        kasStaatGegevens.listKasstaatGegevens.Add(nieuw)
 
                     End If
                 End If

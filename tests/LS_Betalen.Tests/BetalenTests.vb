@@ -172,4 +172,19 @@ Public Class BetalenTests
         pr.cmd_Terug.PerformClick()
         Assert.True(Open(Of frmBetaalSlipPeriode)().chk_TweedeRekening.Checked)
     End Sub
+
+    <Fact>
+    Public Sub Fondsen_DeFondsbetalingStaatOpDeStaatEnInHetSepabestand()
+        MaakWerkgever()
+        Zet(WgDat, 14, "003")                                                       ' a sector that pays funds
+        Werknemer("0001", "Jansen", "Utrecht", Bank("NL44RABO0123456789"), {"31/01/2024", "2500.00", "101;;100.00;8;;;;;;;;;;;"})
+        Dim lk = Wg & Sep & Wg & "LK.dat"
+        Zet(lk, 2, File.ReadAllLines(Pad & lk)(1).Replace("RRNPR0", "RRSPR0"))     ' code 101 is paid to the fund
+        Dim pr = Betaalstaat(Sub(f)
+                                 Sepa(f) : f.chk_TsfEnVakgFonds.Checked = True
+                             End Sub, Pad & "sepa.xml")
+        Assert.Equal({"0001", "1", "31-01-2024", "St.Tijdspaarfonds", "Amsterdam", "NL10ABNA0437614328", "100,00", "Salaris periode 1"}, Tabel(pr)(1))
+        Assert.Equal("5.400,50", Tabel(pr).Last()(6))
+        Assert.Contains("NL10ABNA0437614328", Waarden("IBAN"))
+    End Sub
 End Class
