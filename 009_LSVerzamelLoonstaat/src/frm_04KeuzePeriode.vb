@@ -48,6 +48,8 @@ Public Class frm_04KeuzePeriode
             verzamelLoonstaatPrint.werkGeverNaam = WgNr & " " & WG(1)
             verzamelLoonstaatPrint.loonHeffingsNummer = WG(12)
             periodeRegel = " " : verzamelLoonstaatPrint.periodeRegel = " "
+            ' A whole-year run starts at period 0, whatever period an earlier run started at.
+            periodeVan = 0
             If rdb_Periode.Checked Then
                 periodeVan = lgs_PeriodeVan.GetalAsInteger
                 periodeTM = lgs_PeriodeTM.GetalAsInteger
@@ -287,7 +289,7 @@ Public Class frm_04KeuzePeriode
 
             ' Previous-year figures are only loaded when VLperiodeKeuze is False, so a partial
             ' selection never includes them.
-            If (Not VLperiodeKeuze And periodeVan = 0) Or (Not VLperiodeKeuze And tijdvakVan.ToString = "01/01") Then
+            If (Not VLperiodeKeuze And periodeVan = 0) Or (Not VLperiodeKeuze And tijdvakVan.ToString("dd/MM", Globalization.CultureInfo.InvariantCulture) = "01/01") Then
                 GetDataVorigJaar(werkNemer)
             End If
             Dim boekTeller As Integer

@@ -100,6 +100,25 @@ Public Class VerzamelLoonstaatTests
     End Sub
 
     <Fact>
+    Public Sub HeleJaar_NaEenPeriodeKeuze_TeltHetVorigeJaarMee()
+        MaakWerkgever()
+        Dim em = Wg & Path.DirectorySeparatorChar & Wg & "EM0001.dat"
+        Zet(em, 107, "100") : Zet(em, 121, "5000")                                 ' days and wage in money of last year
+        Dim pr = Verzamelloonstaat(Sub(kp)
+                                       kp.chk_AllePeriodes.Checked = False
+                                       kp.lgs_PeriodeVan.AddValue(2)
+                                   End Sub)
+        pr.cmd_Terug.PerformClick()
+        Dim keuze = Open(Of frm_04KeuzePeriode)()
+        MetAntwoorden(Sub()
+                          keuze.chk_AllePeriodes.Checked = True
+                          keuze.cmd_Printen.PerformClick()
+                      End Sub)
+        Dim totalen = Rij(Open(Of frm_04Print)(), 4)
+        Assert.Equal({"Totalen", "142", "11.000,00"}, {totalen(0), totalen(7), totalen(10)})
+    End Sub
+
+    <Fact>
     Public Sub Fouten_OnjuistePeriodeOfGeenCsvBestand_GeenPrint()
         MaakWerkgever()
         Assert.Null(Verzamelloonstaat(Sub(kp)
