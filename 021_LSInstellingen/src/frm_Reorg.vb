@@ -443,7 +443,7 @@ Public Class frm_Reorg
             Me.Refresh()
             Fase = 10
             ' Any file ending in XLH counts, whatever its prefix. Each length guard in this method
-            ' matches the Substring it protects.
+            ' keeps the Substring calls it protects in range.
             For fileTeller = 0 To bestandLaatste - 1
                 If bestanden(fileTeller).Length > 4 AndAlso
                         bestanden(fileTeller).Substring(bestanden(fileTeller).Length - 3, 3) = "XLH" Then
@@ -453,10 +453,10 @@ Public Class frm_Reorg
             Next
 
             Fase = 20
-            ' Only three characters are compared, so a GRT2 file also satisfies this test.
+            ' The whole name is compared, so a GRT2 file does not satisfy this test.
             For fileTeller = 0 To bestandLaatste - 1
                 If bestanden(fileTeller).Length > 5 AndAlso
-                       (bestanden(fileTeller).Substring(3, 3) = "GRT" And
+                       (bestanden(fileTeller).Substring(3) = "GRT.DAT" And
                        bestanden(fileTeller).Substring(0, 3) = WGdirs(index)) Then
                     bestaansRecht = True
                     Exit For
@@ -502,7 +502,7 @@ Public Class frm_Reorg
             bestaansRecht = False
             For fileTeller = 0 To bestandLaatste - 1
                 If bestanden(fileTeller).Length > 4 AndAlso
-                       (bestanden(fileTeller).Substring(3, 2) = "LK" And
+                       (bestanden(fileTeller).Substring(3) = "LK.DAT" And
                        bestanden(fileTeller).Substring(0, 3) = WGdirs(index)) Then
                     bestaansRecht = True
                     Exit For

@@ -61,6 +61,17 @@ Public Class InstellTests
     End Sub
 
     <Fact>
+    Public Sub Reorganiseren_HerstelGrootboekEnLooncodesNaastGrootboek2EnWerknemerLooncodes()
+        MaakWerkgever()
+        File.Copy(Pad & "MASGRT2.FIX", Pad & W & "grt2.dat")                  ' the second ledger is there, the first is not
+        File.WriteAllText(Pad & W & "LK0001.dat", "")                           ' an employee's wage codes, not the employer's
+        Draai("4", {Stap(Of frm_Reorg)(Sub(f) f.cmd_Start.PerformClick()), Stap(Of frm_Reorg)(Sub(f) f.Close())}, "OK")
+        Assert.Equal(File.ReadAllLines(Pad & "MASGRT.FIX"), File.ReadAllLines(Pad & W & "grt.dat"))
+        Assert.Equal(File.ReadAllLines(Pad & "MASLK.FIX"), File.ReadAllLines(Pad & W & "lk.dat"))
+        Assert.Contains("Er zijn bijzonderheden.", Gezien.Single)
+    End Sub
+
+    <Fact>
     Public Sub VanJaarX_ToontHetLogboekTerwijlHetReorganiseert()
         MaakWerkgever()
         instellingen.keuzeMenu = "VanJaarX"
