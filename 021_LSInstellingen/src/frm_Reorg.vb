@@ -47,8 +47,7 @@ Public Class frm_Reorg
     Private werknemerTotaal As Integer
     ''' <summary>
     ''' Largest employee count of any employer in the run. Like EmpiesTeller and wgsTeller,
-    ''' Reorganiseren does not reset it, so a second run on the same form adds to the earlier
-    ''' values.
+    ''' Reorganiseren resets it, so a second run on the same form counts afresh.
     ''' </summary>
     Private werkgeverGrootste As Integer
     Private reorganiserenVoltooid As Boolean = False
@@ -1101,7 +1100,9 @@ Public Class frm_Reorg
             lst_Logboek.Items.Clear()
             lst_Werkgevers.Items.Clear()
             foutenGevonden = False
-            ' EmpiesTeller, wgsTeller and werkgeverGrootste are not reset here.
+            EmpiesTeller = 0
+            wgsTeller = 0
+            werkgeverGrootste = 0
             werknemerLaatste = 0
             werknemerTotaal = 0
             Me.Refresh()

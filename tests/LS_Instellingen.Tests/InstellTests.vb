@@ -72,6 +72,16 @@ Public Class InstellTests
     End Sub
 
     <Fact>
+    Public Sub Reorganiseren_TweedeKeerStartTeltOpnieuw()
+        MaakWerkgever()
+        Dim start = Stap(Of frm_Reorg)(Sub(f) f.cmd_Start.PerformClick())
+        Draai("4", {start, start, Stap(Of frm_Reorg)(Sub(f) f.Close())}, "OK", "OK")
+        Assert.Equal(2, Gezien.Count)
+        Assert.All(Gezien, Sub(g) Assert.Contains("Werkgevers: 1. Werknemers: 2.", g))
+        Assert.StartsWith("""1*2*2*", File.ReadAllLines(Pad & "instel.kop")(24))
+    End Sub
+
+    <Fact>
     Public Sub VanJaarX_ToontHetLogboekTerwijlHetReorganiseert()
         MaakWerkgever()
         instellingen.keuzeMenu = "VanJaarX"
