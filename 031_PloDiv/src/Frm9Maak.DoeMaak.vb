@@ -23,6 +23,7 @@ Partial Public Class Frm9Maak
                 ' STOP verwerking als er geen werkgevers (meer) over zijn.
                 If PloBas.WgSelectDexLaatste = 0 Then
                     LL.Items.Add("Er zijn geen werknemers (meer) om aan te geven.")
+                    CordiFout = True
                     Exit Sub
                 End If
 

@@ -153,6 +153,17 @@ Public Class PloDivTests
     End Sub
 
     <Fact>
+    Public Sub Maak_WerkgeverZonderWerknemersOmOpTeGeven_GeenBestandEnGeenGeleideprint()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "EM0001.dat", 70, "21")                                ' the only employee is not reported
+        Dim maken As Frm9Maak = Nothing
+        MetAntwoorden(Sub() maken = Maak("2"))
+        Assert.StartsWith("PLO: ER ZIJN FOUTEN", Gezien.Single)
+        Assert.False(maken.cmd_Volgende.Enabled)
+        Assert.False(File.Exists(PloBas.DoelPadNaam))
+    End Sub
+
+    <Fact>
     Public Sub Stipp_PremiePerContractUitHetTijdvakInGenummerdBestand()
         MaakWerkgever("66")
         Dim w = Wg & Sep & Wg
