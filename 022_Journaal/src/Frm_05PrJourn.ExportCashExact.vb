@@ -114,6 +114,7 @@ ZVGR:
             Dim DdExp As String = "00000"
 
             Oude = PerList(xPerPr)
+            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) + "0" + Mid(Oude, 4)
             ' Takes characters 1–2, 4–5 and the last two of the period text. A dd-mm-yyyy value
             ' becomes ddmmyy.
             Oude = Microsoft.VisualBasic.Left(Oude, 2) + Mid(Oude, 4, 2) + Microsoft.VisualBasic.Right(Oude, 2)

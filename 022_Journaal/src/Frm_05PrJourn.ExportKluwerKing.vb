@@ -22,7 +22,8 @@ Partial Public Class Frm_05PrJourn
             Loop
             Regel = Regel & Oude
             Oude = PerList(xPerPr)
-            ' Assumes PerList holds day, month and year at positions 1-2, 4-5 and 7-10. This
+            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) & "0" & Mid(Oude, 4)
+            ' Assumes the date holds day, month and year at positions 1-2, 4-5 and 7-10. This
             ' reorders it to year, month, day without separators.
             Oude = Strings.Right(Oude, 4) & Mid(Oude, 4, 2) & Strings.Left(Oude, 2)
             Regel = Regel & Oude
@@ -117,6 +118,7 @@ Partial Public Class Frm_05PrJourn
 
             '-------------------------------------------------------------------
             Oude = PerList(xPerPr)
+            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) & "0" & Mid(Oude, 4)
             ' Reorders to day, month, year using the same position assumptions as in XXFIS2000.
             Oude = Strings.Left(Oude, 2) + Mid(Oude, 4, 2) + Strings.Right(Oude, 4)
             Regel = Regel & Oude

@@ -320,4 +320,31 @@ Public Class JournaalTests
         BHP(6) = "Salaris januari, februari"
         Assert.Equal({"4000", "1", "31012024", "Salaris januari  februari", "3000.00", "D", ""}, regel("SYNTESS").Split(","c))
     End Sub
+
+    <Fact>
+    Public Sub Export_TijdvakMetEindheffing_DatumMetEencijferigeMaandInElkPakket()
+        MaakWerkgever()
+        ' a final levy in the range labels the period with the end date in the culture's short form, 31-1-2024
+        File.WriteAllText(Pad & Wg & Sep & Wg & "EINDH.DAT", String.Join(",", {"1", "15/01/2024", "0", "Kerstpakket", "", "", "", "", "", "", "", "", "100", "", ""}.Select(Function(v) """" & v & """")))
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("", "", voor:=Sub(kp)
+                                                          kp.rdb_TijdVak.Checked = True
+                                                          kp.MebDdVan.Text = "01/01" : kp.MebDdTm.Text = "31/01"
+                                                      End Sub), "1")
+        Dim veld = Function(naam As String) GetType(Frm_05PrJourn).GetField(naam, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For n = 8 To 50 : BHP(n) = "0" : Next
+        Dim fout As New List(Of String)
+        For Each p In {({"EXACT-GLOBE", "31012024", "2"}), ({"ACCOUNTVIEW", "31/01/24", "1"}), ({"AMF2000", "20240131", "1"}),
+                       ({"SAP", "31012024", "2"}), ({"WINADM", "310124", "1"}), ({"DAVI ACCOUNT/DAVILEX ONLINE", "310124", "1"}),
+                       ({"HULST COMPUTER SYSTEMS", "20240131", "1"}), ({"INTERCHAIN", "310124", "1"}), ({"MUIS", "31012024", "1"}),
+                       ({"SNELSTART", "31-01-2024", "1"}), ({"FIS2000", "20240131", "1"}), ({"KLUWER", "31012024", "1"}),
+                       ({"REELEEZEE", "31012024", "1"}), ({"ACCEPT", "310124", "1"}), ({"UNIT4", "31012024", "2"}),
+                       ({"TWINFIELD", "20240131", "1"}), ({"ADFAS", "31-01-2024", "1"})}
+            BHP(1) = p(0) : veld("EersteKeer").SetValue(pj, True)
+            MetAntwoorden(Sub() pj.XPakketkeus(1, 1, 1))
+            Dim regel = CStr(veld("ExpRegel").GetValue(pj))
+            If (regel.Length - regel.Replace(p(1), "").Length) \ p(1).Length <> CInt(p(2)) Then fout.Add(p(0) & ": " & regel)
+        Next
+        Assert.Empty(fout)
+    End Sub
 End Class
