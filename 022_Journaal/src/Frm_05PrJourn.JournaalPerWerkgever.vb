@@ -356,6 +356,7 @@ Partial Public Class Frm_05PrJourn
                                     AnalG(0, AnalyLaatste) = Val(words(13)) * -1
 
                                     ' noteer het nettoloon ook bij indirect salaris
+                                    AnalyLaatste = AnalyLaatste + 1
                                     Analy(1, AnalyLaatste) = IntegerToString(Grt2(11))
                                     Analy(2, AnalyLaatste) = Microsoft.VisualBasic.Left(words(4) & "          ", 10)
                                     Analy(3, AnalyLaatste) = words(1)

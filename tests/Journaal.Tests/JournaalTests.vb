@@ -347,4 +347,17 @@ Public Class JournaalTests
         Next
         Assert.Empty(fout)
     End Sub
+
+    <Fact>
+    Public Sub Analyse_EindheffingBoektTegenOpDeTegenrekening()
+        MaakWerkgever()
+        File.WriteAllText(Pad & Wg & Sep & Wg & "EINDH.DAT", String.Join(",", {"1", "15/01/2024", "0", "Kerstpakket", "", "", "", "", "", "", "", "", "100", "", ""}.Select(Function(v) """" & v & """")))
+        Dim pj As Frm_05PrJourn = Nothing
+        MetAntwoorden(Sub() pj = Journaal("1", "1", Function(h) h.CmdAnalyse))
+        Dim eerste = AnalyLaatste
+        pj.Eindheffing()
+        Dim bedragen = Enumerable.Range(eerste + 1, AnalyLaatste - eerste).Select(Function(i) AnalG(0, i)).ToList
+        Assert.Contains(-100.0, bedragen)
+        Assert.Equal(0.0, bedragen.Sum)
+    End Sub
 End Class
