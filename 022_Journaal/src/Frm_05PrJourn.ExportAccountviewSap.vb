@@ -19,8 +19,7 @@ Partial Public Class Frm_05PrJourn
       GeneralFunctions.BHP(4) = "0"
 
       GeneralFunctions.Fase = 5
-      GeneralFunctions.Oude = PerList(xPerPr) ' p.c. jaar 2019
-      If Len(GeneralFunctions.Oude) = 9 Then GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 3) & "0" & Mid(GeneralFunctions.Oude, 4)
+      GeneralFunctions.Oude = ConvertDateToString(CDate(PerList(xPerPr))) ' p.c. jaar 2019
       ' Expects a 10-character date with the day at positions 1-2, month at 4-5 and year last. For
       ' example "07-01-2016" becomes "07/01/16".
       GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 2) & "/" & Mid(GeneralFunctions.Oude, 4, 2) &
@@ -163,8 +162,7 @@ Partial Public Class Frm_05PrJourn
       Regel = Regel & vbTab
 
       GeneralFunctions.Fase = 7
-      GeneralFunctions.Oude = PerList(xPerPr) ' jjjjmmdd 20160107
-      If Len(GeneralFunctions.Oude) = 9 Then GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 3) & "0" & Mid(GeneralFunctions.Oude, 4)
+      GeneralFunctions.Oude = ConvertDateToString(CDate(PerList(xPerPr))) ' jjjjmmdd 20160107
       GeneralFunctions.Oude = Strings.Right(GeneralFunctions.Oude, 4) & Mid(GeneralFunctions.Oude, 4, 2) & Strings.Left(GeneralFunctions.Oude, 2)
       Regel = Regel & GeneralFunctions.Oude
       Regel = Regel & vbTab
@@ -264,8 +262,7 @@ Partial Public Class Frm_05PrJourn
       Regel = Regel & GeneralFunctions.Oude
 
       GeneralFunctions.Fase = 9
-      GeneralFunctions.Oude = PerList(xPerPr) ' p.c. jaar 2019
-      If Len(GeneralFunctions.Oude) = 9 Then GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 3) & "0" & Mid(GeneralFunctions.Oude, 4)
+      GeneralFunctions.Oude = ConvertDateToString(CDate(PerList(xPerPr))) ' p.c. jaar 2019
       ' Date as ddmmyyyy, for example "07-01-2016" becomes "07012016".
       GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 2) & Mid(GeneralFunctions.Oude, 4, 2) & Strings.Right(GeneralFunctions.Oude, 4)
       Regel = Regel & GeneralFunctions.Oude
@@ -279,8 +276,7 @@ Partial Public Class Frm_05PrJourn
       Regel = Regel & GeneralFunctions.Oude
 
       GeneralFunctions.Fase = 13
-      GeneralFunctions.Oude = PerList(xPerPr) ' p.c. jaar 2019
-      If Len(GeneralFunctions.Oude) = 9 Then GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 3) & "0" & Mid(GeneralFunctions.Oude, 4)
+      GeneralFunctions.Oude = ConvertDateToString(CDate(PerList(xPerPr))) ' p.c. jaar 2019
       GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 2) & Mid(GeneralFunctions.Oude, 4, 2) & Strings.Right(GeneralFunctions.Oude, 4)
       Regel = Regel & GeneralFunctions.Oude
 
@@ -427,8 +423,7 @@ Partial Public Class Frm_05PrJourn
       Loop
       Regel = Regel & GeneralFunctions.Oude
 
-      GeneralFunctions.Oude = PerList(xPerPr) ' p.c. jaar 2018
-      If Len(GeneralFunctions.Oude) = 9 Then GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 3) & "0" & Mid(GeneralFunctions.Oude, 4)
+      GeneralFunctions.Oude = ConvertDateToString(CDate(PerList(xPerPr))) ' p.c. jaar 2018
       ' Date as ddmmyy, for example "07-01-2016" becomes "070116".
       GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 2) & Mid(GeneralFunctions.Oude, 4, 2) & Strings.Right(GeneralFunctions.Oude, 2)
       Regel = Regel & GeneralFunctions.Oude

@@ -113,8 +113,7 @@ ZVGR:
             Fase = 0 : ErBnaam = ""
             Dim DdExp As String = "00000"
 
-            Oude = PerList(xPerPr)
-            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) + "0" + Mid(Oude, 4)
+            Oude = ConvertDateToString(CDate(PerList(xPerPr)))
             ' Takes characters 1–2, 4–5 and the last two of the period text. A dd-mm-yyyy value
             ' becomes ddmmyy.
             Oude = Microsoft.VisualBasic.Left(Oude, 2) + Mid(Oude, 4, 2) + Microsoft.VisualBasic.Right(Oude, 2)

@@ -100,8 +100,7 @@ Partial Public Class Frm_05PrJourn
 
                 SelnoDor.GeneralFunctions.Fase = 40
 
-                Oude = PerList(xPerPr)
-                If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) + "0" + Mid$(Oude, 4)
+                Oude = ConvertDateToString(CDate(PerList(xPerPr)))
                 'xxx Datum omzetten  xxx
                 Oude = Strings.Left(Oude, 2) + Mid$(Oude, 4, 2) + Strings.Right(Oude, 4)
                 ExpitString1 = ExpitString1 + Chr(34) + Oude
@@ -248,8 +247,7 @@ Partial Public Class Frm_05PrJourn
 
             SelnoDor.GeneralFunctions.Fase = 40
 
-            Oude = PerList(xPerPr)
-            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) + "0" + Mid$(Oude, 4)
+            Oude = ConvertDateToString(CDate(PerList(xPerPr)))
             'xxx Datum omzetten  xxx
             Oude = Strings.Left(Oude, 2) + Mid$(Oude, 4, 2) + Strings.Right(Oude, 4)
             ExpitString1 = ExpitString1 + Chr(34) + Oude
@@ -743,10 +741,9 @@ Partial Public Class Frm_05PrJourn
             ExpitString1 = ExpitString1 + Oude
             ExpitString1 = ExpitString1 + ","
 
-            Oude = PerList(xPerPr)
-            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) + "0" + Mid$(Oude, 4)
-            ' Turns dd-mm-yyyy into yyyymmdd. A nine-character entry with a one-digit month
-            ' (dd-m-yyyy) first gets a zero before its month.
+            Oude = ConvertDateToString(CDate(PerList(xPerPr)))
+            ' Turns dd-mm-yyyy into yyyymmdd. This expects a ten-character entry with a two-digit
+            ' day and month.
             Oude = Strings.Right(Oude, 4) + Mid$(Oude, 4, 2) + Strings.Left(Oude, 2)
 
             ExpitString1 = ExpitString1 + Oude

@@ -165,8 +165,7 @@ Partial Public Class Frm_05PrJourn
 
             xEenRegel = "00000"
 
-            GeneralFunctions.Oude = PerList(xPerPr)
-            If Len(GeneralFunctions.Oude) = 9 Then GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 3) + "0" + Mid(GeneralFunctions.Oude, 4)
+            GeneralFunctions.Oude = ConvertDateToString(CDate(PerList(xPerPr)))
             ' Takes characters 1-2, 4-5 and the last two of the PerList entry, so a "dd-mm-yyyy"
             ' entry becomes "ddmmyy".
             GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 2) + Mid(GeneralFunctions.Oude, 4, 2) + Strings.Right(GeneralFunctions.Oude, 2)
@@ -287,8 +286,7 @@ Partial Public Class Frm_05PrJourn
             xEenRegel = xEenRegel + GeneralFunctions.BHP(11)
             xEenRegel = xEenRegel + ","
 
-            GeneralFunctions.Oude = PerList(xPerPr)
-            If Len(GeneralFunctions.Oude) = 9 Then GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 3) + "0" + Mid(GeneralFunctions.Oude, 4)
+            GeneralFunctions.Oude = ConvertDateToString(CDate(PerList(xPerPr)))
             ' Day and month are zero-filled to two characters so the layouts below keep a fixed
             ' length.
             Dim xD As String = Strings.Left(GeneralFunctions.Oude, 2) : If Len(xD) = 1 Then xD = "0" + xD
@@ -545,8 +543,7 @@ Partial Public Class Frm_05PrJourn
             xEenRegel = xEenRegel + GeneralFunctions.Oude
             xEenRegel = xEenRegel + ";"
 
-            GeneralFunctions.Oude = PerList(xPerPr)
-            If Len(GeneralFunctions.Oude) = 9 Then GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 3) + "0" + Mid(GeneralFunctions.Oude, 4)
+            GeneralFunctions.Oude = ConvertDateToString(CDate(PerList(xPerPr)))
             ' Reads day, month and four-digit year by position, producing "dd-mm-yyyy" from a
             ' PerList entry in that layout.
             GeneralFunctions.Oude = Strings.Left(GeneralFunctions.Oude, 2) + "-" + Mid(GeneralFunctions.Oude, 4, 2) + "-" + Strings.Right(GeneralFunctions.Oude, 4)

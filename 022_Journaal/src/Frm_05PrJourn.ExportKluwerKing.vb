@@ -21,8 +21,7 @@ Partial Public Class Frm_05PrJourn
                 Oude = "0" & Oude
             Loop
             Regel = Regel & Oude
-            Oude = PerList(xPerPr)
-            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) & "0" & Mid(Oude, 4)
+            Oude = ConvertDateToString(CDate(PerList(xPerPr)))
             ' Assumes the date holds day, month and year at positions 1-2, 4-5 and 7-10. This
             ' reorders it to year, month, day without separators.
             Oude = Strings.Right(Oude, 4) & Mid(Oude, 4, 2) & Strings.Left(Oude, 2)
@@ -117,8 +116,7 @@ Partial Public Class Frm_05PrJourn
             Regel = Oude
 
             '-------------------------------------------------------------------
-            Oude = PerList(xPerPr)
-            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) & "0" & Mid(Oude, 4)
+            Oude = ConvertDateToString(CDate(PerList(xPerPr)))
             ' Reorders to day, month, year using the same position assumptions as in XXFIS2000.
             Oude = Strings.Left(Oude, 2) + Mid(Oude, 4, 2) + Strings.Right(Oude, 4)
             Regel = Regel & Oude

@@ -163,8 +163,7 @@ Partial Public Class Frm_05PrJourn
             S1 += Oude
             S1 += ","
 
-            Oude = PerList(xPerPr)
-            If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) & "0" & Mid(Oude, 4)
+            Oude = ConvertDateToString(CDate(PerList(xPerPr)))
             ' Takes characters 1-2, 4-5 and the last four, so a "dd-mm-yyyy" value becomes
             ' "ddmmyyyy". This only works with a one-character separator. This format always uses
             ' the period date and ignores DDtm.

@@ -227,8 +227,7 @@ Partial Public Class Frm_05PrJourn
                     Oude = "0" & Oude
                 End While
                 ExpRegel &= "02 " & Oude & Environment.NewLine  ' Factuurnummer
-                Oude = PerList(xPerPr)
-                If Len(Oude) = 9 Then Oude = Strings.Left(Oude, 3) & "0" & Mid$(Oude, 4)
+                Oude = ConvertDateToString(CDate(PerList(xPerPr)))
                 ' This keeps characters 1-2, 4-5 and the last two, e.g. "31-01-2024" becomes
                 ' "310124".
                 Oude = Strings.Left(Oude, 2) & Mid$(Oude, 4, 2) & Strings.Right(Oude, 2)
