@@ -289,7 +289,7 @@ Public Class frm_04KeuzePeriode
 
             ' Previous-year figures are only loaded when VLperiodeKeuze is False, so a partial
             ' selection never includes them.
-            If (Not VLperiodeKeuze And periodeVan = 0) Or (Not VLperiodeKeuze And tijdvakVan.ToString("dd/MM", Globalization.CultureInfo.InvariantCulture) = "01/01") Then
+            If (Not VLperiodeKeuze And periodeVan = 0) Or (Not VLperiodeKeuze And tijdvakVan.ToString = "01/01") Then
                 GetDataVorigJaar(werkNemer)
             End If
             Dim boekTeller As Integer
