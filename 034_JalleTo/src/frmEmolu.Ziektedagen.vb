@@ -49,8 +49,9 @@ Partial Public Class frmEmolu
                     Case "Z" 'Ziektegeld berekenen
                         Bed = Val(Wlk(4, i))
                         ' A zero column 4 falls back to column 2, which this loop itself
-                        ' overwrites.
-                        If Bed = 0 Then Bed = Val(Wlk(2, i))
+                        ' overwrites, so that rate is put in front of column 4 (before a release
+                        ' marker) for the next pass.
+                        If Bed = 0 Then Bed = Val(Wlk(2, i)) : Wlk(4, i) = Wlk(2, i) & Mid(Wlk(4, i), InStr(Wlk(4, i) & "Vrijval", "Vrijval"))
                         ' Pay covers only the non-sick days, e.g. GLD 20, GZD 3 and rate 100 give
                         ' 17.00 in column 3 and 1700.00 in column 2.
                         Som = (Val(GLD.Text) - Val(GZD.Text)) * Bed
