@@ -289,7 +289,7 @@ Partial Module ModBereek
                 berekeningGrondSalaris = Val(WG(18)) / 5 * 261 / 4
             ElseIf Val(Emp(90)) = 4 Then
                 berekeningGrondSalaris = Val(WG(18)) / 5
-            ElseIf Val(Emp(90)) = 4 Then
+            ElseIf Val(Emp(90)) = 5 Then
                 berekeningGrondSalaris = Val(WG(18)) / 5 * 261
             End If
 

@@ -38,6 +38,13 @@ Public Class BerekenTests
     End Sub
 
     <Fact>
+    Public Sub Jaarloner_KrijgtDeParttimefactorUitZijnUrenTegenHetJaar()
+        ZetRegels("001/001EM0001.dat", 211, (90, "5"))                           ' tijdvak jaar
+        MetMeldingenDicht(Sub() Bereken())
+        Assert.Equal("0", SL(15, 7))                                     ' geen uren op de slip, als bij een maandloner
+    End Sub
+
+    <Fact>
     Public Sub BoekenEnEinde_SchrijftDeSlipInHetSlipbestand()
         MetMeldingenDicht(Sub() Klik(Bereken(), "CmdBoekEinde_Click"))
         Assert.Empty(Gezien)
