@@ -290,10 +290,10 @@ Partial Public Class Frm2Log1
                     End If
                     Dim J1 As Integer
                     If PC <> 0 Then
-                        J1 = 419
-                        ' The scan starts at row 420. It picks up code 950 + S, for example 953
+                        J1 = 19
+                        ' The scan starts at row 20. It picks up code 950 + S, for example 953
                         ' when S = 3.
-                        Do Until SL(J1, 1) = "eindeslip"
+                        Do Until UCase(SL(J1, 1)) = "EINDESLIP"
                             J1 = J1 + 1
                             Fase = 311
                             If Val(SL(J1, 1)) = 950 + S Then

@@ -898,10 +898,10 @@ Public Class Frm2Log1
                             If Pft <= 100 Then PrFouten(Pft) = EmpDex(EmpT) & "  " & Lte
                         End If
                         If mcode <> 0 Then
-                            m = 419
-                            ' The scan starts at row 420 and needs a row whose column 1 is
-                            ' "eindeslip". Rows with code 950 + iR are summed.
-                            While SL(m, 1) <> "eindeslip"
+                            m = 19
+                            ' The scan starts at row 20 and needs a row whose column 1 is
+                            ' "EINDESLIP". Rows with code 950 + iR are summed.
+                            While UCase(SL(m, 1)) <> "EINDESLIP"
                                 m += 1
                                 fase = 311
                                 If Val(SL(m, 1)) = 950 + iR Then

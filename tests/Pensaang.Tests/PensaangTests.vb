@@ -54,6 +54,17 @@ Public Class PensaangTests
     End Sub
 
     <Fact>
+    Public Sub Reservering_MetProductcode_TeltMeeInDePremie()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "RESER.DAT", 25, "PATKP-PENS")
+        Zet(Wg & Sep & Wg & "SL0001.dat", 21, "951;1000;20.00;;;;;;;;;;;;")              ' reservation line of block 1
+        File.AppendAllText(Pad & Wg & Sep & Wg & "SL0001.dat", "EINDESLIP;;;;;;;;;;;;;;" & vbCrLf)
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.Empty(Gezien)
+        Assert.Matches("<PrdctKnmrk>PENS</PrdctKnmrk>\s*<PgLn>0.00</PgLn>\s*<Premie>70.00</Premie>", Xml())
+    End Sub
+
+    <Fact>
     Public Sub Uitvoer_PdfMetWachtwoordEnPdfPerMailViaSyteRex()
         MaakWerkgever()
         Programma("SyteRex.exe")

@@ -185,6 +185,17 @@ Public Class UpaTests
     End Sub
 
     <Fact>
+    Public Sub Reservering_MetProductcode_TeltMeeInDePremie()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "RESER.DAT", 1, "J") : Zet(Wg & Sep & Wg & "RESER.DAT", 25, "UPATKP-P0001-1001")
+        Zet(Wg & Sep & Wg & "SL0001.dat", 21, "951;1000;20.00;;;;;;;;;;;;")              ' reservation line of block 1
+        File.AppendAllText(Pad & Wg & Sep & Wg & "SL0001.dat", "EINDESLIP;;;;;;;;;;;;;;" & vbCrLf)
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.Empty(Gezien)
+        Assert.Matches("<RegKnmrk>P0001-1001</RegKnmrk>\s*<RegLn>3500.00</RegLn>\s*<PremieGrslg>3000.00</PremieGrslg>\s*<PremieTot>70.00</PremieTot>", Xml())
+    End Sub
+
+    <Fact>
     Public Sub Zoeken_ZonderTreffer_OpentGeenWerkgever()
         MaakWerkgever()
         MetAntwoorden(Sub()
