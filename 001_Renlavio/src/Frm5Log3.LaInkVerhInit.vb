@@ -32,12 +32,13 @@ Partial Public Class Frm5Log3
             Fase = 3
             Oude = ""
             ' An empty staff number gets EmpDex(EmpT), is saved through SchrijfEmpStam and is
-            ' written unchanged. A stored number keeps its last four characters with leading zeros
-            ' stripped, leaving at least one: "000045" gives "45", "0000" gives "0".
+            ' written without its leading zeros. A stored number keeps its last four characters
+            ' with leading zeros stripped, leaving at least one: "000045" gives "45", "0000" gives
+            ' "0".
             If Trim(Emp(37)) = "" Then
                 Emp(37) = EmpDex(EmpT)
                 SchrijfEmpStam()
-                Oude = Emp(37)
+                Oude = CStr(Val(Emp(37)))
             Else
                 Oude = Trim(Emp(37))
                 If Len(Oude) > 4 Then

@@ -38,11 +38,12 @@ Partial Public Class Frm5Log3
             Oude = EmpNr
             Oude = ""
             ' An empty NumIV is filled from EmpDex and stored in the master record, so later
-            ' returns reuse the same number. A freshly filled value is not cut to four characters.
+            ' returns reuse the same number. A freshly filled value is written without its leading
+            ' zeros, as those returns write it.
             If Trim(Emp(37)) = "" Then
                 Emp(37) = EmpDex(wNemrTeller)
                 SchrijfEmpStam()
-                Oude = Emp(37)
+                Oude = CStr(Val(Emp(37)))
             Else
                 Oude = Trim(Emp(37))
                 If Len(Oude) > 4 Then Oude = Strings.Right(Oude, 4)

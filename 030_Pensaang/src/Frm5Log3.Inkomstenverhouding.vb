@@ -52,11 +52,12 @@ Try
         Fase = 3
         Oude = ""
         ' A blank Emp(37) is filled with EmpDex(EmpT) and saved through SchrijfEmpStam, so later
-        ' files reuse it. That new value is written without the four-character cut below.
+        ' files reuse it. That new value is written without its leading zeros, as the cut below
+        ' writes it in those files.
         If Trim(Emp(37)) = "" Then
             Emp(37) = EmpDex(EmpT)
             SchrijfEmpStam()
-            Oude = Emp(37)
+            Oude = CStr(Val(Emp(37)))
         Else
             Oude = Trim(Emp(37))
             ' Only the last four characters count and leading zeros are dropped, with one

@@ -36,7 +36,7 @@ Partial Public Class Frm5Log3
             If Trim(Emp(37)) = "" Then
                 Emp(37) = EmpDex(EmpT)
                 SchrijfEmpStam()
-                Oude = Emp(37)
+                Oude = CStr(Val(Emp(37)))
             Else
                 Oude = Trim(Emp(37))
                 If Len(Oude) > 4 Then Oude = Strings.Right(Oude, 4)

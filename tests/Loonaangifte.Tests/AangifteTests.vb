@@ -27,6 +27,14 @@ Public Class AangifteTests
     End Sub
 
     <Fact>
+    Public Sub Aangifte_WerknemerZonderNumIV_KrijgtHetNummerZonderVoorloopnullen()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "EM0001.dat", 37, "")
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.Contains("<NumIV>1</NumIV>", TempXml())
+    End Sub
+
+    <Fact>
     Public Sub Tijdvak_AlIngediend_NeeKeertTerugEnJaGaatDoor()
         MaakWerkgever()
         Dim prla As Frm6PrLA = Nothing

@@ -65,6 +65,14 @@ Public Class PensaangTests
     End Sub
 
     <Fact>
+    Public Sub Aangifte_WerknemerZonderNumIV_KrijgtHetNummerZonderVoorloopnullen()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "EM0001.dat", 37, "")
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.Contains("<NumIV>1</NumIV>", Xml())
+    End Sub
+
+    <Fact>
     Public Sub Uitvoer_PdfMetWachtwoordEnPdfPerMailViaSyteRex()
         MaakWerkgever()
         Programma("SyteRex.exe")
