@@ -949,7 +949,7 @@ Public Class FrmWgPrint
             TabelInhoud(10, 0) = "Vakantiebon 99%"
             TabelInhoud(10, 1) = ResStam(NrResv, 7)
             TabelInhoud(11, 0) = "Ook over bijzonder loon"
-            TabelInhoud(11, 1) = ResStam(NrResv, 6)
+            TabelInhoud(11, 1) = ResStam(NrResv, 22)
             TabelInhoud(12, 0) = "Percentage of aantal"
             TabelInhoud(12, 1) = ResStam(NrResv, 10)
             TabelInhoud(13, 0) = "Minimumbedrag per jaar"
