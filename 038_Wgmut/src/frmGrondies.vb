@@ -3,7 +3,8 @@ Imports SelnoDor
 
 Public Class frmGrondies
     ''' <summary>
-    ''' This is set to True when any field differs from its stored name.
+    ''' This is set to True when any field differs from its stored name, and set back only once
+    ''' the file is written.
     ''' </summary>
     Private NmWijz As Boolean 
 
@@ -60,7 +61,6 @@ Public Class frmGrondies
     Private Sub CmdExit_Click(sender As Object, e As EventArgs) Handles CmdExit.Click
         Try
             Fase = 3
-            NmWijz = False
             Fase = 6
             ' Fields 0, 4, 8 and 9 are disabled in the designer, so the user can only change the
             ' other six.
@@ -68,7 +68,7 @@ Public Class frmGrondies
                 NmWijz = True
                 ' The names in ModWg are replaced before the file is written. If the write fails,
                 ' ErPres runs and the form stays open, but the new names are already held in
-                ' memory.
+                ' memory. NmWijz then stays True, so the next OK writes them.
                 ModWg.Grondslagen(1) = TxtNmGr0.Text 
             End If
             If TxtNmGr1.Text <> ModWg.Grondslagen(2) Then
@@ -108,7 +108,8 @@ Public Class frmGrondies
                 ModWg.Grondslagen(10) = TxtNmGr9.Text 
             End If
 
-            ' The file is only rewritten when at least one field differs from its stored name.
+            ' The file is only rewritten when at least one field differs from its stored name, or an
+            ' earlier write failed.
             If NmWijz = True Then
                 Fase = 9
                 ' Pad is joined directly to WgNr, so it must already end with a backslash. With
@@ -123,6 +124,7 @@ Public Class frmGrondies
                     Next
                     sw.Flush()
                 End Using
+                NmWijz = False
             End If
             Fase = 30
             Close()

@@ -134,6 +134,22 @@ Public Class WerkgeverTests
     End Sub
 
     <Fact>
+    Public Sub Grondslag_OpnieuwOpslaanNaMisluktSchrijvenSchrijftHetBestand()
+        Gestart()
+        ZetRegel("001/001RESER.DAT", 1, "J")                             ' a reservation fault keeps the employer open,
+        ZetRegel("001/001RESER.DAT", 9, "1") : ZetRegel("001/001RESER.DAT", 13, "W")   ' so the error's quit stops
+        Dim mut = OpenWerkgever("001")
+        MetDialogen(Sub() Klik(mut.cmdGrondies), Sub(f)
+                                                       Dim g = CType(f, frmGrondies)
+                                                       g.TxtNmGr1.Text = "Loon zonder toeslag"
+                                                       Using New FileStream(Pad & "001/001GRSL.DAT", FileMode.OpenOrCreate, FileAccess.Read, FileShare.None) : Klik(g.CmdExit) : End Using
+                                                       Klik(g.CmdExit)
+                                                   End Sub)
+        Assert.Equal("Loon zonder toeslag", Regels("001/001GRSL.DAT")(1))
+        Assert.StartsWith("LogiSal Foutmelding", Gezien(1))          ' the write refused; Gezien(0) is the dialog itself
+    End Sub
+
+    <Fact>
     Public Sub Logo_UitDeMapKomtOpDeSlip()
         Gestart()
         Using bmp As New Bitmap(120, 40) : bmp.Save(Pad & "001/LOGO.JPG", Drawing.Imaging.ImageFormat.Jpeg) : End Using
