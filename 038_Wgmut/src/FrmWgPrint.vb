@@ -920,11 +920,13 @@ Public Class FrmWgPrint
             TabelInhoud(1, 1) = Trim(ResStam(NrResv, 24))
 
             TabelInhoud(2, 0) = "Voor rekening van"
-            Oude = "Werknemer"
-            ' UCase makes "w" and "W" count as Werkgever. Anything else, including an empty field,
-            ' shows Werknemer.
+            Oude = "Niemand (geen kp)"
+            ' UCase makes "w" and "W" count as Werkgever and "e" and "E" as Werknemer. Anything else,
+            ' including an empty field, shows Niemand, as the reservation screen does.
             If UCase(ResStam(NrResv, 13)) = "W" Then
                 Oude = "Werkgever"
+            ElseIf UCase(ResStam(NrResv, 13)) = "E" Then
+                Oude = "Werknemer"
             End If
             TabelInhoud(2, 1) = Oude
             TabelInhoud(3, 0) = "Opbouw over grondslag"

@@ -253,9 +253,10 @@ Public Class WerkgeverTests
     Public Sub Stamkaart_ReserveringToontBijzonderLoonUitZijnEigenVeld()
         Gestart()
         ZetRegel("001/001RESER.DAT", 1, "J") : ZetRegel("001/001RESER.DAT", 6, "N") : ZetRegel("001/001RESER.DAT", 22, "J")
+        ZetRegel("001/001RESER.DAT", 13, "N")                            ' costs for nobody
         Klik(OpenWerkgever("001").cmdPrint)
         Dim t = Open(Of FrmWgPrint)().CP.Body.Children.OfType(Of C1.C1Preview.RenderTable).Single(Function(r) r.Cells(11, 0).Text = "Ook over bijzonder loon")
-        Assert.Equal({"N", "J"}, {t.Cells(9, 1).Text, t.Cells(11, 1).Text})
+        Assert.Equal({"Niemand (geen kp)", "N", "J"}, {t.Cells(2, 1).Text, t.Cells(9, 1).Text, t.Cells(11, 1).Text})
     End Sub
 
     <Fact>
