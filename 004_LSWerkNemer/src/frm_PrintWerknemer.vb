@@ -1744,10 +1744,10 @@ Public Class frm_PrintWerknemer
                 GeneralFunctions.Fase = i
                 'waarde eerst ophalen om te testen via stringlijst Emp(95) invloed
                 If Emp(95).Substring(i - 1, 1) = "1" Then
-                    ' With the switch on, the employer flag at index i*30+51 decides: i = 1 reads
-                    ' WG(81) and i = 2 reads WG(111). "N" gives Neen and anything else gives Ja. A
-                    ' switch other than "1" always gives Neen.
-                    waardeVerzekering = i * 30 + 50 'L.O.
+                    ' With the switch on, the employer flag at index i*30+21, after the row's
+                    ' label, decides: i = 1 reads WG(51) and i = 2 reads WG(81). "N" gives Neen
+                    ' and anything else gives Ja. A switch other than "1" always gives Neen.
+                    waardeVerzekering = i * 30 + 20 'L.O.
                     If WG(waardeVerzekering + 1) = "N" Then
                         reportFunctions.FillTableCell(report, "Verzekeringen", "Neen", i, 1)
                     Else

@@ -209,6 +209,20 @@ Public Class WerkNemerTests
     End Sub
 
     <Fact>
+    Public Sub MsvPrint_ElkeVerzekeringToontHaarEigenJaNeen()
+        Veld("001wg.dat", 50, "Aof basis") : Veld("001wg.dat", 51, "J") : Veld("001wg.dat", 81, "N")
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        Dim rij As String() = Nothing
+        Antwoord("OK", Sub(f)
+                           Dim tabel = New SelnoDor.ReportFunctions().FindTable(DirectCast(f, frm_PrintWerknemer).cpp_PrintPreview.Document, "Verzekeringen")
+                           rij = {tabel.Cells(1, 0).Text, tabel.Cells(1, 1).Text}
+                           f.Close()
+                       End Sub)
+        wn.cmd_MsvPrint.PerformClick()
+        Assert.Equal({"Aof basis", "Ja"}, rij)
+    End Sub
+
+    <Fact>
     Public Sub LbVerklaring_AlsPdf()
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
         Dim pdf As String = Pad & "lb.pdf"
