@@ -554,6 +554,7 @@ Public Class frm_LBverklaring
             End If
             ' The date is printed as stored, after the fixed text.
             TabelWaarden(0, 2) = "Met ingang van " & Emp(61)
+            TabelWaarden(1, 0) = "Loonheffingskorting toepassen"
             ' Unlike row 0, an empty field leaves the answer blank instead of printing "Nee".
             If Val(Emp(62)) = 1 Then
                 TabelWaarden(1, 1) = "Ja"
@@ -563,6 +564,7 @@ Public Class frm_LBverklaring
                 TabelWaarden(1, 1) = ""
             End If
             TabelWaarden(1, 2) = "Met ingang van " & Emp(63)
+            TabelWaarden(2, 0) = "Loonheffingskorting toepassen"
             If Val(Emp(64)) = 1 Then
                 TabelWaarden(2, 1) = "Ja"
             ElseIf Not Emp(64).Trim = "" Then

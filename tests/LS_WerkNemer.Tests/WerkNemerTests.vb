@@ -236,6 +236,19 @@ Public Class WerkNemerTests
     End Sub
 
     <Fact>
+    Public Sub LbVerklaring_ElkeRijVanDeLoonheffingskortingHeeftEenLabel()
+        Dim wn As frm_WerkNemer = OpenWerknemer("0001")
+        Dim labels As String() = Nothing
+        Antwoord(Sub(f)
+                     Dim tabel = DirectCast(f, frm_LBverklaring).CP.Body.Children.OfType(Of C1.C1Preview.RenderTable).First(Function(t) t.Cells(0, 0).Text = "Loonheffingskorting toepassen")
+                     labels = {tabel.Cells(1, 0).Text, tabel.Cells(2, 0).Text}
+                     f.Close()
+                 End Sub)
+        wn.btnLBverklaring.PerformClick()
+        Assert.Equal({"Loonheffingskorting toepassen", "Loonheffingskorting toepassen"}, labels)
+    End Sub
+
+    <Fact>
     Public Sub MailWachtwoord_NaarDeWerknemerViaSyteRex()
         LokaleServer.MaakOpnameProgramma(Pad, "SyteRex.exe")
         Dim wn As frm_WerkNemer = OpenWerknemer("0001")
