@@ -12,6 +12,7 @@ Public Class objSlipsTeVerwijderen
     Public eersteLoonCode As String
     Public bedrag As String
     Public productieDatum As String
+    Public boeking As Integer ' the booking's number in the slip file, counted as LeesBoeking does
     ''' <summary>
     ''' Starts False; a slip is marked for removal only when this is set.
     ''' </summary>

@@ -174,6 +174,7 @@ Public Class frmKeuzePeriodeAfdeling
                     objSlipsTeVerwijderen.eersteLoonCode = SL(20, 1)
                     objSlipsTeVerwijderen.bedrag = FormatNumber(SL(20, 3), 2, False, False, False, 0)
                     objSlipsTeVerwijderen.productieDatum = SL(1, 4)
+                    objSlipsTeVerwijderen.boeking = Teller
                     listSlipsTeVerwijderen.Add(objSlipsTeVerwijderen)
                 End If
             Loop
@@ -227,13 +228,14 @@ Public Class frmKeuzePeriodeAfdeling
                     listSlipsTeVerwijderen(teller).verwijderen = lvw_Slips.Items(teller).Selected
                 Next
                 ' An employee with several selected rows has the file read and rewritten once per
-                ' row; after the first pass no booking of the period is left.
-                For Each slip As objSlipsTeVerwijderen In listSlipsTeVerwijderen
+                ' row; the last row goes first, so the booking numbers of the rows still to come
+                ' stay as they were found.
+                For Each slip As objSlipsTeVerwijderen In Enumerable.Reverse(listSlipsTeVerwijderen)
                     If slip.verwijderen Then
                         ' Verwijder works on the file loaded here, so it must be read right before
                         ' each call.
                         LeesSlipFile(WgNr, slip.werkNemerNummer)
-                        Verwijder(CInt(slip.periode), slip.werkNemerNummer)
+                        Verwijder(CInt(slip.periode), slip.werkNemerNummer, slip.boeking)
                     End If
                 Next
                 ' Searching again rebuilds both the list and the view from the rewritten files, so
@@ -247,7 +249,7 @@ Public Class frmKeuzePeriodeAfdeling
         End Try
     End Sub
 
-    Private Sub Verwijder(PerKilNr As Integer, werkNemerNummer As String)
+    Private Sub Verwijder(PerKilNr As Integer, werkNemerNummer As String, BoekNr As Integer)
         Try
             ErBnaam = ""
             Fase = 0
@@ -267,10 +269,9 @@ Public Class frmKeuzePeriodeAfdeling
                 LeesBoeking(SlipTeller)
                 Oude = Pad & WgNr
                 Fase = 7
-                ' A booking of the chosen period is simply not copied, which is how it is removed;
-                ' this drops every booking of that period for the employee, not only the selected
-                ' row.
-                If PerKilNr = CInt(SL(1, 2)) Then
+                ' The selected booking is simply not copied, which is how it is removed; other
+                ' bookings of the same period stay.
+                If PerKilNr = CInt(SL(1, 2)) AndAlso SlipTeller = BoekNr Then
                     Fase = 73
                 Else
                     Fase = 75
