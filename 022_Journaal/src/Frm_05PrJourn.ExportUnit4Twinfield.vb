@@ -102,7 +102,8 @@ Partial Public Class Frm_05PrJourn
                 hExpStr = hExpStr & "Journaal                 "
                 ' PerList entries are read by position: characters 1-2, 4-5 and the last four,
                 ' which drops the separators.
-                Oude = ConvertDateToString(CDate(PerList(xPerPr))) : Oude = Strings.Left(Oude, 2) & Mid(Oude, 4, 2) & Strings.Right(Oude, 4)
+                Oude = ConvertDateToString(CDate(PerList(xPerPr)))
+                Oude = Strings.Left(Oude, 2) & Mid(Oude, 4, 2) & Strings.Right(Oude, 4)
                 hExpStr = hExpStr & Oude
 
                 Oude = xPerPr.ToString
@@ -155,7 +156,8 @@ Partial Public Class Frm_05PrJourn
             Oude = Oude & Space(25) : Oude = Strings.Left(Oude, 25)
             hExpStr = hExpStr & Oude
 
-            Oude = ConvertDateToString(CDate(PerList(xPerPr))) : Oude = Strings.Left(Oude, 2) & Mid(Oude, 4, 2) & Strings.Right(Oude, 4)
+            Oude = ConvertDateToString(CDate(PerList(xPerPr)))
+            Oude = Strings.Left(Oude, 2) & Mid(Oude, 4, 2) & Strings.Right(Oude, 4)
             hExpStr = hExpStr & Oude
 
             Oude = JRNlaatste.ToString
@@ -243,7 +245,8 @@ Partial Public Class Frm_05PrJourn
 
             ' Reorders the PerList positions to the last four, then characters 4-5, then
             ' characters 1-2, with no separators.
-            Fase = 10 : Oude = ConvertDateToString(CDate(PerList(xPerPr))) : Oude = Strings.Right(Oude, 4) & Mid(Oude, 4, 2) & Strings.Left(Oude, 2) : hExpStr = hExpStr & Oude & (Dim_Scheid)
+            Fase = 10 : Oude = ConvertDateToString(CDate(PerList(xPerPr)))
+            Oude = Strings.Right(Oude, 4) & Mid(Oude, 4, 2) & Strings.Left(Oude, 2) : hExpStr = hExpStr & Oude & (Dim_Scheid)
             ' The period is not padded, so period 3 gives the year followed by "/3".
             Fase = 12 : Oude = xPerPr.ToString : Oude = ditJaar.ToString & "/" & Oude : hExpStr = hExpStr & Oude & (Dim_Scheid)
             Fase = 2 : Oude = JRNlaatste.ToString : hExpStr = hExpStr & Oude & (Dim_Scheid)
@@ -328,7 +331,8 @@ Partial Public Class Frm_05PrJourn
 
             ' Unlike the other fixed-width layouts, the date keeps its dashes here, giving 10
             ' characters.
-            Oude = ConvertDateToString(CDate(PerList(xPerPr))) : Oude = Strings.Left(Oude, 2) & "-" & Mid(Oude, 4, 2) & "-" & Strings.Right(Oude, 4) : hExpStr = hExpStr & Oude
+            Oude = ConvertDateToString(CDate(PerList(xPerPr)))
+            Oude = Strings.Left(Oude, 2) & "-" & Mid(Oude, 4, 2) & "-" & Strings.Right(Oude, 4) : hExpStr = hExpStr & Oude
 
             Oude = Strings.Right("00000000000" & Strings.Left(grt(xT), BHP(3)), 6)
 
