@@ -204,6 +204,18 @@ Public Class PensaangTests
     End Sub
 
     <Fact>
+    Public Sub Afdrachtvermindering_DatumInGeenTijdvak_TeltNergensMee()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "wg.dat", 21, "101/0128/0129/0125/0226/0224/0325/0321/0422/0419/0520/0516/0617/0614/0715/0711/0812/0808/0909/0906/1007/1003/1104/1101/1202/1229/12")   ' four-week periods; the last ends on 29/12
+        File.WriteAllText(Pad & Wg & Sep & Wg & "SUBS.DAT", "1,20/01/2024,3H,100" & vbCrLf & "2,31/12/2024,3H,40" & vbCrLf)
+        MetAntwoorden(Sub()
+                          TotAfzender()
+                          Using log1 As New Frm2Log1 : log1.Afdrachtverminderingen6() : End Using
+                      End Sub)
+        Assert.Equal({100.0, 100.0}, {ModLA.AVZeev(1, 0), Enumerable.Range(0, 13).Sum(Function(t) ModLA.AVZeev(1, t))})
+    End Sub
+
+    <Fact>
     Public Sub Afzender_ContactEnTelefoonnummerWordenGecontroleerd()
         MaakWerkgever()
         Zet("licgeg.kop", 3, "")
