@@ -326,6 +326,7 @@ Public Class Frm2Log1
     Public Sub Eindheffingen6()
         Dim li As Integer
         Dim index As Integer
+        Dim t As Integer
         Try
             Fase = 310 'Eindheffingen
             EHBlaatste = 0
@@ -369,7 +370,7 @@ Public Class Frm2Log1
                 Fase = 4053
                 For t = 0 To 12
                     ' Finds the period t with LaTV(t, 0) ≤ date ≤ LaTV(t, 1). If no period
-                    ' matches, periodNr keeps the value it had before.
+                    ' matches, the record is skipped.
                     Dim verschil As Integer = ConvertToInt32(DateDiff("d", CDatum(LaTV(t, 0), "00/00/0000"), CDatum(EHB(i, 2), "00/00/0000")))
                     Getal = DateDiff("d", CDatum(EHB(i, 2), "00/00/0000"), CDatum(LaTV(t, 1), "00/00/0000"))
                     If verschil >= 0 And Getal >= 0 Then
@@ -377,6 +378,7 @@ Public Class Frm2Log1
                         Exit For
                     End If
                 Next
+                If t > 12 Then Continue For
                 Fase = 4061
                 ' Column 6 holds the levy code (first two characters) and column 13 the amount.
                 ' Index 1 of the first dimension is the one filled here.
@@ -410,6 +412,7 @@ Public Class Frm2Log1
         Dim m00 As Integer
         Dim li As Integer
         Dim index As Integer
+        Dim t As Integer
         Try
             Fase = 350
             SBlaatste = 0
@@ -455,6 +458,7 @@ Public Class Frm2Log1
                         Exit For
                     End If
                 Next
+                If t > 12 Then Continue For
 
                 ' The code in column 3 is compared case-insensitively. Unlike Eindheffingen6, an
                 ' unknown code only gives a warning and processing goes on.

@@ -39,6 +39,17 @@ Public Class RegelTests
     End Sub
 
     <Fact>
+    Public Sub Eindheffingen_EnAfdrachtverminderingen_BuitenElkTijdvakTellenNergensMee()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "wg.dat", 21, "101/0128/0129/0125/0226/0224/0325/0321/0422/0419/0520/0516/0617/0614/0715/0711/0812/0808/0909/0906/1007/1003/1104/1101/1202/1229/12")   ' four-week periods; the last ends on 29/12
+        File.WriteAllText(Pad & Wg & Sep & Wg & "EINDH.DAT", "1,15/01/2024,,,,2G,,,,,,,150" & vbCrLf & "2,31/12/2024,,,,2G,,,,,,,60" & vbCrLf)
+        File.WriteAllText(Pad & Wg & Sep & Wg & "SUBS.DAT", "1,20/01/2024,3H,100" & vbCrLf & "2,31/12/2024,3H,40" & vbCrLf)
+        MetAntwoorden(Sub() TelSlips())
+        Assert.Equal({150.0, 150.0}, {ModLA.EHPublUitk(1, 0), Enumerable.Range(0, 13).Sum(Function(t) ModLA.EHPublUitk(1, t))})
+        Assert.Equal({100.0, 100.0}, {ModLA.AVZeev(1, 0), Enumerable.Range(0, 13).Sum(Function(t) ModLA.AVZeev(1, t))})
+    End Sub
+
+    <Fact>
     Public Sub FoutePostcode_KeurtDeAangifteAf()
         MaakWerkgever()
         Zet(Wg & Sep & Wg & "EM0001.dat", 5, "0123 AB")
