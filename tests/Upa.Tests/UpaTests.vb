@@ -196,6 +196,18 @@ Public Class UpaTests
     End Sub
 
     <Fact>
+    Public Sub Reserveringen_TweeProducten_KrijgenElkHunEigenPremie()
+        MaakWerkgever()
+        Zet(Wg & Sep & Wg & "RESER.DAT", 1, "J") : Zet(Wg & Sep & Wg & "RESER.DAT", 25, "UPATKP-P0001-1001")
+        Zet(Wg & Sep & Wg & "RESER.DAT", 31, "J") : Zet(Wg & Sep & Wg & "RESER.DAT", 55, "UPATKP-P0002-1002")
+        Zet(Wg & Sep & Wg & "SL0001.dat", 21, "951;1000;20.00;;;;;;;;;;;;")              ' reservation lines of blocks 1 and 2
+        File.AppendAllText(Pad & Wg & Sep & Wg & "SL0001.dat", "952;400;30.00;;;;;;;;;;;;" & vbCrLf & "EINDESLIP;;;;;;;;;;;;;;" & vbCrLf)
+        MetAntwoorden(Sub() MaakAangifte())
+        Assert.Empty(Gezien)
+        Assert.Matches("<RegKnmrk>P0002-1002</RegKnmrk>\s*<RegLn>400.00</RegLn>\s*<PremieGrslg>0.00</PremieGrslg>\s*<PremieTot>30.00</PremieTot>", Xml())
+    End Sub
+
+    <Fact>
     Public Sub Zoeken_ZonderTreffer_OpentGeenWerkgever()
         MaakWerkgever()
         MetAntwoorden(Sub()
