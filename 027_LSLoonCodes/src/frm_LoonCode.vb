@@ -309,7 +309,6 @@ Public Class frm_LoonCode
                                    MessageBoxButtons.YesNo,
                                    MessageBoxIcon.Information) = DialogResult.No Then
                     lst_Soort.SelectedIndex = ConvertToInt32(LK3(currentLoonCode - 100))
-                    gegevensGewijzigd = False
                     Exit Sub
                 End If
             End If
@@ -324,10 +323,10 @@ Public Class frm_LoonCode
                                        MessageBoxIcon.Information) = DialogResult.Yes Then
                         gegevensGewijzigd = True
                     Else
-                        gegevensGewijzigd = False
+                        Exit Sub
                     End If
                 Else
-                    gegevensGewijzigd = False
+                    Exit Sub
                 End If
             Else
                 gegevensGewijzigd = True

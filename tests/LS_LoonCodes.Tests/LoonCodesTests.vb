@@ -153,6 +153,21 @@ Public Class LoonCodesTests
     End Sub
 
     <Fact>
+    Public Sub Soort_DezelfdeSoortOfNeeBijCode100HoudtEerdereWijzigingen()
+        MaakWerkgever()
+        MetVensters(Sub()
+                        Dim lc = Open()
+                        Kies(lc, 3)
+                        lc.txt_Naam.Text = "Bonus" : Doe(lc.txt_Naam, "LostFocus")
+                        Doe(lc.lst_Soort, "Click")
+                        Kies(lc, 0) : Doe(lc.lst_Soort, "Click")
+                        lc.cmd_Terug.PerformClick()
+                    End Sub, "No", "Yes")
+        Assert.Equal("LogiSal: Gegevens zijn gewijzigd. Opslaan?", Gezien.Last)
+        Assert.Equal(Regel(3, "Bonus".PadRight(30)), Lijn(Lk, 3))
+    End Sub
+
+    <Fact>
     Public Sub Printen_ToontHetSchemaMaaktPdfEnMailtViaSyteRexEnKeertTerug()
         MaakWerkgever()
         File.WriteAllLines(Pad & Path.Combine("001", "001grsl.dat"), Enumerable.Range(1, 10).Select(Function(i) "Eigen " & i))
