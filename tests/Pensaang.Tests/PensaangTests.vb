@@ -65,25 +65,14 @@ Public Class PensaangTests
     End Sub
 
     <Fact>
-    Public Sub Reserveringen_TweeProducten_KrijgenElkHunEigenPremie()
-        MaakWerkgever()
-        Zet(Wg & Sep & Wg & "RESER.DAT", 25, "PATKP-PENS") : Zet(Wg & Sep & Wg & "RESER.DAT", 55, "PATKP-ANDER")
-        Zet(Wg & Sep & Wg & "SL0001.dat", 21, "951;1000;20.00;;;;;;;;;;;;")              ' reservation lines of blocks 1 and 2
-        File.AppendAllText(Pad & Wg & Sep & Wg & "SL0001.dat", "952;1000;30.00;;;;;;;;;;;;" & vbCrLf & "EINDESLIP;;;;;;;;;;;;;;" & vbCrLf)
-        MetAntwoorden(Sub() MaakAangifte())
-        Assert.Empty(Gezien)
-        Assert.Matches("<PrdctKnmrk>ANDER</PrdctKnmrk>\s*<PgLn>0.00</PgLn>\s*<Premie>30.00</Premie>", Xml())
-    End Sub
-
-    <Fact>
-    Public Sub Reservering_KorteProductcode_LaatDeVolgendeProductenStaan()
+    Public Sub Reserveringen_KorteProductcodeEnTweedeProduct_KrijgenElkHunEigenPremie()
         MaakWerkgever()
         Zet(Wg & Sep & Wg & "RESER.DAT", 25, "PENS1") : Zet(Wg & Sep & Wg & "RESER.DAT", 55, "PATKP-ANDER")
         Zet(Wg & Sep & Wg & "SL0001.dat", 21, "951;1000;20.00;;;;;;;;;;;;")              ' reservation lines of blocks 1 and 2
         File.AppendAllText(Pad & Wg & Sep & Wg & "SL0001.dat", "952;1000;30.00;;;;;;;;;;;;" & vbCrLf & "EINDESLIP;;;;;;;;;;;;;;" & vbCrLf)
         MetAntwoorden(Sub() MaakAangifte())
         Assert.Empty(Gezien)
-        Assert.Matches("<PrdctKnmrk></PrdctKnmrk>\s*<PgLn>0.00</PgLn>\s*<Premie>20.00</Premie>[\s\S]*<PrdctKnmrk>ANDER</PrdctKnmrk>", Xml())
+        Assert.Matches("<PrdctKnmrk></PrdctKnmrk>\s*<PgLn>0.00</PgLn>\s*<Premie>20.00</Premie>[\s\S]*<PrdctKnmrk>ANDER</PrdctKnmrk>\s*<PgLn>0.00</PgLn>\s*<Premie>30.00</Premie>", Xml())
     End Sub
 
     <Fact>
